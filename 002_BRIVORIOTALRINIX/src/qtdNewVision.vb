@@ -1,0 +1,6 @@
+''' <summary>
+''' Layout and captions come only from the designer resources; this part adds no behaviour.
+''' </summary>
+Public Class qtdNewVision
+
+End Class

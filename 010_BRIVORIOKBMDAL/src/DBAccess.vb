@@ -1,0 +1,5 @@
+Imports System.Data.OleDb
+Imports System.Data.SqlClient
+
+
+    

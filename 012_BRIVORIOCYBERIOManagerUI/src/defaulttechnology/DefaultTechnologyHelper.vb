@@ -1,0 +1,7 @@
+Namespace defaulttechnology
+''' <summary>
+''' Declares no members.
+''' </summary>
+Friend Class DefaultTechnologyHelper
+End Class
+End Namespace

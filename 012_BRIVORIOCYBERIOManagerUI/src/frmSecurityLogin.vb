@@ -1,0 +1,24 @@
+Imports BRIVORIO.KBMDAL.Database
+
+Friend Class frmSecurityLogIn
+
+    Private m_AdminPassword As String
+
+    Private Sub frmSecurityLogIn_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult = Windows.Forms.DialogResult.OK Then
+            ' Compared exactly as typed, untrimmed and case-sensitive.
+            If String.Compare(Me.m_AdminPassword, Me.TextBoxPassword.Text) = 0 Then 'OK
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+            Else 'password was wrong
+                MessageBox.Show(My.Resources.String140, Me.Text, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation)
+                Me.DialogResult = Windows.Forms.DialogResult.None
+                e.Cancel = True 'don't close
+            End If
+        End If
+    End Sub
+
+    Private Sub frmSecurityLogIn_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Read once on load, so a later change is not seen while open.
+        m_AdminPassword = SecurityUtilities.GetAdminPassword()
+    End Sub
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmSpeedsFeeds
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ComboBoxPartMaterialCondition As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelPartMaterialClass As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxPartMaterialClass As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelPartMaterialCondition As System.Windows.Forms.Label
+    Friend WithEvents ButtonAddMaterialClass As System.Windows.Forms.Button
+    Friend WithEvents ButtonRemoveFromMaterialClass As System.Windows.Forms.Button
+    Friend WithEvents ButtonEditMaterialClass As System.Windows.Forms.Button
+    Friend WithEvents ButtonDeleteMaterialClass As System.Windows.Forms.Button
+    Friend WithEvents ButtonDeleteMaterialCondition As System.Windows.Forms.Button
+    Friend WithEvents ButtonAddMaterialCondition As System.Windows.Forms.Button
+    Friend WithEvents ButtonEditMaterialCondition As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxOpStyle As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBoxOperationStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents ButtonAddOperation As System.Windows.Forms.Button
+    Friend WithEvents ButtonEditOperation As System.Windows.Forms.Button
+    Friend WithEvents ButtonDeleteOperation As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxToolMaterial As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBoxToolMaterial As System.Windows.Forms.ComboBox
+    Friend WithEvents ButtonAddToolMaterial As System.Windows.Forms.Button
+    Friend WithEvents ButtonEditToolMaterial As System.Windows.Forms.Button
+    Friend WithEvents ButtonDeleteToolMaterial As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxMaterials As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonDeletematerialRelationship As System.Windows.Forms.Button
+    Friend WithEvents ButtonDeleteMaterial As System.Windows.Forms.Button
+    Friend WithEvents ButtonEditMaterial As System.Windows.Forms.Button
+    Friend WithEvents ListBoxMaterials As System.Windows.Forms.ListBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents MenuItemSpeedFeedSeperator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemSpeedFeedCalculator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialClassesSeperator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemMaterialClassesEditRelations As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialConditionsEditRelations As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonAddMaterial As System.Windows.Forms.Button
+    Friend WithEvents ButtonMaterialFilter As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStripMaterials As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuItemMaterialAddNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialSeperator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemMaterialDeleteRelationshipToMaterialGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialEditMaterialGroupRelationShip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialSeperator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemMaterialSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialInvertSelection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMaterialClassesFilterList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelClassFilter As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,125 @@
+Imports System.Drawing.Printing
+Imports Esprit = ESPRIT
+
+''' <summary>
+''' Prints plain text through a PrintDocument. The page handler draws the whole text on a single
+''' page.
+''' </summary>
+Friend Class OpPrinting
+
+
+#Region " Printing "
+
+    'variables for printing
+    Dim WithEvents m_PrintDocument As PrintDocument
+    Dim m_text As String
+    Dim m_Header As String
+    Dim m_UserName As String
+    Dim m_Font As Font
+
+    Friend Sub New()
+
+        ' The user name is captured once, when the object is created.
+        Me.UserName = System.Environment.UserName()
+
+    End Sub
+
+    ''' <summary>
+    ''' Print without using a PrintDialog window.
+    ''' </summary>
+    ''' <param name="Text"></param>
+    ''' <remarks></remarks>
+    Friend Sub Print(ByVal Text As String)
+
+        ' m_text must be set before Print, because the PrintPage handler reads it.
+        m_text = Text
+        ' A new document is created on each call. WithEvents attaches the PrintPage handler to it.
+        m_PrintDocument = New Printing.PrintDocument()
+        m_PrintDocument.Print()
+
+    End Sub
+
+    ''' <summary>
+    ''' Print using the print dialog window
+    ''' </summary>
+    ''' <param name="Text"></param>
+    ''' <remarks></remarks>
+    Public Sub Print(ByVal Text As String, ByVal PrintDialogParent As System.Windows.Forms.Form)
+
+        m_text = Text
+        Dim PrintDialog As New System.Windows.Forms.PrintDialog()
+        m_PrintDocument = New Printing.PrintDocument()
+        PrintDialog.Document = m_PrintDocument
+        Dim result As System.Windows.Forms.DialogResult = PrintDialog.ShowDialog(PrintDialogParent)
+        ' Nothing is printed when the dialog is cancelled.
+        If result = System.Windows.Forms.DialogResult.OK Then
+            m_PrintDocument.Print()
+        End If
+
+    End Sub
+
+    Private Sub m_PrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles m_PrintDocument.PrintPage
+
+        Dim line As String = Nothing
+        Dim linesPerPage As Single = 0
+        Dim yPos As Single = 0
+        Dim count As Integer = 0
+        Dim leftMargin As Single = e.MarginBounds.Left
+        Dim topMargin As Single = e.MarginBounds.Top
+
+        '''''' Set the text to print and use the StringReader class to extract the text line by line.
+        Dim printFont As Font = Me.Font
+        Dim myBrush As New SolidBrush(Color.Black)
+
+        Dim streamToPrint As New System.IO.StringReader(m_text)
+
+        '''''' Calculate the number of lines per page.
+        linesPerPage = e.MarginBounds.Height / printFont.GetHeight(e.Graphics)
+
+        line = streamToPrint.ReadLine()
+
+
+        e.Graphics.DrawString(m_text, printFont, myBrush, leftMargin, yPos, New StringFormat())
+
+        e.HasMorePages = True
+
+        e.HasMorePages = False
+
+        myBrush.Dispose()
+
+    End Sub
+
+    Friend Property Header() As String
+        Get
+            Return m_Header
+        End Get
+        Set(ByVal Value As String)
+            m_Header = Value
+        End Set
+    End Property
+
+    Friend Property UserName() As String
+        Get
+            Return m_UserName
+        End Get
+        Set(ByVal Value As String)
+            m_UserName = Value
+        End Set
+    End Property
+
+    Friend Property Font() As Font
+        Get
+            If m_Font Is Nothing Then
+                ' The font is created on first read and reused afterwards.
+                m_Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            End If
+            Return m_Font
+        End Get
+        Set(ByVal Value As Font)
+            m_Font = Value
+        End Set
+    End Property
+
+#End Region
+
+End Class

@@ -1,0 +1,59 @@
+Namespace TechControls
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+<System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.TextBox))> _
+<System.ComponentModel.ToolboxItem(True)> _
+Partial Class TechParameterDynamicEnum
+    Inherits BaseTechParameterControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.OwnerDrawCombo1 = New BRIVORIO.Controls.OwnerDrawCombo(Me.components)
+        DirectCast(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'OwnerDrawCombo1
+        '
+        Me.OwnerDrawCombo1.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.OwnerDrawCombo1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.OwnerDrawCombo1.FormattingEnabled = True
+        Me.OwnerDrawCombo1.Location = New System.Drawing.Point(121, 2)
+        Me.OwnerDrawCombo1.Name = "OwnerDrawCombo1"
+        Me.OwnerDrawCombo1.Size = New System.Drawing.Size(144, 21)
+        Me.OwnerDrawCombo1.TabIndex = 0
+        '
+        'TechParameterDynamicEnum
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSize = False
+        Me.Controls.Add(Me.OwnerDrawCombo1)
+        Me.Name = "TechParameterDynamicEnum"
+        Me.Size = New System.Drawing.Size(331, 23)
+        Me.Controls.SetChildIndex(Me.OwnerDrawCombo1, 0)
+        DirectCast(Me, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents OwnerDrawCombo1 As BRIVORIO.Controls.OwnerDrawCombo
+
+End Class
+End Namespace

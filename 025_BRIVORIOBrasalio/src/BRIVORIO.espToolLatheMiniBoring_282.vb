@@ -1,0 +1,211 @@
+Imports ESPRIT
+
+''' <summary>
+''' Technology class for this lathe tool type. Every hook and handler is empty, and none calls
+''' MyBase, so no base behaviour runs through these members.
+''' </summary>
+Public Class espToolLatheMiniBoring_282
+    Inherits BaseTech
+
+
+    ''' <summary>
+    ''' Skips any BaseTech behaviour for this hook because MyBase is not called.
+    ''' </summary>
+    Public Overrides Sub DoBeforeProcessOperationRules()
+
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+
+    End Sub
+
+
+    Public Overrides Sub DoAfterRebuild()
+
+    End Sub
+
+    Public Overrides Sub DoDefaults()
+
+    End Sub
+    ''' <summary>
+    ''' Handler set is class-specific. There is no CL824, CL835, CL413, CL414 or CL815 here, but
+    ''' CL864 to CL869 and CL700 exist. Check the class before calling a handler by name.
+    ''' </summary>
+    Public Sub CL822()
+
+    End Sub
+    Public Sub CL823()
+
+    End Sub
+    Public Sub CL819()
+
+    End Sub
+    Public Sub CL820()
+
+    End Sub
+    Public Sub CL826()
+
+    End Sub
+    Public Sub CL831()
+
+    End Sub
+    Public Sub CL830()
+
+    End Sub
+    Public Sub CL829()
+
+    End Sub
+    Public Sub CL828()
+
+    End Sub
+    Public Sub CL827()
+
+    End Sub
+    Public Sub CL7()
+
+    End Sub
+    Public Sub CL834()
+
+    End Sub
+    Public Sub CL832()
+
+    End Sub
+    Public Sub CL856()
+
+    End Sub
+    Public Sub CL860()
+
+    End Sub
+    Public Sub CL857()
+
+    End Sub
+    Public Sub CL869()
+
+    End Sub
+    Public Sub CL866()
+
+    End Sub
+    Public Sub CL865()
+
+    End Sub
+    Public Sub CL864()
+
+    End Sub
+    Public Sub CL867()
+
+    End Sub
+    Public Sub CL2501()
+
+    End Sub
+    Public Sub CL872()
+
+    End Sub
+    Public Sub CL871()
+
+    End Sub
+    Public Sub CL110()
+
+    End Sub
+    Public Sub CL101()
+
+    End Sub
+    Public Sub CL383()
+
+    End Sub
+    Public Sub CL127()
+
+    End Sub
+    Public Sub CL115()
+
+    End Sub
+    Public Sub CL121()
+
+    End Sub
+    Public Sub CL1759()
+
+    End Sub
+    Public Sub CL1758()
+
+    End Sub
+    Public Sub CL1757()
+
+    End Sub
+    Public Sub CL1756()
+
+    End Sub
+    Public Sub CL1755()
+
+    End Sub
+    Public Sub CL1754()
+
+    End Sub
+    Public Sub CL1753()
+
+    End Sub
+    Public Sub CL1752()
+
+    End Sub
+    Public Sub CL1751()
+
+    End Sub
+    Public Sub CL1772()
+
+    End Sub
+    Public Sub CL1771()
+
+    End Sub
+    Public Sub CL1770()
+
+    End Sub
+    Public Sub CL412()
+
+    End Sub
+    Public Sub CL402()
+
+    End Sub
+    Public Sub CL1760()
+
+    End Sub
+    Public Sub CL157()
+
+    End Sub
+    Public Sub CL159()
+
+    End Sub
+    Public Sub CL158()
+
+    End Sub
+    Public Sub CL420()
+
+    End Sub
+    Public Sub CL700()
+
+    End Sub
+    Public Sub CL437()
+
+    End Sub
+    Public Sub CL195()
+
+    End Sub
+    Public Sub CL214()
+
+    End Sub
+    Public Sub CL498()
+
+    End Sub
+    Public Sub CL526()
+
+    End Sub
+    Public Sub CL813()
+
+    End Sub
+    Public Sub CL1356()
+
+    End Sub
+    Public Sub CL814()
+
+    End Sub
+    Public Sub CL811()
+
+    End Sub
+End Class

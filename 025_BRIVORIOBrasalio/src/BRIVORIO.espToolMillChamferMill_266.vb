@@ -1,0 +1,190 @@
+Imports ESPRIT
+
+''' <summary>
+''' Technology class for this mill tool type. Every hook and handler is empty, so it contributes no
+''' rules, defaults or rebuild steps.
+''' </summary>
+Public Class espToolMillChamferMill_266
+    Inherits BaseTech
+
+
+    ''' <summary>
+    ''' No MyBase call, so any base hook behaviour does not run.
+    ''' </summary>
+    Public Overrides Sub DoBeforeProcessOperationRules()
+
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+
+    End Sub
+
+
+    Public Overrides Sub DoAfterRebuild()
+
+    End Sub
+
+    Public Overrides Sub DoDefaults()
+
+    End Sub
+    ''' <summary>
+    ''' Handlers are parameterless and empty. This class alone has CL858 and CL2527. It also has
+    ''' CL370 and CL113 but no CL108.
+    ''' </summary>
+    Public Sub CL1091()
+
+    End Sub
+    Public Sub CL1090()
+
+    End Sub
+    Public Sub CL1089()
+
+    End Sub
+    Public Sub CL7()
+
+    End Sub
+    Public Sub CL842()
+
+    End Sub
+    Public Sub CL857()
+
+    End Sub
+    Public Sub CL856()
+
+    End Sub
+    Public Sub CL858()
+
+    End Sub
+    Public Sub CL853()
+
+    End Sub
+    Public Sub CL851()
+
+    End Sub
+    Public Sub CL852()
+
+    End Sub
+    Public Sub CL850()
+
+    End Sub
+    Public Sub CL860()
+
+    End Sub
+    Public Sub CL2527()
+
+    End Sub
+    Public Sub CL2524()
+
+    End Sub
+    Public Sub CL2522()
+
+    End Sub
+    Public Sub CL2521()
+
+    End Sub
+    Public Sub CL2520()
+
+    End Sub
+    Public Sub CL2546()
+
+    End Sub
+    Public Sub CL110()
+
+    End Sub
+    Public Sub CL111()
+
+    End Sub
+    Public Sub CL103()
+
+    End Sub
+    Public Sub CL370()
+
+    End Sub
+    Public Sub CL105()
+
+    End Sub
+    Public Sub CL101()
+
+    End Sub
+    Public Sub CL113()
+
+    End Sub
+    Public Sub CL1759()
+
+    End Sub
+    Public Sub CL1758()
+
+    End Sub
+    Public Sub CL1757()
+
+    End Sub
+    Public Sub CL1756()
+
+    End Sub
+    Public Sub CL1755()
+
+    End Sub
+    Public Sub CL1754()
+
+    End Sub
+    Public Sub CL1753()
+
+    End Sub
+    Public Sub CL1752()
+
+    End Sub
+    Public Sub CL1751()
+
+    End Sub
+    Public Sub CL127()
+
+    End Sub
+    Public Sub CL121()
+
+    End Sub
+    Public Sub CL1760()
+
+    End Sub
+    Public Sub CL1772()
+
+    End Sub
+    Public Sub CL1771()
+
+    End Sub
+    Public Sub CL1770()
+
+    End Sub
+    Public Sub CL159()
+
+    End Sub
+    Public Sub CL158()
+
+    End Sub
+    Public Sub CL157()
+
+    End Sub
+    Public Sub CL420()
+
+    End Sub
+    Public Sub CL171()
+
+    End Sub
+    Public Sub CL195()
+
+    End Sub
+    Public Sub CL214()
+
+    End Sub
+    Public Sub CL498()
+
+    End Sub
+    Public Sub CL526()
+
+    End Sub
+    Public Sub CL813()
+
+    End Sub
+    Public Sub CL1356()
+
+    End Sub
+End Class

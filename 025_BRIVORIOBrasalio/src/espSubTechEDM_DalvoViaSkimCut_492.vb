@@ -1,0 +1,77 @@
+Imports ESPRIT
+''' <summary>
+'''   Class espSubTechEDM_DalvoViaSkimCut_492.
+''' </summary>
+Public Class espSubTechEDM_DalvoViaSkimCut_492
+    Inherits BaseTech
+
+    ''' <summary>
+    ''' The rule and rebuild hooks are left empty, so this skim pass adds no work at those points.
+    ''' </summary>
+    Public Overrides Sub DoBeforeProcessOperationRules()
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+    End Sub
+
+    Public Overrides Sub DoAfterRebuild()
+    End Sub
+
+    ''' <summary>
+    ''' Only 341 and 122 are hidden; every callback of this pass is empty, so no other parameter
+    ''' changes.
+    ''' </summary>
+    Public Overrides Sub DoDefaults()
+        '--- restore parameters to their default values ---
+
+        'Hide WireEDM.SubTechAngle (341)
+        Call WireEDM.Hide99999Parameters(Me, 341)
+
+        'Hide WireEDM.SubTechEntryVelocity (122)
+        Call WireEDM.Hide99999Parameters(Me, 122)
+
+    End Sub
+
+    ''' <summary>
+    '''   Callback CL7.
+    ''' </summary>
+    Public Sub CL7()
+
+    End Sub
+
+
+    ''' <summary>
+    '''   Callback CL281.
+    ''' </summary>
+    Public Sub CL281()
+
+    End Sub
+
+    ''' <summary>
+    '''   Callback CL613.
+    ''' </summary>
+    Public Sub CL613()
+
+    End Sub
+
+    ''' <summary>
+    '''   Callback CL122.
+    ''' </summary>
+    Public Sub CL122()
+
+    End Sub
+
+    ''' <summary>
+    '''   Callback CL191.
+    ''' </summary>
+    Public Sub CL191()
+
+    End Sub
+
+    ''' <summary>
+    '''   Callback CL225.
+    ''' </summary>
+    Public Sub CL225()
+
+    End Sub
+End Class

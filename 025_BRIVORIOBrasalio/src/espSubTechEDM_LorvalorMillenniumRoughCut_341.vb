@@ -1,0 +1,44 @@
+Public Class espSubTechEDM_LorvalorMillenniumRoughCut_341
+    Inherits BaseTech
+
+#Region " ESPRIT BaseTech Functions - Do not modify "
+    Public Overrides Sub DoBeforeProcessOperationRules()
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+    End Sub
+
+    Public Overrides Sub DoAfterRebuild()
+    End Sub
+
+    ''' <summary>
+    ''' Rough-cut defaults for this class pass this instance to Hide99999Parameters with keys 122
+    ''' and 341. The other BaseTech hooks are left empty.
+    ''' </summary>
+    Public Overrides Sub DoDefaults()
+        WireEDM.Hide99999Parameters(Me, 122)
+        WireEDM.Hide99999Parameters(Me, 341)
+        WireEDM.Hide99999Parameters(Me, 122)
+    End Sub
+
+#End Region
+
+    Sub CL281()
+
+    End Sub
+    Sub CL7()
+
+    End Sub
+    Sub CL613()
+
+    End Sub
+    Sub CL122()
+
+    End Sub
+    Sub CL191()
+
+    End Sub
+    Sub CL225()
+
+    End Sub
+End Class

@@ -1,0 +1,49 @@
+Public Class espSubTechEDM_MitsubishiSkimCut_412
+    Inherits BaseTech
+
+#Region " ESPRIT BaseTech Functions - Do not modify "
+    Public Overrides Sub DoBeforeProcessOperationRules()
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+    End Sub
+
+    Public Overrides Sub DoAfterRebuild()
+    End Sub
+
+    ''' <summary>
+    ''' Skim-cut defaults hide 341 and then 122. This class carries the same CL247 and CL248 stubs
+    ''' as the Mitsubishi rough class.
+    ''' </summary>
+    Public Overrides Sub DoDefaults()
+        WireEDM.Hide99999Parameters(Me, 341)
+        WireEDM.Hide99999Parameters(Me, 122)
+    End Sub
+
+#End Region
+
+    Sub CL281()
+
+    End Sub
+    Sub CL7()
+
+    End Sub
+    Sub CL613()
+
+    End Sub
+    Sub CL122()
+
+    End Sub
+    Sub CL191()
+
+    End Sub
+    Sub CL225()
+
+    End Sub
+    Sub CL247()
+
+    End Sub
+    Sub CL248()
+
+    End Sub
+End Class

@@ -1,0 +1,288 @@
+Imports Esprit
+Imports System.Windows.Forms
+
+''' <summary>
+''' Every handler on this page is empty, so changing its fields runs no page logic and this class
+''' changes no value or visibility.
+''' </summary>
+Public Class espTechEDM_MitsubishiCustom_410
+    Inherits BaseTech
+
+#Region "Variables Declaration"
+
+#End Region
+
+#Region "Methods Forced From MillTech"
+    Public Overrides Sub DoBeforeProcessOperationRules()
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+    End Sub
+
+    Public Overrides Sub DoAfterRebuild()
+    End Sub
+
+    ''' <summary>
+    ''' No defaults are set and no handler is called here.
+    ''' </summary>
+    Public Overrides Sub DoDefaults()
+
+    End Sub
+
+#End Region
+
+#Region "Technology General"
+
+    Sub CL7()
+
+    End Sub
+
+#End Region
+
+#Region "Part Setup Technology Page"
+
+    Sub CL613()
+
+    End Sub
+
+#End Region
+
+#Region "Part Setup Dimensions Page"
+
+    Sub CL639()
+
+    End Sub
+
+    Sub CL638()
+
+    End Sub
+
+    Sub CL637()
+
+    End Sub
+
+    Sub CL636()
+
+    End Sub
+#End Region
+
+#Region "Part Setup Machine Settings Page"
+
+    Sub CL635()
+
+    End Sub
+
+    Sub CL634()
+
+    End Sub
+
+    Sub CL633()
+
+    End Sub
+
+    Sub CL632()
+
+    End Sub
+
+    Sub CL631()
+
+    End Sub
+
+#End Region
+
+#Region "Main Cut Strategy Page"
+
+#Region "Strategy V"
+
+    ''' <summary>
+    ''' The Strategy V, Strategy X and offset roughing fields each have a handler, but none of them
+    ''' does any work.
+    ''' </summary>
+    Sub CL655()
+
+    End Sub
+
+    Sub CL654()
+
+    End Sub
+
+    Sub CL653()
+
+    End Sub
+
+    Sub CL652()
+
+    End Sub
+
+    Sub CL651()
+
+    End Sub
+
+    Sub CL650()
+
+    End Sub
+
+    Sub CL649()
+
+    End Sub
+
+    Sub CL648()
+
+    End Sub
+
+    Sub CL647()
+
+    End Sub
+
+    Sub CL646()
+
+    End Sub
+
+    Sub CL645()
+
+    End Sub
+
+    Sub CL644()
+
+    End Sub
+
+    Sub CL643()
+
+    End Sub
+
+    Sub CL642()
+
+    End Sub
+
+    Sub CL641()
+
+    End Sub
+
+    Sub CL640()
+
+    End Sub
+
+#End Region
+
+#Region "Strategy X"
+
+    Sub CL670()
+
+    End Sub
+
+    Sub CL669()
+
+    End Sub
+
+    Sub CL668()
+
+    End Sub
+
+    Sub CL667()
+
+    End Sub
+
+    Sub CL666()
+
+    End Sub
+
+    Sub CL665()
+
+    End Sub
+
+    Sub CL664()
+
+    End Sub
+
+    Sub CL663()
+
+    End Sub
+
+    Sub CL662()
+
+    End Sub
+
+    Sub CL661()
+
+    End Sub
+
+    Sub CL660()
+
+    End Sub
+
+    Sub CL659()
+
+    End Sub
+
+    Sub CL658()
+
+    End Sub
+
+    Sub CL657()
+
+    End Sub
+
+    Sub CL656()
+
+    End Sub
+
+#End Region
+
+#Region "Strategy Offset Roughing"
+
+    Sub CL1807()
+
+    End Sub
+
+    Sub CL1806()
+
+    End Sub
+
+    Sub CL1805()
+
+    End Sub
+
+    Sub CL1804()
+
+    End Sub
+
+    Sub CL1803()
+
+    End Sub
+
+    Sub CL1802()
+
+    End Sub
+
+    Sub CL1801()
+
+    End Sub
+
+    Sub CL1800()
+
+    End Sub
+
+    Sub CL1809()
+
+    End Sub
+
+    Sub CL1808()
+
+    End Sub
+
+#End Region
+
+#End Region
+
+#Region "Skim Cut"
+
+    ''' <summary>
+    ''' The skim cut field 513 also has no action on this page.
+    ''' </summary>
+    Sub CL513()
+
+    End Sub
+
+#End Region
+
+End Class

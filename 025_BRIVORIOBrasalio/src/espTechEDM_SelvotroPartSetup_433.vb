@@ -1,0 +1,108 @@
+''' <summary>
+''' Every member is empty and no override calls MyBase. Part-setup values get no defaults,
+''' visibility changes or checks from this class.
+''' </summary>
+Public Class espTechEDM_SelvotroPartSetup_433
+    Inherits BaseTech
+
+    Public Overrides Sub DoBeforeProcessOperationRules()
+
+    End Sub
+
+    Public Overrides Sub DoBeforeRebuild()
+
+    End Sub
+
+    Public Overrides Sub DoAfterRebuild()
+
+    End Sub
+
+    Public Overrides Sub DoDefaults()
+
+    End Sub
+
+    Public Sub CL7()
+
+    End Sub
+
+    Public Sub CL613()
+
+    End Sub
+
+    Public Sub CL639()
+
+    End Sub
+
+    Public Sub CL638()
+
+    End Sub
+
+    Public Sub CL637()
+
+    End Sub
+
+    Public Sub CL636()
+
+    End Sub
+
+    Public Sub CL635()
+
+    End Sub
+
+    Public Sub CL634()
+
+    End Sub
+
+    Public Sub CL633()
+
+    End Sub
+
+    Public Sub CL632()
+
+    End Sub
+
+    Public Sub CL631()
+
+    End Sub
+
+    Public Sub CL103()
+
+    End Sub
+
+    Public Sub CL141()
+
+    End Sub
+
+    Public Sub CL142()
+
+    End Sub
+
+    Public Sub CL154()
+
+    End Sub
+
+    Public Sub CL153()
+
+    End Sub
+
+    Public Sub CL152()
+
+    End Sub
+
+    Public Sub CL155()
+
+    End Sub
+
+    Public Sub CL510()
+
+    End Sub
+
+    Public Sub CL511()
+
+    End Sub
+
+    Public Sub CL525()
+
+    End Sub
+
+End Class

@@ -1,0 +1,16 @@
+''' <summary>
+''' Separator item. Clone copies only the base fields.
+''' </summary>
+<Serializable()> _
+Public Class TechParameterSeperator
+    Inherits GuiItem
+    Public Overrides Function Clone() As GuiItem
+        Dim NewItem As New TechParameterSeperator
+        NewItem.Name = Name
+        NewItem.Parameters = Parameters
+        NewItem.HideCaption = HideCaption
+        NewItem.DigitizeType = DigitizeType
+
+        Return NewItem
+    End Function
+End Class

@@ -1,0 +1,17 @@
+''' <summary>
+''' Tool control item. Clone copies only the base fields.
+''' </summary>
+<Serializable()> _
+Public Class TechParameterToolControl
+    Inherits GuiItem
+
+    Public Overrides Function Clone() As GuiItem
+        Dim NewItem As New TechParameterToolControl
+        NewItem.Name = Name
+        NewItem.Parameters = Parameters
+        NewItem.HideCaption = HideCaption
+        NewItem.DigitizeType = DigitizeType
+
+        Return NewItem
+    End Function
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Holds only the designer-created SyntaxEditor and its document.
+''' </summary>
+Public Class frmDocument
+
+End Class

@@ -1,0 +1,7 @@
+Imports BRIVORIO.AlviLia.IxriRia
+Friend Module mGlobalRes
+''' <summary>
+''' Shared resource lookup for the localized unit and database labels.
+''' </summary>
+Public NorvivikSpecRes As New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
+End Module

@@ -1,0 +1,94 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ResetForm
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ResetForm))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.RadioButtonResetTableBoth = New System.Windows.Forms.RadioButton()
+        Me.RadioButtonResetAllowance = New System.Windows.Forms.RadioButton()
+        Me.RadioButtonResetThread = New System.Windows.Forms.RadioButton()
+        Me.ButtonCancel = New System.Windows.Forms.Button()
+        Me.ButtonOK = New System.Windows.Forms.Button()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.RadioButtonResetTableBoth)
+        Me.GroupBox1.Controls.Add(Me.RadioButtonResetAllowance)
+        Me.GroupBox1.Controls.Add(Me.RadioButtonResetThread)
+        resources.ApplyResources(Me.GroupBox1, "GroupBox1")
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.TabStop = False
+        '
+        'RadioButtonResetTableBoth
+        '
+        resources.ApplyResources(Me.RadioButtonResetTableBoth, "RadioButtonResetTableBoth")
+        Me.RadioButtonResetTableBoth.Checked = True
+        Me.RadioButtonResetTableBoth.Name = "RadioButtonResetTableBoth"
+        Me.RadioButtonResetTableBoth.TabStop = True
+        Me.RadioButtonResetTableBoth.UseVisualStyleBackColor = True
+        '
+        'RadioButtonResetAllowance
+        '
+        resources.ApplyResources(Me.RadioButtonResetAllowance, "RadioButtonResetAllowance")
+        Me.RadioButtonResetAllowance.Name = "RadioButtonResetAllowance"
+        Me.RadioButtonResetAllowance.UseVisualStyleBackColor = True
+        '
+        'RadioButtonResetThread
+        '
+        resources.ApplyResources(Me.RadioButtonResetThread, "RadioButtonResetThread")
+        Me.RadioButtonResetThread.Name = "RadioButtonResetThread"
+        Me.RadioButtonResetThread.UseVisualStyleBackColor = True
+        '
+        'ButtonCancel
+        '
+        resources.ApplyResources(Me.ButtonCancel, "ButtonCancel")
+        Me.ButtonCancel.Name = "ButtonCancel"
+        Me.ButtonCancel.UseVisualStyleBackColor = True
+        '
+        'ButtonOK
+        '
+        resources.ApplyResources(Me.ButtonOK, "ButtonOK")
+        Me.ButtonOK.Name = "ButtonOK"
+        Me.ButtonOK.UseVisualStyleBackColor = True
+        '
+        'ResetForm
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.ButtonOK)
+        Me.Controls.Add(Me.ButtonCancel)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.Name = "ResetForm"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonResetTableBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonResetAllowance As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonResetThread As System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonCancel As System.Windows.Forms.Button
+    Friend WithEvents ButtonOK As System.Windows.Forms.Button
+End Class
