@@ -102,7 +102,7 @@ namespace BRIVORIO.LocalizationHelper
             // that into "not a software key" and the name is returned as given.
             try
             {
-                if (KeyName.Substring(0, 8) == "software\\")
+                if (KeyName.Substring(0, 9) == "software\\")
                 {
                     checkIsWow64Key = true;
                 }
@@ -111,9 +111,9 @@ namespace BRIVORIO.LocalizationHelper
             {
             }
 
-            if (checkIsWow64Key && IsX64() && KeyName.Contains("wow6432node"))
+            if (checkIsWow64Key && IsX64() && !KeyName.Contains("wow6432node"))
             {
-                KeyName = KeyName.Substring(0, 9);
+                KeyName = KeyName.Substring(9);
                 KeyName = "software\\wow6432node\\" + KeyName;
             }
 
