@@ -47,7 +47,7 @@ Friend Class UserFolders
 
         ' Names start with a backslash because UserPath joins them straight onto the root.
         ' "D:\UserData" plus "\CYBERIO" gives "D:\UserData\CYBERIO".
-        Me.Add(New UserFolder(False, RootUserFolder, "\Esprit_Files"))
+        Me.Add(New UserFolder(False, RootUserFolder, "\Brivorio_Files"))
         Me.Add(New UserFolder(False, RootUserFolder, "\CYBERIO"))
         Me.Add(New UserFolder(False, RootUserFolder, "\CYBERIO\CYBERIORules"))
         Me.Add(New UserFolder(False, RootUserFolder, "\CYBERIO\KBMVBModules"))

@@ -14,7 +14,7 @@ Public Class UserSetup
         If v Then
             Try
                 'Set BRIVORIO User File Version to Install File Version
-                BrivorioInfo.CurrentBrivorioUserFileVersion = BrivorioInfo.CurrentBrivorioFileVersion
+                EspritInfo.CurrentEspritUserFileVersion = EspritInfo.CurrentEspritFileVersion
             Catch ex As Exception
             End Try
         End If
@@ -31,7 +31,7 @@ Public Class UserSetup
             If v Then
                 Try
                     'Set BRIVORIO User File Version to Install File Version
-                    BrivorioInfo.CurrentBrivorioUserFileVersion = BrivorioInfo.CurrentBrivorioFileVersion
+                    EspritInfo.CurrentEspritUserFileVersion = EspritInfo.CurrentEspritFileVersion
                 Catch ex As Exception
                 End Try
             End If
@@ -213,8 +213,8 @@ Public Class UserSetup
     'Properties
     Public ReadOnly Property UserDataPath() As String
         Get
-            Dim CompanyNameFolder As String = BrivorioSetupInfo.UserCompanyNameFolder
-            Dim ApplicationNameFolder As String = BrivorioSetupInfo.UserApplicationNameFolder
+            Dim CompanyNameFolder As String = EspritSetupInfo.UserCompanyNameFolder
+            Dim ApplicationNameFolder As String = EspritSetupInfo.UserApplicationNameFolder
             ' This is recomputed on every access from the setup info. For example, the result
             ' is <Documents>\<company folder>\<application folder>\Data.
             Dim DataPath As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + CompanyNameFolder + "\" + ApplicationNameFolder + "\Data"
@@ -231,38 +231,38 @@ Public Class UserSetup
         'Makes User folders if needed
         If Not CreateUserFolders() Then Return False
 
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DataFolder, UserDataPath)
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DncFilesFolder, UserDataPath + "\DNC")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DataFolder, UserDataPath)
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DncFilesFolder, UserDataPath + "\DNC")
         ' This is only a valid path if CurrentPath ends with "\", because no separator is
         ' added.
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DNCProgram, BrivorioInfo.CurrentPath + "prog\wdnc.exe")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.BRIVORIOFilesFolder, UserDataPath + "\Brivorio_Files")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIORulesFolder, UserDataPath + "\CYBERIO\CYBERIORules")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.KBMVBModulesFolder, UserDataPath + "\CYBERIO\KBMVBModules")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.MachineSetupFilesFolder, UserDataPath + "\Technology")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCCodeEditor, BrivorioInfo.CurrentPath + "prog\BRIVORIO.NCEDIT.exe")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCFilesFolder, UserDataPath + "\NC_Files")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.OperationPageFilesFolder, UserDataPath + "\Technology")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.PostFilesFolder, UserDataPath + "\Post")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportsFolder, UserDataPath + "\ReportGenerator\Reports")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportTemplatesFolder, UserDataPath + "\ReportGenerator\Templates")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder, UserDataPath + "\Technology")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyLastUserSettingsFolder, UserDataPath + "\Technology\LastUserSettings")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TemplateFilesFolder, UserDataPath + "\Templates")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolListFilesFolder, UserDataPath + "\Tools")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolPageFilesFolder, UserDataPath + "\Tools")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DNCProgram, EspritInfo.CurrentPath + "prog\wdnc.exe")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ESPRITFilesFolder, UserDataPath + "\Brivorio_Files")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder, UserDataPath + "\CYBERIO\CYBERIORules")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder, UserDataPath + "\CYBERIO\KBMVBModules")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.MachineSetupFilesFolder, UserDataPath + "\Technology")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.NCCodeEditor, EspritInfo.CurrentPath + "prog\BRIVORIO.NCEDIT.exe")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.NCFilesFolder, UserDataPath + "\NC_Files")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.OperationPageFilesFolder, UserDataPath + "\Technology")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.PostFilesFolder, UserDataPath + "\Post")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ReportsFolder, UserDataPath + "\ReportGenerator\Reports")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder, UserDataPath + "\ReportGenerator\Templates")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder, UserDataPath + "\Technology")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder, UserDataPath + "\Technology\LastUserSettings")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TemplateFilesFolder, UserDataPath + "\Templates")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ToolListFilesFolder, UserDataPath + "\Tools")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ToolPageFilesFolder, UserDataPath + "\Tools")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
 
-        If BrivorioSetupInfo.IsBradelinEmbedded Then
+        If EspritSetupInfo.IsBradelinEmbedded Then
             ' Reset points to UserDataPath, whereas SetUserFileLocations uses the stored
             ' DataFolder setting.
-            BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.VbaProjectDefaultFile, UserDataPath + "\VBAProjects\Default.vba")
+            EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.VbaProjectDefaultFile, UserDataPath + "\VBAProjects\Default.vba")
         Else
-            BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.VbaProjectDefaultFile, BrivorioInfo.CurrentPath + "Data\VBAProjects\Default.vba")
+            EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.VbaProjectDefaultFile, EspritInfo.CurrentPath + "Data\VBAProjects\Default.vba")
         End If
 
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
-        BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIOUserBackup, UserDataPath & "\CYBERIO\CYBERIOUserBackup")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIOUserBackup, UserDataPath & "\CYBERIO\CYBERIOUserBackup")
 
         Return True
     End Function
@@ -278,95 +278,95 @@ Public Class UserSetup
         Try
 
             'If any location is not set, for some reason, set to install default
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DataFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DataFolder, UserDataPath)
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.DataFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DataFolder, UserDataPath)
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DncFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DncFilesFolder, UserDataPath + "\DNC")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.DncFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DncFilesFolder, UserDataPath + "\DNC")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DNCProgram) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DNCProgram, BrivorioInfo.CurrentPath + "prog\wdnc.exe")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.DNCProgram) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.DNCProgram, EspritInfo.CurrentPath + "prog\wdnc.exe")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.BRIVORIOFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.BRIVORIOFilesFolder, UserDataPath + "\Brivorio_Files")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ESPRITFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ESPRITFilesFolder, UserDataPath + "\Brivorio_Files")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIORulesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIORulesFolder, UserDataPath + "\CYBERIO\CYBERIORules")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder, UserDataPath + "\CYBERIO\CYBERIORules")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.KBMVBModulesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.KBMVBModulesFolder, UserDataPath + "\CYBERIO\KBMVBModules")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder, UserDataPath + "\CYBERIO\KBMVBModules")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.MachineSetupFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.MachineSetupFilesFolder, UserDataPath + "\Technology")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.MachineSetupFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.MachineSetupFilesFolder, UserDataPath + "\Technology")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCCodeEditor) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCCodeEditor, BrivorioInfo.CurrentPath + "prog\BRIVORIO.NCEDIT.exe")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.NCCodeEditor) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.NCCodeEditor, EspritInfo.CurrentPath + "prog\BRIVORIO.NCEDIT.exe")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.NCFilesFolder, UserDataPath + "\NC_Files")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.NCFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.NCFilesFolder, UserDataPath + "\NC_Files")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.OperationPageFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.OperationPageFilesFolder, UserDataPath + "\Technology")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.OperationPageFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.OperationPageFilesFolder, UserDataPath + "\Technology")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.PostFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.PostFilesFolder, UserDataPath + "\Post")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.PostFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.PostFilesFolder, UserDataPath + "\Post")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportsFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportsFolder, UserDataPath + "\ReportGenerator\Reports")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportsFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ReportsFolder, UserDataPath + "\ReportGenerator\Reports")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportTemplatesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ReportTemplatesFolder, UserDataPath + "\ReportGenerator\Templates")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder, UserDataPath + "\ReportGenerator\Templates")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder, UserDataPath + "\Technology")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder, UserDataPath + "\Technology")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyLastUserSettingsFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyLastUserSettingsFolder, UserDataPath + "\Technology\LastUserSettings")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder, UserDataPath + "\Technology\LastUserSettings")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TemplateFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.TemplateFilesFolder, UserDataPath + "\Templates")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.TemplateFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TemplateFilesFolder, UserDataPath + "\Templates")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolListFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolListFilesFolder, UserDataPath + "\Tools")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ToolListFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ToolListFilesFolder, UserDataPath + "\Tools")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolPageFilesFolder) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.ToolPageFilesFolder, UserDataPath + "\Tools")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ToolPageFilesFolder) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.ToolPageFilesFolder, UserDataPath + "\Tools")
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases, UserDataPath & "\Technology\UserDataBases")
             End If
 
-            If BrivorioSetupInfo.IsBradelinEmbedded Then
+            If EspritSetupInfo.IsBradelinEmbedded Then
                 ' When embedded, this setting is always overwritten, unlike the others. It
                 ' points under the current DataFolder setting, which may differ from
                 ' UserDataPath.
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.VbaProjectDefaultFile, BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.DataFolder) + "\VBAProjects\Default.vba")
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.VbaProjectDefaultFile, EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.DataFolder) + "\VBAProjects\Default.vba")
             Else
-                If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.VbaProjectDefaultFile) = "" Then
-                    BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.VbaProjectDefaultFile, BrivorioInfo.CurrentPath + "Data\VBAProjects\Default.vba")
+                If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.VbaProjectDefaultFile) = "" Then
+                    EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.VbaProjectDefaultFile, EspritInfo.CurrentPath + "Data\VBAProjects\Default.vba")
                 End If
             End If
 
-            If BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIOUserBackup) = "" Then
-                BrivorioInfo.SetUserDataPath(BrivorioInfo.BRIVORIODataPaths.CYBERIOUserBackup, UserDataPath & "\CYBERIO\CYBERIOUserBackup")
+            If EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIOUserBackup) = "" Then
+                EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIOUserBackup, UserDataPath & "\CYBERIO\CYBERIOUserBackup")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -384,7 +384,7 @@ Public Class UserSetup
         ' folder. An existing user copy is never overwritten, so the user's edits survive a
         ' version change.
         TestFile = UserDataPath + "\UFenrilia-EDM_Metric.mdb"
-        SourceFile = BrivorioInfo.CurrentPath + "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Metric.mdb"
+        SourceFile = EspritInfo.CurrentPath + "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Metric.mdb"
         If Not File.Exists(TestFile) AndAlso _
            File.Exists(SourceFile) Then
             Try
@@ -398,7 +398,7 @@ Public Class UserSetup
         End If
 
         TestFile = UserDataPath & "\UFenrilia-EDM_Inch.mdb"
-        SourceFile = BrivorioInfo.CurrentPath & "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Inch.mdb"
+        SourceFile = EspritInfo.CurrentPath & "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Inch.mdb"
         If Not File.Exists(TestFile) AndAlso _
            File.Exists(SourceFile) Then
             Try
@@ -408,7 +408,7 @@ Public Class UserSetup
         End If
 
         TestFile = UserDataPath + "\UFenrilia-EDM_Metric_USA.mdb"
-        SourceFile = BrivorioInfo.CurrentPath + "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Metric_USA.mdb"
+        SourceFile = EspritInfo.CurrentPath + "Data\Technology\Fenrilia\CYBERIO\UFenrilia-EDM_Metric_USA.mdb"
         If Not File.Exists(TestFile) AndAlso _
            File.Exists(SourceFile) Then
             Try
@@ -417,12 +417,12 @@ Public Class UserSetup
             End Try
         End If
 
-        If BrivorioSetupInfo.IsBradelinEmbedded Then
+        If EspritSetupInfo.IsBradelinEmbedded Then
             ' This copy needs the VBAProjects folder to exist already. If it does not, the
             ' copy fails silently and the setting made above points at a file that is not
             ' there.
             TestFile = UserDataPath & "\VBAProjects\Default.vba"
-            SourceFile = BrivorioInfo.CurrentPath + "Data\VBAProjects\Default.vba"
+            SourceFile = EspritInfo.CurrentPath + "Data\VBAProjects\Default.vba"
             If Not File.Exists(TestFile) AndAlso _
                File.Exists(SourceFile) Then
                 Try
@@ -444,8 +444,8 @@ Public Class UserSetup
 
     Public Function UserSetUpRequired() As Boolean
 
-        Dim InstallFileVersion As BrivorioInfo.FileVersion = BrivorioInfo.CurrentBrivorioFileVersion
-        Dim UserFileVersion As BrivorioInfo.FileVersion = BrivorioInfo.CurrentBrivorioUserFileVersion
+        Dim InstallFileVersion As EspritInfo.FileVersion = EspritInfo.CurrentEspritFileVersion
+        Dim UserFileVersion As EspritInfo.FileVersion = EspritInfo.CurrentEspritUserFileVersion
 
         'Alway Update User Settings When Major or Minor Build Changes
         If Not InstallFileVersion.MajorVersion.Equals(UserFileVersion.MajorVersion) Then
