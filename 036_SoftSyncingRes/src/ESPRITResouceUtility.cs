@@ -8,7 +8,7 @@ namespace SoftSyncingRes
     /// Helpers that turn the host's language number into a culture and copy embedded resource files
     /// to disk.
     /// </summary>
-    internal class ESPRITResouceUtility
+    public class ESPRITResouceUtility
     {
         // *** NOTE: These LCIDs are different from what is in 
         // Microsoft's NLS.h and MSDN
@@ -55,7 +55,7 @@ namespace SoftSyncingRes
         /// Maps the host's language number 0 to 14 onto a culture; any other number, including
         /// negatives, falls back to English rather than throwing.
         /// </summary>
-        internal static System.Globalization.CultureInfo GetCultureFromEspLangauge(int EspritLanguageId)
+        public static System.Globalization.CultureInfo GetCultureFromEspLangauge(int EspritLanguageId)
         {
             // These case numbers must stay in step with the ones in
             // VB6LocalizationForms.Initialize, or fonts and text will disagree about the language.

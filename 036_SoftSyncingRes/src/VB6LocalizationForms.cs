@@ -32,7 +32,7 @@ namespace SoftSyncingRes
         /// Sets the form's font and then each control's font through late binding, so any object
         /// exposing Font and Controls will work.
         /// </summary>
-        internal static void LocalizeAllControls(ref object VBForm)
+        public static void LocalizeAllControls(ref object VBForm)
         {
             // Each property is set on a fresh Font fetch; charset goes first so that the font name
             // is resolved in the right character set.
@@ -80,7 +80,7 @@ namespace SoftSyncingRes
         /// Fills m_Lang for the host's language number. An unknown number leaves m_Lang unchanged,
         /// with null FontName and zero sizes if Initialize was never run with a known one.
         /// </summary>
-        internal static void Initialize(int EspritLanguageId)
+        public static void Initialize(int EspritLanguageId)
         {
             switch (EspritLanguageId)
             {

@@ -2,7 +2,7 @@ using System;
 
 namespace GroupManagerRes
 {
-    internal class BRIVORIOResouceUtility
+    public class BRIVORIOResouceUtility
     {
         internal enum CultureLCID
         {
@@ -31,7 +31,7 @@ namespace GroupManagerRes
         /// Maps the host's language index (0 to 14) to a culture; any other value, including
         /// negatives, falls back to neutral English (LCID 9).
         /// </summary>
-        internal static System.Globalization.CultureInfo GetCultureFromEspLangauge(int BrivorioLanguageId)
+        public static System.Globalization.CultureInfo GetCultureFromEspLangauge(int BrivorioLanguageId)
         {
             // The index order must stay in step with VB6LocalizationForms.Initialize, which uses
             // the same numbers for fonts and code pages.

@@ -36,7 +36,7 @@ namespace GroupManagerRes
         /// late binding. Charset is set before name, so the font name is resolved against the new
         /// character set.
         /// </summary>
-        internal static void LocalizeAllControls(ref object VBForm)
+        public static void LocalizeAllControls(ref object VBForm)
         {
             // Any failure on the form font is ignored so the controls still get processed.
             try
@@ -82,7 +82,7 @@ namespace GroupManagerRes
         /// Sets fonts and code pages for the same 0 to 14 indexes as GetCultureFromEspLangauge. An
         /// unknown index leaves m_Lang as it was.
         /// </summary>
-        internal static void Initialize(int BrivorioLanguageId)
+        public static void Initialize(int BrivorioLanguageId)
         {
             switch (BrivorioLanguageId)
             {
