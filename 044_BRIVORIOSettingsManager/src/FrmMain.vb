@@ -21,8 +21,8 @@ Public Class FrmMain
     End Sub
 
     Private Sub SetStrings()
-        TT.SetToolTip(Me.ButtonExport, StartUp.Strings("IDS_2"))
-        TT.SetToolTip(Me.ButtonImport, StartUp.Strings("IDS_3"))
+        TT.SetToolTip(Me.ButtonExport, StartUp.Strings("IDS_3"))
+        TT.SetToolTip(Me.ButtonImport, StartUp.Strings("IDS_2"))
         TT.SetToolTip(Me.ButtonReset, StartUp.Strings("IDS_4"))
     End Sub
 
@@ -74,7 +74,7 @@ Public Class FrmMain
         If eRegistry.CanWriteKeys Then
             eRegistry.Reset()
         Else
-            MessageBox.Show(StartUp.Strings("IDS_20"), StartUp.Strings("IDS_1"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(StartUp.Strings("IDS_17"), StartUp.Strings("IDS_1"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 

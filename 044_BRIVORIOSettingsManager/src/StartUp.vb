@@ -11,7 +11,7 @@ Module StartUp
         Dim dr As DialogResult = DialogResult.Retry
         ' Repeats while the product is running and the user picks Retry; Cancel ends the program.
         Do While dr = Windows.Forms.DialogResult.Retry And Processes.ProcessIsRunning("esprit")
-            dr = MessageBox.Show(Strings("IDS_22"), Strings("IDS_1"), MessageBoxButtons.RetryCancel, MessageBoxIcon.Information)
+            dr = MessageBox.Show(Strings("IDS_20"), Strings("IDS_1"), MessageBoxButtons.RetryCancel, MessageBoxIcon.Information)
         Loop
         If dr = Windows.Forms.DialogResult.Cancel Then Exit Sub
         ' The form opens only without command-line arguments; with any, the program just exits.

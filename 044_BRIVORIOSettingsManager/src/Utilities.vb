@@ -13,7 +13,7 @@ Public Class Utilities
     With dlg
       .AddExtension = True
       .FileName = FileName
-      .Filter = StartUp.Strings("IDS_10") + " (*.EspritSettings)|*.EspritSettings"
+      .Filter = StartUp.Strings("IDS_1") + " (*.EspritSettings)|*.EspritSettings"
       .Title = StartUp.Strings("IDS_12")
       .FilterIndex = 0
     End With
@@ -38,9 +38,9 @@ Public Class Utilities
     With dlg
       .AddExtension = True
       .DefaultExt = ".EspritSettings"
-      .Filter = StartUp.Strings("IDS_10") + " (*.EspritSettings)|*.EspritSettings"
+      .Filter = StartUp.Strings("IDS_1") + " (*.EspritSettings)|*.EspritSettings"
       .FilterIndex = 0
-      .Title = StartUp.Strings("IDS_11")
+      .Title = StartUp.Strings("IDS_2")
       ' The dialog refuses names of files that do not exist, so a returned path existed when it
       ' was chosen.
       .CheckFileExists = True
