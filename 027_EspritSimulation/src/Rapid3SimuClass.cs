@@ -10,7 +10,7 @@ namespace EspritSimulation {
     [System.Runtime.InteropServices.ComConversionLoss()]
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
-    public class Rapid3SimuClass : EspritSimulation.IRapid3Simu, EspritSimulation.Rapid3Simu, EspritSimulation._ISimuEvents_Event, EspritSimulation.IBaseSimu, EspritSimulation.IRapid3RestSimu {
+    public partial class Rapid3SimuClass : EspritSimulation.IRapid3Simu, EspritSimulation.Rapid3Simu, EspritSimulation._ISimuEvents_Event, EspritSimulation.IBaseSimu, EspritSimulation.IRapid3RestSimu {
         /// <summary>
         /// InternalCall with extern routes the call through the COM runtime to the unmanaged
         /// implementation; adding a managed body here would detach the method from the component.

@@ -8,7 +8,7 @@ namespace EspritSimulation {
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.ComSourceInterfaces("EspritSimulation._ISimuEvents\0\0")]
     [System.Runtime.InteropServices.Guid("DE6019E2-FC67-483F-A38A-9858C3F7B73C")]
-    public class Rapid45SimuClass : EspritSimulation.IRapid45Simu, EspritSimulation.Rapid45Simu, EspritSimulation._ISimuEvents_Event, EspritSimulation.IBaseSimu {
+    public partial class Rapid45SimuClass : EspritSimulation.IRapid45Simu, EspritSimulation.Rapid45Simu, EspritSimulation._ISimuEvents_Event, EspritSimulation.IBaseSimu {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(1)]
         public virtual extern void Begin();

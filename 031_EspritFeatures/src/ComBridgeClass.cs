@@ -10,7 +10,7 @@ namespace EspritFeatures
 	/// subscribe to its modify events.
 	/// </summary>
 	[ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), Guid("CD569320-CB9C-46D1-AAE8-C2C6F1562676"), ComSourceInterfaces("EspritGeometryBase._IOnModifyEvent, Interop.EspritGeometryBase, Version=2.0.0.0, Culture=neutral, PublicKeyToken=null\0\0")]
-	public class ComBridgeClass : ComBridge, IComBridge, _IOnModifyEvent_Event, EspritConstants.IClone, EspritGeometryBase.IManipulation, IPersistStream
+	public partial class ComBridgeClass : ComBridge, IComBridge, _IOnModifyEvent_Event, EspritConstants.IClone, EspritGeometryBase.IManipulation, IPersistStream
 	{
         #region _CoComBridge member methods
 
@@ -116,7 +116,7 @@ namespace EspritFeatures
 	/// set as a whole.
 	/// </summary>
 	[ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), Guid("D4B5CF4B-116B-400C-8ABF-C997C4F33D3E"), ComSourceInterfaces("EspritGeometryBase._IOnModifyEvent, Interop.EspritGeometryBase, Version=2.0.0.0, Culture=neutral, PublicKeyToken=null\0\0")]
-	public class ComBridgesClass : EspritGeometryBase.IManipulation, EspritConstants.IClone, IEnumerable, IComBridges, _IOnModifyEvent_Event, ComBridges, IPersistStream
+	public partial class ComBridgesClass : EspritGeometryBase.IManipulation, EspritConstants.IClone, IEnumerable, IComBridges, _IOnModifyEvent_Event, ComBridges, IPersistStream
 	{
 		#region ComBridges member methods
 

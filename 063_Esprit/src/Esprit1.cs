@@ -17,7 +17,7 @@ namespace Esprit
     [Guid("9465BF78-9FBD-41D7-ACF3-CB10517E7F1E")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
-    public class MillMachineSetupClass : IMillMachineSetup, MillMachineSetup, _IMachineSetupEvents_Event
+    public partial class MillMachineSetupClass : IMillMachineSetup, MillMachineSetup, _IMachineSetupEvents_Event
     {
         
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -34,7 +34,7 @@ namespace Esprit
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
     [Guid("F27FBF8D-CBF1-4243-B65D-68747F2E1130")]
-    public class NCCodeClass : INCCode, NCCode, _INCCodeEvents_Event
+    public partial class NCCodeClass : INCCode, NCCode, _INCCodeEvents_Event
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(3)]

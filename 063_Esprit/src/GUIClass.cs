@@ -9,7 +9,7 @@ namespace Esprit
     /// _IGUIEvents_Event interface.
     /// </summary>
     [ComImport, ClassInterface((short)0), TypeLibType(2), Guid("F5F46822-4B76-4D09-AC61-342BC66EE734"), ComSourceInterfaces("Esprit._IGUIEvents\0\0")]
-    public class GUIClass : IGUI, GUI, _IGUIEvents_Event
+    public partial class GUIClass : IGUI, GUI, _IGUIEvents_Event
     {
         /// <summary>
         /// Tool and Tech are passed as IDispatch; the result reports how the user closed the

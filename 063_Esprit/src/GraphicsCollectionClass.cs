@@ -9,7 +9,7 @@ namespace Esprit
     /// Raises _IGraphicEvents; handlers subscribe through _IGraphicEvents_Event.
     /// </summary>
     [ComSourceInterfaces("Esprit._IGraphicEvents\0\0"), Guid("EFA85391-384A-412C-A5FA-C58DBBF7EB9E"), ClassInterface((short)0), TypeLibType(2), ComImport]
-    public class GraphicsCollectionClass : IGraphicsCollection, GraphicsCollection, _IGraphicEvents_Event, IEnumerable
+    public partial class GraphicsCollectionClass : IGraphicsCollection, GraphicsCollection, _IGraphicEvents_Event, IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(-4)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]

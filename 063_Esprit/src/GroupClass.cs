@@ -8,7 +8,7 @@ namespace Esprit
     /// Raises _IGroupEvents; handlers attach through _IGroupEvents_Event.
     /// </summary>
     [ComSourceInterfaces("Esprit._IGroupEvents\0\0"), TypeLibType(2), ClassInterface((short)0), Guid("8F085CF6-16F1-4E76-BB9D-F832EAF57055"), ComImport]
-    public class GroupClass : IGroup, Group, _IGroupEvents_Event
+    public partial class GroupClass : IGroup, Group, _IGroupEvents_Event
     {
         /// <summary>
         /// Item and DigitizeInformation are VARIANTs; the second one is optional and sent as

@@ -38,7 +38,7 @@ namespace Esprit
     /// </summary>
     [Guid("BAA0D110-9538-45C1-944F-DA8C275B4D8B"), TypeLibType(TypeLibTypeFlags.FAppObject | TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FPreDeclId), ComSourceInterfaces("Esprit._IApplicationEvents\0\0"), ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class ApplicationClass : IDualApplication, Application, _IApplicationEvents_Event
+    public partial class ApplicationClass : IDualApplication, Application, _IApplicationEvents_Event
     {
         [DispId(103), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void Quit();
@@ -220,7 +220,7 @@ namespace Esprit
     /// </summary>
     [Guid("447310F7-74C1-4336-9CFD-01878BA90400"), TypeLibType(TypeLibTypeFlags.FCanCreate), ComSourceInterfaces("Esprit._ICadFilesEvents\0\0"), ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class CadFilesClass : ICadFiles, CadFiles, _ICadFilesEvents_Event, System.Collections.IEnumerable
+    public partial class CadFilesClass : ICadFiles, CadFiles, _ICadFilesEvents_Event, System.Collections.IEnumerable
     {
         [DispId(3), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void Remove([In, MarshalAs(UnmanagedType.Struct)] object Index);

@@ -13,7 +13,7 @@ namespace Esprit
 	[Guid("B9E3DDD0-1EB3-11D6-8330-0090275C8BEC"), StructLayout(LayoutKind.Sequential, Pack=4)]
 	public struct ESPSYNCNODE
 	{
-		public espSyncPlacement SyncPlacement;
+		public EspritConstants.espSyncPlacement SyncPlacement;
 		/// <summary>
 		/// Marshalled as a COM interface pointer, so the native side sees a reference to the
 		/// operation object, not a copy of its data.

@@ -12,7 +12,7 @@ namespace Esprit
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("89FC3A66-F799-4432-AEA0-616DA902BBCE")]
 	[ComImport]
-	public class SyncsClass : Syncs, ISyncs, _ISyncsEvents_Event
+	public partial class SyncsClass : Syncs, ISyncs, _ISyncsEvents_Event
 	{
 		// Token: 0x0600277A RID: 10106
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

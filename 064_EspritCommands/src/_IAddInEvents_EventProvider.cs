@@ -8,7 +8,7 @@ namespace EspritCommands {
     /// Each handler gets its own sink helper and its own Advise cookie. The host's connection point
     /// is found lazily and dropped with the last handler.
     /// </summary>
-    internal sealed class _IAddInEvents_EventProvider : EspritCommands._IAddInEvents_Event, System.IDisposable {
+    internal sealed partial class _IAddInEvents_EventProvider : EspritCommands._IAddInEvents_Event, System.IDisposable {
         
         // Private member variables
         private System.WeakReference m_wkConnectionPointContainer;
