@@ -1,5 +1,5 @@
 ''' <summary>
-''' Typed DataSet of a settings file (.EspritSettings): one table, tblRegEntries, with one row per
+''' Typed DataSet of an exported settings file: one table, tblRegEntries, with one row per
 ''' registry value (Key, ValueName, Value as text, Type REG_SZ/REG_DWORD/REG_BINARY) and one
 ''' BINARY_FILE row for the toolbar file. eRegistry.Save writes it with its schema, Open reads it.
 ''' </summary>

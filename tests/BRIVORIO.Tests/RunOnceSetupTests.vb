@@ -121,7 +121,7 @@ Public Class RunOnceSetupTests
         Using d As New Dialogs(DialogResult.OK)
             StartUp.Main(New String() {})
             Assert.Single(d.Shown)
-            Assert.StartsWith("ESPRIT.RunOnceSetup Help|", d.Shown(0))
+            Assert.Contains("RunOnceSetup Help|", d.Shown(0))
             Assert.Contains("/setupnoversioncheck", d.Shown(0))
             Assert.Contains("/resetdefaults", d.Shown(0))
 
@@ -134,7 +134,7 @@ Public Class RunOnceSetupTests
 End Class
 
 ''' <summary>
-''' A fresh install folder (prog\esprit.exe with a file version) named as CurrentPath in the
+''' A fresh install folder (the host's program under prog, with a file version) named as CurrentPath in the
 ''' registry, and the user's settings and data folders cleared.
 ''' </summary>
 Friend Module SetupFixture

@@ -10,7 +10,7 @@ Public Class SettingsManagerTests
 
     Private Const Options As String = "Software\CallaNia\Esprit\Options"
     Private ReadOnly Install As String = SetupFixture.NewInstall("Prog")
-    Private ReadOnly SettingsFile As String = Path.Combine(Install, "me.EspritSettings")
+    Private ReadOnly SettingsFile As String = Path.Combine(Install, "export.xml")
     Private ReadOnly MacFile As String = Path.Combine(Install, "Prog", "esprit.MAC")
 
     Public Sub New()

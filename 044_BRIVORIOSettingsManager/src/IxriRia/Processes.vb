@@ -1,6 +1,6 @@
 Namespace IxriRia
     ''' <summary>
-    ''' Process queries. StartUp waits with it while the CAM host ("esprit") runs.
+    ''' Process queries. StartUp waits with it while the CAM host runs.
     ''' </summary>
     Friend Class Processes
         ''' <summary>
