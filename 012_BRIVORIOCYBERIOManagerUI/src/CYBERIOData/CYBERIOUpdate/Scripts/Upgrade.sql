@@ -415,7 +415,10 @@ CREATE TABLE [dbo].[tblSpeedFeedData] (
 ) ON [PRIMARY]
 GO
 
--- Fixed rows
+-- Fixed rows. tblESPCuttingCycle gets none here: its rows are the host's technology types (the
+-- host's espTechnologyType value, its name, its category from tblTechnologyType and its tool type),
+-- whose numbers the code does not hold; they come in with the constants of the data import that
+-- setup runs after this script (ProcessConstants).
 
 INSERT INTO tblApplication (fldpkId_tblApplication, fldName_tblApplication)
 SELECT 1, N'Part Feature KB Manager' WHERE NOT EXISTS (SELECT * FROM tblApplication WHERE fldpkId_tblApplication = 1)
