@@ -151,7 +151,7 @@ Public Class Constants
         ''' <summary>
         ''' Searching using regular expressions.
         ''' </summary>
-        RegularEpressions = 1
+        RegularExpression = 1
 
         ''' <summary>
         ''' Searching using simple wildcards (i.e. *?).

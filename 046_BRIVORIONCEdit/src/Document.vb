@@ -115,12 +115,12 @@ Public Class Document
             .Document.UndoRedo.UndoStack.Capacity = Settings.UndoCapacity
             ' The text area and the line number margin each get their own Font instance built from
             ' the same settings.
-            .Font = New Font(Settings.DocumentFontName, Settings.DocumentFontSize, Settings.DocumentFontStyle)
+            .Font = New Font(Settings.DocumentFontName, Settings.DocumentFontSize, CType(Settings.DocumentFontStyle, FontStyle))
             .IndentationGuidesVisible = Settings.IndentationGuidesVisible
             .IndentType = Settings.IndentType
             .IndicatorMarginVisible = Settings.IndicatorMarginVisible
             .IndicatorMarginWidth = 18
-            .LineNumberMarginFont = New Font(Settings.DocumentFontName, Settings.DocumentFontSize, Settings.DocumentFontStyle)
+            .LineNumberMarginFont = New Font(Settings.DocumentFontName, Settings.DocumentFontSize, CType(Settings.DocumentFontStyle, FontStyle))
             .LineNumberMarginVisible = Settings.LineNumbersVisible
             .LineNumberMarginWidth = 20
             .RendererResolved.IndentationGuideColor = Settings.IndentationGuideColor

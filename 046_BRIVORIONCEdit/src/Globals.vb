@@ -15,7 +15,7 @@ Friend Class Globals
     End Property
 
     Friend Shared MainForm As frmMain
-    Friend Shared Settings As Settings
+    Friend Shared Settings As DocumentSettings
 End Class
 Public Class HelpSystem
     Private mvarParentControl As Control
@@ -36,7 +36,7 @@ Public Class HelpSystem
     ''' </summary>
     Public Sub ShowBrivorioPostHelp()
         Try
-            Help.ShowHelp(Me.mvarParentControl, Utilities.GetBrivorioPostHelpPath)
+            Help.ShowHelp(Me.mvarParentControl, Utilities.GetEspritPostHelpPath)
             Exit Sub
         Catch ex As Exception
 
@@ -100,7 +100,7 @@ Public Class HelpSystem
     ''' </summary>
     Public ReadOnly Property FullHelpPath() As String
         Get
-            Dim currentPath As String = IxriRia.BrivorioInfo.CurrentPath
+            Dim currentPath As String = EspritInfo.CurrentPath
 
             Dim rs As FileInfo
             Dim hp As String = currentPath & "\Help\" & System.Threading.Thread.CurrentThread.CurrentUICulture.LCID.ToString & "\" & Me.HelpFile

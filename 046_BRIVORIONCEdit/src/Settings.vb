@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports BRIVORIO.NCEdit.IxriRia
 
-Partial Public Class Settings
+Partial Public Class DocumentSettings
     Public DocumentFontStyle As Integer = 0
     Public FileTypes As String
     Public AutoLineNumberingBase As Integer = 1

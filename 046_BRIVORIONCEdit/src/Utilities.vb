@@ -162,7 +162,7 @@ Public Class Utilities
         Dim path As String = EspritInfo.CurrentPath & "\Help\1033\Post.chm"
         Dim path2 As String
 
-        Dim rh As New ResourceHelper(ResourceHelper.CultureSource.CurrentEspritCulture, "Resources")
+        Dim rh As New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
         ' Help for the current ESPRIT culture is preferred, e.g. LCID 1031 looks in
         ' Help\1031\Post.chm. The 1033 folder is the fallback, and "" means neither file exists.
         path2 = EspritInfo.CurrentPath & "\Help\" & rh.Culture.LCID.ToString & "\Post.chm"

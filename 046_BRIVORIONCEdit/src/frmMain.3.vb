@@ -15,6 +15,14 @@ Partial Public Class frmMain
 #Region "SetMenuStrings-Language support"
 
     ''' <summary>
+    ''' Gives the window its caption and every menu and tool its caption in the current UI culture.
+    ''' </summary>
+    Private Sub InitStrings()
+        Text = AppName
+        SetMenuStrings()
+    End Sub
+
+    ''' <summary>
     ''' Gives every menu and toolbar tool a caption from the localized resources. Each tool is
     ''' looked up by its string key, so a key renamed or removed in the toolbar designer is only
     ''' caught at run time, when this method runs. Call it only after the form's components have

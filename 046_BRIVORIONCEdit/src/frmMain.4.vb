@@ -229,7 +229,7 @@ Partial Public Class frmMain
             Case "New"
                 Documents.Add()
             Case "ESPRITPostHelp"
-                HelpSystem.ShowEspritPostHelp()
+                HelpSystem.ShowBrivorioPostHelp()
 
             Case "SplitFourWay"
                 If d Is Nothing = False Then d.SplitView(ActiproSoftware.SyntaxEditor.SyntaxEditorSplitType.Both)

@@ -321,7 +321,7 @@ Partial Public Class frmMain
 
                         ' The extension is compared case-insensitively, so "PROG.ASC" qualifies. A
                         ' file with no extension gives "" and the tool stays disabled.
-                        .Tools.Item("CompileBRIVORIOPostFile").SharedProps.Enabled = (LCase(Path.GetExtension(CurrentDoc.Filename)) = ".asc")
+                        .Tools.Item("CompileESPRITPostFile").SharedProps.Enabled = (LCase(Path.GetExtension(CurrentDoc.Filename)) = ".asc")
 
                     End With
                     ' Runs inside BeginUpdate, so the recent-file slots change in the same batch

@@ -51,7 +51,7 @@ Partial Public Class frmMain
         CheckForIllegalCrossThreadCalls = False
 
         ' Settings must exist before LoadSavedSettings and the path checks below read from it.
-        Globals.Settings = New Settings
+        Globals.Settings = New DocumentSettings
         MainForm = Me
 
         LoadSavedSettings()

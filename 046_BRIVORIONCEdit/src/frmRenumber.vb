@@ -124,7 +124,7 @@ Friend Class frmRenumber
     ' * Subroutine Name : Renumber
     ' ************************************************************
     Private Sub Renumber()
-        m_Renumber.Renum()
+        m_Renumber.Renumber()
     End Sub
 
     Private Sub ButtonHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonHelp.Click
