@@ -205,7 +205,7 @@ Public Class DataHelpers
 
 #Region "Conversion Methods"
     Public Shared Function GetMasterDatabaseFolder() As String
-        Dim appPath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+        Dim appPath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
         Return Path.Combine(appPath, "DalvoVia\CYBERIO")
     End Function
 
@@ -213,12 +213,12 @@ Public Class DataHelpers
     ''' This returns the folder alone. GetUserPath adds the file name.
     ''' </summary>
     Public Shared Function GetUserDatabaseFolder() As String
-        Return BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+        Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
     End Function
     
     '---------       EDM Database Path        -----------------
     Public Shared Function GetMasterPath() As String
-        Dim appPath As String = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+        Dim appPath As String = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
         Return Path.Combine(appPath, "DalvoVia\CYBERIO\DalvoVia-EDM.mdb")
     End Function
 
@@ -227,7 +227,7 @@ Public Class DataHelpers
     ''' tell it apart from the master file.
     ''' </summary>
     Public Shared Function GetUserPath() As String
-        Dim userPath As String = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+        Dim userPath As String = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
         Return Path.Combine(userPath, "UDalvoVia-EDM.mdb")
     End Function
 

@@ -552,7 +552,7 @@ Partial Public Class NewVisionGui
 
     Public Sub SetCurrentOptionElement(ByVal rowIndex As Integer, ByVal item As OptionElement) Implements IVision5ControlView.SetCurrentOptionElement
         ' The callback ignores its argument and passes only the row index to the presenter.
-        DataHelpers.SetCurrentEntity(Me.GetOptionComboByIndex(rowIndex), item, Sub(value As Object) _presenter.OptionChanged(rowIndex), rowIndex)
+        DataHelpers.SetCurrentEntity(Me.GetOptionComboByIndex(rowIndex), item, Sub(value As Object) _presenter.OptionElementChanged(rowIndex), rowIndex)
     End Sub
 
     Public Sub SetCurrentSandBlastElement(ByVal rowIndex As Integer, ByVal item As SandBlastElement) Implements IVision5ControlView.SetCurrentSandBlastElement
@@ -560,7 +560,7 @@ Partial Public Class NewVisionGui
     End Sub
 
     Public Sub SetCurrentStrategyItem(ByVal rowIndex As Integer, ByVal item As StrategyItem) Implements IVision5ControlView.SetCurrentStrategyItem
-        DataHelpers.SetCurrentEntity(Me.GetStrategyComboByIndex(rowIndex), item, Sub(value As Object) _presenter.StrategyItemChanged(rowIndex), rowIndex)
+        DataHelpers.SetCurrentEntity(Me.GetStrategyComboByIndex(rowIndex), item, Sub(value As Object) _presenter.StrategyElementChanged(rowIndex), rowIndex)
     End Sub
 
     Public Sub SetSandblastElements(ByVal items As IList(Of SandBlastElement), ByVal rowIndex As Integer) Implements IVision5ControlView.SetSandblastElements

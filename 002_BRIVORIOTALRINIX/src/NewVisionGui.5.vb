@@ -239,10 +239,13 @@ Partial Public Class NewVisionGui
     End Sub
 
 
-    Public ReadOnly Property CurrentOldVariocut() As ImageDataItem
+    Public Property CurrentOldVariocut() As ImageDataItem Implements IVision5ControlView.CurrentOldVariocut
         Get
             Return DataHelpers.GetCurrentEntity(Of ImageDataItem)(cbVariocut)
         End Get
+        Set(value As ImageDataItem)
+            DataHelpers.SetCurrentEntity(cbVariocut, value, Sub() _presenter.VariocutChanged())
+        End Set
     End Property
 
     Public Sub SetOldVariocuts(items As IList(Of ImageDataItem)) Implements IVision5ControlView.SetOldVariocuts

@@ -1,4 +1,4 @@
-Imports BRIVORIO.TALRINIX.NewVisionGui.DataGridViewAdvancedTextboxColumn
+Imports BRIVORIO.TALRINIX.DataGridViewAdvancedTextboxColumn
 Imports BRIVORIO.TALRINIX.WireProjectPartDescriptionPresenter
 Imports System.ComponentModel
 
@@ -32,8 +32,8 @@ Partial Public Class NewVisionGui
     ''' These declarations belong to the designer. Hand edits here can be lost when the designer
     ''' regenerates the file.
     ''' </summary>
-    Friend WithEvents DataGridViewAdvancedButtonColumn2 As BRIVORIO.TALRINIX.NewVisionGui.DataGridViewAdvancedButtonColumn
-    Friend WithEvents DataGridViewAdvancedButtonColumn1 As BRIVORIO.TALRINIX.NewVisionGui.DataGridViewAdvancedButtonColumn
+    Friend WithEvents DataGridViewAdvancedButtonColumn2 As BRIVORIO.TALRINIX.DataGridViewAdvancedButtonColumn
+    Friend WithEvents DataGridViewAdvancedButtonColumn1 As BRIVORIO.TALRINIX.DataGridViewAdvancedButtonColumn
     Friend WithEvents DataGridViewButtonColumn1 As System.Windows.Forms.DataGridViewButtonColumn
     Friend WithEvents DataGridViewButtonColumn2 As System.Windows.Forms.DataGridViewButtonColumn
     Friend WithEvents gbQuality As System.Windows.Forms.GroupBox
@@ -49,9 +49,9 @@ Partial Public Class NewVisionGui
     Friend WithEvents offsetsGridLT As Global.System.Windows.Forms.DataGridView
     Friend WithEvents offsetsGridCyl As Global.System.Windows.Forms.DataGridView
     Friend WithEvents offsetsGridUT As Global.System.Windows.Forms.DataGridView
-    Friend WithEvents cbStrategyLT As Global.ESPRIT.UI.StretchCombo
-    Friend WithEvents cbStrategyCyl As Global.ESPRIT.UI.StretchCombo
-    Friend WithEvents cbStrategyUT As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbStrategyLT As Global.BRIVORIO.TALRINIX.StretchCombo
+    Friend WithEvents cbStrategyCyl As Global.BRIVORIO.TALRINIX.StretchCombo
+    Friend WithEvents cbStrategyUT As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents lblLowerTaper As Global.System.Windows.Forms.Label
     Friend WithEvents lblCylindrical As Global.System.Windows.Forms.Label
     Friend WithEvents lblUpperTaper As Global.System.Windows.Forms.Label
@@ -78,9 +78,9 @@ Partial Public Class NewVisionGui
     Friend WithEvents Label3 As Global.System.Windows.Forms.Label
     Friend WithEvents Label2 As Global.System.Windows.Forms.Label
     Friend WithEvents GroupBox5 As Global.System.Windows.Forms.GroupBox
-    Friend WithEvents cbEliminatesUndercut As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbEliminatesUndercut As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents GroupBox3 As Global.System.Windows.Forms.GroupBox
-    Friend WithEvents cbOffsetWirePath As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbOffsetWirePath As Global.BRIVORIO.TALRINIX.StretchCombo
     ''' <summary>
     ''' The same threading rule applies to this worker. Running two workers at once means their
     ''' completion handlers can arrive in either order.
@@ -100,7 +100,7 @@ Partial Public Class NewVisionGui
     ''' This column type is nested in this class, so it stays visible through the Imports at the top
     ''' of the file.
     ''' </summary>
-    Friend WithEvents DataGridViewAdvancedTextboxColumn1 As Global.BRIVORIO.TALRINIX.NewVisionGui.DataGridViewAdvancedTextboxColumn
+    Friend WithEvents DataGridViewAdvancedTextboxColumn1 As Global.BRIVORIO.TALRINIX.DataGridViewAdvancedTextboxColumn
     Friend WithEvents DataGridViewTextBoxColumn3 As Global.System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn4 As Global.System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn5 As Global.System.Windows.Forms.DataGridViewTextBoxColumn
@@ -115,7 +115,7 @@ Partial Public Class NewVisionGui
     ''' Because the field is WithEvents, assigning a new control here detaches Handles-clause
     ''' handlers from the old control and attaches them to the new one.
     ''' </summary>
-    Friend WithEvents cbOffsetCornerBlend As Global.ESPRIT.UI.ImageComboBox
+    Friend WithEvents cbOffsetCornerBlend As Global.BRIVORIO.TALRINIX.ImageComboBox
     Friend WithEvents clDescription As Global.System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents clPieceHeight As Global.System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents clTolerance As Global.System.Windows.Forms.DataGridViewComboBoxColumn
@@ -126,25 +126,24 @@ Partial Public Class NewVisionGui
     Friend WithEvents clNozzleType As Global.System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents clFormTolerance As Global.System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents clQualityTargetName As Global.System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents cbSandBlastLT As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbSandBlastLT As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label12 As Global.System.Windows.Forms.Label
-    Friend WithEvents cbSandBlastCyl As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbSandBlastCyl As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label11 As Global.System.Windows.Forms.Label
-    Friend WithEvents cbSandBlastUT As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbSandBlastUT As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label10 As Global.System.Windows.Forms.Label
-    Friend WithEvents cbOptionsLT As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbOptionsLT As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label23 As Global.System.Windows.Forms.Label
-    Friend WithEvents cbOptionsCyl As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbOptionsCyl As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label24 As Global.System.Windows.Forms.Label
-    Friend WithEvents cbOptionsUT As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbOptionsUT As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents Label25 As Global.System.Windows.Forms.Label
     Friend WithEvents gbUseFinishQuality As Global.System.Windows.Forms.GroupBox
-    Friend WithEvents cbUseFinishQuality As Global.ESPRIT.UI.StretchCombo
+    Friend WithEvents cbUseFinishQuality As Global.BRIVORIO.TALRINIX.StretchCombo
     Friend WithEvents PanelQuality As Global.System.Windows.Forms.Panel
     Friend WithEvents gbVariocut As Global.System.Windows.Forms.GroupBox
-    Friend WithEvents cbVariocut As Global.ESPRIT.UI.ImageComboBox
+    Friend WithEvents cbVariocut As Global.BRIVORIO.TALRINIX.ImageComboBox
 
-    Private ViewModel As Vision5ViewModel
 
     Private _presenter As Vision5Presenter
     Private _dataMapper As FileDataMapper

@@ -722,25 +722,37 @@ Partial Public Class OldVisionGui
         SetupOffsetGridHeader()
     End Sub
 
-	Public ReadOnly Property CurrentOffsetCornerBlend() As ImageDataItem Implements IVisionControlView.CurrentOffsetCornerBlend
+	Public Property CurrentOffsetCornerBlend() As ImageDataItem Implements IVisionControlView.CurrentOffsetCornerBlend
 		Get
 			Return DataHelpers.GetCurrentEntity(Of ImageDataItem)(cbOffsetCornerBlend)
 		End Get
+		Set(value As ImageDataItem)
+		    DataHelpers.SetCurrentEntity(cbOffsetCornerBlend, value, Sub() _presenter.OffsetCornerBlendChanged())
+		End Set
 	End Property
-	Public ReadOnly Property CurrentEliminateUndercut() As YesNoItem Implements IVisionControlView.CurrentEliminateUndercut
+	Public Property CurrentEliminateUndercut() As YesNoItem Implements IVisionControlView.CurrentEliminateUndercut
 		Get
 			Return DataHelpers.GetCurrentEntity(Of YesNoItem)(cbEliminatesUndercut)
 		End Get
+		Set(value As YesNoItem)
+		    DataHelpers.SetCurrentEntity(cbEliminatesUndercut, value, Sub() _presenter.EliminateUndercutsChanged())
+		End Set
 	End Property
-	Public ReadOnly Property CurrentOffsetWirePath() As YesNoItem Implements IVisionControlView.CurrentOffsetWirePath
+	Public Property CurrentOffsetWirePath() As YesNoItem Implements IVisionControlView.CurrentOffsetWirePath
 		Get
 			Return DataHelpers.GetCurrentEntity(Of YesNoItem)(cbOffsetWirePath)
 		End Get
+		Set(value As YesNoItem)
+		    DataHelpers.SetCurrentEntity(cbOffsetWirePath, value, Sub() _presenter.OffsetWirePathChanged())
+		End Set
     End Property
-    Public ReadOnly Property CurrentVariocut() As ImageDataItem Implements IVisionControlView.CurrentVariocut
+    Public Property CurrentVariocut() As ImageDataItem Implements IVisionControlView.CurrentVariocut
         Get
             Return DataHelpers.GetCurrentEntity(Of ImageDataItem)(cbVariocut)
         End Get
+        Set(value As ImageDataItem)
+            DataHelpers.SetCurrentEntity(cbVariocut, value, Sub() _presenter.VariocutChanged())
+        End Set
     End Property
     Public Property CurrentUseFinishQuality() As YesNoItem Implements IVisionControlView.CurrentUseFinishQuality
         Get
@@ -751,10 +763,13 @@ Partial Public Class OldVisionGui
             DataHelpers.SetCurrentEntity(cbUseFinishQuality, value, Sub() _presenter.UseFinishQualityChanged(), Nothing)
         End Set
     End Property
-    Public ReadOnly Property CurrentAutomaticQTA() As YesNoItem Implements IVisionControlView.CurrentAutomaticQTA
+    Public Property CurrentAutomaticQTA() As YesNoItem Implements IVisionControlView.CurrentAutomaticQTA
         Get
             Return DataHelpers.GetCurrentEntity(Of YesNoItem)(cbAutomaticQTA)
         End Get
+        Set(value As YesNoItem)
+            DataHelpers.SetCurrentEntity(cbAutomaticQTA, value, Sub() _presenter.AutomaticQualitytargetAssocChanged())
+        End Set
     End Property
 
 #End Region

@@ -39,7 +39,7 @@ Public Class TalvevioExpertMain
   ''' Changed events arrive on the UI thread.
   ''' </summary>
   Private Sub InitWatchedFiles()
-    FileSystemWatcherAV.Path = IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.UserDatabases)
+    FileSystemWatcherAV.Path = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
   End Sub
 
 #Region "Constructor"
@@ -582,34 +582,49 @@ Public Class TalvevioExpertMain
   End Sub
 
 #Region "IDalvoViaView"
-  Public ReadOnly Property CurrentDatabase As DatabaseItem Implements IDalvoViaView.CurrentDatabase
+  Public Property CurrentDatabase As DatabaseItem Implements IDalvoViaView.CurrentDatabase
     Get
       Return DataHelpers.GetCurrentEntity(Of DatabaseItem)(Me.cbDatabases)
     End Get
+    Set(value As DatabaseItem)
+      DataHelpers.SetCurrentEntity(Me.cbDatabases, value, Sub() _presenter.DatabaseChanged())
+    End Set
   End Property
 
-  Public ReadOnly Property CurrentControl As ControlItem Implements IDalvoViaView.CurrentControl
+  Public Property CurrentControl As ControlItem Implements IDalvoViaView.CurrentControl
     Get
       Return DataHelpers.GetCurrentEntity(Of ControlItem)(Me.cbControl)
     End Get
+    Set(value As ControlItem)
+      DataHelpers.SetCurrentEntity(Me.cbControl, value, Sub() _presenter.ControlChanged())
+    End Set
   End Property
 
-  Public ReadOnly Property CurrentTechnologyMode As ModeItem Implements IDalvoViaView.CurrentTechnologyMode
+  Public Property CurrentTechnologyMode As ModeItem Implements IDalvoViaView.CurrentTechnologyMode
     Get
       Return DataHelpers.GetCurrentEntity(Of ModeItem)(Me.cbMode)
     End Get
+    Set(value As ModeItem)
+      DataHelpers.SetCurrentEntity(Me.cbMode, value, Sub() _presenter.TechnologyModeChanged())
+    End Set
   End Property
 
-  Public ReadOnly Property CurrentTechnologySource As SourceItem Implements IDalvoViaView.CurrentTechnologySource
+  Public Property CurrentTechnologySource As SourceItem Implements IDalvoViaView.CurrentTechnologySource
     Get
       Return DataHelpers.GetCurrentEntity(Of SourceItem)(Me.cbSource)
     End Get
+    Set(value As SourceItem)
+      DataHelpers.SetCurrentEntity(Me.cbSource, value, Sub() _presenter.TechnologySourceChanged())
+    End Set
   End Property
 
-  Public ReadOnly Property CurrentMachine As Machine Implements IDalvoViaView.CurrentMachine
+  Public Property CurrentMachine As Machine Implements IDalvoViaView.CurrentMachine
     Get
       Return DataHelpers.GetCurrentEntity(Of Machine)(Me.cbMachines)
     End Get
+    Set(value As Machine)
+      DataHelpers.SetCurrentEntity(Me.cbMachines, value, Sub() _presenter.MachineChanged())
+    End Set
   End Property
 
   Public Sub SetTechnologyModes(items As IEnumerable(Of ModeItem)) Implements IDalvoViaView.SetTechnologyModes
@@ -640,15 +655,21 @@ Public Class TalvevioExpertMain
   Public Sub SetWorkpieces(items As IEnumerable(Of Workpiece)) Implements IDalvoViaView.SetWorkpieces
     DataHelpers.SetCurrentEntities(items, Me.cbWorkpieceMaterial, "Description", "")
   End Sub
-  Public ReadOnly Property CurrentWireMaterial As WireMaterial Implements IDalvoViaView.CurrentWireMaterial
+  Public Property CurrentWireMaterial As WireMaterial Implements IDalvoViaView.CurrentWireMaterial
     Get
       Return DataHelpers.GetCurrentEntity(Of WireMaterial)(Me.cbWireType)
     End Get
+    Set(value As WireMaterial)
+      DataHelpers.SetCurrentEntity(Me.cbWireType, value, Sub() _presenter.WireMaterialChanged())
+    End Set
   End Property
-  Public ReadOnly Property CurrentWorkpiece As Workpiece Implements IDalvoViaView.CurrentWorkpiece
+  Public Property CurrentWorkpiece As Workpiece Implements IDalvoViaView.CurrentWorkpiece
     Get
       Return DataHelpers.GetCurrentEntity(Of Workpiece)(Me.cbWorkpieceMaterial)
     End Get
+    Set(value As Workpiece)
+      DataHelpers.SetCurrentEntity(Me.cbWorkpieceMaterial, value, Sub() _presenter.WorkpieceChanged())
+    End Set
   End Property
 
 #End Region

@@ -557,7 +557,7 @@ Public Class VisionDataManager
                 ' Names are matched case-sensitively against the caller's list, and each match
                 ' asks the user separately. Answering No skips only that item; the others are
                 ' still saved.
-                If names.Contains(Of String)(Item.Name) Then
+                If names.Contains(Item.Name) Then
                     overWrite = True
                     If MessageBox.Show(My.Resources.Resources.OverwriteQTD, My.Resources.Resources.DalvoViaMessage, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                         canSave = False

@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 <HideModuleName()>
 Module mGlobalRes
     'Only take the brivorio resources to translate until the real page translation is called
-    Public NorvivikSpecRes As New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
+    Public SeylSpecRes As New ResourceHelper(ResourceHelper.CultureSource.CurrentEspritCulture, "Resources")
     Public mCi As CultureInfo
     ''' <summary>
     ''' Assigning a new connection closes and disposes the previous one, so code must not keep using

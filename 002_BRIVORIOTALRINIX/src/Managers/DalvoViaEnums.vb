@@ -16,6 +16,9 @@ Public Class DalvoViaEnums
     Public Enum VisionSettingsMode
         RequestMode = 0
         UserMode = 2
+        None
+        Custom
+        PieceHeight
     End Enum
 
     Public Enum EditType

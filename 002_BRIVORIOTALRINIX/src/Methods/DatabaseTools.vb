@@ -72,7 +72,7 @@ Public Class DatabaseTools
         ' Errors are shown in a message box rather than thrown.
         Try
 
-            Dim destinationPath As String = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+            Dim destinationPath As String = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             ' The user copy has a different file name from the template it is copied from.
             Dim soureFileName As String = "UDalvoVia-EDM.mdb"
             Dim destinationFileName As String = destinationPath + "\\" + soureFileName
@@ -86,7 +86,7 @@ Public Class DatabaseTools
                 End If
             End If
 
-            Dim sourceFolder As String = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+            Dim sourceFolder As String = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             Dim sourcePath As String = sourceFolder & "\DalvoVia\Cyberio\"
 
             File.Copy(sourcePath + "\DalvoVia-EDM.mdb", destinationFileName, True)
