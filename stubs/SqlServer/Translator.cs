@@ -237,6 +237,7 @@ namespace SqlServer
             ReplaceConvert(t);
             ReplaceTop(t);
             if (st.Verb == "DELETE") t = TranslateDelete(t);
+            if (st.Verb == "UPDATE" || st.Verb == "INSERT") Unqualify(t, st.Verb);
             if (st.Verb == "CREATE" && t.Count > 2 && t[1].Is("TABLE"))
             {
                 TranslateCreateTable(t, ifMissing, st.Sql);
@@ -350,6 +351,32 @@ namespace SqlServer
                     else if (depth == 0 && (t[k].Is("UNION") || t[k].Is("EXCEPT") || t[k].Is("INTERSECT"))) break;
                 }
                 t.InsertRange(k, new[] { new Token(TokenKind.Word, "LIMIT"), count });
+            }
+        }
+
+        // SQLite takes no table name before the columns that UPDATE ... SET assigns or that
+        // INSERT INTO t (...) lists: SET t.col = x -> SET col = x, INSERT INTO t (t.col) -> (col).
+        private static void Unqualify(List<Token> t, string verb)
+        {
+            int start, end;
+            if (verb == "INSERT")
+            {
+                start = t.FindIndex(x => x.Is("("));
+                if (start < 0) return;
+                end = Closing(t, start);
+            }
+            else
+            {
+                start = t.FindIndex(x => x.Is("SET"));
+                if (start < 0) return;
+                end = t.FindIndex(start, x => x.Is("WHERE") || x.Is("FROM"));
+                if (end < 0) end = t.Count;
+            }
+            for (int k = end - 3; k > start; k--)
+            {
+                bool named = t[k].Kind == TokenKind.Word || t[k].Kind == TokenKind.Quoted;
+                if (named && t[k + 1].Is(".") && (t[k - 1].Is(",") || k - 1 == start || t[k - 1].Is("(")))
+                    t.RemoveRange(k, 2);
             }
         }
 
