@@ -241,9 +241,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             var list = new List<DisplayItem>();
             Flatten(rows, 0, list);
-            UltraGridRow firstRow = null;
             int fi = SafeFirstDisplayed();
-            if (fi >= 0 && fi < display.Count) firstRow = display[fi].Row;
             if (view.IsCurrentCellInEditMode) view.EndEdit();
             display = list;
             displayIndex = new Dictionary<UltraGridRow, int>();
@@ -276,7 +274,7 @@ namespace Infragistics.Win.UltraWinGrid
                 }
                 else if (view.CurrentCell != null) { try { view.CurrentCell = null; } catch (InvalidOperationException) { } }
                 ApplySelectionToView();
-                if (firstRow != null) { int idx; if (displayIndex.TryGetValue(firstRow, out idx)) FirstDisplayedIndex = idx; }
+                if (fi > 0 && list.Count > 0) { try { view.FirstDisplayedScrollingRowIndex = Math.Min(fi, list.Count - 1); } catch (Exception) { } }
             }
             finally { programmatic = false; changingSelection = false; }
         }
@@ -391,12 +389,17 @@ namespace Infragistics.Win.UltraWinGrid
 
         // ---------------------------------------------------------------- active row and cell
 
+        /// <summary>Moves the current cell from code; the selection stays as it is.</summary>
         private void MoveCurrent(int col, int rowIndex)
         {
             if (col < 0 || rowIndex < 0 || rowIndex >= view.RowCount || col >= view.ColumnCount) return;
+            bool was = changingSelection;
+            changingSelection = true;
             try { view.CurrentCell = view[col, rowIndex]; }
             catch (InvalidOperationException) { }
             catch (ArgumentException) { }
+            finally { changingSelection = was; }
+            if (!was) ApplySelectionToView();
         }
 
         private bool MoveToDisplay(int rowIndex)
@@ -551,7 +554,9 @@ namespace Infragistics.Win.UltraWinGrid
             var newCells = new List<UltraGridCell>();
             foreach (DataGridViewRow r in view.SelectedRows)
                 if (r.Index >= 0 && r.Index < display.Count && display[r.Index].Kind != DisplayKind.BandHeader) newRows.Add(display[r.Index].Row);
-            if (view.SelectionMode != DataGridViewSelectionMode.FullRowSelect)
+            // The current cell alone counts as active, not as selected.
+            bool onlyCurrent = view.SelectedCells.Count == 1 && view.SelectedCells[0] == view.CurrentCell;
+            if (view.SelectionMode != DataGridViewSelectionMode.FullRowSelect && !onlyCurrent)
                 foreach (DataGridViewCell c in view.SelectedCells)
                 {
                     if (c.RowIndex < 0 || c.RowIndex >= display.Count || view.Rows[c.RowIndex].Selected) continue;
@@ -950,7 +955,13 @@ namespace Infragistics.Win.UltraWinGrid
                     return;
                 }
                 var cell = g.CellAt(it.Row, e.ColumnIndex);
-                if (cell != null && g.DrawFilter != null)
+                if (cell == null)
+                {
+                    e.PaintBackground(e.ClipBounds, false);
+                    e.Handled = true;
+                    return;
+                }
+                if (g.DrawFilter != null)
                 {
                     var el = g.ElementOfRow(it.Row);
                     var ce = el == null ? null : el.GetDescendant(typeof(CellUIElement), cell);
@@ -1150,19 +1161,6 @@ namespace Infragistics.Win.UltraWinGrid
             {
                 base.OnCellMouseClick(e);
                 if (e.Button != MouseButtons.Left) return;
-                if (e.RowIndex == -1 && e.ColumnIndex >= 0)
-                {
-                    if (Cursor == Cursors.SizeWE) return;
-                    var col = (UltraGridColumn)Columns[e.ColumnIndex].Tag;
-                    var hr = GetCellDisplayRectangle(e.ColumnIndex, -1, false);
-                    if (col.Band.AllowRowFiltering && col.AllowRowFiltering != DefaultableBoolean.False && g.FilterIconRect(hr).Contains(new Point(hr.X + e.X, hr.Y + e.Y)))
-                    {
-                        g.ShowFilterDropDown(col, new Point(hr.X + e.X, hr.Bottom));
-                        return;
-                    }
-                    g.HeaderClicked(col, (ModifierKeys & Keys.Control) != 0);
-                    return;
-                }
                 var it = Item(e.RowIndex);
                 if (it == null || it.Kind != DisplayKind.Data || e.ColumnIndex < 0) return;
                 var cell = g.CellAt(it.Row, e.ColumnIndex);
@@ -1190,6 +1188,8 @@ namespace Infragistics.Win.UltraWinGrid
                 g.OnMouseDown(ToGrid(e));
                 dragArmed = false; dragRaised = false; deferredSelectRow = -1;
                 var hit = HitTest(e.X, e.Y);
+                headerDown = hit.Type == DataGridViewHitTestType.ColumnHeader ? hit.ColumnIndex : -1;
+                headerDownAt = e.Location;
                 if (e.Button == MouseButtons.Left && hit.RowIndex >= 0 && hit.Type != DataGridViewHitTestType.ColumnHeader)
                 {
                     var it = Item(hit.RowIndex);
@@ -1224,8 +1224,30 @@ namespace Infragistics.Win.UltraWinGrid
                 }
             }
 
+            /// <summary>A click on a column header (press and release on it, not on its edge) sorts or filters.</summary>
+            private void HeaderClick(MouseEventArgs e)
+            {
+                if (e.Button != MouseButtons.Left || headerDown < 0) return;
+                var hit = HitTest(e.X, e.Y);
+                int col = headerDown;
+                headerDown = -1;
+                if (hit.Type != DataGridViewHitTestType.ColumnHeader || hit.ColumnIndex != col || Math.Abs(e.X - headerDownAt.X) > 3) return;
+                var hr = GetCellDisplayRectangle(col, -1, false);
+                if (e.X < hr.X + 4 || e.X > hr.Right - 4) return;
+                var c = (UltraGridColumn)Columns[col].Tag;
+                if (c.Band.AllowRowFiltering && c.AllowRowFiltering != DefaultableBoolean.False && g.FilterIconRect(hr).Contains(e.Location))
+                {
+                    g.ShowFilterDropDown(c, new Point(e.X, hr.Bottom));
+                    return;
+                }
+                g.HeaderClicked(c, (ModifierKeys & Keys.Control) != 0);
+            }
+            private int headerDown = -1;
+            private Point headerDownAt;
+
             protected override void OnMouseUp(MouseEventArgs e)
             {
+                HeaderClick(e);
                 if (deferredSelectRow >= 0 && !dragRaised)
                 {
                     var it = Item(deferredSelectRow);

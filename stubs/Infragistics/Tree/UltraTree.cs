@@ -194,8 +194,11 @@ namespace Infragistics.Win.UltraWinTree
             base.OnAfterSelect(e);
             var n = e.Node as UltraTreeNode;
             if (n == null) return;
+            // Only the user's choice selects; a node made current by code (or by the tree getting
+            // the focus) is only active.
+            bool byUser = e.Action == TreeViewAction.ByMouse || e.Action == TreeViewAction.ByKeyboard;
             bool additive = MultiSelect && (ModifierKeys & (Keys.Control | Keys.Shift)) != 0 && e.Action == TreeViewAction.ByMouse;
-            if (!additive && !inSelect) { anchor = n; SetSelection(new[] { n }); }
+            if (byUser && !additive && !inSelect) { anchor = n; SetSelection(new[] { n }); }
             var h = AfterActivate;
             if (h != null) h(this, new NodeEventArgs(n));
             var h2 = AfterCellActivate;
@@ -366,9 +369,10 @@ namespace Infragistics.Win.UltraWinTree
         private readonly UltraTreeNode node;
         internal NodeImagesCollection(UltraTreeNode node) { this.node = node; }
         public int Count { get { return list.Count; } }
-        public object this[int index] { get { return list[index]; } }
+        public object this[int index] { get { return list[index]; } set { list[index] = value; node.ApplyImage(); } }
         public int Add(object image) { list.Add(image); node.ApplyImage(); return list.Count - 1; }
-        public void Clear() { list.Clear(); }
+        public void RemoveAt(int index) { list.RemoveAt(index); node.ApplyImage(); }
+        public void Clear() { list.Clear(); node.ApplyImage(); }
         public IEnumerator GetEnumerator() { return list.GetEnumerator(); }
     }
 
