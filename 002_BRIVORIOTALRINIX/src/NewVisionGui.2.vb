@@ -276,7 +276,7 @@ Partial Public Class NewVisionGui
         End Try
     End Sub
 
-    Private Sub DataGridViewQuality_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridViewQuality_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles settingsDatagrid.CellClick
         ' RowIndex -1 is the column header row.
         If Not (e.RowIndex = -1) Then
             Try
@@ -295,9 +295,9 @@ Partial Public Class NewVisionGui
             End Try
         End If
     End Sub
-    Private Sub DataGridViewQuality_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewQuality_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles settingsDatagrid.DataError
     End Sub
-    Private Sub DataGridViewQuality_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridViewQuality_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles settingsDatagrid.CellValueChanged
         Try
             If Not e.RowIndex = -1 Then
                 ' Edits on a row whose section is not enabled are not passed to the presenter.
@@ -353,7 +353,7 @@ Partial Public Class NewVisionGui
     Public Sub InitSandBlast(ByVal rIndex As Integer)
 
     End Sub
-    Private Sub DataGridViewQuality_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DataGridViewQuality_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles settingsDatagrid.CurrentCellDirtyStateChanged
         ' Committing at once makes combo and checkbox changes raise CellValueChanged when they
         ' happen, rather than only when the cell loses focus.
         If Me.settingsDatagrid.IsCurrentCellDirty Then

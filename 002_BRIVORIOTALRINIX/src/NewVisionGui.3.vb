@@ -321,11 +321,11 @@ Partial Public Class NewVisionGui
             Return list
         End Function
 
-        Private Sub cbEliminatesUndercut_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+        Private Sub cbEliminatesUndercut_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbEliminatesUndercut.SelectedIndexChanged
             _presenter.EliminateUndercutsChanged()
         End Sub
 
-        Private Sub cbOffsetCornerBlend_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+        Private Sub cbOffsetCornerBlend_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbOffsetCornerBlend.SelectedIndexChanged
             _presenter.OffsetCornerBlendChanged()
         End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class NewVisionGui
             _presenter.UseFinishQualityChanged()
         End Sub
 
-        Private Sub cbOffsetWirePath_SelectedIndexChanged(sender As Object, e As EventArgs)
+        Private Sub cbOffsetWirePath_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbOffsetWirePath.SelectedIndexChanged
             UpdateUIOnOffsetWireStateChanged()
         End Sub
 
@@ -365,7 +365,7 @@ Partial Public Class NewVisionGui
         ''' Rounds only the displayed value to four decimals and sets the matching column format.
         ''' The bound value keeps full precision.
         ''' </summary>
-        Private Sub DataGridViewUT_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+        Private Sub DataGridViewUT_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles offsetsGridUT.CellFormatting
             With offsetsGridUT
                 Dim colName As String = .Columns(e.ColumnIndex).Name
                 Select Case colName
@@ -377,7 +377,7 @@ Partial Public Class NewVisionGui
             End With
         End Sub
 
-        Private Sub DataGridViewCyl_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+        Private Sub DataGridViewCyl_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles offsetsGridCyl.CellFormatting
             With offsetsGridCyl
                 Dim colName As String = .Columns(e.ColumnIndex).Name
                 Select Case colName
@@ -389,7 +389,7 @@ Partial Public Class NewVisionGui
             End With
         End Sub
 
-        Private Sub DataGridViewLT_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+        Private Sub DataGridViewLT_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles offsetsGridLT.CellFormatting
             With offsetsGridLT
                 Dim colName As String = .Columns(e.ColumnIndex).Name
                 Select Case colName
@@ -405,19 +405,19 @@ Partial Public Class NewVisionGui
         ''' Setting a DataSource raises SelectedIndexChanged. The check keeps the presenter from
         ''' being called before the combo is bound.
         ''' </summary>
-        Private Sub cbStrategyUT_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+        Private Sub cbStrategyUT_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cbStrategyUT.SelectedIndexChanged
             If cbStrategyUT.DataSource IsNot Nothing Then
                 _presenter.StrategyElementChanged(0, Nothing)
             End If
         End Sub
 
-        Private Sub cbStrategyCyl_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+        Private Sub cbStrategyCyl_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cbStrategyCyl.SelectedIndexChanged
             If cbStrategyCyl.DataSource IsNot Nothing Then
                 _presenter.StrategyElementChanged(1, Nothing)
             End If
         End Sub
 
-        Private Sub cbStartegyLT_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+        Private Sub cbStartegyLT_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cbStrategyLT.SelectedIndexChanged
             If cbStrategyLT.DataSource IsNot Nothing Then
                 _presenter.StrategyElementChanged(2, Nothing)
             End If
@@ -457,7 +457,7 @@ Partial Public Class NewVisionGui
         ''' The first edit marks the upper taper offsets as user-changed. IsCustomOffsetGridData
         ''' must hold at least three entries, one per section.
         ''' </summary>
-        Private Sub DataGridViewUT_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+        Private Sub DataGridViewUT_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles offsetsGridUT.CurrentCellDirtyStateChanged
             IsCustomOffsetGridData(0) = True
         End Sub
 
@@ -465,11 +465,11 @@ Partial Public Class NewVisionGui
 
         End Sub
 
-        Private Sub DataGridViewCyl_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+        Private Sub DataGridViewCyl_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles offsetsGridCyl.CurrentCellDirtyStateChanged
             IsCustomOffsetGridData(1) = True
         End Sub
 
-        Private Sub DataGridViewLT_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs)
+        Private Sub DataGridViewLT_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles offsetsGridLT.CurrentCellDirtyStateChanged
             IsCustomOffsetGridData(2) = True
         End Sub
 
@@ -477,15 +477,15 @@ Partial Public Class NewVisionGui
         ''' Reverts the cell to its previous value instead of keeping input that cannot be
         ''' converted.
         ''' </summary>
-        Private Sub DataGridViewUT_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+        Private Sub DataGridViewUT_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles offsetsGridUT.DataError
             offsetsGridUT.CancelEdit()
         End Sub
 
-        Private Sub DataGridViewCyl_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+        Private Sub DataGridViewCyl_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles offsetsGridCyl.DataError
             offsetsGridCyl.CancelEdit()
         End Sub
 
-        Private Sub DataGridViewLT_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+        Private Sub DataGridViewLT_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles offsetsGridLT.DataError
             offsetsGridLT.CancelEdit()
         End Sub
 
