@@ -826,9 +826,12 @@ namespace Infragistics.Win.UltraWinGrid
                 e.Cancel = ce.Cancel;
             }
 
+            private readonly HashSet<Control> keyHooked = new HashSet<Control>();
+
             protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
             {
                 base.OnEditingControlShowing(e);
+                if (e.Control != null && keyHooked.Add(e.Control)) e.Control.KeyDown += EditorKeyDown;
                 var h = g.AfterEnterEditMode;
                 if (h != null) h(g, EventArgs.Empty);
             }
@@ -901,6 +904,20 @@ namespace Infragistics.Win.UltraWinGrid
                 if (it.Kind == DisplayKind.GroupBy) return true;
                 if (it.Kind != DisplayKind.Data) return false;
                 return it.Row.ChildBands != null && it.Row.HasChild();
+            }
+
+            /// <summary>Enter, Tab and Escape in a cell editor: the key mappings first, else the
+            /// grid's own moves (the editor would otherwise keep them).</summary>
+            private void EditorKeyDown(object sender, KeyEventArgs e)
+            {
+                if (e.KeyCode != Keys.Enter && e.KeyCode != Keys.Tab && e.KeyCode != Keys.Escape) return;
+                e.Handled = true;
+                e.SuppressKeyPress = true;
+                if (e.KeyCode == Keys.Escape) { CancelEdit(); EndEdit(); return; }
+                if (g.ProcessKeyMapping(e.KeyData)) return;
+                if (e.KeyCode == Keys.Tab) { g.MoveByTab(!e.Shift); return; }
+                if (!EndEdit()) return;
+                g.MoveVertical(1);
             }
 
             private Rectangle ExpanderRect(Rectangle cellBounds, int level)

@@ -35,17 +35,18 @@ namespace Infragistics.Win.UltraWinGrid
         private List<DisplayItem> display = new List<DisplayItem>();
         private Dictionary<UltraGridRow, int> displayIndex = new Dictionary<UltraGridRow, int>();
         private int updateLevel, initLevel, suspendSync;
-        private bool rowsDirty, columnsDirty, syncPosted, inSync, changingSelection;
+        private bool rowsDirty, columnsDirty, listDirty, syncPosted, inSync, changingSelection;
         private UltraGridUIElement rootElement;
         private bool elementsDirty = true;
 
         public UltraGrid()
         {
             layout = new UltraGridLayout(this);
+            layout.Bands.Add(new UltraGridBand("", -1));
             selected = new Selected(this);
             rowScrollRegion = new RowScrollRegion(this);
             colScrollRegion = new ColScrollRegion(this);
-            rows = new RowsCollection(this, null, null);
+            rows = new RowsCollection(this, layout.Bands[0], null);
             view = new GridView(this) { Dock = DockStyle.Fill };
             groupBox = new GroupByBoxPanel(this) { Dock = DockStyle.Top, Visible = false };
             Controls.Add(view);
@@ -499,7 +500,11 @@ namespace Infragistics.Win.UltraWinGrid
             rootList = null;
             if (dataSource != null)
             {
-                try { rootList = AsList(ListBindingHelper.GetList(dataSource, dataMember)); }
+                // A DataSet without a member shows its first table (with its relations as child bands).
+                var set = dataSource as DataSet;
+                string member = dataMember;
+                if (set != null && string.IsNullOrEmpty(member) && set.Tables.Count > 0) member = set.Tables[0].TableName;
+                try { rootList = AsList(ListBindingHelper.GetList(dataSource, member)); }
                 catch (ArgumentException) { rootList = AsList(dataSource); }
             }
             boundList = rootList as IBindingList;
@@ -512,8 +517,8 @@ namespace Infragistics.Win.UltraWinGrid
                 activeRow = null; activeCell = null;
                 selected.Rows.List.Clear(); selected.Cells.List.Clear();
                 rows = new RowsCollection(this, layout.Bands.Count > 0 ? layout.Bands[0] : null, null);
-                if (layout.Bands.Count > 0) OnInitializeLayout(new InitializeLayoutEventArgs(layout));
-                if (layout.Bands.Count > 0) rows.Load(rootList);
+                if (rootList != null) OnInitializeLayout(new InitializeLayoutEventArgs(layout));
+                rows.Load(rootList);
             }
             finally { suspendSync--; }
             rowsDirty = columnsDirty = true;
@@ -526,8 +531,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             var oldBands = layout.Bands.List.ToList();
             layout.Bands.Clear();
-            if (rootList == null) return;
-            string name = ListBindingHelper.GetListName(rootList, null);
+            string name = rootList == null ? "" : ListBindingHelper.GetListName(rootList, null);
             var dv = rootList as DataView;
             if (dv != null && dv.Table != null) name = dv.Table.TableName;
             AddBand(name ?? "", null, null, new PropertyDescriptor[0], oldBands, 0);
@@ -535,13 +539,16 @@ namespace Infragistics.Win.UltraWinGrid
 
         private void AddBand(string key, UltraGridBand parent, PropertyDescriptor relation, PropertyDescriptor[] path, List<UltraGridBand> oldBands, int depth)
         {
-            var band = oldBands.FirstOrDefault(b => b.Key == key && (b.ParentBand == null) == (parent == null)) ?? new UltraGridBand(key, parent == null ? -1 : parent.Index);
+            // Band 0 stays the same object (with its columns' settings) over every binding.
+            var band = (parent == null ? oldBands.FirstOrDefault(b => b.ParentBand == null) : oldBands.FirstOrDefault(b => b.Key == key && b.ParentBand != null && b.ParentBand.Key == parent.Key))
+                ?? new UltraGridBand(key, parent == null ? -1 : parent.Index);
             oldBands.Remove(band);
+            band.Key = key;
             band.ParentBand = parent;
             band.RelationProperty = relation;
             layout.Bands.Add(band);
             PropertyDescriptorCollection props;
-            try { props = ListBindingHelper.GetListItemProperties(rootList, path); }
+            try { props = rootList == null ? PropertyDescriptorCollection.Empty : ListBindingHelper.GetListItemProperties(rootList, path); }
             catch (Exception) { props = PropertyDescriptorCollection.Empty; }
             var cols = band.Columns.List;
             var keep = new List<UltraGridColumn>();
@@ -580,11 +587,12 @@ namespace Infragistics.Win.UltraWinGrid
                 if (InvokeRequired) BeginInvoke((Action)Bind); else Bind();
                 return;
             }
-            if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < rows.DataRows.Count)
+            if (e.ListChangedType == ListChangedType.ItemChanged && rows.DataRows != null && e.NewIndex >= 0 && e.NewIndex < rows.DataRows.Count && e.NewIndex < rootList.Count)
             {
                 var r = rows.DataRows[e.NewIndex];
-                if (KeyOf(r.ListObject) == KeyOf(rootList[e.NewIndex])) { FireInitializeRow(r, true); InvalidateRow(r); return; }
+                if (Equals(KeyOf(r.ListObject), KeyOf(rootList[e.NewIndex]))) { FireInitializeRow(r, true); InvalidateRow(r); return; }
             }
+            listDirty = true;
             rowsDirty = true;
             if (InvokeRequired) BeginInvoke((Action)(() => RequestSync(false))); else RequestSync(false);
         }
@@ -687,12 +695,11 @@ namespace Infragistics.Win.UltraWinGrid
             inSync = true;
             try
             {
-                if (rowsDirty && rows.DataRows != null && rootList != null && !(rootList is IBindingList))
-                {
-                    if (rows.DataRows.Count != rootList.Count) rows.Load(rootList);
-                }
-                else if (rowsDirty && rows.DataRows != null && rootList is IBindingList && rows.DataRows.Count != rootList.Count)
+                // A list that reports its changes is read again after it reported one; a plain
+                // list is read again when its length changed.
+                if (rowsDirty && rows.DataRows != null && rootList != null && (listDirty || rows.DataRows.Count != rootList.Count))
                     rows.Load(rootList);
+                listDirty = false;
                 if (columnsDirty) SyncColumns();
                 if (rowsDirty || columnsDirty) SyncRows();
                 rowsDirty = columnsDirty = false;
