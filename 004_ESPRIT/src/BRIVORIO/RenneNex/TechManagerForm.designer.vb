@@ -1,4 +1,4 @@
-Namespace BRIVORIO.RenneNex
+Namespace ESPRIT.RenneNex
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TechManagerForm
     Inherits System.Windows.Forms.Form

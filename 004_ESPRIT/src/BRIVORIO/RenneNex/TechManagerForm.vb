@@ -2,15 +2,15 @@
 Imports System.Drawing.Drawing2D
 Imports System.IO
 Imports System.Reflection
-Imports BRIVORIO.RenneNex.Methods
-Imports BRIVORIO.RenneNex.Data
-Imports BRIVORIO.RenneNex.Managers
+Imports ESPRIT.RenneNex.Methods
+Imports ESPRIT.RenneNex.Data
+Imports ESPRIT.RenneNex.Managers
 Imports System.ComponentModel
-Imports BRIVORIO.RenneNex.IxriRia
+Imports ESPRIT.RenneNex.IxriRia
 #End Region
 
 #Region "TechManagerForm"
-Namespace BRIVORIO.RenneNex
+Namespace ESPRIT.RenneNex
 Public Class TechManagerForm
 
 #Region "Declarations"
@@ -129,6 +129,7 @@ Public Class TechManagerForm
         ' This call is required by the designer.
         InitializeComponent()
         InitCulture()
+        mFileData = New FileData
         LoadUserLast()
 
         ' Add any initialization after the InitializeComponent() call.
@@ -221,7 +222,7 @@ Public Class TechManagerForm
                 mFileData.TechFileName = fi.Name
                 ' The trailing separator is needed because save joins fileLocation and
                 ' TechFileName without one.
-                mFileData.fileLocation = fi.Directory.FullName + "/"
+                mFileData.fileLocation = fi.Directory.FullName + "\"
 
                 mEditedFileName = fi.Name
 
@@ -390,6 +391,10 @@ Public Class TechManagerForm
 
             ' New implementation
             ' clear table before filling (in case we press cancel and reopen the dialog)
+            ' The grid is unbound first: Mono's grid begins a new entry when it is empty, and that
+            ' unfinished entry would stay among the refilled rows.
+            dgvSequence.DataSource = Nothing
+            Me.BindingContext(Me.CutsTable).CancelCurrentEdit()
             Me.CutsTable.Clear()
 
             Dim i As Integer
@@ -682,6 +687,20 @@ Public Class TechManagerForm
 #End Region
 
 #Region "Form Events"
+    ''' <summary>
+    ''' Mono's grid binds the table again when the form is shown: that drops the column set-up, and
+    ''' the row it began for a new entry while the grid was empty stays in the table's view. The
+    ''' grid is unbound, the unfinished entry cancelled, and the grid bound again and set up.
+    ''' </summary>
+    Private Sub TechManagerForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Loading = True
+        dgvSequence.DataSource = Nothing
+        Me.BindingContext(Me.CutsTable).CancelCurrentEdit()
+        dgvSequence.DataSource = Me.CutsTable
+        initGridHeaderText()
+        Loading = False
+    End Sub
+
     ''' <summary>
     ''' Puts the file name in upper case and adds the .INI extension when missing
     ''' </summary>

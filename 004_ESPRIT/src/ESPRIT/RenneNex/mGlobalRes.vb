@@ -5,6 +5,6 @@ Namespace ESPRIT.RenneNex
   ''' </summary>
   Friend Module mGlobalRes
     Public mCi As Globalization.CultureInfo
-    Public SeylSpecRes As New IxriRia.ResourceHelper(IxriRia.ResourceHelper.CultureSource.CurrentEspritCulture, "Resources")
+    Public SeylSpecRes As New IxriRia.ResourceHelper(IxriRia.ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
   End Module
 End Namespace

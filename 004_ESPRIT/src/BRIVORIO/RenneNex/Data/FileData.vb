@@ -1,4 +1,4 @@
-Namespace BRIVORIO.RenneNex.Data
+Namespace ESPRIT.RenneNex.Data
     ''' <summary>
     ''' Settings of one technology file: machine, unit, part height, number of cuts, and per-cut
     ''' power, feed rate and offset.

@@ -5,7 +5,7 @@ Imports System.Resources
 Imports Microsoft.Win32
 Imports System.Threading
 
-Namespace BRIVORIO.RenneNex.IxriRia
+Namespace ESPRIT.RenneNex.IxriRia
 
     'NOTE: Must manually update namespace when retrieving from Library
     Friend Class ResourceHelper
