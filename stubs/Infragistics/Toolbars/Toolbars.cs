@@ -244,7 +244,15 @@ namespace Infragistics.Win.UltraWinToolbars
             return Add(inst);
         }
         public void AddToolRange(string[] keys) { foreach (var k in keys) AddTool(k); }
-        public void Remove(ToolBase tool) { list.Remove(tool); Changed(); }
+        /// <summary>Removes the tool; from the manager's Tools this removes the key with all its instances.</summary>
+        public void Remove(ToolBase tool)
+        {
+            if (tool == null) return;
+            if (owner is UltraToolbarsManager && manager != null) { manager.RemoveKey(tool.Key); return; }
+            list.Remove(tool);
+            Changed();
+        }
+        internal void RemoveKeyQuiet(string key) { list.RemoveAll(t => string.Equals(t.Key, key, StringComparison.OrdinalIgnoreCase)); }
         public void RemoveAt(int index) { list.RemoveAt(index); Changed(); }
         public void Clear() { list.Clear(); Changed(); }
         public IEnumerator GetEnumerator() { return list.ToArray().GetEnumerator(); }
@@ -433,6 +441,16 @@ namespace Infragistics.Win.UltraWinToolbars
         public void EndInit() { if (initLevel > 0) initLevel--; if (initLevel == 0) Build(); }
         public void BeginUpdate() { updateLevel++; }
         public void EndUpdate() { if (updateLevel > 0) updateLevel--; if (updateLevel == 0 && rebuildPending) Build(); }
+
+        /// <summary>Takes a key out of the manager, its toolbars and its menus.</summary>
+        internal void RemoveKey(string key)
+        {
+            var roots = tools.List.ToList();
+            tools.RemoveKeyQuiet(key);
+            foreach (var pm in roots.OfType<PopupMenuTool>()) pm.OwnTools.RemoveKeyQuiet(key);
+            foreach (UltraToolbar tb in toolbars) tb.Tools.RemoveKeyQuiet(key);
+            StructureChanged();
+        }
 
         internal void RegisterArea(UltraToolbarsDockArea area) { if (!areas.Contains(area)) areas.Add(area); }
 
