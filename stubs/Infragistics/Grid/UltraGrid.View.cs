@@ -1251,6 +1251,10 @@ namespace Infragistics.Win.UltraWinGrid
                 if (hit.Type != DataGridViewHitTestType.ColumnHeader || hit.ColumnIndex != col || Math.Abs(e.X - headerDownAt.X) > 3) return;
                 var hr = GetCellDisplayRectangle(col, -1, false);
                 if (e.X < hr.X + 4 || e.X > hr.Right - 4) return;
+                // A button a creation filter put in the header takes the click.
+                var hitEl = g.GetRootElement().ElementFromPoint(new Point(e.X + Left, e.Y + Top));
+                var button = hitEl == null ? null : hitEl.GetAncestor(typeof(ButtonUIElement));
+                if (button != null) { button.OnClick(e); return; }
                 var c = (UltraGridColumn)Columns[col].Tag;
                 if (c.Band.AllowRowFiltering && c.AllowRowFiltering != DefaultableBoolean.False && g.FilterIconRect(hr).Contains(e.Location))
                 {
