@@ -910,7 +910,7 @@ Public Class CutsItems
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            Dim temp As IxriRia.BrivorioHelp = New IxriRia.BrivorioHelp("brivorio.chm")
+            Dim temp As IxriRia.EspritHelp = New IxriRia.EspritHelp("brivorio.chm")
             ' hh opens the compiled help file, and "file::/topic.htm" addresses one topic inside
             ' it. Failures to start it are ignored.
             Dim myarg As String = temp.FullHelpPath + "::/proc_Wire_Contouring_Dordatra.htm"

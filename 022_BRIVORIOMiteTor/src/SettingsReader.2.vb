@@ -51,7 +51,7 @@ Partial Public Class SettingsReader
     End Sub
 
     Public Sub InitCulture()
-        My.Resources.Culture = mGlobalRes.NorvivikSpecRes.GetCurrentEspritLangauge()
+        My.Resources.Culture = mGlobalRes.SeylSpecRes.GetCurrentEspritLangauge()
         ' The number parsing and formatting in this window (CDbl, Format, string division) uses
         ' this culture. This keeps "." as the decimal separator whatever the OS locale is.
         ' Interface text follows the host language through My.Resources.Culture instead.
@@ -106,7 +106,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub OnExpertSystemLaunch()
+    Private Sub OnExpertSystemLaunch() Handles Me.ExpertSystemLaunch
         Try
             ' The row count comes from the offset grid, and the feedrate grid is read with the
             ' same index. The feedrate grid must therefore have at least as many rows.
@@ -216,7 +216,7 @@ Partial Public Class SettingsReader
             mCuts.CutList.Add(mCut)
         Next
 
-        InputParams.Add(DordatraEnums.Table.Cuts, mCuts)
+        InputParams.Add(DordatraEnums.Table.Cuts, mCuts.Count.ToString())
 
         '-----On Create Custom Parameters SFCC
         If Me.cbSFCC.SelectedIndex = 0 Then
@@ -262,11 +262,11 @@ Partial Public Class SettingsReader
 
     End Sub
 
-    Private Sub OnDefaultValueUpdated()
+    Private Sub OnDefaultValueUpdated() Handles Me.DefaultValueUpdated
         ValueUpdated = True
     End Sub
 
-    Private Sub OnDefaultValueModified()
+    Private Sub OnDefaultValueModified() Handles Me.DefaultValueModified
         ValueUpdated = False
     End Sub
 
@@ -275,7 +275,7 @@ Partial Public Class SettingsReader
     End Sub
 
     '-- Update value of parameters
-    Public Sub OnParamsChanged(ByVal table As DordatraEnums.Table, ByVal nvName As String, ByVal nvValue As String)
+    Public Sub OnParamsChanged(ByVal table As DordatraEnums.Table, ByVal nvName As String, ByVal nvValue As String) Handles Me.ProvidedParamsChanged
 
         Try
             If InputParams IsNot Nothing Then
@@ -507,7 +507,7 @@ Partial Public Class SettingsReader
 
     End Sub
 
-    Private Sub comboBoxUnit_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub comboBoxUnit_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbUnit.SelectedIndexChanged
 
         Try
             selectedUnitMn = CType(Me.cbUnit.SelectedItem, UnitManager)
@@ -537,7 +537,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub cbControlType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbControlType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbControlType.SelectedIndexChanged
 
         Try
             ' The controlTypeSet flag makes this handler ignore the events raised while the list
@@ -612,7 +612,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub cbMachine_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbMachine_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbMachine.SelectedIndexChanged
 
         Try
 

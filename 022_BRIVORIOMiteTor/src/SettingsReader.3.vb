@@ -29,7 +29,7 @@ Partial Public Class SettingsReader : Inherits Form
 #End Region
 
 #Region " Overridden methos "
-    Private Sub ultraButtonAddWorkpiece_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ultraButtonAddWorkpiece_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddWorkpieceMaterial.Click
         Try
             Dim mWPM As New MiteTor.Data.WorkPieceData
             ' The local view wraps a copy of the key table, so edits in DataManager do not reach
@@ -63,7 +63,7 @@ Partial Public Class SettingsReader : Inherits Form
         End Try
     End Sub
 
-    Private Sub ultraButtonAddThickness_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ultraButtonAddThickness_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddMaterialThickness.Click
         Try
             Dim mWPM As New MiteTor.Data.ThicknessData
             mWPM.LocalDv = Methods.Operations.mainDs.DefaultViewManager.CreateDataView(Op.ThicknessKey.Copy)
@@ -90,7 +90,7 @@ Partial Public Class SettingsReader : Inherits Form
         End Try
     End Sub
 
-    Private Sub ultraButtonAddMachiningType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ultraButtonAddMachiningType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddMachiningType.Click
         Try
             Dim mWPM As New MiteTor.Data.MachiningTypeData
             mWPM.LocalDv = Methods.Operations.mainDs.DefaultViewManager.CreateDataView(Op.MachiningTypeKey.Copy)
@@ -118,7 +118,7 @@ Partial Public Class SettingsReader : Inherits Form
         End Try
     End Sub
 
-    Private Sub ultraButtonAddNozzlePosition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ultraButtonAddNozzlePosition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNozzlePosition.Click
         Try
             Dim mWPM As New MiteTor.Data.NozzlePositionData
             mWPM.LocalDv = Methods.Operations.mainDs.DefaultViewManager.CreateDataView(Op.NozzlePositionKey.Copy)
@@ -146,7 +146,7 @@ Partial Public Class SettingsReader : Inherits Form
     End Sub
 
 
-    Private Sub ultraButtonAddSurfaceFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ultraButtonAddSurfaceFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddSurfaceFinish.Click
         Try
             Dim mWPM As New MiteTor.Data.SurfaceFinishData
             mWPM.LocalDv = Methods.Operations.mainDs.DefaultViewManager.CreateDataView(Op.SurfaceFinishKey.Copy)
@@ -173,7 +173,7 @@ Partial Public Class SettingsReader : Inherits Form
         End Try
     End Sub
 
-    Private Sub UltraButtonAddCuts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UltraButtonAddCuts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAddCuts.Click
         Try
             Dim mWPM As New MiteTor.Data.CutsData
 
@@ -246,7 +246,7 @@ Partial Public Class SettingsReader : Inherits Form
         MyBase.OnShown(e)
     End Sub
 
-    Private Sub buttonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buttonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOk.Click
         ' Handlers run before DialogResult is set and the form closes, so they can still read this
         ' form's state.
         RaiseEvent ExpertSystemLaunch()
@@ -255,7 +255,7 @@ Partial Public Class SettingsReader : Inherits Form
         Me.Close()
     End Sub
 
-    Private Sub buttonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub buttonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonCancel.Click
         ' CancelAsync only sets CancellationPending; the worker stops only if it checks that flag.
         If (BackgroundWorkerLoadEntities.IsBusy = True) Then
             BackgroundWorkerLoadEntities.CancelAsync()
@@ -264,7 +264,7 @@ Partial Public Class SettingsReader : Inherits Form
         Me.Close()
     End Sub
 
-    Private Sub ButtonCreateReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonCreateReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCreateReset.Click
         ' DirectCast throws if the selected unit is not a UnitManager.
         Dim selUnit As UnitManager = DirectCast(cbUnit.SelectedItem, UnitManager)
         Dim DbCreator As New DatabaseCreator(selUnit)
@@ -276,7 +276,7 @@ Partial Public Class SettingsReader : Inherits Form
         End If
     End Sub
 
-    Private Sub SettingsReader_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SettingsReader_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetMainWindowDimensions()
         ShowHidePrecisionWindow(0)
     End Sub
@@ -340,7 +340,7 @@ Partial Public Class SettingsReader : Inherits Form
                 ' after this call.
                 For Each col As DataColumn In Op.CutsKey.Columns
                     If col.ColumnName <> "Offset" Then
-                        col.ColumnMapping = Data.MappingType.Hidden
+                        col.ColumnMapping = MappingType.Hidden
                     End If
                 Next
 
@@ -409,7 +409,7 @@ Partial Public Class SettingsReader : Inherits Form
                 ' numbers in the view do not raise it.
                 Dim cutNR As Integer = mHT.Count
 
-                EAFeedrate = EspritAverageFeedrate(SelectedDataViewF)
+                EAFeedrate = BrivorioAverageFeedrate(SelectedDataViewF)
                 SAFeedrate = DordatraAverageFeedrate(SelectedDataViewF)
                 ' The text box shows SAFeedrate even when it is 0.
                 txtFeedrate.Text = SAFeedrate
@@ -463,7 +463,7 @@ Partial Public Class SettingsReader : Inherits Form
                 ' Hides the named columns from grid binding. A name missing from the table gives
                 ' Nothing here, and the catch then returns Nothing for the whole method.
                 For Each str As String In HidenColumns
-                    Op.CutsKeyData.Columns.Item(str).ColumnMapping = Data.MappingType.Hidden
+                    Op.CutsKeyData.Columns.Item(str).ColumnMapping = MappingType.Hidden
                 Next
 
                 Dim dv As DataView = Op.CutsKeyData.DefaultView

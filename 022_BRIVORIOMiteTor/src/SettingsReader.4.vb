@@ -155,7 +155,7 @@ Partial Public Class SettingsReader
         Return Nothing
     End Function
 
-    Private Sub TextBoxClearance_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxClearance_LostFocus(sender As Object, e As EventArgs) Handles TextBoxClearance.LostFocus
         Try
             ' The parse only validates against mGlobalRes.mCi. The typed text, not the parsed
             ' number, is what gets stored and raised.
@@ -170,7 +170,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub TextBoxClearance_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxClearance_TextChanged(sender As Object, e As EventArgs) Handles TextBoxClearance.TextChanged
         Try
             ' This handler does not validate; only LostFocus does.
             If TextBoxClearance.Text <> "" Then
@@ -185,9 +185,9 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub buttonHelp_Click(sender As Object, e As EventArgs)
+    Private Sub buttonHelp_Click(sender As Object, e As EventArgs) Handles buttonHelp.Click
         Try
-            Dim helpfile As New BRIVORIO.MiteTor.IxriRia.BrivorioHelp("brivorio.chm")
+            Dim helpfile As New BRIVORIO.MiteTor.IxriRia.EspritHelp("brivorio.chm")
 
             Dim helppath As String
             ' "::/" is the HTML Help syntax for opening a topic inside a .chm file, passed to hh
@@ -204,7 +204,7 @@ Partial Public Class SettingsReader
 #End Region
 
 #Region "FeedrateOffsetGrids"
-    Private Sub DataGridViewOffset_DataSourceChanged(sender As Object, e As EventArgs)
+    Private Sub DataGridViewOffset_DataSourceChanged(sender As Object, e As EventArgs) Handles DataGridViewOffset.DataSourceChanged
         ' OK stays enabled only while offsets are bound. Unbinding also resets the feedrate shown
         ' to "0".
         If DataGridViewOffset.DataSource IsNot Nothing Then
@@ -245,7 +245,7 @@ Partial Public Class SettingsReader
         Me.CenterToScreen()
     End Sub
 
-    Private Sub cbShowData_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub cbShowData_CheckedChanged(sender As Object, e As EventArgs) Handles cbShowData.CheckedChanged
         ' Layout is suspended so the collapse and width change are applied in one pass.
         Me.SuspendLayout()
         If cbShowData.Checked Then
@@ -262,7 +262,7 @@ Partial Public Class SettingsReader
         InitDataGrids(CBTextCutSettinsId)
     End Sub
 
-    Private Sub SettingsReader_Shown(sender As Object, e As EventArgs)
+    Private Sub SettingsReader_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             PictureBox1.Visible = True
 
@@ -321,7 +321,7 @@ Partial Public Class SettingsReader
 
     End Function
 
-    Private Sub BackgroundWorkerLoadEntities_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorkerLoadEntities_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerLoadEntities.DoWork
         If (BackgroundWorkerLoadEntities.CancellationPending) Then
             ' Pending requests of cancellation, set Cancel = True in DoWork and do an early exit.
             e.Cancel = True
@@ -330,11 +330,11 @@ Partial Public Class SettingsReader
         End If
     End Sub
 
-    Private Sub BackgroundWorkerLoadEntities_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BackgroundWorkerLoadEntities_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorkerLoadEntities.ProgressChanged
         LoadStoredSettings()
     End Sub
 
-    Private Sub BackgroundWorkerLoadEntities_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BackgroundWorkerLoadEntities_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerLoadEntities.RunWorkerCompleted
         ' Runs after DoWork, cancelled or not. It re-enables the controls disabled during loading
         ' and marks the form Loaded.
         PictureBox1.Visible = False
@@ -449,7 +449,7 @@ Partial Public Class SettingsReader
 
 #End Region
 
-    Private Sub btnSave_Click(sender As Object, e As EventArgs)
+    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Try
             Dim MachiningTypeDt As DataTable
             Dim MachinetDt As DataTable
@@ -491,7 +491,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub cbWireDiameter_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub cbWireDiameter_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles cbWireDiameter.DrawItem
         Try
             ' Make sure some items are here...
             If e.Index = -1 Then
@@ -552,7 +552,7 @@ Partial Public Class SettingsReader
         End Try
     End Sub
 
-    Private Sub cbMaterialThickness_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub cbMaterialThickness_DrawItem(sender As Object, e As System.Windows.Forms.DrawItemEventArgs) Handles cbMaterialThickness.DrawItem
         Try
             ' Make sure some items are here...
             If e.Index = -1 Then

@@ -9,9 +9,9 @@ Partial Public Class SettingsReader
     Private WithEvents cbAIC As StretchCombo
     Private WithEvents cbSFCC As StretchCombo
 
-    Private Delegate Sub DefaultValueModifiedEventHandler()
-    Private Delegate Sub DefaultValueUpdatedEventHandler()
-    Private Delegate Sub ExpertSystemLaunchEventHandler()
+    Public Delegate Sub DefaultValueModifiedEventHandler()
+    Public Delegate Sub DefaultValueUpdatedEventHandler()
+    Public Delegate Sub ExpertSystemLaunchEventHandler()
     Public Delegate Sub ProvidedParamsChangedEventHandler(table As DordatraEnums.Table, NewValueName As String, NewValueID As String)
     Public Delegate Sub ValueProvidedEventHandler()
 
@@ -32,7 +32,7 @@ Partial Public Class SettingsReader
     ''' decimals when the factor is not 1.0.
     ''' </summary>
     Private Sub cbSurfaceFinish_DrawItem(sender As Object,
-                                         e As DrawItemEventArgs)
+                                         e As DrawItemEventArgs) Handles cbSurfaceFinish.DrawItem
         ' Index is -1 when there is no item to draw, for example when the list is empty.
         If e.Index = -1 Then
             Return
@@ -94,11 +94,11 @@ Partial Public Class SettingsReader
     ''' becomes 0.059055.
     ''' </summary>
     Private Sub DataGridViewFeedrate_CellFormatting(
-        sender As Object, e As DataGridViewCellFormattingEventArgs)
+        sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridViewFeedrate.CellFormatting
         e.Value = Math.Round((Double.Parse(CType(e.Value, String), mCi) * (UnitFactor)), 6)
     End Sub
 
-    Private Sub DataGridViewOffset_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
+    Private Sub DataGridViewOffset_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridViewOffset.CellFormatting
         ' Six decimals are shown when converting and five when not.
         e.Value = Math.Round((Double.Parse(CType(e.Value, String), mCi) * (UnitFactor)), 5)
         If (Not (UnitFactor = 1)) Then
@@ -111,27 +111,27 @@ Partial Public Class SettingsReader
     ''' <summary>
     ''' Dropping the edit puts the stored value back instead of keeping text the column cannot hold.
     ''' </summary>
-    Private Sub DataGridViewCutsSettings_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewCutsSettings_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewCutsSettings.DataError
         DataGridViewCutsSettings.CancelEdit()
     End Sub
 
-    Private Sub DataGridViewOffset_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewOffset_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewOffset.DataError
         DataGridViewOffset.CancelEdit()
     End Sub
 
-    Private Sub DataGridViewFeedrate_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewFeedrate_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewFeedrate.DataError
         DataGridViewFeedrate.CancelEdit()
     End Sub
 
-    Private Sub DataGridViewCutData_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewCutData_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewCutData.DataError
         DataGridViewCutData.CancelEdit()
     End Sub
 
-    Private Sub DataGridViewAic_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewAic_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewAic.DataError
         DataGridViewAic.CancelEdit()
     End Sub
 
-    Private Sub DataGridViewPrecision_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub DataGridViewPrecision_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridViewPrecision.DataError
         DataGridViewPrecision.CancelEdit()
     End Sub
 
@@ -151,14 +151,14 @@ Partial Public Class SettingsReader
     End Function
 
     Private Sub TextBoxClearance_KeyPress(
-        sender As Object, e As KeyPressEventArgs)
+        sender As Object, e As KeyPressEventArgs) Handles TextBoxClearance.KeyPress
         ' Setting Handled to True swallows the keystroke, so only characters TrapKey accepts reach
         ' the box.
         e.Handled = TrapKey(Asc(e.KeyChar))
     End Sub
 
     Private Sub TextBoxClearance_Validating(
-        sender As Object, e As System.ComponentModel.CancelEventArgs)
+        sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBoxClearance.Validating
     End Sub
 
     ''' <summary>
@@ -324,7 +324,7 @@ Partial Public Class SettingsReader
     ''' Column index i selects precision i + 1, and only precisions in RestrictedPrecisionList react
     ''' to a header click.
     ''' </summary>
-    Private Sub DataGridViewPrecision_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridViewPrecision_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridViewPrecision.ColumnHeaderMouseClick
         If (RestrictedPrecisionList.Contains(e.ColumnIndex + 1)) Then
             ' Yellow marks the chosen column, the window color marks the other editable columns,
             ' and button face marks the read-only ones.
@@ -362,14 +362,14 @@ Partial Public Class SettingsReader
     End Sub
 
     Private Sub txtFeedrate_Validating(
-        sender As Object, e As System.ComponentModel.CancelEventArgs)
+        sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtFeedrate.Validating
         ' Parsing uses mCi, so text that is not a number in that culture throws. Rewriting Text
         ' raises txtFeedrate_TextChanged again whenever the result differs.
         txtFeedrate.Text = Format(Double.Parse(txtFeedrate.Text, mCi), "#0.00000")
     End Sub
 
     Private Sub txtFeedrate_TextChanged(
-        sender As Object, e As EventArgs)
+        sender As Object, e As EventArgs) Handles txtFeedrate.TextChanged
         ' Raised on every text change, including partial input while typing; NewValueID is always
         ' empty.
         RaiseEvent ProvidedParamsChanged(table:=DordatraEnums.Table.AverageSpeed, NewValueName:=txtFeedrate.Text,
@@ -377,21 +377,21 @@ Partial Public Class SettingsReader
     End Sub
 
     Private Sub cbAIC_SelectedIndexChanged(
-        sender As Object, e As EventArgs)
+        sender As Object, e As EventArgs) Handles cbAIC.SelectedIndexChanged
         ' The selected index is passed as the value text, and -1 means nothing is selected.
         RaiseEvent ProvidedParamsChanged(table:=DordatraEnums.Table.OutputAIC, NewValueName:=cbAIC.SelectedIndex,
                                              NewValueID:="")
     End Sub
 
     Private Sub cbSFCC_SelectedIndexChanged(
-        sender As Object, e As EventArgs)
+        sender As Object, e As EventArgs) Handles cbSFCC.SelectedIndexChanged
         RaiseEvent ProvidedParamsChanged(table:=DordatraEnums.Table.OutputSFCC, NewValueName:=cbSFCC.SelectedIndex,
                                              NewValueID:="")
     End Sub
 
     Private Sub DataGridViewPrecision_CellClick(
         sender As Object,
-        e As DataGridViewCellEventArgs)
+        e As DataGridViewCellEventArgs) Handles DataGridViewPrecision.CellClick
         ' Any exception raised in this handler is discarded without notice.
         Try
             ' Row -1 is the header row; header clicks go through
@@ -510,11 +510,11 @@ Partial Public Class SettingsReader
 
 #End Region
 
-    Private Sub SettingsReader_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub SettingsReader_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
     End Sub
 
     Private Sub DataGridViewPrecision_CellDoubleClick(
-        sender As Object, e As DataGridViewCellEventArgs)
+        sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewPrecision.CellDoubleClick
     End Sub
 
     ''' <summary>
@@ -522,16 +522,16 @@ Partial Public Class SettingsReader
     ''' precision.
     ''' </summary>
     Private Sub DataGridViewPrecision_CellStateChanged(
-        sender As Object, e As DataGridViewCellStateChangedEventArgs)
+        sender As Object, e As DataGridViewCellStateChangedEventArgs) Handles DataGridViewPrecision.CellStateChanged
 
         If e.Cell.Selected Then e.Cell.Selected = False
     End Sub
 
     Private Sub SettingsReader_KeyPress(
-        sender As Object, e As KeyPressEventArgs)
+        sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         ' Character 27 is Escape. The form sees keys typed into child controls only when
         ' KeyPreview is on.
-        If e.KeyChar = Convert.ToChar(27) Then
+        If e.KeyChar = Global.System.Convert.ToChar(27) Then
             Close()
         End If
     End Sub

@@ -8,6 +8,6 @@ Module mGlobalRes
     ''' </summary>
     Public mCi As CultureInfo
 
-    Public SeylSpecRes As ResourceHelper = New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
+    Public SeylSpecRes As ResourceHelper = New ResourceHelper(ResourceHelper.CultureSource.CurrentEspritCulture, "Resources")
 
 End Module

@@ -310,7 +310,7 @@ Public Class DatabaseTools
                 String.Format("Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0};Jet OLEDB:Engine Type=5", tempFilePath)
             }
             ' Compact the database using the JRO library
-            jetEngine = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"))
+            jetEngine = CreateObject("JRO.JetEngine")
             jetEngine.GetType().InvokeMember("CompactDatabase", Reflection.BindingFlags.InvokeMethod, Nothing, jetEngine, properties)
 
             ' Close your database connections before using this.
@@ -322,7 +322,7 @@ Public Class DatabaseTools
         Catch ex As Exception
             ' Compact failed!
         Finally
-            If jetEngine IsNot Nothing Then
+            If jetEngine IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(jetEngine) Then
                 ' Releases the COM object so the JRO engine does not keep the database files open.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(jetEngine)
             End If

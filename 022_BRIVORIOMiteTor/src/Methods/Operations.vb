@@ -107,10 +107,10 @@ Public Class Operations
         ' ReadingOperationMess1 instead of throwing.
         Try
             If UserDatabasePath = "" Then
-                UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             End If
             If MasterDatabasePath = "" Then
-                MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             End If
         Catch
             MessageBox.Show(My.Resources.ReadingOperationMess3, My.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -149,10 +149,10 @@ Public Class Operations
         InitIndexedTables()
         Try
             If UserDatabasePath = "" Then
-                UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             End If
             If MasterDatabasePath = "" Then
-                MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             End If
         Catch
             MessageBox.Show(My.Resources.ReadingOperationMess3, My.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
