@@ -228,7 +228,7 @@ namespace EspritFeatures {
     [System.Runtime.InteropServices.ComImport]
     [System.Runtime.InteropServices.Guid("B1238699-ED9D-4DE2-987A-247DA735EC7F")]
     [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FNonExtensible | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
-    public interface IComBridges : System.Collections.IEnumerable {
+    public partial interface IComBridges : System.Collections.IEnumerable {
         /// <summary><para>Function _NewEnum</para><para>Returns an enumerator over the items in the collection</para></summary>
         /// <returns>OBJECT</returns>
         [System.Runtime.InteropServices.DispId(-4)]

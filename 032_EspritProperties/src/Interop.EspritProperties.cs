@@ -114,7 +114,7 @@ namespace EspritProperties
     [System.Runtime.InteropServices.GuidAttribute("5FD4857E-C900-4C7A-9228-E13EBD7B7578")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.TypeLibTypeAttribute((System.Int16)((System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FNonExtensible)))]
-    public interface ICustomProperties : System.Collections.IEnumerable
+    public partial interface ICustomProperties : System.Collections.IEnumerable
     {
         
         /// <summary>
@@ -229,7 +229,7 @@ namespace EspritProperties
     [System.Runtime.InteropServices.GuidAttribute("B46CEFD5-5BEA-4BCC-81C9-C29838CFC0E7")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.TypeLibTypeAttribute((System.Int16)((System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FNonExtensible)))]
-    public interface ICustomProperty
+    public partial interface ICustomProperty
     {
         
         [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.Interface)]
@@ -307,7 +307,7 @@ namespace EspritProperties
     [System.Runtime.InteropServices.GuidAttribute("848358C5-5BE0-4807-9CFB-CCFFBDF92FE2")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.TypeLibTypeAttribute((System.Int16)((System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FNonExtensible)))]
-    public interface ICustomPropertyList : System.Collections.IEnumerable
+    public partial interface ICustomPropertyList : System.Collections.IEnumerable
     {
         
         /// <summary>

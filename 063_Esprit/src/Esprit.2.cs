@@ -17,7 +17,7 @@ namespace Esprit
     [ClassInterface(ClassInterfaceType.None)]
     [System.Reflection.DefaultMember("data")]
     [ComImport()]
-    public class LineClass : ILine, Line, EspritGeometryBase.IComLine
+    public partial class LineClass : ILine, Line, EspritGeometryBase.IComLine
     {
         
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -109,7 +109,7 @@ namespace Esprit
     [ComImport()]
     [Guid("4C394467-4568-4730-8055-F2630CD70C2F")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class LinesClass : ILines, Lines, IEnumerable
+    public partial class LinesClass : ILines, Lines, IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]

@@ -16,7 +16,7 @@ namespace Esprit
     [ComImport]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("5E20C97D-64D7-4CBB-B6C6-E6096CA1C692")]
-    public interface ICadFiles : IEnumerable
+    public partial interface ICadFiles : IEnumerable
     {
         /// <summary>
         /// Index is passed as a VARIANT, so callers may hand over whatever key form the collection
@@ -59,7 +59,7 @@ namespace Esprit
     [Guid("28BCFD7E-13E9-466D-9A76-AC4355DFE335")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [DefaultMember("data")]
-    public interface ICircle : IGraphicObject
+    public partial interface ICircle : IGraphicObject
     {
         /// <summary>
         /// The caller must supply an array of exactly 15 doubles. SizeConst fixes the marshaled
@@ -134,7 +134,7 @@ namespace Esprit
     [ComImport]
     [Guid("51E3AF7E-C263-4C68-8934-C002281B1013")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
-    public interface IConfiguration
+    public partial interface IConfiguration
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]

@@ -67,7 +67,7 @@ namespace Esprit
     [ClassInterface(ClassInterfaceType.None)]
     [Guid("827D3000-1BFF-4078-B105-263067EEE70A")]
     [ComImport()]
-    public class NCOutputClass : INCOutput, NCOutput
+    public partial class NCOutputClass : INCOutput, NCOutput
     {
         [DispId(6)]
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -89,7 +89,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("0BE145AA-66C0-4EB4-A76A-F8F36477923A")]
     [ComImport()]
-    public class NCOutputsClass : INCOutputs, NCOutputs, IEnumerable
+    public partial class NCOutputsClass : INCOutputs, NCOutputs, IEnumerable
     {
         [DispId(1)]
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]

@@ -12,7 +12,7 @@ namespace Esprit
     /// to names not declared here fail instead of being added at run time.
     /// </summary>
     [Guid("7973FBC5-0796-4F77-BE66-2419F0EFA988"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), ComImport]
-    public interface IFeatureSet : IFeature
+    public partial interface IFeatureSet : IFeature
     {
         /// <summary>
         /// The buffer is marshalled as a fixed 15-element double array, so the caller must pass an
@@ -35,7 +35,7 @@ namespace Esprit
     }
 
     [Guid("64D64494-84C8-4699-A6D8-767270B3821D"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), ComImport]
-    public interface IFeatureSets : IEnumerable
+    public partial interface IFeatureSets : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1)]
         [return: MarshalAs(UnmanagedType.Interface)]
@@ -52,7 +52,7 @@ namespace Esprit
     }
 
     [Guid("588C8065-2906-4FD1-876C-68CC9519F088"), ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
-    public interface IFreeFormFeature : IFeature, IEnumerable
+    public partial interface IFreeFormFeature : IFeature, IEnumerable
     {
         /// <summary>
         /// Same fixed 15-double element layout as the other feature interfaces, so buffers can be
@@ -77,7 +77,7 @@ namespace Esprit
     }
 
     [Guid("9A26FB2A-3332-457E-BE60-6F7E4CC3965A"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), ComImport]
-    public interface IFreeFormFeatures : IEnumerable
+    public partial interface IFreeFormFeatures : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1)]
         [return: MarshalAs(UnmanagedType.Interface)]
@@ -131,7 +131,7 @@ namespace Esprit
     /// IFeatureSet and IFreeFormFeature.
     /// </summary>
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), Guid("AB4D5FF3-17FB-4AE6-9BBB-D2FE25A02693"), ComImport]
-    public interface IGraphicObject
+    public partial interface IGraphicObject
     {
         [DispId(0x6002000c), TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void GetElement([Out, MarshalAs(UnmanagedType.LPArray, SizeConst=15)] double[] Ele);
@@ -142,7 +142,7 @@ namespace Esprit
     }
 
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), Guid("4631990C-1845-4721-90B6-B0CDA3EE93A1"), ComImport]
-    public interface IGraphicsArray : IEnumerable
+    public partial interface IGraphicsArray : IEnumerable
     {
         /// <summary>
         /// Unlike the other collections, this enumerator is not marked restricted, so scripting
@@ -154,7 +154,7 @@ namespace Esprit
     }
 
     [Guid("E449A63A-468F-44F8-B179-ED15FE3DC42E"), ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
-    public interface IGraphicsCollection : IEnumerable
+    public partial interface IGraphicsCollection : IEnumerable
     {
         [DispId(-4), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
@@ -176,7 +176,7 @@ namespace Esprit
     }
 
     [Guid("BE358234-1792-44C0-A6DC-4AF800AF1268"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), ComImport]
-    public interface IGroup
+    public partial interface IGroup
     {
         /// <summary>
         /// DigitizeInformation is an optional VARIANT; omit it to pass the missing-parameter value.
@@ -203,14 +203,14 @@ namespace Esprit
     }
 
     [Guid("C7C99611-C9CE-4B48-BAC9-BC801D37D03A"), ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
-    public interface IGroupDisplay
+    public partial interface IGroupDisplay
     {
         [DispId(6), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void Reset();
     }
 
     [Guid("76760A7F-97F9-4023-A4D3-C1EF466117FB"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible), ComImport]
-    public interface IHeads : IEnumerable
+    public partial interface IHeads : IEnumerable
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Interface)]
@@ -223,7 +223,7 @@ namespace Esprit
     }
 
     [Guid("BFFBB58D-B8F5-4794-A3EF-216222C64C92"), ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
-    public interface ILatheMachineSetup
+    public partial interface ILatheMachineSetup
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0xd3)]
         void Save([In, MarshalAs(UnmanagedType.BStr)] string FileName);
@@ -235,7 +235,7 @@ namespace Esprit
     }
 
     [Guid("5B3577CA-AB75-40AF-8FF1-9E0C9982EAEF"), ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
-    public interface ILayers : IEnumerable
+    public partial interface ILayers : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(1)]
         [return: MarshalAs(UnmanagedType.Interface)]

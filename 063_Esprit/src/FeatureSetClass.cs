@@ -9,7 +9,7 @@ namespace Esprit
     /// marshalling attribute must match the type library exactly or calls bind to the wrong slot.
     /// </summary>
     [ComImport, Guid("558C558B-68F9-4151-9E41-119E1F43C89E"), TypeLibType((short)2), ClassInterface((short)0)]
-    public class FeatureSetClass : IFeatureSet, FeatureSet
+    public partial class FeatureSetClass : IFeatureSet, FeatureSet
     {
         /// <summary>
         /// The array is marshalled with a fixed length of 15, so callers must pass a double[15]; a

@@ -10,7 +10,7 @@ namespace Esprit
     /// over the feature sets.
     /// </summary>
     [ComImport, Guid("F4AB23DA-3B86-4094-93E1-456EC52A3938"), TypeLibType(2), ClassInterface((short)0)]
-    public class FeatureSetsClass : IFeatureSets, FeatureSets, IEnumerable
+    public partial class FeatureSetsClass : IFeatureSets, FeatureSets, IEnumerable
     {
         /// <summary>
         /// FeatureType is an optional VARIANT; when it is omitted, Type.Missing is sent, leaving

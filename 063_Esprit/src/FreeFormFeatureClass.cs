@@ -12,7 +12,7 @@ namespace Esprit
     /// versions exist.
     /// </summary>
     [ComImport, ClassInterface((short)0), TypeLibType(2), Guid("346103F5-7684-433F-B695-E1EF19C232F9")]
-    public class FreeFormFeatureClass : IFreeFormFeature, FreeFormFeature, IGraphicObject, IFeature, IUnknownElement, IEnumerable
+    public partial class FreeFormFeatureClass : IFreeFormFeature, FreeFormFeature, IGraphicObject, IFeature, IUnknownElement, IEnumerable
     {
         /// <summary>
         /// Both the 15-element fixed size and the hidden TypeLibFunc flag (0x40) come from the type

@@ -9,7 +9,7 @@ namespace Esprit
     /// Collection wrapper; Add takes no arguments and returns the new free-form feature.
     /// </summary>
     [ComImport, Guid("06F537AA-ECD9-43FE-AC31-ED7C1BB82657"), TypeLibType(2), ClassInterface((short)0)]
-    public class FreeFormFeaturesClass : IFreeFormFeatures, FreeFormFeatures, IEnumerable
+    public partial class FreeFormFeaturesClass : IFreeFormFeatures, FreeFormFeatures, IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(1)]
         [return: MarshalAs(UnmanagedType.Interface)]

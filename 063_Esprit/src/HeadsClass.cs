@@ -13,7 +13,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("6A726D25-A200-41A7-9CF9-203FEF359895")]
-	public class HeadsClass : IHeads, Heads, IEnumerable
+	public partial class HeadsClass : IHeads, Heads, IEnumerable
 	{
 		[DispId(1)]
 		[MethodImpl(MethodImplOptions.InternalCall)]

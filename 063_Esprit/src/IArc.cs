@@ -13,7 +13,7 @@ namespace Esprit
 	[DefaultMember("data")]
 	[Guid("DA611C72-D3C6-4A2B-B16A-80562EEFF042")]
 	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
-	public interface IArc : IGraphicObject
+	public partial interface IArc : IGraphicObject
 	{
 		[DispId(1610743820)]
 		[MethodImpl(MethodImplOptions.InternalCall)]

@@ -13,7 +13,7 @@ namespace Esprit
 	[Guid("6916EFFF-5343-4BC1-8E9D-A738C3B91361")]
 	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[DefaultMember("Name")]
-	public interface ICadFeature
+	public partial interface ICadFeature
 	{
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(7)]

@@ -11,7 +11,7 @@ namespace Esprit
 	[ComImport]
 	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("0120E475-1C1D-4EB9-B2DB-6155D977BA54")]
-	public interface ICadFeatures : IEnumerable
+	public partial interface ICadFeatures : IEnumerable
 	{
 		[DispId(1)]
 		[MethodImpl(MethodImplOptions.InternalCall)]

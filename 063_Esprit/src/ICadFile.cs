@@ -10,7 +10,7 @@ namespace Esprit
 	[ComImport]
 	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("B5E2FFB9-7E26-4A7D-9306-736C3BB26F3C")]
-	public interface ICadFile
+	public partial interface ICadFile
 	{
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(8)]

@@ -13,7 +13,7 @@ namespace Esprit
     /// calls to the wrong native method.
     /// </summary>
     [ComImport, TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), Guid("409FD9E5-9807-4826-934D-8A668A359468")]
-    public interface ISimulation
+    public partial interface ISimulation
     {
         /// <summary>
         /// ParentStock is marshaled as a VARIANT and may be left out. C# then passes Type.Missing,

@@ -7,7 +7,7 @@ namespace Esprit
     using System.Runtime.InteropServices.CustomMarshalers;
 
     [ComImport, TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), Guid("106E9EC4-1CC2-48AC-887F-4A4033005496")]
-    public interface ISolid : IGraphicObject
+    public partial interface ISolid : IGraphicObject
     {
         /// <summary>
         /// Ele should hold 15 doubles, the fixed count that both GetElement and SetElement marshal.

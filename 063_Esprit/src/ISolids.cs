@@ -7,7 +7,7 @@ namespace Esprit
     using System.Runtime.InteropServices.CustomMarshalers;
 
     [ComImport, Guid("9A7729E4-49FC-48DD-92AD-D5008B925976"), TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible))]
-    public interface ISolids : IEnumerable
+    public partial interface ISolids : IEnumerable
     {
         /// <summary>
         /// DispId -4 is the standard new-enum id. The custom marshaler wraps the returned

@@ -10,7 +10,7 @@ namespace Esprit
     /// wrapped in VARIANTs.
     /// </summary>
     [ComImport, TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), Guid("A0CF3A4A-24F6-4905-9126-C8A2581339A4")]
-    public interface ISpindle : IHeadSpindleTurret
+    public partial interface ISpindle : IHeadSpindleTurret
     {
         [DispId(60), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Interface)]

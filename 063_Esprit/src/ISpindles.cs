@@ -7,7 +7,7 @@ namespace Esprit
     using System.Runtime.InteropServices.CustomMarshalers;
 
     [TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), ComImport, Guid("C7CC35CD-A784-431F-84B9-47E3995034B0")]
-    public interface ISpindles : IEnumerable
+    public partial interface ISpindles : IEnumerable
     {
         /// <summary>
         /// Add takes no arguments and returns the new Spindle as a typed interface.

@@ -7,7 +7,7 @@ namespace Esprit
     using System.Runtime.InteropServices.CustomMarshalers;
 
     [TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), ComImport, Guid("5F98EC29-7850-46D4-B86F-3B8BE8C3D8E0")]
-    public interface IStations : IEnumerable
+    public partial interface IStations : IEnumerable
     {
         /// <summary>
         /// Add takes no arguments and returns the new Station as a typed interface.

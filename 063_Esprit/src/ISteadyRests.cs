@@ -7,7 +7,7 @@ namespace Esprit
     using System.Runtime.InteropServices.CustomMarshalers;
 
     [Guid("A9FBC204-8337-49FA-A27E-F97FFF7D50D3"), TypeLibType((TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)), ComImport]
-    public interface ISteadyRests : IEnumerable
+    public partial interface ISteadyRests : IEnumerable
     {
         /// <summary>
         /// Add takes no arguments and returns the new SteadyRest as a typed interface.

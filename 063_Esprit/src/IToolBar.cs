@@ -11,7 +11,7 @@ namespace Esprit
 	[Guid("19B93A94-9401-4DBA-93C3-326967C6649E")]
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[ComImport]
-	public interface IToolBar : IDockingBar
+	public partial interface IToolBar : IDockingBar
 	{
 		/// <summary>
 		/// Each coordinate is an optional VARIANT; an omitted one is sent as missing and its

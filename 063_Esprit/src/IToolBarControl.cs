@@ -10,7 +10,7 @@ namespace Esprit
 	[Guid("A10BBDE2-722F-4687-98A4-C6A6A675C3CA")]
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[ComImport]
-	public interface IToolBarControl
+	public partial interface IToolBarControl
 	{
 		/// <summary>
 		/// Small and large images are set together in one call.

@@ -11,7 +11,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[Guid("6368EAFE-ACE6-4D74-A55F-EF7356C80A21")]
 	[ComImport]
-	public interface IToolBars : IEnumerable
+	public partial interface IToolBars : IEnumerable
 	{
 		/// <summary>
 		/// The custom marshaler turns IEnumVARIANT into IEnumerator for foreach.

@@ -13,7 +13,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[DefaultMember("ItemCopy")]
 	[ComImport]
-	public interface IToolPath
+	public partial interface IToolPath
 	{
 		/// <summary>
 		/// Returns a ToolPathItem record by value, so editing the result does not change the path

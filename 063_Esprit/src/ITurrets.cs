@@ -11,7 +11,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[Guid("91E140DE-00E2-469D-B294-D8795244878F")]
 	[ComImport]
-	public interface ITurrets : IEnumerable
+	public partial interface ITurrets : IEnumerable
 	{
 		/// <summary>
 		/// Takes no arguments and returns the new turret.

@@ -11,7 +11,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible)]
 	[Guid("CCB3C0DB-BDCB-440A-B335-836EF98AFF95")]
 	[ComImport]
-	public interface IVisualAttribute
+	public partial interface IVisualAttribute
 	{
 		/// <summary>
 		/// Hidden member; stores an origin point and three axis vectors as one set.

@@ -12,7 +12,7 @@ namespace Esprit
   [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
   [Guid("4193520B-2C22-43A0-96A8-FE722136731A")]
   [ComImport]
-  public interface IVisualAttributes : IEnumerable
+  public partial interface IVisualAttributes : IEnumerable
   {
     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
     [DispId(1)]

@@ -11,7 +11,7 @@ namespace Esprit
   [Guid("83D594E5-4DC1-4E82-8B9E-4395D8D69CA5")]
   [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
   [ComImport]
-  public interface IWorkCoordinate : IGraphicObject
+  public partial interface IWorkCoordinate : IGraphicObject
   {
     /// <summary>
     /// The caller must supply an array of at least 15 doubles, because SizeConst fixes how many

@@ -12,7 +12,7 @@ namespace Esprit
   [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
   [Guid("66DBC31B-F8B3-4F4E-98F3-197354D54BA2")]
   [ComImport]
-  public interface IWorkCoordinates : IEnumerable
+  public partial interface IWorkCoordinates : IEnumerable
   {
     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
     [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]

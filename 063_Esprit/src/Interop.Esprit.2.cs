@@ -129,7 +129,7 @@ namespace Esprit
 
     [Guid("C573F71A-293A-44FF-87B1-7301139C2E9D"), TypeLibType(TypeLibTypeFlags.FCanCreate), DefaultMember("Name"), ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class CadFeatureClass : ICadFeature, CadFeature
+    public partial class CadFeatureClass : ICadFeature, CadFeature
     {
         /// <summary>
         /// Use this count together with GetPatternFeatureName to walk through the pattern features
@@ -157,7 +157,7 @@ namespace Esprit
 
     [TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("0026E21C-5269-4590-AE75-9A41D32762F1"), ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class CadFeaturesClass : ICadFeatures, CadFeatures, System.Collections.IEnumerable
+    public partial class CadFeaturesClass : ICadFeatures, CadFeatures, System.Collections.IEnumerable
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void Add([In, MarshalAs(UnmanagedType.Interface)] CadFeature pItem);
@@ -198,7 +198,7 @@ namespace Esprit
 
     [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("A0DBF3E5-9BA6-46D2-9C43-7510131D6071")]
     [ComImport]
-    public class CadFileClass : ICadFile, CadFile
+    public partial class CadFileClass : ICadFile, CadFile
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(8)]
@@ -269,7 +269,7 @@ namespace Esprit
 
     [ClassInterface(ClassInterfaceType.None), Guid("1D4AE12B-F544-41DB-A1A5-D23D78E5C818"), TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ComImport]
-    public class ConfigurationClass : IConfiguration, Configuration
+    public partial class ConfigurationClass : IConfiguration, Configuration
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]
@@ -307,7 +307,7 @@ namespace Esprit
 
     [Guid("C6A50087-4BF7-4E52-B103-4F6D542FD9F9"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class CurvatureParametersClass : ICurvatureParameters, CurvatureParameters
+    public partial class CurvatureParametersClass : ICurvatureParameters, CurvatureParameters
     {
         /// <summary>
         /// The map is returned as a SAFEARRAY of COLORVALUEPAIR records, so callers cast the

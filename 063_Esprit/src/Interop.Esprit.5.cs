@@ -9,7 +9,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("FBBA7A9B-5916-46C5-AFAA-18FDCF6B59F2")]
     [ComImport]
-    public interface IOperations : IEnumerable
+    public partial interface IOperations : IEnumerable
     {
         /// <summary>
         /// pITechnology is late-bound through IDispatch, so any technology object is accepted at
@@ -88,7 +88,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("FCB4C85E-3FEC-4849-A0D5-A29E9130507D")]
     [ComImport]
-    public interface IPMTab
+    public partial interface IPMTab
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]
@@ -98,7 +98,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("4152E522-2B36-46DB-9BDF-F7C699225858")]
     [ComImport]
-    public interface IPMTabs : IEnumerable
+    public partial interface IPMTabs : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
@@ -127,7 +127,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("364CB1C4-8CBC-4654-A1AB-E516E5DD2A87")]
     [ComImport]
-    public interface IPlane
+    public partial interface IPlane
     {
         /// <summary>
         /// The caller allocates a 15-element array and the native side fills it; SizeConst sets how
@@ -166,7 +166,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("D06DC678-EB2A-4F5B-A0B2-363E355FECF3")]
     [ComImport]
-    public interface IPlanes : IEnumerable
+    public partial interface IPlanes : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]
@@ -194,7 +194,7 @@ namespace Esprit
     [Guid("F325553B-9037-4C99-B736-964A31DEA03A")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
-    public interface IPoint : IGraphicObject
+    public partial interface IPoint : IGraphicObject
     {
         /// <summary>
         /// The array must hold at least 15 doubles: SizeConst fixes the marshalled length, so a
@@ -255,7 +255,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("6B5C1181-00AF-4815-A6CE-16F6BC1B87D9")]
     [ComImport]
-    public interface IPoints : IEnumerable
+    public partial interface IPoints : IEnumerable
     {
         /// <summary>
         /// Y and Z carry no [In] marker, yet they are still passed by value like X.
@@ -279,7 +279,7 @@ namespace Esprit
     [Guid("A14AFEC4-43D3-4604-BC13-C8010DEE744A")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
-    public interface IOutputWindow : IDockingBar
+    public partial interface IOutputWindow : IDockingBar
     {
         /// <summary>
         /// Each argument is an optional VARIANT, so any of them can be left out; Type.Missing is
@@ -312,7 +312,7 @@ namespace Esprit
     [Guid("69C7DFAD-DC52-4E7C-9320-1F1D5AC2875C")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
-    public interface IProjectManager : IDockingBar
+    public partial interface IProjectManager : IDockingBar
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(7)]
@@ -330,7 +330,7 @@ namespace Esprit
     [Guid("81CBD328-EE7A-4539-97D1-2AB80E0272E6")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
-    public interface IRuledFeature : IFeature, IEnumerable
+    public partial interface IRuledFeature : IFeature, IEnumerable
     {
         /// <summary>
         /// These redeclarations use "new" because a COM interop interface must list every inherited
@@ -391,7 +391,7 @@ namespace Esprit
     [Guid("E7F0BB9C-79BC-4363-A892-59EF06DF66D2")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
-    public interface IRuledFeatures : IEnumerable
+    public partial interface IRuledFeatures : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(3)]

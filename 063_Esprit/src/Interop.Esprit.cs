@@ -21,7 +21,7 @@ namespace Esprit
     [Guid("44BE05D5-1A77-4728-863D-A077270ACE5F")]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class AnnotationClass : IAnnotation, Annotation, Notes /* dual interface */ , Leader, Dimension, Hatch
+    public partial class AnnotationClass : IAnnotation, Annotation, Notes /* dual interface */ , Leader, Dimension, Hatch
     {
         /// <summary>
         /// The element buffer is marshalled as a native array of exactly 15 doubles, so the caller

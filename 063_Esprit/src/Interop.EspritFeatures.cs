@@ -30,7 +30,7 @@ namespace Esprit
 	}
 
 	[ComImport, Guid("E4D533DA-B980-497F-838E-4BA9CD7F5FE1"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
-	public class FeatureChainsClass : IFeatureChains, FeatureChains, IEnumerable
+	public partial class FeatureChainsClass : IFeatureChains, FeatureChains, IEnumerable
 	{
 		[DispId(1)]
 		[return: MarshalAs(UnmanagedType.Interface)]
@@ -55,7 +55,7 @@ namespace Esprit
 	}
 
 	[ComImport, Guid("64894D1B-8B10-4831-8C8C-DD314ADA1113"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
-	public class FeaturePtopClass : IFeaturePtop, FeaturePtop
+	public partial class FeaturePtopClass : IFeaturePtop, FeaturePtop
 	{
 		/// <summary>
 		/// The native side fills exactly 15 doubles, so the array passed in must hold at least 15
@@ -93,7 +93,7 @@ namespace Esprit
 	}
 
 	[ComImport, Guid("055CF58D-66C4-4C76-8738-ACF5769FB0CF"), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate)]
-	public class FeaturePtopsClass : IFeaturePtops, FeaturePtops, IEnumerable
+	public partial class FeaturePtopsClass : IFeaturePtops, FeaturePtops, IEnumerable
 	{
 		[DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.Interface)]

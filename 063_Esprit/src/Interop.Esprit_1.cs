@@ -18,7 +18,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [DefaultMember("data")]
     [ComImport()]
-    public interface ILine : IGraphicObject
+    public partial interface ILine : IGraphicObject
     {
         /// <summary>
         /// Ele is an out array that the marshaller copies back with exactly 15 doubles (SizeConst),
@@ -46,7 +46,7 @@ namespace Esprit
     [Guid("6CCC56DE-B23A-4C95-8AA6-7394A07542E8")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport()]
-    public interface ILines : System.Collections.IEnumerable
+    public partial interface ILines : System.Collections.IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(0x00000001)]
@@ -78,7 +78,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("2E0B5F80-83EF-4583-815C-AD241E98B19A")]
     [ComImport()]
-    public interface IMillMachineSetup
+    public partial interface IMillMachineSetup
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(0x00000043)]
@@ -136,7 +136,7 @@ namespace Esprit
     [Guid("36A546EB-0280-4BF4-89AB-968C9666B630")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [ComImport()]
-    public interface INCOutput
+    public partial interface INCOutput
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(0x00000006)]
@@ -157,7 +157,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("AEA93889-657D-4403-9FC9-5EB83D788ACA")]
     [ComImport()]
-    public interface INCOutputs : System.Collections.IEnumerable
+    public partial interface INCOutputs : System.Collections.IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(0x00000001)]
@@ -197,7 +197,7 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("DD69EDA0-293A-416A-B801-4EAFEC44D434")]
     [ComImport()]
-    public interface IOperation : IGraphicObject, System.Collections.IEnumerable
+    public partial interface IOperation : IGraphicObject, System.Collections.IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(0x6002000C)]

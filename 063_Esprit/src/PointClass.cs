@@ -16,7 +16,7 @@ namespace Esprit {
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class PointClass : IPoint, Point, IPointInternal, IComPoint {
+    public partial class PointClass : IPoint, Point, IPointInternal, IComPoint {
 /// <summary>
 /// The caller must pass an array of at least 15 doubles, because the marshaller copies exactly
 /// SizeConst elements back into it.

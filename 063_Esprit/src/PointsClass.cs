@@ -15,7 +15,7 @@ namespace Esprit {
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class PointsClass : IPoints, Points, IEnumerable {
+    public partial class PointsClass : IPoints, Points, IEnumerable {
         
         /// <summary>
         /// Only X carries [In]; Y and Z are still passed by value, so the call behaves the same.

@@ -12,7 +12,7 @@ namespace Esprit {
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class ProjectManagerClass : IProjectManager, ProjectManager {
+    public partial class ProjectManagerClass : IProjectManager, ProjectManager {
         
         /// <summary>
         /// Every argument is optional and sent as a VARIANT, so omitted values reach COM as missing

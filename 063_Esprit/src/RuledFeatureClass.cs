@@ -17,7 +17,7 @@ namespace Esprit {
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class RuledFeatureClass : IRuledFeature, RuledFeature, IGraphicObject, IFeature, IUnknownElement, IEnumerable {
+    public partial class RuledFeatureClass : IRuledFeature, RuledFeature, IGraphicObject, IFeature, IUnknownElement, IEnumerable {
 
         /// <summary>
         /// The array must hold at least 15 doubles; the same 15-element rule applies to every

@@ -12,7 +12,7 @@ namespace Esprit {
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class STL_ModelClass : ISTL_Model, STL_Model {
+    public partial class STL_ModelClass : ISTL_Model, STL_Model {
         
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]

@@ -9,7 +9,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("4C0ED227-2F42-4904-B2FA-2812AC15FDC3")]
 	[ComImport]
-	public class ToolBarClass : ToolBar, IToolBar
+	public partial class ToolBarClass : ToolBar, IToolBar
 	{
 		// Token: 0x06002870 RID: 10352
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -9,7 +9,7 @@ namespace Esprit
 	[Guid("3E167BE8-C7F1-482C-80E5-0D45C8D0DE7E")]
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
-	public class ToolBarControlClass : ToolBarControl, IToolBarControl
+	public partial class ToolBarControlClass : ToolBarControl, IToolBarControl
 	{
 		// Token: 0x0600287F RID: 10367
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

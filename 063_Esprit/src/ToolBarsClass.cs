@@ -11,7 +11,7 @@ namespace Esprit
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ClassInterface(ClassInterfaceType.None)]
 	[ComImport]
-	public class ToolBarsClass : ToolBars, IToolBars
+	public partial class ToolBarsClass : ToolBars, IToolBars
 	{
 		// Token: 0x0600286C RID: 10348
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

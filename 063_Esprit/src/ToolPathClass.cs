@@ -11,7 +11,7 @@ namespace Esprit
 	[DefaultMember("ItemCopy")]
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
-	public class ToolPathClass : ToolPath, IToolPath
+	public partial class ToolPathClass : ToolPath, IToolPath
 	{
 		// Token: 0x060028D7 RID: 10455
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

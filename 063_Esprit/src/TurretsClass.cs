@@ -11,7 +11,7 @@ namespace Esprit
 	[Guid("5DADB725-4793-444E-8DAD-F6298561F121")]
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
-	public class TurretsClass : Turrets, ITurrets
+	public partial class TurretsClass : Turrets, ITurrets
 	{
 		// Token: 0x060028ED RID: 10477
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -9,7 +9,7 @@ namespace Esprit
 	[Guid("E7BE0C22-A487-41A4-9A86-4D363098B346")]
 	[ClassInterface(ClassInterfaceType.None)]
 	[ComImport]
-	public class UnknownElementClass : UnknownElement, IUnknownElement
+	public partial class UnknownElementClass : UnknownElement, IUnknownElement
 	{
 		// Token: 0x060028F7 RID: 10487
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -9,7 +9,7 @@ namespace Esprit
 	[Guid("A174EED4-EE54-4F38-969F-F6E5032B2BC5")]
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
-	public class VisualAttributeClass : VisualAttribute, IVisualAttribute
+	public partial class VisualAttributeClass : VisualAttribute, IVisualAttribute
 	{
 		// Token: 0x06002912 RID: 10514
 		[TypeLibFunc(TypeLibFuncFlags.FHidden)]

@@ -11,7 +11,7 @@ namespace Esprit
 	[ClassInterface(ClassInterfaceType.None)]
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
-	public class VisualAttributesClass : VisualAttributes, IVisualAttributes
+	public partial class VisualAttributesClass : VisualAttributes, IVisualAttributes
 	{
 		// Token: 0x06002915 RID: 10517
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -121,7 +121,7 @@ namespace Esprit {
 	[Guid("2769CD06-6B14-4D43-853A-E765CA403C54")]
 	[TypeLibType(4096 /*FDispatchable*/ | 16 /*FDual*/ | 256 /*FNonExtensible*/)]
 	[ComImport]
-	public interface ISegments: IEnumerable
+	public partial interface ISegments: IEnumerable
 	{
 		#region Methods
 		
@@ -154,7 +154,7 @@ namespace Esprit {
 	[Guid("DE29E857-A27A-40F9-9961-B094A31C03DF")]
 	[TypeLibType(4096 /*FDispatchable*/ | 16 /*FDual*/ | 256 /*FNonExtensible*/)]
 	[ComImport]
-	public interface ISelectionSet: IGroup, IEnumerable
+	public partial interface ISelectionSet: IGroup, IEnumerable
 	{
 		#region Methods
 		
@@ -325,7 +325,7 @@ namespace Esprit {
 	[Guid("1055CDA8-5BFD-40DB-A7BA-6AD82A8CEABF")]
 	[TypeLibType(4096 /*FDispatchable*/ | 16 /*FDual*/ | 256 /*FNonExtensible*/)]
 	[ComImport]
-	public interface ISelectionSets: IEnumerable
+	public partial interface ISelectionSets: IEnumerable
 	{
 		#region Methods
 		

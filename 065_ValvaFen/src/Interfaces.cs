@@ -99,7 +99,7 @@ namespace ValvaFen
 	[Guid("CD4C0B39-1EAB-4B28-9E17-A937DECE1934")]
 	[ComImport]
 	[TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
-	public interface ITechnology : IEnumerable
+	public partial interface ITechnology : IEnumerable
 	{
 		[DispId(2)]
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -15,10 +15,17 @@ namespace Esprit
 
     public interface IHeadSpindleTurret
     {
+        string Name { get; set; }
     }
 
     public interface IFeature : IGraphicObject
     {
+        string Name { get; set; }
+        bool IsClosed { get; }
+        espOffsetSide CutSide { get; set; }
+        espMaterialRemoval MaterialRemoval { get; set; }
+        Plane Plane { get; set; }
+        WorkCoordinate WorkCoordinate { get; set; }
         new void GetElement([Out, MarshalAs(UnmanagedType.LPArray, SizeConst = 15)] double[] Ele);
         new void SetElement([In, MarshalAs(UnmanagedType.LPArray, SizeConst = 15)] double[] Ele);
         new void FireProgrammableEvent();
@@ -26,6 +33,8 @@ namespace Esprit
 
     public interface IFeatureChains : IEnumerable
     {
+        int Count { get; }
+        FeatureChain this[object Index] { get; }
         FeatureChain Add([In, MarshalAs(UnmanagedType.Interface)] Point StartingPoint);
         void Remove([In, MarshalAs(UnmanagedType.Struct)] object Index);
         FeatureChain AutoAdd([In, MarshalAs(UnmanagedType.Interface)] Point StartPoint, [In, MarshalAs(UnmanagedType.Interface)] IGraphicObject pIGraphicObject, [In, MarshalAs(UnmanagedType.Interface)] Point EndPoint);
@@ -43,12 +52,26 @@ namespace Esprit
 
     public interface IFeaturePtops : IEnumerable
     {
+        int Count { get; }
+        FeaturePtop this[object Index] { get; }
         FeaturePtop Add([In, MarshalAs(UnmanagedType.Interface)] Point StartingPoint);
         void Remove([In, MarshalAs(UnmanagedType.Struct)] object Index);
     }
 
     public interface IDualApplication
     {
+        Document Document { get; }
+        Configuration Configuration { get; }
+        string TempDir { get; }
+        string Path { get; }
+        int HWND { get; }
+        ProjectManager ProjectManager { get; }
+        IOutputWindow OutputWindow { get; }
+        ToolBars ToolBars { get; }
+        EspritMenus.Menus Menus { get; }
+        EspritCommands.AddIn AddIn { get; }
+        bool Processing { get; }
+        int CommandProcessingState { get; }
         void Quit();
         Document Open([In, MarshalAs(UnmanagedType.BStr)] string FileName, [In, Optional, MarshalAs(UnmanagedType.Struct)] object Val);
         void RunCommand([In, MarshalAs(UnmanagedType.Struct)] object Command);
@@ -61,6 +84,132 @@ namespace Esprit
 
     public interface IDualDocument
     {
+        Application Application { get; }
+        string Name { get; }
+        string FileName { get; }
+        bool Modified { get; set; }
+        espUnitType SystemUnit { get; set; }
+        espMachiningType MachiningType { get; set; }
+        espMachiningMode MachiningMode { get; set; }
+        Operations Operations { get; }
+        EspritTools.Tools Tools { get; }
+        object TechnologyUtility { get; }
+        LatheMachineSetup LatheMachineSetup { get; }
+        MillMachineSetup MillMachineSetup { get; }
+        Group Group { get; }
+        SelectionSet ActiveSelectionSet { get; set; }
+        SelectionSets SelectionSets { get; }
+        GraphicsCollection GraphicsCollection { get; }
+        Layers Layers { get; }
+        Layer ActiveLayer { get; set; }
+        Planes Planes { get; }
+        Plane ActivePlane { get; set; }
+        WorkCoordinates WorkCoordinates { get; }
+        Points Points { get; }
+        Segments Segments { get; }
+        Lines Lines { get; }
+        FeatureChains FeatureChains { get; }
+        FeaturePtops FeaturePtops { get; }
+        FeatureSets FeatureSets { get; }
+        FreeFormFeatures FreeFormFeatures { get; }
+        Solids Solids { get; }
+        CadFiles CadFiles { get; }
+        object CustomProperties { get; }
+        VisualAttributes VisualAttributes { get; }
+        GroupDisplay GroupDisplay { get; }
+        FeatureRecognition FeatureRecognition { get; }
+        GUI GUI { get; }
+        Windows Windows { get; }
+        Simulation Simulation { get; }
+        NCCode NCCode { get; }
+        TechnologyCuttingDatabase TechnologyCuttingDatabase { get; }
+        void Refresh([In, Optional] object RefreshType, [In, Optional] object RefreshHint);
+        void InvalidateWindows();
+        bool ToolInUse([In] object Tool);
+        void Save();
+        void SaveAs([In] string FileName);
+        void SaveCopyAs([In] string FileName);
+        bool IsSaveOk { get; }
+        void OpenUndoTransaction();
+        void CloseUndoTransaction([In] bool Commit);
+        Point GetPoint([In] double X, [In] double Y, [In] double Z);
+        Array DecodeTechnologyGeometry([In] string Encoded);
+        string EncodeTechnologyGeometry([In] object GraphicObjects);
+        EDMMachineSetup EDM_MachineSetup { get; }
+    }
+
+    // The wire EDM machine setup of a document.
+    public interface EDMMachineSetup
+    {
+        double CupDiameter { get; set; }
+        double GuideDistance { get; set; }
+        double NozzleHeight1 { get; set; }
+        double NozzleHeight2 { get; set; }
+        double NozzleHeight3 { get; set; }
+        double NozzleDiameter { get; set; }
+        double DefaultFeedrate { get; set; }
+        double MaximumUVOffset { get; set; }
+        double RapidRatePM { get; set; }
+    }
+
+    // The display attributes the configuration gives a kind of object.
+    public interface ConfigurationAttributes
+    {
+        uint Color { get; set; }
+        espLineType LineType { get; set; }
+        espLineWeight LineWeight { get; set; }
+    }
+
+    // The size of the bitmaps the document saves as pictures.
+    public interface BmpFile
+    {
+        int Width { get; set; }
+        int Height { get; set; }
+    }
+
+    public interface ZebraParameters
+    {
+        uint Color1 { get; set; }
+        uint Color2 { get; set; }
+        double Resolution { get; set; }
+        double StripWidth { get; set; }
+    }
+
+    public interface NormalsParameters
+    {
+        uint Color { get; set; }
+        double Height { get; set; }
+    }
+
+    public interface CustomSpindle : IGraphicObject
+    {
+        CustomMachineAxes CustomMachineAxes { get; }
+    }
+
+    public interface IFeatureChain : IFeature
+    {
+        int Count { get; }
+        double DraftAngle { get; set; }
+        bool Through { get; set; }
+        Point LeadInPoint { get; set; }
+        Point LeadOutPoint { get; set; }
+        Point Extremity([In] espExtremityType ExtModif);
+    }
+
+    public interface ITurret : IHeadSpindleTurret
+    {
+        int TurretID { get; }
+        bool ToolNumberMatchesStationNumberEnabled { get; set; }
+        Stations Stations { get; }
+        object CustomTurretDefinition { get; }
+    }
+
+    // Where a pick in the graphics landed: the picked element and its parameters.
+    public interface DigitizeInformation
+    {
+        double DigitizedSurfacePercentU { get; }
+        double DigitizedSurfacePercentV { get; }
+        Point DigitizedPoint { get; }
     }
 
     // Coclass interfaces: each is its default interface plus its events.
@@ -81,13 +230,41 @@ namespace Esprit
     public interface ComGraphicObjects : IComGraphicObjects { }
     public interface Configuration : IConfiguration { }
     public interface ConfigurationPrintSetup : IConfigurationPrintSetup { }
-    public interface CurvatureParameters : ICurvatureParameters { }
+    public interface CurvatureParameters : ICurvatureParameters
+    {
+        Array Map { get; set; }
+    }
     public interface Curve : ICurve { }
     public interface CustomHexapodSolid : IGraphicObject { }
-    public interface CustomMachineAxis : IGraphicObject { }
+    public interface CustomMachineAxis : IGraphicObject
+    {
+        espMachineAxisType Type { get; set; }
+        double Ux { get; set; }
+        double Uy { get; set; }
+        double Uz { get; set; }
+    }
     public interface CustomMachineSolid : IGraphicObject { }
     public interface CustomSpindleSolid : IGraphicObject { }
-    public interface FeatureChain : IFeature { }
+    public interface FeatureChain : IFeatureChain { }
+    public interface DraftConicFeature : IFeature
+    {
+        Point Extremity([In] espExtremityType ExtModif);
+        double DraftAngle { get; set; }
+        bool ConstantDraftAngle { get; set; }
+    }
+    public interface DualDocument : IDualDocument, _IDocumentEvents_Event { }
+    public interface CustomTurret : IGraphicObject
+    {
+        CustomMachineAxes CustomMachineAxes { get; }
+    }
+    public interface CustomMachineAxes : ICustomMachineAxes { }
+    public interface LatheMachineSetup : ILatheMachineSetup, _IMachineSetupEvents_Event { }
+    public interface Operations : IOperations, _IOperationEvents_Event { }
+    public interface PMTabs : IPMTabs { }
+    public interface Simulation : ISimulation, _ISimulationEvents_Event { }
+    public interface Solid : ISolid { }
+    public interface Stations : IStations { }
+    public interface StockAutomation : IStockAutomation, _IStockAutomationEvents_Event { }
     public interface FeatureChains : IFeatureChains { }
     public interface FeaturePtop : IFeaturePtop { }
     public interface FeaturePtops : IFeaturePtops { }
@@ -102,9 +279,16 @@ namespace Esprit
     public interface GraphicsCollection : IGraphicsCollection, _IGraphicEvents_Event { }
     public interface Group : IGroup, _IGroupEvents_Event { }
     public interface GroupDisplay : IGroupDisplay { }
-    public interface Head : IHeadSpindleTurret { }
+    public interface Head : IHeadSpindleTurret
+    {
+        string Comment { get; set; }
+    }
     public interface Heads : IHeads { }
-    public interface Layer : IGraphicObject { }
+    public interface Layer : IGraphicObject
+    {
+        string Name { get; set; }
+        bool Visible { get; set; }
+    }
     public interface LeaderPoints : ILeaderPoints { }
     public interface Line : ILine { }
     public interface Lines : ILines { }
@@ -125,8 +309,20 @@ namespace Esprit
     public interface SelectionSet : ISelectionSet, _ISelectionSetEvents_Event { }
     public interface SimulationSolid : ISimulationSolid { }
     public interface Spindle : ISpindle { }
-    public interface Station : IHeadSpindleTurret { }
-    public interface SteadyRest : IGraphicObject { }
+    public interface Station : IHeadSpindleTurret
+    {
+        int StationID { get; }
+        int Number { get; set; }
+        double Angle1 { get; set; }
+        bool AutoToolChanger { get; set; }
+        CustomMachineAxis Axis { get; }
+    }
+    public interface SteadyRest : IGraphicObject
+    {
+        string Name { get; set; }
+        Turret Turret { get; }
+        int Type { get; set; }
+    }
     public interface Sync : ISync { }
     public interface SyncCode : IGraphicObject { }
     public interface SyncCodes : ISyncCodes { }
@@ -136,12 +332,24 @@ namespace Esprit
     public interface ToolBarControl : IToolBarControl { }
     public interface ToolBars : IToolBars { }
     public interface ToolPath : IToolPath { }
-    public interface Turret : IHeadSpindleTurret { }
+    public interface Turret : ITurret { }
     public interface Turrets : ITurrets { }
     public interface UnknownElement : IUnknownElement { }
     public interface VisualAttribute : IVisualAttribute { }
     public interface VisualAttributes : IVisualAttributes { }
     public interface Window : IWindow { }
+    public interface Windows : IWindows { }
+    public interface Layers : ILayers { }
+    public interface Planes : IPlanes { }
+    public interface Segments : ISegments { }
+    public interface Solids : ISolids { }
+    public interface WorkCoordinates : IWorkCoordinates { }
+    public interface SelectionSets : ISelectionSets { }
+    public interface RuledFeatures : IRuledFeatures { }
+    public interface Spindles : ISpindles { }
+    public interface SteadyRests : ISteadyRests { }
+    public interface Curves : ICurves { }
+    public interface OutputWindow : IOutputWindow { }
     public interface WorkCoordinate : IWorkCoordinate { }
 
     // The flattened class interface of a dimension annotation, as AnnotationClass implements it.

@@ -412,7 +412,7 @@ namespace ValvaFen
     public delegate void _ITechnologyUtilityEvents_OnGetToolsEventHandler(object pIDispatch, ref System.Array Tools);
     public delegate void _ITechnologyUtilityEvents_OnGetMaterialsEventHandler(object pIDispatch, ref System.Array Materials);
     public delegate void _ITechnologyUtilityEvents_OnGetTurretsEventHandler(object pIDispatch, ref System.Array Turrets);
-    public delegate void _ITechnologyUtilityEvents_OnGetStationsEventHandler(object pIDispatch, ref System.Array Stations);
+    public delegate void _ITechnologyUtilityEvents_OnGetStationsEventHandler(object pIDispatch, string Turret, ref System.Array Stations);
     public delegate void _ITechnologyUtilityEvents_OnGetSpindlesEventHandler(object pIDispatch, ref System.Array Spindles);
     public delegate void _ITechnologyUtilityEvents_OnGetNumberOfHeadEventHandler(object pIDispatch, ref int NumberOfHead);
     public delegate void _ITechnologyUtilityEvents_OnPageMenuEventHandler(object pIDispatch);
@@ -440,7 +440,7 @@ namespace ValvaFen
         void OnGetTools(object pIDispatch, ref System.Array Tools);
         void OnGetMaterials(object pIDispatch, ref System.Array Materials);
         void OnGetTurrets(object pIDispatch, ref System.Array Turrets);
-        void OnGetStations(object pIDispatch, ref System.Array Stations);
+        void OnGetStations(object pIDispatch, string Turret, ref System.Array Stations);
         void OnGetSpindles(object pIDispatch, ref System.Array Spindles);
         void OnGetNumberOfHead(object pIDispatch, ref int NumberOfHead);
         void OnPageMenu(object pIDispatch);

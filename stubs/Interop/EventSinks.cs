@@ -1544,10 +1544,10 @@ namespace ValvaFen
                 m_OnGetTurretsDelegate(pIDispatch, ref Turrets);
         }
 
-        public void OnGetStations(object pIDispatch, ref System.Array Stations)
+        public void OnGetStations(object pIDispatch, string Turret, ref System.Array Stations)
         {
             if (m_OnGetStationsDelegate != null)
-                m_OnGetStationsDelegate(pIDispatch, ref Stations);
+                m_OnGetStationsDelegate(pIDispatch, Turret, ref Stations);
         }
 
         public void OnGetSpindles(object pIDispatch, ref System.Array Spindles)

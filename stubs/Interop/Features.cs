@@ -34,16 +34,37 @@ namespace EspritFeatures
         void GetSizeMax(out _ULARGE_INTEGER pcbSize);
     }
 
-    public interface ComFeature
+    public enum geoFeatureCategory { geoUnknownCategory, geoDrillingCategory }
+
+    // A feature as geometry: its elements, in order.
+    public interface IComFeature : IEnumerable
     {
+        string Name { get; set; }
+        int Count { get; }
+        IComFeatureElement this[object Index] { get; }
+        bool IsClosed { get; }
+        ComBridges Bridges { get; }
+        IComPoint ExtremityPoint([In] geoExtremityType Extremity);
     }
 
-    public interface ComFeatureElement
+    public interface IComFeatureElement
     {
+        object Object { get; }
+        object CustomProperties { get; }
     }
 
-    public interface ComFreeFormFeatureElement
+    public interface IComRuledFeature : IComFeature
     {
+        IComPoint LowerThreadPoint { get; set; }
+        IComPoint UpperThreadPoint { get; set; }
+    }
+
+    public interface ComFeature : IComFeature { }
+    public interface ComFeatureElement : IComFeatureElement { }
+    public interface ComFreeFormFeatureElement : IComFeatureElement
+    {
+        EspritConstants.espFreeFormElementType Type { get; set; }
+        bool IsSurfaceNormalReversed { get; set; }
     }
 
     public interface IFeatureUtility

@@ -5,10 +5,36 @@ using System.Runtime.InteropServices;
 
 namespace EspritProperties
 {
-    public enum espReservedCustomPropertyType { espReservedCustomPropertyNone }
+    public enum espReservedCustomPropertyType
+    {
+        espRCPTPartName,
+        espRCPTPartNumber,
+        espRCPTOriginName,
+        espRCPTOriginNumber,
+        espRCPTComments,
+        espRCPTAdditional,
+        espRCPTAdditional1,
+        espRCPTAdditional2,
+        espRCPTAdditional3,
+        espRCPTAdditional4,
+        espCPFreeForm1,
+        espCPFreeForm2,
+        espListHiddenTechnology,
+    }
 
     public interface CustomProperty : ICustomProperty { }
     public interface CustomProperties : ICustomProperties { }
     public interface CustomPropertyList : ICustomPropertyList { }
-    public interface CustomPropertyListItem { }
+
+    // One choice of a list property: its value, caption and colours.
+    public interface ICustomPropertyListItem
+    {
+        object Value { get; set; }
+        string Caption { get; set; }
+        int ForeColor { get; set; }
+        int BackColor { get; set; }
+    }
+
+    [ComImport, Guid("6E3A2B14-5C21-4F0D-8E71-4B2A9C3D1E05"), CoClass(typeof(CustomPropertyListItemClass))]
+    public interface CustomPropertyListItem : ICustomPropertyListItem { }
 }

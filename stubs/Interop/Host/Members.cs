@@ -1,0 +1,355 @@
+// Stand-in for the CAM host's API: the interface members of the stand-in's objects that hold
+// a plain value (properties) or that no part calls (methods, which report that the stand-in does
+// not do them). Written from the interfaces; the members with behaviour are in the other files.
+using System;
+using EspritConstants;
+using EspritGeometryBase;
+
+namespace CamHost
+{
+    public partial class HostCadFiles
+    {
+        public bool Contains(global::Esprit.CadFile pObj) => throw new NotSupportedException("ICadFiles.Contains is not done by the CAM host stand-in.");
+        public int IndexOf(global::Esprit.CadFile pObj) => throw new NotSupportedException("ICadFiles.IndexOf is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostConfiguration
+    {
+        public global::Esprit.BmpFile BmpFile { get; set; }
+        public bool UseDefaultAttributes { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationGroupItems { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationOperations { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationPoints { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationFeaturePtops { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationCheckSurfaces { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationPartSurfaces { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationStockSurfaces { get; set; }
+    }
+
+    public partial class HostDocument
+    {
+        public global::Esprit.FeatureRecognition FeatureRecognition { get; set; }
+        public global::Esprit.GUI GUI { get; set; }
+        public global::Esprit.Windows Windows { get; set; }
+        public global::Esprit.NCCode NCCode { get; set; }
+        public global::Esprit.TechnologyCuttingDatabase TechnologyCuttingDatabase { get; set; }
+    }
+
+    public partial class HostEDMMachineSetup
+    {
+        public double CupDiameter { get; set; }
+        public double GuideDistance { get; set; }
+        public double NozzleHeight1 { get; set; }
+        public double NozzleHeight2 { get; set; }
+        public double NozzleHeight3 { get; set; }
+        public double NozzleDiameter { get; set; }
+        public double DefaultFeedrate { get; set; }
+        public double MaximumUVOffset { get; set; }
+        public double RapidRatePM { get; set; }
+    }
+
+    public partial class HostFeatureSet
+    {
+        public void Add(global::Esprit.IGraphicObject pIGraphicObject) => throw new NotSupportedException("IFeatureSet.Add is not done by the CAM host stand-in.");
+        public void Remove(int Index) => throw new NotSupportedException("IFeatureSet.Remove is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostFeatureSets
+    {
+        public global::Esprit.FeatureSet Add(object FeatureType) => throw new NotSupportedException("IFeatureSets.Add is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostGraphicsCollection
+    {
+        public global::Esprit.IGraphicObject Add(object pIComGeoBase) => throw new NotSupportedException("IGraphicsCollection.Add is not done by the CAM host stand-in.");
+        public Array AddElements(ref object Geos) => throw new NotSupportedException("IGraphicsCollection.AddElements is not done by the CAM host stand-in.");
+        public global::Esprit.IGraphicObject FindComObject(object pUnk) => throw new NotSupportedException("IGraphicsCollection.FindComObject is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostLatheMachineSetup
+    {
+        public int ProgramNumber { get; set; }
+        public string ProgramName { get; set; }
+        public string MachineName { get; set; }
+        public int CoordinateMode { get; set; }
+        public double StartPositionX { get; set; }
+        public double StartPositionY { get; set; }
+        public double StartPositionZ { get; set; }
+        public string StockType { get; set; }
+        public double BarDiameter { get; set; }
+        public double InsideDiameter { get; set; }
+        public double MaximumDiameter { get; set; }
+        public double TotalStockLength { get; set; }
+        public double PartStockLength { get; set; }
+        public double CustomSetting1 { get; set; }
+        public double CustomSetting2 { get; set; }
+        public double CustomSetting3 { get; set; }
+        public double CustomSetting4 { get; set; }
+        public double CustomSetting5 { get; set; }
+        public double CustomSetting6 { get; set; }
+        public double CustomSetting7 { get; set; }
+        public double CustomSetting8 { get; set; }
+        public double CustomSetting9 { get; set; }
+        public double CustomSetting10 { get; set; }
+        public double CustomSetting11 { get; set; }
+        public double CustomSetting12 { get; set; }
+        public double CustomSetting13 { get; set; }
+        public double CustomSetting14 { get; set; }
+        public double CustomSetting15 { get; set; }
+        public double CustomSetting16 { get; set; }
+        public double CustomSetting17 { get; set; }
+        public double CustomSetting18 { get; set; }
+        public double CustomSetting19 { get; set; }
+        public double CustomSetting20 { get; set; }
+        public string CustomSettingStr1 { get; set; }
+        public string CustomSettingStr2 { get; set; }
+        public string CustomSettingStr3 { get; set; }
+        public string CustomSettingStr4 { get; set; }
+        public string CustomSettingStr5 { get; set; }
+        public string CustomSettingStr6 { get; set; }
+        public string CustomSettingStr7 { get; set; }
+        public string CustomSettingStr8 { get; set; }
+        public string CustomSettingStr9 { get; set; }
+        public string CustomSettingStr10 { get; set; }
+        public global::Esprit.Turrets Turrets { get; set; }
+        public global::Esprit.Spindles Spindles { get; set; }
+        public global::Esprit.SteadyRests SteadyRests { get; set; }
+        public global::Esprit.Heads Heads { get; set; }
+        public espUnitType NCOutputUnit { get; set; }
+        public espNCOutputOrder NCOutputOrder { get; set; }
+        public void Save(string FileName) => throw new NotSupportedException("ILatheMachineSetup.Save is not done by the CAM host stand-in.");
+        public void Open(string FileName) => throw new NotSupportedException("ILatheMachineSetup.Open is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostMillMachineSetup
+    {
+        public int ProgramNumber { get; set; }
+        public string ProgramName { get; set; }
+        public string Comment { get; set; }
+        public int CoordinateMode { get; set; }
+        public espCoordinateSystem CoordinateSystem { get; set; }
+        public int NCOffsetSimulation { get; set; }
+        public int RotaryRetractPosition { get; set; }
+        public bool OptimizeToolpath { get; set; }
+        public double OptimizeTolerance { get; set; }
+        public bool DoglegRapid { get; set; }
+        public bool UseToolAxisOrientation { get; set; }
+        public string ToolHolder { get; set; }
+        public double StartPositionX { get; set; }
+        public double StartPositionY { get; set; }
+        public double StartPositionZ { get; set; }
+        public double StartAngleAxis1 { get; set; }
+        public double StartAngleAxis2 { get; set; }
+        public double ParkPositionX { get; set; }
+        public double ParkPositionY { get; set; }
+        public double ParkPositionZ { get; set; }
+        public double RotaryClearance { get; set; }
+        public double RotaryIndexTime { get; set; }
+        public double MaximumRPM { get; set; }
+        public double CustomSetting1 { get; set; }
+        public double CustomSetting2 { get; set; }
+        public double CustomSetting3 { get; set; }
+        public double CustomSetting4 { get; set; }
+        public double CustomSetting5 { get; set; }
+        public double CustomSetting6 { get; set; }
+        public double CustomSetting7 { get; set; }
+        public double CustomSetting8 { get; set; }
+        public double CustomSetting9 { get; set; }
+        public double CustomSetting10 { get; set; }
+        public string CustomSettingStr1 { get; set; }
+        public string CustomSettingStr2 { get; set; }
+        public string CustomSettingStr3 { get; set; }
+        public string CustomSettingStr4 { get; set; }
+        public string CustomSettingStr5 { get; set; }
+        public string CustomSettingStr6 { get; set; }
+        public string CustomSettingStr7 { get; set; }
+        public string CustomSettingStr8 { get; set; }
+        public string CustomSettingStr9 { get; set; }
+        public string CustomSettingStr10 { get; set; }
+        public global::Esprit.Stations CustomTurretStations { get; set; }
+        public espUnitType NCOutputUnit { get; set; }
+        public bool ToolNumberMatchesStationNumberEnabled { get; set; }
+        public double ToolChangeTimeInSeconds { get; set; }
+        public void Save(string FileName) => throw new NotSupportedException("IMillMachineSetup.Save is not done by the CAM host stand-in.");
+        public void Open(string FileName) => throw new NotSupportedException("IMillMachineSetup.Open is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostNormalsParameters
+    {
+        public uint Color { get; set; }
+        public double Height { get; set; }
+    }
+
+    public partial class HostOperation
+    {
+        public void Add(Esprit.Operation ChildpOperation) => throw new NotSupportedException("IOperation.Add is not done by the CAM host stand-in.");
+        public void Remove(int Index) => throw new NotSupportedException("IOperation.Remove is not done by the CAM host stand-in.");
+        public Esprit.RotaryAngleSolutions GetRotaryAngleSolutions() => throw new NotSupportedException("IOperation.GetRotaryAngleSolutions is not done by the CAM host stand-in.");
+        public void Reexecute() => throw new NotSupportedException("IOperation.Reexecute is not done by the CAM host stand-in.");
+        public void GetEDMSimulationFile(out string pFileName1, out string pFileName2) => throw new NotSupportedException("IOperation.GetEDMSimulationFile is not done by the CAM host stand-in.");
+        public EspritConstants.espGuiReturnVal EditTechnology() => throw new NotSupportedException("IOperation.EditTechnology is not done by the CAM host stand-in.");
+        public Esprit.FeatureChain GetStartTurningProfile() => throw new NotSupportedException("IOperation.GetStartTurningProfile is not done by the CAM host stand-in.");
+        public Esprit.FeatureChain GetEndTurningProfile() => throw new NotSupportedException("IOperation.GetEndTurningProfile is not done by the CAM host stand-in.");
+        public void FixCollinearAxis(object Axis, EspritConstants.espCollinearAxisMode Mode, double Position) => throw new NotSupportedException("IOperation.FixCollinearAxis is not done by the CAM host stand-in.");
+        public EspritConstants.espCollinearAxisMode CollinearAxisMode(object Axis) => throw new NotSupportedException("IOperation.CollinearAxisMode is not done by the CAM host stand-in.");
+        public double CollinearAxisPosition(object Axis) => throw new NotSupportedException("IOperation.CollinearAxisPosition is not done by the CAM host stand-in.");
+        public Esprit.CustomMachineAxis FixedCollinearAxis(int Index) => throw new NotSupportedException("IOperation.FixedCollinearAxis is not done by the CAM host stand-in.");
+        public void InsertTechnology(int ToolPathIndex, object Technology) => throw new NotSupportedException("IOperation.InsertTechnology is not done by the CAM host stand-in.");
+        public object get_InsertTechnologyItem(int InsertTechnologyIndex) => throw new NotSupportedException("IOperation.get_InsertTechnologyItem is not done by the CAM host stand-in.");
+        public void RemoveInsertTechnology(int InsertTechnologyIndex) => throw new NotSupportedException("IOperation.RemoveInsertTechnology is not done by the CAM host stand-in.");
+        public int FixedCollinearAxisCount() => throw new NotSupportedException("IOperation.FixedCollinearAxisCount is not done by the CAM host stand-in.");
+        public bool GetStartStock(out System.Array pStartStockSimFiles) => throw new NotSupportedException("IOperation.GetStartStock is not done by the CAM host stand-in.");
+        public bool GetEndStock(out System.Array pEndStockSimFiles) => throw new NotSupportedException("IOperation.GetEndStock is not done by the CAM host stand-in.");
+        public System.Array GetRotaryAxes() => throw new NotSupportedException("IOperation.GetRotaryAxes is not done by the CAM host stand-in.");
+        public bool GetRotaryAxisFixed(object Axis) => throw new NotSupportedException("IOperation.GetRotaryAxisFixed is not done by the CAM host stand-in.");
+        public double GetRotaryAxisPosition(object Axis) => throw new NotSupportedException("IOperation.GetRotaryAxisPosition is not done by the CAM host stand-in.");
+        public void SetRotaryAxisPosition(object Axis, double Pos) => throw new NotSupportedException("IOperation.SetRotaryAxisPosition is not done by the CAM host stand-in.");
+        public void GetRotaryMotionAxes(out Esprit.CustomMachineAxis pAxis1, out Esprit.CustomMachineAxis pAxis2) => throw new NotSupportedException("IOperation.GetRotaryMotionAxes is not done by the CAM host stand-in.");
+        public void SetRotaryMotionAxes(object Axis1, object Axis2) => throw new NotSupportedException("IOperation.SetRotaryMotionAxes is not done by the CAM host stand-in.");
+        public System.Array GetLinearAxes() => throw new NotSupportedException("IOperation.GetLinearAxes is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostOperations
+    {
+        public double get_TotalCycleTimeLog(string FileName) => throw new NotSupportedException("IOperations.get_TotalCycleTimeLog is not done by the CAM host stand-in.");
+        public Array AddByArray(object Technology, ref Array Features) => throw new NotSupportedException("IOperations.AddByArray is not done by the CAM host stand-in.");
+        public Array AddByGroup(object Technology) => throw new NotSupportedException("IOperations.AddByGroup is not done by the CAM host stand-in.");
+        public void ReorderEdm(ref Array Ops, EspritConstants.espSortType SortType, EspritConstants.espReorderEdmStrategy Strategy, int Position, bool InsertBefore, object StartFeature) => throw new NotSupportedException("IOperations.ReorderEdm is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostOutputWindow
+    {
+        public void Move(object Left, object Top, object Width, object Height) => throw new NotSupportedException("IOutputWindow.Move is not done by the CAM host stand-in.");
+        public void Dock(EspritConstants.espToolBarPosition DockLocation) => throw new NotSupportedException("IOutputWindow.Dock is not done by the CAM host stand-in.");
+        public void Float(int Top, int Left) => throw new NotSupportedException("IOutputWindow.Float is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostPlane
+    {
+        public void GetElement(double[] Ele) => throw new NotSupportedException("IPlane.GetElement is not done by the CAM host stand-in.");
+        public void Rotate(global::Esprit.Line RotateLine, double Angle) => throw new NotSupportedException("IPlane.Rotate is not done by the CAM host stand-in.");
+        public void RotateUVW(double UAngle, double VAngle, double WAngle) => throw new NotSupportedException("IPlane.RotateUVW is not done by the CAM host stand-in.");
+        public void Mirror(global::Esprit.Plane MirrorPlane) => throw new NotSupportedException("IPlane.Mirror is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostProjectManager
+    {
+        public void Move(object Left, object Top, object Width, object Height) => throw new NotSupportedException("IProjectManager.Move is not done by the CAM host stand-in.");
+        public void Dock(EspritConstants.espToolBarPosition DockLocation) => throw new NotSupportedException("IProjectManager.Dock is not done by the CAM host stand-in.");
+        public void Float(int Top, int Left) => throw new NotSupportedException("IProjectManager.Float is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostRuledFeature
+    {
+        public void Add(EspritFeatures.ComFeatureElement pIComFeatureElement) => throw new NotSupportedException("IRuledFeature.Add is not done by the CAM host stand-in.");
+        public void Remove(int Index) => throw new NotSupportedException("IRuledFeature.Remove is not done by the CAM host stand-in.");
+        public void RemoveAll() => throw new NotSupportedException("IRuledFeature.RemoveAll is not done by the CAM host stand-in.");
+        public void Insert(int InsertBeforeIndex, EspritFeatures.ComFeatureElement pIComFeatureElement) => throw new NotSupportedException("IRuledFeature.Insert is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSelectionSet
+    {
+        public void DigitizeMASK128(out EspritGraphicsIO.MASK128 pVal) => throw new NotSupportedException("ISelectionSet.DigitizeMASK128 is not done by the CAM host stand-in.");
+        public void Translate(double X, double Y, double Z, object NumberOfCopies) => throw new NotSupportedException("ISelectionSet.Translate is not done by the CAM host stand-in.");
+        public void Rotate(global::Esprit.IGraphicObject AroundObj, double Angle, object NumberOfCopies) => throw new NotSupportedException("ISelectionSet.Rotate is not done by the CAM host stand-in.");
+        public void Symmetry(global::Esprit.IGraphicObject ThruObj, bool SameFeatureDirection, object CreateCopy) => throw new NotSupportedException("ISelectionSet.Symmetry is not done by the CAM host stand-in.");
+        public void ScaleUniform(global::Esprit.IGraphicObject CenterPoint, double Factor, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ScaleUniform is not done by the CAM host stand-in.");
+        public void ScaleByAxis(global::Esprit.IGraphicObject CenterPoint, double XFactor, double YFactor, double ZFactor, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ScaleByAxis is not done by the CAM host stand-in.");
+        public void Mirror(global::Esprit.Plane MirrorPlane, bool SameFeatureDirection, object CreateCopy) => throw new NotSupportedException("ISelectionSet.Mirror is not done by the CAM host stand-in.");
+        public void ProjectVertical(global::Esprit.Plane ProjectionPlane, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ProjectVertical is not done by the CAM host stand-in.");
+        public void ProjectNormal(global::Esprit.Plane ProjectionPlane, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ProjectNormal is not done by the CAM host stand-in.");
+        public void ChangeColor(uint Color, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ChangeColor is not done by the CAM host stand-in.");
+        public void ChangeLineType(EspritConstants.espLineType LineType, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ChangeLineType is not done by the CAM host stand-in.");
+        public void ChangeLayer(global::Esprit.Layer Layer, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ChangeLayer is not done by the CAM host stand-in.");
+        public void ChangeLineWeight(EspritConstants.espLineWeight LineWeight, object CreateCopy) => throw new NotSupportedException("ISelectionSet.ChangeLineWeight is not done by the CAM host stand-in.");
+        public void Extrude(double X, double Y, double Z) => throw new NotSupportedException("ISelectionSet.Extrude is not done by the CAM host stand-in.");
+        public void Reverse(object CreateCopy) => throw new NotSupportedException("ISelectionSet.Reverse is not done by the CAM host stand-in.");
+        public void Smash(bool CreateWireFrame, bool CreateSurfaces, bool CreateSTL, EspritConstants.espWireFrameElementType Wireframe, double Tolerance, double MinimumFaceAngle) => throw new NotSupportedException("ISelectionSet.Smash is not done by the CAM host stand-in.");
+        public void Offset(double Distance, EspritConstants.espOffsetSide Side, bool ToolBlend, EspritConstants.espLookAheadMode LookAhead, object CreateCopy) => throw new NotSupportedException("ISelectionSet.Offset is not done by the CAM host stand-in.");
+        public void RestMaterial(double RoughCutterDiameter, double FinishCutterDiameter, EspritConstants.espOffsetSide Side) => throw new NotSupportedException("ISelectionSet.RestMaterial is not done by the CAM host stand-in.");
+        public void OptimizeCurve(double Tolerance, double Degree) => throw new NotSupportedException("ISelectionSet.OptimizeCurve is not done by the CAM host stand-in.");
+        public void OptimizeSurface(double Tolerance, double UDegree, double VDegree) => throw new NotSupportedException("ISelectionSet.OptimizeSurface is not done by the CAM host stand-in.");
+        public void CurveApproximation(EspritConstants.espCurveApproximationType Type, double Tolerance, double MaxRadius, double MinRadius, double MinSegLength, double MinArcLength) => throw new NotSupportedException("ISelectionSet.CurveApproximation is not done by the CAM host stand-in.");
+        public void AlignPlane(global::Esprit.Plane pIPlane, EspritConstants.espAlignPlaneMode Mode, object vNumberOfCopies) => throw new NotSupportedException("ISelectionSet.AlignPlane is not done by the CAM host stand-in.");
+        public void WorkCoordinate(global::Esprit.WorkCoordinate Destination, object CreateCopy) => throw new NotSupportedException("ISelectionSet.WorkCoordinate is not done by the CAM host stand-in.");
+        public void WorkCoordinateAll() => throw new NotSupportedException("ISelectionSet.WorkCoordinateAll is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSimulation
+    {
+        public global::Esprit.SimulationSolid AddBlock(string Name, EspritConstants.espSimSolidType Type, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddBlock is not done by the CAM host stand-in.");
+        public global::Esprit.SimulationSolid AddCylinder(string Name, EspritConstants.espSimSolidType Type, double OuterRadius, double InnerRadius, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddCylinder is not done by the CAM host stand-in.");
+        public global::Esprit.SimulationSolid AddExtrusion(string Name, EspritConstants.espSimSolidType Type, global::Esprit.IGraphicObject Profile, double TopZ, double BottomZ, object ParentStock) => throw new NotSupportedException("ISimulation.AddExtrusion is not done by the CAM host stand-in.");
+        public global::Esprit.SimulationSolid AddRevolution(string Name, EspritConstants.espSimSolidType Type, global::Esprit.IGraphicObject Profile, Esprit.Segment Centerline, object ParentStock) => throw new NotSupportedException("ISimulation.AddRevolution is not done by the CAM host stand-in.");
+        public global::Esprit.SimulationSolid AddSolidModel(string Name, EspritConstants.espSimSolidType Type, object Part, object ParentStock) => throw new NotSupportedException("ISimulation.AddSolidModel is not done by the CAM host stand-in.");
+        public global::Esprit.SimulationSolid AddSTLModel(string Name, EspritConstants.espSimSolidType Type, string Path, global::Esprit.Point Point1, object ParentStock) => throw new NotSupportedException("ISimulation.AddSTLModel is not done by the CAM host stand-in.");
+        public void Remove(object Index) => throw new NotSupportedException("ISimulation.Remove is not done by the CAM host stand-in.");
+        public void ExportMachineSetupToSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ExportMachineSetupToSimulation is not done by the CAM host stand-in.");
+        public void ExportSimulationSolidsToSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ExportSimulationSolidsToSimulation is not done by the CAM host stand-in.");
+        public void ExportAllToolsToSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ExportAllToolsToSimulation is not done by the CAM host stand-in.");
+        public void ExportToolToSimulation(object Simulation, object Tool) => throw new NotSupportedException("ISimulation.ExportToolToSimulation is not done by the CAM host stand-in.");
+        public void ActivateCustomSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ActivateCustomSimulation is not done by the CAM host stand-in.");
+        public void GenerateImages(string FileDirectory, string FilePrefix, EspritConstants.espImageFormatType Format, int Width, int Height) => throw new NotSupportedException("ISimulation.GenerateImages is not done by the CAM host stand-in.");
+        public void SectionStock(EspritConstants.espSimSectionStockType Type) => throw new NotSupportedException("ISimulation.SectionStock is not done by the CAM host stand-in.");
+        public void ShowSlugRemovalDialog() => throw new NotSupportedException("ISimulation.ShowSlugRemovalDialog is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSolid
+    {
+        public Array LineIntersect(IComLine Line) => throw new NotSupportedException("ISolid.LineIntersect is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSolids
+    {
+        public object get_SolidEntity(int Tag) => throw new NotSupportedException("ISolids.get_SolidEntity is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostToolBarControl
+    {
+        public void SetBitmap(string SmallBitmap, string LargeBitmap) => throw new NotSupportedException("IToolBarControl.SetBitmap is not done by the CAM host stand-in.");
+        public void GetBitmap(out string SmallBitmap, out string LargeBitmap) => throw new NotSupportedException("IToolBarControl.GetBitmap is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostToolPath
+    {
+        public Array ItemCopyArray(int Index, int NumberOfItems) => throw new NotSupportedException("IToolPath.ItemCopyArray is not done by the CAM host stand-in.");
+        public void AddArray(ref Array pVal) => throw new NotSupportedException("IToolPath.AddArray is not done by the CAM host stand-in.");
+        public void InsertArray(int Index, ref Array pVal) => throw new NotSupportedException("IToolPath.InsertArray is not done by the CAM host stand-in.");
+        public void ReplaceArray(int Index, ref Array pVal) => throw new NotSupportedException("IToolPath.ReplaceArray is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostVectorVisualAttribute
+    {
+        public uint Color { get; set; }
+        public bool Enabled { get; set; }
+        public bool Reversed { get; set; }
+    }
+
+    public partial class HostVisualAttribute
+    {
+        public void SetCacheUVW(IComPoint Po, IComVector ComVectorU, IComVector ComVectorV, IComVector ComVectorW) => throw new NotSupportedException("IVisualAttribute.SetCacheUVW is not done by the CAM host stand-in.");
+        public bool HasCachedUVW(out IComPoint Po, out IComVector ComVectorU, out IComVector ComVectorV, out IComVector ComVectorW) => throw new NotSupportedException("IVisualAttribute.HasCachedUVW is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostWorkCoordinate
+    {
+        public void Save(string File) => throw new NotSupportedException("IWorkCoordinate.Save is not done by the CAM host stand-in.");
+        public global::Esprit.ESPPLANE get_WorkPlane() => throw new NotSupportedException("IWorkCoordinate.get_WorkPlane is not done by the CAM host stand-in.");
+        public void set_WorkPlane(ref global::Esprit.ESPPLANE pVal) => throw new NotSupportedException("IWorkCoordinate.set_WorkPlane is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostWorkCoordinates
+    {
+        public Array Open(string File) => throw new NotSupportedException("IWorkCoordinates.Open is not done by the CAM host stand-in.");
+        public void Save(ref Array pVal, string File) => throw new NotSupportedException("IWorkCoordinates.Save is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostZebraParameters
+    {
+        public uint Color1 { get; set; }
+        public uint Color2 { get; set; }
+        public double Resolution { get; set; }
+        public double StripWidth { get; set; }
+    }
+
+}

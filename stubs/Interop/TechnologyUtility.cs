@@ -1,0 +1,275 @@
+// Stand-in for the CAM host's technology utility (ValvaFen.TechnologyUtility): creates
+// technologies (with the defaults found in the technology data folder), tells tools from
+// operations, opens and saves process (.prc) and tool (.etl) files, and raises the technology
+// page's events. The files are XML of this stand-in's own:
+//   <Technologies><Technology Type= Unit= Name= Caption= PostCode= Category= Id=>
+//     <Parameter ClCode= Name= Caption= CodeType= Source= Expression= Hidden= Locked=
+//                InternalLocked= LockValue= Value= /> ...
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Xml.Linq;
+using EspritConstants;
+
+namespace ValvaFen
+{
+    public partial class TechnologyUtilityClass : TechnologyUtility
+    {
+        private static readonly CultureInfo Inv = CultureInfo.InvariantCulture;
+
+        // The folder with one defaults file per technology type and unit: <Type>_<unit>.prc.
+        public static string DefaultsFolder { get; set; } = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Technology");
+
+        public ITechnology CurrentEditTechnology { get; set; }
+        public bool TechPageShowCustomTab { get; set; }
+        public object UTechno { get; set; }
+
+        internal static TechnologyClass DefaultsOf(espTechnologyType type, espUnitType unit)
+        {
+            var file = Path.Combine(DefaultsFolder, type + "_" + (unit == espUnitType.espInch ? "inch" : "metric") + ".prc");
+            return File.Exists(file) ? Read(file).FirstOrDefault() : null;
+        }
+
+        public ITechnology CreateTechnology(espTechnologyType TechnologyType, espUnitType Unit)
+        {
+            var t = new TechnologyClass(TechnologyType, Unit);
+            var d = DefaultsOf(TechnologyType, Unit);
+            if (d != null)
+            {
+                d.CopyTo(t, false);
+                t.Id = Guid.NewGuid().ToString("B");
+            }
+            t.ToolStyle = ToolTypeFromTechnologyType(TechnologyType);
+            return t;
+        }
+
+        // Tools are the technology types named espTool..., and the few tool types named ...Tool.
+        public bool IsTool(espTechnologyType TechnologyType)
+        {
+            var n = TechnologyType.ToString();
+            return n.StartsWith("espTool", StringComparison.Ordinal) || n.EndsWith("Tool", StringComparison.Ordinal);
+        }
+
+        private static readonly (string, espToolType)[] ToolNames =
+        {
+            ("BallMill", espToolType.espTTypeSphereMill), ("BullNose", espToolType.espTTypeBullNoseMill),
+            ("FaceMill", espToolType.espTTypeFaceMill), ("BoringBar", espToolType.espTTypeBoringBar),
+            ("UndercutMill", espToolType.espTTypeUndercutMill), ("ChamferMill", espToolType.espTTypeTchlChamferer),
+            ("ThreadMill", espToolType.espTTypeTchlThread), ("Reamer", espToolType.espTTypeTchlReamer),
+            ("Tap", espToolType.espTTypeTchlTap), ("CenterDrill", espToolType.espTTypeDrillMill),
+            ("Drill", espToolType.espTTypeDrill), ("Mill", espToolType.espTTypeMill),
+        };
+
+        public espToolType ToolTypeFromTechnologyType(espTechnologyType TechnologyType)
+        {
+            var n = TechnologyType.ToString();
+            foreach (var (key, type) in ToolNames)
+                if (n.IndexOf(key, StringComparison.Ordinal) >= 0)
+                    return type;
+            return espToolType.espTTypeMill;
+        }
+
+        public espTechnologyType TechnologyTypeFromToolType(object ToolType)
+        {
+            var tt = (espToolType)Convert.ToInt32(ToolType, Inv);
+            foreach (espTechnologyType t in Enum.GetValues(typeof(espTechnologyType)))
+                if (IsTool(t) && t.ToString().StartsWith("espToolMill", StringComparison.Ordinal) && ToolTypeFromTechnologyType(t) == tt)
+                    return t;
+            return espTechnologyType.espToolMillEndMill;
+        }
+
+        // A lathe operation takes lathe tools, a mill operation mill tools.
+        public bool IsToolValidForOperation(espTechnologyType OperationType, espToolType ToolType, object Tool)
+        {
+            if (!(Tool is ITechnology t) || !IsTool(t.TechnologyType))
+                return false;
+            bool latheOp = OperationType.ToString().IndexOf("Lathe", StringComparison.Ordinal) >= 0 && OperationType.ToString().IndexOf("LatheMill", StringComparison.Ordinal) < 0;
+            bool latheTool = t.TechnologyType.ToString().StartsWith("espToolLathe", StringComparison.Ordinal);
+            return latheOp == latheTool;
+        }
+
+        public bool IsToolValid(object Tool, object Technology, int ClCode)
+        {
+            var op = Technology as ITechnology;
+            return Tool is ITechnology t && IsTool(t.TechnologyType) && (op == null || IsToolValidForOperation(op.TechnologyType, ToolTypeFromTechnologyType(t.TechnologyType), Tool));
+        }
+
+        // The depth a drill reaches the chamfer diameter at: from its point angle parameter.
+        public double GetDrillChamferDepth(object Tool, object Angle)
+        {
+            if (!(Tool is TechnologyClass t))
+                return 0;
+            var p = t.List.FirstOrDefault(x => x.TechnologyCodeType == espTechnologyCodeType.espTechCodeIsDrillPointAngle);
+            double diameter = Convert.ToDouble(Angle, Inv);
+            if (p == null || diameter <= 0)
+                return 0;
+            double angle = Convert.ToDouble(p.Value, Inv) * Math.PI / 180;
+            return angle <= 0 || angle >= Math.PI ? 0 : diameter / 2 / Math.Tan(angle / 2);
+        }
+
+        // Thread passes of equal chip area: the n-th pass reaches FirstDepth * sqrt(n), no pass
+        // shallower than LastDepth apart. An infeed of 4 (none) gives no passes.
+        public int ComputeThreadPassNumberFromStartDepth(int InfeedType, double Depth, double LastDepth, double FirstDepth)
+        {
+            if (InfeedType == 4 || FirstDepth <= 0 || Depth <= 0)
+                return 0;
+            int n = (int)Math.Ceiling(Depth * Depth / (FirstDepth * FirstDepth) - 1e-9);
+            while (n > 1 && LastDepth > 0 && Depth - FirstDepth * Math.Sqrt(n - 1) < LastDepth)
+                n--;
+            return Math.Max(1, n);
+        }
+
+        public double ComputeThreadStartDepthFromPassNumber(int InfeedType, double Depth, double LastDepth, int Passes)
+        {
+            if (InfeedType == 4 || Passes <= 0 || Depth <= 0)
+                return 0;
+            return Depth / Math.Sqrt(Passes);
+        }
+
+        public stdole.IPictureDisp Icon(espTechnologyType TechnologyType, bool IsDirty, int Size)
+        {
+            return new CamHost.HostPicture(Size, Size, true);
+        }
+
+        public EDMMACHINEDATA GetEdmMachineData(object Technology, int ClCode)
+        {
+            var data = new EDMMACHINEDATA();
+            if (Technology is ITechnology t && t.HasClCode(ClCode))
+                data.FileName = Convert.ToString(t[ClCode].Value, Inv);
+            return data;
+        }
+
+        public Array OpenProcess(string FileName)
+        {
+            var techs = Read(FileName);
+            foreach (var t in techs)
+                AfterOpenTechnologyFile?.Invoke(t, FileName);
+            return techs.Cast<ITechnology>().ToArray();
+        }
+
+        // Saves one technology or a list of them.
+        public void SaveProcess(object Technologies, string FileName)
+        {
+            var list = new List<TechnologyClass>();
+            if (Technologies is TechnologyClass one)
+                list.Add(one);
+            else
+                foreach (var o in (IEnumerable)Technologies)
+                    list.Add((TechnologyClass)o);
+            Write(list, FileName);
+        }
+
+        // The technology editor: the add-in that handles OnEdit edits; it answers its result code.
+        public int Edit(object Technology, int hWnd, espTechEditType TechEditType)
+        {
+            bool handled = false;
+            int result = 0;
+            FireOnEdit(Technology, TechEditType, ref handled, ref result);
+            return result;
+        }
+
+        public void FireOnEdit(object Technology, espTechEditType TechEditType, ref bool Override, ref int ResultCode)
+        {
+            CurrentEditTechnology = Technology as ITechnology;
+            OnEdit?.Invoke(Technology, TechEditType, ref Override, ref ResultCode);
+            ib_OnEdit?.Invoke(Technology, TechEditType, ref Override, ref ResultCode);
+        }
+
+        public void FireTechnologyDefaults(object Technology)
+        {
+            OnGetDefaults?.Invoke(Technology);
+            ib_OnGetDefaults?.Invoke(Technology);
+        }
+
+        internal static XDocument ToXml(IEnumerable<TechnologyClass> techs)
+        {
+            var root = new XElement("Technologies");
+            foreach (var t in techs)
+            {
+                var e = new XElement("Technology",
+                    new XAttribute("Type", (int)t.TechnologyType),
+                    new XAttribute("Unit", (int)t.Unit),
+                    new XAttribute("Name", t.Name ?? ""),
+                    new XAttribute("Caption", t.Caption ?? ""),
+                    new XAttribute("PostCode", t.PostCode ?? ""),
+                    new XAttribute("Category", t.Category),
+                    new XAttribute("Id", t.Id ?? ""));
+                foreach (var p in t.List)
+                    e.Add(new XElement("Parameter",
+                        new XAttribute("ClCode", p.ClCode),
+                        new XAttribute("Name", p.Name ?? ""),
+                        new XAttribute("Caption", p.Caption ?? ""),
+                        new XAttribute("CodeType", (int)p.TechnologyCodeType),
+                        new XAttribute("Source", (int)p.Source),
+                        new XAttribute("Expression", p.Expression ?? ""),
+                        new XAttribute("Hidden", p.Hidden),
+                        new XAttribute("Locked", p.Locked),
+                        new XAttribute("InternalLocked", p.InternalLocked),
+                        new XAttribute("LockValue", p.LockValue),
+                        p.Value == null ? null : new XAttribute("Value", Convert.ToString(p.Value, Inv))));
+                root.Add(e);
+            }
+            return new XDocument(root);
+        }
+
+        internal static TechnologyClass[] FromXml(XDocument doc)
+        {
+            var list = new List<TechnologyClass>();
+            foreach (var e in doc.Root.Elements("Technology"))
+            {
+                var t = new TechnologyClass((espTechnologyType)(int)e.Attribute("Type"), (espUnitType)(int)e.Attribute("Unit"))
+                {
+                    Name = (string)e.Attribute("Name"),
+                    Caption = (string)e.Attribute("Caption"),
+                    PostCode = (string)e.Attribute("PostCode") ?? "",
+                    Category = (int?)e.Attribute("Category") ?? 0,
+                    Id = (string)e.Attribute("Id") ?? Guid.NewGuid().ToString("B"),
+                };
+                foreach (var pe in e.Elements("Parameter"))
+                {
+                    var p = new ParameterClass((int)pe.Attribute("ClCode"), (espTechnologyCodeType)(int)pe.Attribute("CodeType"), (string)pe.Attribute("Name"))
+                    {
+                        Technology = t,
+                        Caption = (string)pe.Attribute("Caption"),
+                        Source = (espTechItemSourceType)(int)pe.Attribute("Source"),
+                        Expression = (string)pe.Attribute("Expression") ?? "",
+                        Hidden = (bool?)pe.Attribute("Hidden") ?? false,
+                        Locked = (bool?)pe.Attribute("Locked") ?? false,
+                        InternalLocked = (bool?)pe.Attribute("InternalLocked") ?? false,
+                        LockValue = (bool?)pe.Attribute("LockValue") ?? false,
+                    };
+                    var v = pe.Attribute("Value");
+                    if (v != null)
+                        p.SetQuietly(v.Value);
+                    t.List.Add(p);
+                }
+                t.ToolStyle = new TechnologyUtilityClass().ToolTypeFromTechnologyType(t.TechnologyType);
+                list.Add(t);
+            }
+            return list.ToArray();
+        }
+
+        internal static TechnologyClass[] Read(string file)
+        {
+            return FromXml(XDocument.Load(file));
+        }
+
+        internal static void Write(IEnumerable<TechnologyClass> techs, string file)
+        {
+            ToXml(techs).Save(file);
+        }
+
+        // Raises the technology page's events, as the host does.
+        public void RaiseConfig(bool RetrieveData, ref bool ShowIcon, ref bool ShowCustom, ref bool ShowExprBuilderBtn)
+        {
+            OnConfig?.Invoke(RetrieveData, ref ShowIcon, ref ShowCustom, ref ShowExprBuilderBtn);
+            ib_OnConfig?.Invoke(RetrieveData, ref ShowIcon, ref ShowCustom, ref ShowExprBuilderBtn);
+        }
+
+        public void RaiseInitializeComplete(object Technology) => OnInitializeComplete?.Invoke(Technology);
+        public void RaiseShutdown(object Technology, int ResultCode) => OnShutdown?.Invoke(Technology, ResultCode);
+    }
+}
