@@ -646,7 +646,7 @@ namespace Infragistics.Win.UltraWinGrid
             switch (c)
             {
                 case Change.Paint: elementsDirty = true; if (view != null) view.Invalidate(); return;
-                case Change.Sort: ResortAll(); rowsDirty = true; columnsDirty = true; break;
+                case Change.Sort: ResortAll(); rowsDirty = true; break;
                 case Change.Filter: rowsDirty = true; break;
                 case Change.Rows: rowsDirty = true; break;
                 case Change.Columns: columnsDirty = true; break;
@@ -701,7 +701,7 @@ namespace Infragistics.Win.UltraWinGrid
                     rows.Load(rootList);
                 listDirty = false;
                 if (columnsDirty) SyncColumns();
-                if (rowsDirty || columnsDirty) SyncRows();
+                if (rowsDirty) SyncRows();
                 rowsDirty = columnsDirty = false;
                 groupBox.Visible = IsGroupByActive && !layout.GroupByBox.Hidden;
                 groupBox.Invalidate();
