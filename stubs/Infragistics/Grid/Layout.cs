@@ -310,6 +310,9 @@ namespace Infragistics.Win.UltraWinGrid
             set { colHeadersVisible = value ? DefaultableBoolean.True : DefaultableBoolean.False; Changed(Change.Columns); }
         }
         public bool HeaderVisible { get; set; }
+        /// <summary>The band's caption header; it is not shown here, so its height is 0 unless made visible.</summary>
+        public BandHeader Header { get { return header ?? (header = new BandHeader(this)); } }
+        private BandHeader header;
         public string AddButtonCaption { get; set; }
         public int Indentation { get; set; }
         public int IndentationDefault { get { return 16; } }
@@ -562,6 +565,25 @@ namespace Infragistics.Win.UltraWinGrid
         internal HAlign CellHAlign { get { return cellHAlign; } set { cellHAlign = value; } }
 
         public override string ToString() { return Key; }
+    }
+
+    /// <summary>The caption header of a band.</summary>
+    public class BandHeader
+    {
+        private readonly UltraGridBand band;
+        internal BandHeader(UltraGridBand band) { this.band = band; }
+        public string Caption { get; set; }
+        public Appearance Appearance { get { return appearance ?? (appearance = new Appearance()); } set { appearance = value; } }
+        private Appearance appearance;
+        public int Height
+        {
+            get
+            {
+                if (!band.HeaderVisible) return 0;
+                var g = band.Layout != null ? band.Layout.Grid : null;
+                return g == null ? 20 : g.HeaderHeight;
+            }
+        }
     }
 
     /// <summary>The header of a column.</summary>
