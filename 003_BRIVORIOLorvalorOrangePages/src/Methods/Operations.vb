@@ -281,7 +281,8 @@ Namespace Methods
             If (System.IO.File.Exists(fName)) Then
 
                 Try
-                    Dim reader As XmlTextReader = New XmlTextReader(fName)
+                    ' Closed at the end, so that the file can be saved again while the pages are open.
+                    Using reader As XmlTextReader = New XmlTextReader(fName)
                     ' No resolver, so DTDs or external entities named in the file are not fetched.
                     reader.XmlResolver = Nothing
                     reader.ReadToFollowing("SequenceCuts")
@@ -329,6 +330,7 @@ Namespace Methods
                         returnCTCutList.Add(ctCutData)
 
                     Loop While reader.ReadToFollowing("Cut")
+                    End Using
 
                 Catch ex As Exception
                     success = False
@@ -337,8 +339,8 @@ Namespace Methods
                 ' On failure the cuts read before the error are still returned, and inParams is
                 ' already filled.
                 If Not (success) Then
-                    MessageBox.Show(mGlobalRes.SeylSpecRes.Item("FileProcessingError"),
-                                        mGlobalRes.SeylSpecRes.Item("LorvalorOrangeDatabase"),
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("FileProcessingError"),
+                                        mGlobalRes.SeylSpecRes("LorvalorOrangeDatabase"),
                                         MessageBoxButtons.OK,
                                         MessageBoxIcon.Error)
                 End If
