@@ -100,7 +100,7 @@ namespace Infragistics.Win.UltraWinTabbedMdi
             {
                 if (parent != null) { parent.MdiChildActivate -= OnChildActivate; parent.Controls.Remove(strip); }
                 parent = value;
-                if (parent != null) { parent.MdiChildActivate += OnChildActivate; Attach(); }
+                if (parent != null) { parent.MdiChildActivate += OnChildActivate; parent.Load += (s, e) => { Attach(); Sync(); }; Attach(); }
             }
         }
 
@@ -136,9 +136,19 @@ namespace Infragistics.Win.UltraWinTabbedMdi
             Sync();
         }
 
+        private MdiClient client;
+
         private void Attach()
         {
             if (parent == null) return;
+            // Children shown in the MDI area get their tab as they come (not every platform
+            // raises MdiChildActivate for them).
+            var c = parent.Controls.OfType<MdiClient>().FirstOrDefault();
+            if (c != null && c != client)
+            {
+                client = c;
+                c.ControlAdded += (s, e) => { var f = e.Control as Form; if (f != null) { TabOf(f); if (parent.IsHandleCreated) parent.BeginInvoke((Action)Sync); } };
+            }
             if (enabled && !parent.Controls.Contains(strip)) { parent.Controls.Add(strip); strip.BringToFront(); }
             strip.Visible = enabled && order.Count > 0;
         }
@@ -154,6 +164,8 @@ namespace Infragistics.Win.UltraWinTabbedMdi
                 f.FormClosing += OnChildClosing;
                 f.FormClosed += OnChildClosed;
                 f.TextChanged += (s, e) => strip.Invalidate();
+                f.Activated += (s, e) => { if (parent.ActiveMdiChild == f) OnChildActivate(parent, EventArgs.Empty); };
+                f.VisibleChanged += (s, e) => { Attach(); strip.Invalidate(); };
                 var h = InitializeTab;
                 if (h != null) h(this, new MdiTabEventArgs(t));
             }
@@ -167,9 +179,20 @@ namespace Infragistics.Win.UltraWinTabbedMdi
             return a == null ? null : Util.ResolveImage(a.Image, ImageList);
         }
 
+        private Form lastActive;
+        private bool inActivate, inSync;
+
         private void OnChildActivate(object sender, EventArgs e)
         {
             var f = parent.ActiveMdiChild;
+            if (inActivate || f == lastActive) { strip.Invalidate(); return; }
+            inActivate = true;
+            try { Activated(f); } finally { inActivate = false; }
+        }
+
+        private void Activated(Form f)
+        {
+            lastActive = f;
             if (f != null)
             {
                 var t = TabOf(f);
@@ -207,6 +230,7 @@ namespace Infragistics.Win.UltraWinTabbedMdi
             var f = (Form)sender;
             MdiTab t;
             if (!tabs.TryGetValue(f, out t)) return;
+            if (lastActive == f) lastActive = null;
             tabs.Remove(f);
             order.Remove(f);
             var h = TabClosed;
@@ -219,7 +243,13 @@ namespace Infragistics.Win.UltraWinTabbedMdi
         /// <summary>Tabbed: the children fill the MDI area; grouped: they are tiled.</summary>
         private void Sync()
         {
-            if (parent == null) return;
+            if (parent == null || inSync) return;
+            inSync = true;
+            try { SyncCore(); } finally { inSync = false; }
+        }
+
+        private void SyncCore()
+        {
             foreach (var f in parent.MdiChildren) TabOf(f);
             Attach();
             if (!enabled) return;

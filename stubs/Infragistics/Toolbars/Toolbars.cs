@@ -571,7 +571,7 @@ namespace Infragistics.Win.UltraWinToolbars
             rebuildPending = false;
             if (container == null || initLevel > 0) return;
             built = true;
-            foreach (var list in items.Values) foreach (var it in list) it.Dispose();
+            foreach (var list in items.Values.ToList()) foreach (var it in list.ToList()) it.Dispose();
             items.Clear();
             foreach (UltraToolbar tb in toolbars)
             {
