@@ -694,7 +694,7 @@ namespace Infragistics.Win.UltraWinToolbars
             var form = container as Form;
             if (form == null || !form.IsMdiContainer) return;
             var children = form.MdiChildren;
-            if (children.Length > 0 && into.Count > 0) into.Add(new ToolStripSeparator());
+            if (children.Length > 0 && into.Count > 0 && !(into[into.Count - 1] is ToolStripSeparator)) into.Add(new ToolStripSeparator());
             int i = 1;
             foreach (var child in children)
             {

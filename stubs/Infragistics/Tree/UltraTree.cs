@@ -342,8 +342,8 @@ namespace Infragistics.Win.UltraWinTree
         {
             var t = Control;
             bool sel = t != null && t.SelectedNodes.Contains(this);
-            BackColor = sel ? SystemColors.Highlight : Color.Empty;
-            ForeColor = sel ? SystemColors.HighlightText : Color.Empty;
+            BackColor = sel ? SystemColors.Highlight : t != null ? t.BackColor : Color.Empty;
+            ForeColor = sel ? SystemColors.HighlightText : t != null ? t.ForeColor : Color.Empty;
         }
 
         internal void ApplyImage()
