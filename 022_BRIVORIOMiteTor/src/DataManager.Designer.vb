@@ -46,9 +46,9 @@ Partial Class DataManager
         Me.ResumeLayout(False)
     End Sub
 
-    Private WithEvents treeView1 As System.Windows.Forms.TreeView
-    Private WithEvents panelSelection As System.Windows.Forms.Panel
-    Private WithEvents buttonOk As System.Windows.Forms.Button
-    Private WithEvents buttonCancel As System.Windows.Forms.Button
+    Friend WithEvents treeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents panelSelection As System.Windows.Forms.Panel
+    Friend WithEvents buttonOk As System.Windows.Forms.Button
+    Friend WithEvents buttonCancel As System.Windows.Forms.Button
     Friend WithEvents aei As AddItem = Nothing
 End Class
