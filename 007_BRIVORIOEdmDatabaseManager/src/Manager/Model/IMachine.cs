@@ -1,6 +1,5 @@
 using System.Collections.Generic;
 using System.ComponentModel;
-using BRIVORIO.EdmDatabaseManager.Manager.Model.Implementation ;
 
 namespace BRIVORIO.EdmDatabaseManager.Manager.Model
 {

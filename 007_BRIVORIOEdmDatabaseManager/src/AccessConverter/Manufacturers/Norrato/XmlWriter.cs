@@ -5,7 +5,6 @@ using System.Linq;
 using System.Xml;
 using System.Xml.Linq;
 using BRIVORIO.EdmDatabaseManager.Properties;
-using BRIVORIO.HelperLibrary;
 
 namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
 {

@@ -1,4 +1,3 @@
-using BRIVORIO.EdmDatabaseManager.Manager.Enum;
 using System.Collections.Generic;
 using BRIVORIO.EdmDatabaseManager.Manager.View;
 using BRIVORIO.EdmDatabaseManager.Manager.ViewModel;
