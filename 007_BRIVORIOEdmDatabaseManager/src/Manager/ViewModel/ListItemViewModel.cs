@@ -38,9 +38,12 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.ViewModel
             get { return ListItem.ListItems.Count > 0 ? ListItem.ListItems[0].Header : ListItem.Header; }
         }
 
+        /// <summary>
+        /// The translated name of the level's values.
+        /// </summary>
         public string HeaderCaption
         {
-            get { return ListItem.HeaderCaption; }
+            get { return ListItem.ListItems.Count > 0 ? ListItem.ListItems[0].HeaderCaption : ListItem.HeaderCaption; }
         }
 
         public string DisplayName

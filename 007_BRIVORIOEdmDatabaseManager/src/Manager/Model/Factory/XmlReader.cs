@@ -658,6 +658,12 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.Model.Factory
                 return Resources[key];
             }
 
+            // A key the language lacks takes its en-US text.
+            if (FallbackResources.ContainsKey(key))
+            {
+                return FallbackResources[key];
+            }
+
             // Untranslated keys are shown as they are, e.g. Diameter stays Diameter.
             return key;
         }
