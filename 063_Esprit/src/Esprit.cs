@@ -346,7 +346,7 @@ namespace Esprit
     [ComImport]
     [Guid("9098CCF7-8A0C-4F9D-8276-644BA9112216")]
     [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
-    public interface ICustomMachineAxes : IEnumerable
+    public partial interface ICustomMachineAxes : IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]

@@ -11,7 +11,7 @@ namespace Esprit
   [Guid("5EA6E570-9CA8-4FA9-8ABE-EE03CBF6F1D8")]
   [ComImport]
   [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
-  public interface IWindow
+  public partial interface IWindow
   {
     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
     [DispId(10)]

@@ -12,7 +12,7 @@ namespace Esprit
   [Guid("0426E912-B61D-42BF-AA6D-A4344CEFFECE")]
   [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
   [ComImport]
-  public interface IWindows : IEnumerable
+  public partial interface IWindows : IEnumerable
   {
     [return: MarshalAs(UnmanagedType.Interface)]
     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

@@ -165,6 +165,7 @@ namespace Esprit
         extern string INCOutput.NCFileExtension { get; set; }
         extern string INCOutput.NCFileFolder { get; set; }
         extern string INCOutput.NCFileName { get; set; }
+        extern string[] INCOutput.PostProcessorFileNames { get; }
     }
 
     // 063_Esprit/src/Esprit1.cs
@@ -335,17 +336,17 @@ namespace Esprit
         public virtual extern event _IApplicationEvents_OnErrorEventHandler OnError;
         public virtual extern event _IApplicationEvents_OnMessageBoxEventHandler OnMessageBox;
         extern EspritCommands.AddIn IDualApplication.AddIn { get; }
-        extern int IDualApplication.CommandProcessingState { get; }
         extern Configuration IDualApplication.Configuration { get; }
         extern Document IDualApplication.Document { get; }
         extern int IDualApplication.HWND { get; }
         extern EspritMenus.Menus IDualApplication.Menus { get; }
         extern IOutputWindow IDualApplication.OutputWindow { get; }
         extern string IDualApplication.Path { get; }
-        extern bool IDualApplication.Processing { get; }
         extern ProjectManager IDualApplication.ProjectManager { get; }
         extern string IDualApplication.TempDir { get; }
         extern ToolBars IDualApplication.ToolBars { get; }
+        extern int IDualApplication.CommandProcessingState { get; set; }
+        extern bool IDualApplication.Processing { get; set; }
     }
 
     // 063_Esprit/src/Interop.Esprit.2.cs
@@ -377,6 +378,7 @@ namespace Esprit
         extern int ICadFile.Identity { get; }
         extern CadFile ICadFile.Parent { get; }
         extern espCadFileStatus ICadFile.Status { get; }
+        extern Array CadFile.this[bool IncludeChildren] { get; }
     }
 
     // 063_Esprit/src/Interop.Esprit.2.cs
@@ -591,6 +593,8 @@ namespace Esprit
         extern string IToolBarControl.HelpString { get; set; }
         extern string IToolBarControl.Name { get; set; }
         extern string IToolBarControl.ScreenTip { get; set; }
+        extern int IToolBarControl.Command { get; }
+        extern espToolBarControl IToolBarControl.Type { get; }
     }
 
     // 063_Esprit/src/ToolBarsClass.cs

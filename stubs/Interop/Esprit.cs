@@ -70,8 +70,8 @@ namespace Esprit
         ToolBars ToolBars { get; }
         EspritMenus.Menus Menus { get; }
         EspritCommands.AddIn AddIn { get; }
-        bool Processing { get; }
-        int CommandProcessingState { get; }
+        bool Processing { get; set; }
+        int CommandProcessingState { get; set; }
         void Quit();
         Document Open([In, MarshalAs(UnmanagedType.BStr)] string FileName, [In, Optional, MarshalAs(UnmanagedType.Struct)] object Val);
         void RunCommand([In, MarshalAs(UnmanagedType.Struct)] object Command);
@@ -119,7 +119,7 @@ namespace Esprit
         GroupDisplay GroupDisplay { get; }
         FeatureRecognition FeatureRecognition { get; }
         GUI GUI { get; }
-        Windows Windows { get; }
+        IWindows Windows { get; }
         Simulation Simulation { get; }
         NCCode NCCode { get; }
         TechnologyCuttingDatabase TechnologyCuttingDatabase { get; }
@@ -189,6 +189,7 @@ namespace Esprit
     public interface IFeatureChain : IFeature
     {
         int Count { get; }
+        object this[object Index] { get; }
         double DraftAngle { get; set; }
         bool Through { get; set; }
         Point LeadInPoint { get; set; }
@@ -223,7 +224,11 @@ namespace Esprit
     public interface ArrowedObjects : IArrowedObjects { }
     public interface CadFeature : ICadFeature { }
     public interface CadFeatures : ICadFeatures { }
-    public interface CadFile : ICadFile { }
+    public interface CadFile : ICadFile
+    {
+        [System.Runtime.CompilerServices.IndexerName("SolidIds")]
+        Array this[bool IncludeChildren] { get; }
+    }
     public interface CadFiles : ICadFiles, _ICadFilesEvents_Event { }
     public interface Circle : ICircle { }
     public interface Circles : ICircles { }
@@ -338,7 +343,6 @@ namespace Esprit
     public interface VisualAttribute : IVisualAttribute { }
     public interface VisualAttributes : IVisualAttributes { }
     public interface Window : IWindow { }
-    public interface Windows : IWindows { }
     public interface Layers : ILayers { }
     public interface Planes : IPlanes { }
     public interface Segments : ISegments { }

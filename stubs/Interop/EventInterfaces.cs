@@ -409,7 +409,7 @@ namespace ValvaFen
         event _ITechnologyEvents_OnGetToolEventHandler OnGetTool;
         event _ITechnologyEvents_OnSetToolEventHandler OnSetTool;
     }
-    public delegate void _ITechnologyUtilityEvents_OnGetToolsEventHandler(object pIDispatch, ref System.Array Tools);
+    public delegate void _ITechnologyUtilityEvents_OnGetToolsEventHandler(object pIDispatch, int ClCode, ref System.Array Tools);
     public delegate void _ITechnologyUtilityEvents_OnGetMaterialsEventHandler(object pIDispatch, ref System.Array Materials);
     public delegate void _ITechnologyUtilityEvents_OnGetTurretsEventHandler(object pIDispatch, ref System.Array Turrets);
     public delegate void _ITechnologyUtilityEvents_OnGetStationsEventHandler(object pIDispatch, string Turret, ref System.Array Stations);
@@ -426,7 +426,7 @@ namespace ValvaFen
     public delegate void _ITechnologyUtilityEvents_OnExpressionBuilderEventHandler(int ClCode, ref string Expr);
     public delegate void _ITechnologyUtilityEvents_OnFileDirectoryEventHandler(ref string Directory);
     public delegate void _ITechnologyUtilityEvents_OnExpressionDebugEventHandler(int ClCode, ref string Expr);
-    public delegate void _ITechnologyUtilityEvents_AfterOpenTechnologyFileEventHandler(object Technology, string FileName);
+    public delegate void _ITechnologyUtilityEvents_AfterOpenTechnologyFileEventHandler(object Technology);
     public delegate void _ITechnologyUtilityEvents_OnGetSteadyRestsEventHandler(object pIDispatch, ref System.Array SteadyRests);
     public delegate void _ITechnologyUtilityEvents_OnGetDefaultCaptionsEventHandler(object pIDispatch, ref System.Array Captions);
     public delegate void _ITechnologyUtilityEvents_OnGetMachineModeEventHandler(object pIDispatch, ref EspritConstants.espMachiningMode MachineMode);
@@ -437,7 +437,7 @@ namespace ValvaFen
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _ITechnologyUtilityEvents
     {
-        void OnGetTools(object pIDispatch, ref System.Array Tools);
+        void OnGetTools(object pIDispatch, int ClCode, ref System.Array Tools);
         void OnGetMaterials(object pIDispatch, ref System.Array Materials);
         void OnGetTurrets(object pIDispatch, ref System.Array Turrets);
         void OnGetStations(object pIDispatch, string Turret, ref System.Array Stations);
@@ -454,7 +454,7 @@ namespace ValvaFen
         void OnExpressionBuilder(int ClCode, ref string Expr);
         void OnFileDirectory(ref string Directory);
         void OnExpressionDebug(int ClCode, ref string Expr);
-        void AfterOpenTechnologyFile(object Technology, string FileName);
+        void AfterOpenTechnologyFile(object Technology);
         void OnGetSteadyRests(object pIDispatch, ref System.Array SteadyRests);
         void OnGetDefaultCaptions(object pIDispatch, ref System.Array Captions);
         void OnGetMachineMode(object pIDispatch, ref EspritConstants.espMachiningMode MachineMode);

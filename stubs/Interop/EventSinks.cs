@@ -1526,10 +1526,10 @@ namespace ValvaFen
             m_dwCookie = 0;
         }
 
-        public void OnGetTools(object pIDispatch, ref System.Array Tools)
+        public void OnGetTools(object pIDispatch, int ClCode, ref System.Array Tools)
         {
             if (m_OnGetToolsDelegate != null)
-                m_OnGetToolsDelegate(pIDispatch, ref Tools);
+                m_OnGetToolsDelegate(pIDispatch, ClCode, ref Tools);
         }
 
         public void OnGetMaterials(object pIDispatch, ref System.Array Materials)
@@ -1628,10 +1628,10 @@ namespace ValvaFen
                 m_OnExpressionDebugDelegate(ClCode, ref Expr);
         }
 
-        public void AfterOpenTechnologyFile(object Technology, string FileName)
+        public void AfterOpenTechnologyFile(object Technology)
         {
             if (m_AfterOpenTechnologyFileDelegate != null)
-                m_AfterOpenTechnologyFileDelegate(Technology, FileName);
+                m_AfterOpenTechnologyFileDelegate(Technology);
         }
 
         public void OnGetSteadyRests(object pIDispatch, ref System.Array SteadyRests)

@@ -223,7 +223,7 @@ namespace Esprit
 
     public partial interface IWorkCoordinate
     {
-        Plane Plane { get; }
+        ESPPLANE Plane { get; }
         string Name { get; set; }
         int NumberStandard { get; set; }
     }
@@ -283,6 +283,8 @@ namespace Esprit
 
     public partial interface IToolBarControl
     {
+        espToolBarControl Type { get; }
+        int Command { get; }
         string Name { get; set; }
         bool Enabled { get; set; }
         string HelpString { get; set; }
@@ -291,6 +293,7 @@ namespace Esprit
 
     public partial interface INCOutput
     {
+        string[] PostProcessorFileNames { get; }
         bool Enabled { get; set; }
         string NCFileName { get; set; }
         string NCFileFolder { get; set; }
@@ -580,7 +583,30 @@ namespace Esprit
 
     public partial interface ISimulation
     {
+        object CustomSimulationObject { get; }
         double Tolerance { get; set; }
         uint ToolHolderColor { get; set; }
+    }
+}
+
+namespace Esprit
+{
+    public partial interface IWindows
+    {
+        Window ActiveWindow { get; }
+    }
+
+    public partial interface IWindow
+    {
+        int HWND { get; }
+    }
+}
+
+namespace Esprit
+{
+    public partial interface ICustomMachineAxes
+    {
+        int Count { get; }
+        CustomMachineAxis this[object Index] { get; }
     }
 }

@@ -14,13 +14,19 @@ namespace EspritSimulation
     {
     }
 
+    [ComImport, Guid("7D2B0C11-4E53-4A8E-9C1F-2B3D4E5F6A01"), CoClass(typeof(CamHost.HostFullSimu))]
     public interface FullSimu : IFullSimu, _ISimuEvents_Event { }
     public interface Rapid3Simu : IRapid3Simu, _ISimuEvents_Event { }
     public interface Rapid45Simu : IRapid45Simu, _ISimuEvents_Event { }
     public interface SimuClamp : ISimuClamp { }
+    [ComImport, Guid("7D2B0C11-4E53-4A8E-9C1F-2B3D4E5F6A02"), CoClass(typeof(CamHost.HostSimuFixture))]
     public interface SimuFixture : ISimuFixture { }
     public interface SimuHexapodAxis : ISimuHexapodAxis { }
+    [ComImport, Guid("7D2B0C11-4E53-4A8E-9C1F-2B3D4E5F6A03"), CoClass(typeof(CamHost.HostSimuProfile))]
     public interface SimuProfile : ISimuProfile { }
+
+    [ComImport, Guid("7D2B0C11-4E53-4A8E-9C1F-2B3D4E5F6A04"), CoClass(typeof(CamHost.HostSimuTurningToolHolder))]
+    public interface SimuTurningToolHolder : ISimuToolHolder { }
     public interface SimuStock : ISimuStock { }
     public interface SimuTarget : ISimuTarget { }
     public interface SimuView : ISimuView { }

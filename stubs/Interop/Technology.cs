@@ -112,7 +112,7 @@ namespace ValvaFen
     }
 
     // A technology: its type, name and parameters by CL code, and its events.
-    public partial class TechnologyClass : Tool, Technology
+    public partial class TechnologyClass : Tool, Technology, ToolMillBullNose, ToolMillUndercutMill
     {
         internal readonly List<ParameterClass> List = new List<ParameterClass>();
 
@@ -149,6 +149,17 @@ namespace ValvaFen
                     AddClCode(498, (espTechnologyCodeType)3, "ToolID");
                 Find(498).Value = value;
             }
+        }
+
+        // The tool's dimensions, from its parameters of those names.
+        public double ToolAngle => ValueNamed("ToolAngle");
+        public double ToolDiameter => ValueNamed("ToolDiameter");
+        public double ToolRadius => ValueNamed("ToolRadius");
+
+        private double ValueNamed(string name)
+        {
+            var p = List.FirstOrDefault(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase));
+            return p == null || p.Value == null ? 0 : System.Convert.ToDouble(p.Value, CultureInfo.InvariantCulture);
         }
 
         internal ParameterClass Find(object clCode)

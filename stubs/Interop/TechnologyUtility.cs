@@ -84,11 +84,22 @@ namespace ValvaFen
         // A lathe operation takes lathe tools, a mill operation mill tools.
         public bool IsToolValidForOperation(espTechnologyType OperationType, espToolType ToolType, object Tool)
         {
+            if (Tool == null || Tool == Type.Missing)
+                return IsToolOfOperation(OperationType, ToolType);
             if (!(Tool is ITechnology t) || !IsTool(t.TechnologyType))
                 return false;
             bool latheOp = OperationType.ToString().IndexOf("Lathe", StringComparison.Ordinal) >= 0 && OperationType.ToString().IndexOf("LatheMill", StringComparison.Ordinal) < 0;
             bool latheTool = t.TechnologyType.ToString().StartsWith("espToolLathe", StringComparison.Ordinal);
             return latheOp == latheTool;
+        }
+
+        // Without a tool: whether any tool of that type suits the operation.
+        private bool IsToolOfOperation(espTechnologyType OperationType, espToolType ToolType)
+        {
+            foreach (espTechnologyType t in Enum.GetValues(typeof(espTechnologyType)))
+                if (IsTool(t) && ToolTypeFromTechnologyType(t) == ToolType && IsToolValidForOperation(OperationType, ToolType, new TechnologyClass(t, espUnitType.espMetric)))
+                    return true;
+            return false;
         }
 
         public bool IsToolValid(object Tool, object Technology, int ClCode)
@@ -142,11 +153,18 @@ namespace ValvaFen
             return data;
         }
 
+        // The machine data a wire technology refers to is the machine file named in that parameter.
+        public void SetEdmMachineData(object Technology, int ClCode, EDMMACHINEDATA Data)
+        {
+            if (Technology is ITechnology t && t.HasClCode(ClCode))
+                t[ClCode].Value = Data.FileName;
+        }
+
         public Array OpenProcess(string FileName)
         {
             var techs = Read(FileName);
             foreach (var t in techs)
-                AfterOpenTechnologyFile?.Invoke(t, FileName);
+                AfterOpenTechnologyFile?.Invoke(t);
             return techs.Cast<ITechnology>().ToArray();
         }
 

@@ -55,13 +55,14 @@ namespace ValvaFen
         void FireTechnologyDefaults([In] object Technology);
         void FireOnEdit([In] object Technology, [In] espTechEditType TechEditType, ref bool Override, ref int ResultCode);
         bool IsToolValid([In] object Tool, [In] object Technology, [In] int ClCode);
-        bool IsToolValidForOperation([In] espTechnologyType OperationType, [In] espToolType ToolType, [In] object Tool);
+        bool IsToolValidForOperation([In] espTechnologyType OperationType, [In] espToolType ToolType, [In, Optional] object Tool);
         espToolType ToolTypeFromTechnologyType([In] espTechnologyType TechnologyType);
         espTechnologyType TechnologyTypeFromToolType([In] object ToolType);
         double GetDrillChamferDepth([In] object Tool, [In] object Angle);
         int ComputeThreadPassNumberFromStartDepth([In] int InfeedType, [In] double Depth, [In] double LastDepth, [In] double FirstDepth);
         double ComputeThreadStartDepthFromPassNumber([In] int InfeedType, [In] double Depth, [In] double LastDepth, [In] int Passes);
         EDMMACHINEDATA GetEdmMachineData([In] object Technology, [In] int ClCode);
+        void SetEdmMachineData([In] object Technology, [In] int ClCode, [In] EDMMACHINEDATA Data);
     }
 
     public interface IFlyout
@@ -87,6 +88,18 @@ namespace ValvaFen
     }
 
     public interface Flyout : IFlyout { }
+
+    // A bull-nose mill: a tool with a side angle.
+    public interface ToolMillBullNose : Tool
+    {
+        double ToolAngle { get; }
+    }
+
+    public interface ToolMillUndercutMill : Tool
+    {
+        double ToolDiameter { get; }
+        double ToolRadius { get; }
+    }
 
     [ComImport, Guid("5B0F7E1A-3C55-4E0B-9A61-2D3C4B5A6F70"), CoClass(typeof(TechnologyUtilityClass))]
     public interface TechnologyUtility : ITechnologyUtility, _ITechnologyUtilityEvents_Event

@@ -30,7 +30,7 @@ namespace CamHost
     {
         public global::Esprit.FeatureRecognition FeatureRecognition { get; set; }
         public global::Esprit.GUI GUI { get; set; }
-        public global::Esprit.Windows Windows { get; set; }
+        public global::Esprit.IWindows Windows { get; set; }
         public global::Esprit.NCCode NCCode { get; set; }
         public global::Esprit.TechnologyCuttingDatabase TechnologyCuttingDatabase { get; set; }
     }
@@ -57,6 +57,34 @@ namespace CamHost
     public partial class HostFeatureSets
     {
         public global::Esprit.FeatureSet Add(object FeatureType) => throw new NotSupportedException("IFeatureSets.Add is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostFullSimu
+    {
+        public void GetBoundingBox(out object MinPt, out object MaxPt) => throw new NotSupportedException("IFullSimu.GetBoundingBox is not done by the CAM host stand-in.");
+        public void ResetSystem() => throw new NotSupportedException("IFullSimu.ResetSystem is not done by the CAM host stand-in.");
+        public System.Array DoGridQuery(object Pt, object V1, object V2, int Num1, int Num2, double Spacing) => throw new NotSupportedException("IFullSimu.DoGridQuery is not done by the CAM host stand-in.");
+        public void DoGridQuery1(object Pt, object V1, object V2, int Num1, int Num2, double Spacing, out System.Array ppPoints, out System.Array ppNormals) => throw new NotSupportedException("IFullSimu.DoGridQuery1 is not done by the CAM host stand-in.");
+        public void BeginSyncMovement() => throw new NotSupportedException("IFullSimu.BeginSyncMovement is not done by the CAM host stand-in.");
+        public void EndSyncMovement() => throw new NotSupportedException("IFullSimu.EndSyncMovement is not done by the CAM host stand-in.");
+        public void CutSectionView(global::EspritSimulation.espSimuSectionViewType newVal) => throw new NotSupportedException("IFullSimu.CutSectionView is not done by the CAM host stand-in.");
+        public void ResetStockOrientations() => throw new NotSupportedException("IFullSimu.ResetStockOrientations is not done by the CAM host stand-in.");
+        public global::EspritSimulation.ISimuViews Views { get; set; }
+        public global::EspritSimulation.ISimuStocks Stocks { get; set; }
+        public global::EspritSimulation.ISimuTargets Targets { get; set; }
+        public global::EspritSimulation.ISimuTools Tools { get; set; }
+        public bool LowToleranceMode { get; set; }
+        public global::EspritSimulation.espSimuCollisionMode CollisionMode { get; set; }
+        public global::EspritSimulation.ISimuClamps Clamps { get; set; }
+        public global::EspritSimulation.ISimuToolShanks ToolShanks { get; set; }
+        public object LastCollisionPoint { get; set; }
+        public event global::EspritSimulation._ISimuEvents_OnCollisionEventHandler OnCollision;
+        public event global::EspritSimulation._ISimuEvents_OnAxisLimitsExceededEventHandler OnAxisLimitsExceeded;
+        public event global::EspritSimulation._ISimuEvents_OnFeedSegmentEventHandler OnFeedSegment;
+        public event global::EspritSimulation._ISimuEvents_OnRapidSegmentEventHandler OnRapidSegment;
+        public event global::EspritSimulation._ISimuEvents_OnFeedArcEventHandler OnFeedArc;
+        public event global::EspritSimulation._ISimuEvents_OnSelectToolEventHandler OnSelectTool;
+        public event global::EspritSimulation._ISimuEvents_OnActivateToolEventHandler OnActivateTool;
     }
 
     public partial class HostGraphicsCollection
@@ -275,8 +303,50 @@ namespace CamHost
         public void WorkCoordinateAll() => throw new NotSupportedException("ISelectionSet.WorkCoordinateAll is not done by the CAM host stand-in.");
     }
 
+    public partial class HostSimuFixture
+    {
+        public void CreateRectangular(object Pt1, object Pt2) => throw new NotSupportedException("ISimuFixture.CreateRectangular is not done by the CAM host stand-in.");
+        public void CreateBar(double OD, object Point1, object Point2, double Tolerance, object ID) => throw new NotSupportedException("ISimuFixture.CreateBar is not done by the CAM host stand-in.");
+        public void CreateSTL(string filename) => throw new NotSupportedException("ISimuFixture.CreateSTL is not done by the CAM host stand-in.");
+        public void CreateExtruded(global::EspritSimulation.SimuProfile Profile, double ZPlus, double ZMinus, double Tolerance) => throw new NotSupportedException("ISimuFixture.CreateExtruded is not done by the CAM host stand-in.");
+        public void SetInitialOrientation(object Pt, object U, object V) => throw new NotSupportedException("ISimuFixture.SetInitialOrientation is not done by the CAM host stand-in.");
+        public void Translate(object V) => throw new NotSupportedException("ISimuFixture.Translate is not done by the CAM host stand-in.");
+        public void GetBoundingBox(out object MinPt, out object MaxPt) => throw new NotSupportedException("ISimuFixture.GetBoundingBox is not done by the CAM host stand-in.");
+        public object Digitize(object Pt, object V) => throw new NotSupportedException("ISimuFixture.Digitize is not done by the CAM host stand-in.");
+        public void GetOuterDiameter(object Pt1, object Pt2, out double Dia) => throw new NotSupportedException("ISimuFixture.GetOuterDiameter is not done by the CAM host stand-in.");
+        public void GetInnerDiameter(object Pt1, object Pt2, out double Dia) => throw new NotSupportedException("ISimuFixture.GetInnerDiameter is not done by the CAM host stand-in.");
+        public void CreateNative(string filename) => throw new NotSupportedException("ISimuFixture.CreateNative is not done by the CAM host stand-in.");
+        public void SaveAsNative(string filename) => throw new NotSupportedException("ISimuFixture.SaveAsNative is not done by the CAM host stand-in.");
+        public void Rotate(object Pt, object V, double Angle) => throw new NotSupportedException("ISimuFixture.Rotate is not done by the CAM host stand-in.");
+        public void CreateRectangular2(object Pt1, object Pt2, object Pt, object U, object V) => throw new NotSupportedException("ISimuFixture.CreateRectangular2 is not done by the CAM host stand-in.");
+        public void CreateExtruded2(global::EspritSimulation.SimuProfile Profile, object Pt, object U, object V, double ZPlus, double ZMinus, double Tolerance) => throw new NotSupportedException("ISimuFixture.CreateExtruded2 is not done by the CAM host stand-in.");
+        public global::EspritSimulation.SimuProfile GenerateRotatedProfile(object AxisPt, object AxisV, double Tolerance) => throw new NotSupportedException("ISimuFixture.GenerateRotatedProfile is not done by the CAM host stand-in.");
+        public uint Color { get; set; }
+        public int Transparency { get; set; }
+        public bool Visible { get; set; }
+        public string Key { get; set; }
+        public bool Enabled { get; set; }
+        public double Volume { get; set; }
+    }
+
+    public partial class HostSimuTurningToolHolder
+    {
+        public uint Color { get; set; }
+        public int Transparency { get; set; }
+        public bool Visible { get; set; }
+        public string Key { get; set; }
+        public bool Enabled { get; set; }
+        public double Tolerance { get; set; }
+        public EspritSimulation.ISimuTool Tool { get; set; }
+        public object OrientationPoint { get; set; }
+        public object OrientationU { get; set; }
+        public object OrientationV { get; set; }
+        public void DefineSTL(string filename) => throw new NotSupportedException("ISimuToolHolder.DefineSTL is not done by the CAM host stand-in.");
+    }
+
     public partial class HostSimulation
     {
+        public object CustomSimulationObject { get; set; }
         public global::Esprit.SimulationSolid AddBlock(string Name, EspritConstants.espSimSolidType Type, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddBlock is not done by the CAM host stand-in.");
         public global::Esprit.SimulationSolid AddCylinder(string Name, EspritConstants.espSimSolidType Type, double OuterRadius, double InnerRadius, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddCylinder is not done by the CAM host stand-in.");
         public global::Esprit.SimulationSolid AddExtrusion(string Name, EspritConstants.espSimSolidType Type, global::Esprit.IGraphicObject Profile, double TopZ, double BottomZ, object ParentStock) => throw new NotSupportedException("ISimulation.AddExtrusion is not done by the CAM host stand-in.");

@@ -80,7 +80,15 @@ namespace CamHost
         public string Name { get; set; }
         public int NumberStandard { get; set; }
         public HostPlane HostPlane { get; }
-        public Plane Plane => HostPlane;
+
+        // The work plane: origin and axes.
+        public ESPPLANE Plane => new ESPPLANE
+        {
+            X = HostPlane.X, Y = HostPlane.Y, Z = HostPlane.Z,
+            Ux = HostPlane.Ux, Uy = HostPlane.Uy, Uz = HostPlane.Uz,
+            Vx = HostPlane.Vx, Vy = HostPlane.Vy, Vz = HostPlane.Vz,
+            Wx = HostPlane.Wx, Wy = HostPlane.Wy, Wz = HostPlane.Wz,
+        };
 
         public void Activate()
         {
