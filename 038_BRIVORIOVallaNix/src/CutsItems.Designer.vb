@@ -1,4 +1,3 @@
-<Global.System.Runtime.InteropServices.ComVisible(False)> _
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CutsItems
     Inherits System.Windows.Forms.Form

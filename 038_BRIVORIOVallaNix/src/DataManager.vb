@@ -312,9 +312,9 @@ Partial Public Class DataManager
     End Sub
 
     ''' <summary>
-    ''' This handles the add panel's ValueCanceled, as CancelAddExistingOk does.
+    ''' Lets the dialog close again once the edit page drops its pending change.
     ''' </summary>
-    Sub CancelEditOk() Handles aei.ValueCanceled
+    Sub CancelEditOk() Handles ei.ValueCanceled
         Me.buttonCancel.Enabled = True
         Me.buttonOk.Enabled = True
         Me.treeView1.Enabled = True
@@ -322,9 +322,9 @@ Partial Public Class DataManager
     End Sub
 
     ''' <summary>
-    ''' This handles the add panel's ValueModified, as ModifiedNotification does.
+    ''' Locks the dialog while the edit page holds a pending change.
     ''' </summary>
-    Sub ModifEditPendingEdit() Handles aei.ValueModified
+    Sub ModifEditPendingEdit() Handles ei.ValueModified
         Me.buttonCancel.Enabled = False
         Me.buttonOk.Enabled = False
         Me.treeView1.Enabled = False

@@ -43,9 +43,9 @@ Public Class DatabaseCreator
                 Me.ComboBoxDatabase.SelectedIndex = 0
                 LabelUnit.Text = mGlobalRes.SeylSpecRes("Inch")
                 DefaultDatabaseName = "NSelvotro-Inch.mdb"
-            Case "Metric", mGlobalRes.SeylSpecRes("Inch")
+            Case "Metric", mGlobalRes.SeylSpecRes("Metric")
                 Me.ComboBoxDatabase.SelectedIndex = 1
-                LabelUnit.Text = mGlobalRes.SeylSpecRes("Inch")
+                LabelUnit.Text = mGlobalRes.SeylSpecRes("Metric")
                 DefaultDatabaseName = "NSelvotro-Metric.mdb"
         End Select
     End Sub

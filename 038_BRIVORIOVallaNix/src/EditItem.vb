@@ -44,7 +44,7 @@ Dim tempDv As DataView = New DataView
         ListBox1.DisplayMember = ht(CurrentGlobalDv.Table.TableName).ToString
         ButtonCancel.Enabled = False
         ButtonUpdate.Enabled = False
-        LabelWarning.Text = mGlobalRes.SeylSpecRes.Item("EditItemMess0")
+        LabelWarning.Text = mGlobalRes.SeylSpecRes("EditItemMess0")
     End Sub
 
     Private Sub ButtonApply_Click(sender As System.Object, e As System.EventArgs) Handles ButtonApply.Click
@@ -56,7 +56,7 @@ Dim tempDv As DataView = New DataView
                     ItemNewName = textBoxNewName.Text
                     UnableDisable()
                 Else
-                    MessageBox.Show(mGlobalRes.SeylSpecRes.Item("AddItemMess1"), mGlobalRes.SeylSpecRes.Item("SelvotroDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("AddItemMess1"), mGlobalRes.SeylSpecRes("SelvotroDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
         Else 'Delete Items
