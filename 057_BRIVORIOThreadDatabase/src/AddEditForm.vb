@@ -442,7 +442,7 @@ Public Class AddEditForm
                             ' For allowances, TypeOfWork is filled from the task control's
                             ' TableTOW instead of the generic default.
                             If col.ColumnName = "TypeOfWork" Then
-                                If Me.mAllowanceTask.TableTOW = ThreadEnums.TypeOfWork.OD_ONLY Then
+                                If Me.mAllowanceTask.TableTOW = ThreadEnums.TypeOfWork.ID Then
                                     DRow(col) = "ID"
                                 Else
                                     DRow(col) = "OD"

@@ -63,3 +63,16 @@ Public Interface IThreadDBParams
     Sub Clear()
 
 End Interface
+
+''' <summary>
+''' The list helpers the params' Remove and Clear hand on to.
+''' </summary>
+Partial Public Class ThreadDBParams
+    Private Sub RemoveFromList(ByVal pType As ThreadEnums.Entity)
+        If ht.Contains(pType) Then ht.Remove(pType)
+    End Sub
+
+    Private Sub ClearList()
+        ht.Clear()
+    End Sub
+End Class

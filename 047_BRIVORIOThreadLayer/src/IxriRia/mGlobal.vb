@@ -332,6 +332,9 @@ Namespace Data
         Public Enum Filter
             FilterOff = 0
             FilterOn = 1
+            ' The names 057 uses for the same values.
+            [Off] = FilterOff
+            [On] = FilterOn
         End Enum
         Public Enum PageStyle
             Create = 1
@@ -341,25 +344,42 @@ Namespace Data
         Public Enum Unit
             Inch = 1
             Metric = 2
+            SI = Metric
         End Enum
 
         Public Enum TypeOfWork
             ID = 1
             OD = 2
+            ' 057's names: a thread is turned on the outside and milled on the inside.
+            TURNING = OD
+            MILLING = ID
+            Outside = OD
+            Inside = ID
+            ByOuterDiameter = OD
+            ByDiameter = ID
         End Enum
         Public Enum ResetUnit
             InchReset = 1
             MetricReset = 2
             BothUnitReset = 3
+            none = 0
         End Enum
         Public Enum ResetData
             ThreadsReset = 1
             AllowancesReset = 2
             BothReset = 3
+            resetthread = ThreadsReset
+            resetAllowance = AllowancesReset
+            resetbothtable = BothReset
         End Enum
         Public Enum DatabaseType
             mDefault = 1
             mCustom = 2
+            ' 057's names: the thread cutting database is the default (master) one.
+            [Default] = mDefault
+            CUSTOM = mCustom
+            ThreadCutting = mDefault
+            ssthr = mDefault
         End Enum
         ''' <summary>
         ''' Values are implicit and consecutive, from 0 for UnitEntity to 10 for AllowanceFilter.
@@ -376,16 +396,41 @@ Namespace Data
             MinorDiameterEntity
             ThreadFilter
             AllowanceFilter
+            ' 057's names of the same entities (params keys, tables and the editor's pages).
+            UnitAttr = UnitEntity
+            UnitType = UnitEntity
+            DatabaseTypeAttr = DatabaseEntity
+            DatabaseType = DatabaseEntity
+            ToW = TypeOfWorkEntity
+            TypeOfWork = TypeOfWorkEntity
+            ThreadTableAttr = ThreadEntity
+            THR_DB = ThreadEntity
+            Normal = ThreadEntity
+            FORMFILE = ThreadEntity
+            AllowanceTableAttr = AllowanceEntity
+            ALW_D = AllowanceEntity
+            ALLOWANCE = AllowanceEntity
+            ALLOWANCECLASS = AllowanceEntity
+            ThreadAttr = ThreadIndxEntity
+            AllowanceAttr = AllowanceIndxEntity
+            MajorDiamValue = MajorDiameterEntity
+            MinorDiamValue = MinorDiameterEntity
+            ThreadFilterAttr = ThreadFilter
+            AllowanceFilterAttr = AllowanceFilter
         End Enum
         Public Enum OperationResult
             Initiated = 1
             Succeeded = 2
             failed = 3
             Aborted = 4
+            FAILURE = failed
         End Enum
         Public Enum EventSource
             External = 0
             Internal = 1
+            ' 057's names: the user's own choice, or a change the code makes while it filters and binds.
+            Setup = External
+            Calculation = Internal
         End Enum
 
     End Class

@@ -154,10 +154,10 @@ Namespace Procedures
         Public Sub InitDatabaseFiles()
 
             If UserDatabasePath = "" Then
-                UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             End If
             If MasterDatabasePath = "" Then
-                MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             End If
 
             If MasterDatabasePath <> "" Then
@@ -258,6 +258,7 @@ Namespace Procedures
 
 
             RaiseEvent ReloadRequired(New Object, New EventArgs)
+            Return Data.ThreadEnums.OperationResult.Succeeded
         End Function
 
         Public Function SetUserData(ByVal mmUnit As Unit) As OperationResult
@@ -277,7 +278,7 @@ Namespace Procedures
 
             CreateEdThreadList(True)
             CreateEdAllowanceList(True)
-
+            Return Data.ThreadEnums.OperationResult.Succeeded
         End Function
 
         Public Sub CreateCustomFile(ByVal fSource As String, ByVal fDest As String)
