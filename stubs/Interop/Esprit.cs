@@ -244,6 +244,12 @@ namespace Esprit
     public interface CustomMachineAxis : IGraphicObject
     {
         espMachineAxisType Type { get; set; }
+        string Label { get; set; }
+        double X { get; set; }
+        double Y { get; set; }
+        double Z { get; set; }
+        double LowerTravelLimit { get; set; }
+        double UpperTravelLimit { get; set; }
         double Ux { get; set; }
         double Uy { get; set; }
         double Uz { get; set; }
@@ -299,6 +305,7 @@ namespace Esprit
     public interface Lines : ILines { }
     public interface MillMachineSetup : IMillMachineSetup, _IMachineSetupEvents_Event { }
     public interface NCCode : INCCode, _INCCodeEvents_Event { }
+    [ComImport, Guid("3A1F6C22-8B7E-4D19-A5C0-6E2F1B9D4C01"), CoClass(typeof(CamHost.HostNCOutput))]
     public interface NCOutput : INCOutput { }
     public interface NCOutputs : INCOutputs { }
     public interface Note : IGraphicObject { }
@@ -340,6 +347,7 @@ namespace Esprit
     public interface Turret : ITurret { }
     public interface Turrets : ITurrets { }
     public interface UnknownElement : IUnknownElement { }
+    [ComImport, Guid("3A1F6C22-8B7E-4D19-A5C0-6E2F1B9D4C02"), CoClass(typeof(CamHost.HostVisualAttribute))]
     public interface VisualAttribute : IVisualAttribute { }
     public interface VisualAttributes : IVisualAttributes { }
     public interface Window : IWindow { }

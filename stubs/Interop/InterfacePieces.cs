@@ -114,6 +114,7 @@ namespace Esprit
 
     public partial interface IArc
     {
+        Point CenterPoint { get; set; }
         double Radius { get; set; }
         double StartAngle { get; set; }
         double EndAngle { get; set; }

@@ -11,7 +11,7 @@ namespace CamHost
 {
     // What every object of a document shares: its key, type, layer, display attributes and custom
     // properties.
-    public abstract partial class HostGraphicObject : IGraphicObject
+    public abstract partial class HostGraphicObject : GraphicObject
     {
         private double[] element = new double[15];
         private EspritProperties.CustomProperties customProperties;

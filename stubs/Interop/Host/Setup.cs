@@ -175,6 +175,33 @@ namespace CamHost
         public IVectorVisualAttribute W => HostW;
     }
 
+    // One NC output of the document: the NC file and the post processors that write it.
+    public partial class HostNCOutput : NCOutput
+    {
+        private readonly List<string> posts = new List<string>();
+
+        public bool Enabled { get; set; } = true;
+        public string NCFileName { get; set; }
+        public string NCFileFolder { get; set; }
+        public string NCFileExtension { get; set; }
+        public string[] PostProcessorFileNames => posts.ToArray();
+
+        public void AddPostProcessorFile(string postProcessorName)
+        {
+            posts.Add(postProcessorName);
+        }
+
+        public void RemovePostProcessorFile(object vbIndex)
+        {
+            posts.RemoveAt(Convert.ToInt32(vbIndex) - 1);
+        }
+
+        public void RemoveAllPostProcessors()
+        {
+            posts.Clear();
+        }
+    }
+
     public partial class HostVectorVisualAttribute : IVectorVisualAttribute
     {
     }
