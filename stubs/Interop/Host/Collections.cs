@@ -59,6 +59,33 @@ namespace CamHost
             return null;
         }
 
+        // Adds a geometry object to the document as the graphic object of its kind.
+        public IGraphicObject Add(object pIComGeoBase)
+        {
+            var d = document;
+            switch (pIComGeoBase)
+            {
+                case EspritGeometryBase.IComSegment s:
+                    return d.HostSegments.Add(d.HostPoints.Add(s.StartPoint.X, s.StartPoint.Y, s.StartPoint.Z), d.HostPoints.Add(s.EndPoint.X, s.EndPoint.Y, s.EndPoint.Z));
+                case EspritGeometryBase.IComArc a:
+                    return d.HostArcs.Add(d.HostPoints.Add(a.CenterPoint.X, a.CenterPoint.Y, a.CenterPoint.Z), a.Radius, a.StartAngle, a.EndAngle);
+                case EspritGeometryBase.IComCircle c:
+                    return d.HostCircles.Add(d.HostPoints.Add(c.CenterPoint.X, c.CenterPoint.Y, c.CenterPoint.Z), c.Radius);
+                case EspritGeometryBase.IComPoint p:
+                    return d.HostPoints.Add(p.X, p.Y, p.Z);
+                default:
+                    throw new ArgumentException("Not a geometry object.", nameof(pIComGeoBase));
+            }
+        }
+
+        public Array AddElements(ref object Geos)
+        {
+            var list = new List<IGraphicObject>();
+            foreach (var g in (IEnumerable)Geos)
+                list.Add(Add(g));
+            return list.ToArray();
+        }
+
         public void Remove(int Index)
         {
             var g = Items[Index - 1];
@@ -250,9 +277,12 @@ namespace CamHost
 
         public FeatureSet this[object Index] => Get(Index);
 
-        public FeatureSet Add()
+        public FeatureSet Add(object FeatureType)
         {
-            return AddItem(new HostFeatureSet(Owner));
+            var f = new HostFeatureSet(Owner);
+            if (FeatureType != null && FeatureType != Type.Missing)
+                f.Type = (espFeatureType)Convert.ToInt32(FeatureType);
+            return AddItem(f);
         }
     }
 
@@ -298,6 +328,10 @@ namespace CamHost
         }
 
         public CadFile this[object Index] => Get(Index);
+
+        public bool Contains(CadFile pObj) => base.Contains(pObj);
+
+        public int IndexOf(CadFile pObj) => base.IndexOf(pObj);
 
         public event _ICadFilesEvents_BeforeRemoveEventHandler BeforeRemove;
         public event _ICadFilesEvents_AfterRemoveEventHandler AfterRemove;

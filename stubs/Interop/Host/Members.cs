@@ -7,10 +7,21 @@ using EspritGeometryBase;
 
 namespace CamHost
 {
-    public partial class HostCadFiles
+    public partial class HostCadFeature
     {
-        public bool Contains(global::Esprit.CadFile pObj) => throw new NotSupportedException("ICadFiles.Contains is not done by the CAM host stand-in.");
-        public int IndexOf(global::Esprit.CadFile pObj) => throw new NotSupportedException("ICadFiles.IndexOf is not done by the CAM host stand-in.");
+        public int GetPatternFeatureCount() => throw new NotSupportedException("ICadFeature.GetPatternFeatureCount is not done by the CAM host stand-in.");
+        public string GetPatternFeatureName(int Index) => throw new NotSupportedException("ICadFeature.GetPatternFeatureName is not done by the CAM host stand-in.");
+        public void AddSolidId(int SolidId) => throw new NotSupportedException("ICadFeature.AddSolidId is not done by the CAM host stand-in.");
+        public void RemoveSolidId(int Index) => throw new NotSupportedException("ICadFeature.RemoveSolidId is not done by the CAM host stand-in.");
+        public void RemoveAllSolidIds() => throw new NotSupportedException("ICadFeature.RemoveAllSolidIds is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostCadFeatures
+    {
+        public object GetNonVariantProperties() => throw new NotSupportedException("ICadFeatures.GetNonVariantProperties is not done by the CAM host stand-in.");
+        public object GetCommonProperties() => throw new NotSupportedException("ICadFeatures.GetCommonProperties is not done by the CAM host stand-in.");
+        public void PropagatePatternFeatures(global::Esprit.CadFeatures pAllCadFeatures) => throw new NotSupportedException("ICadFeatures.PropagatePatternFeatures is not done by the CAM host stand-in.");
+        public void RemovePatternFeatures() => throw new NotSupportedException("ICadFeatures.RemovePatternFeatures is not done by the CAM host stand-in.");
     }
 
     public partial class HostConfiguration
@@ -24,6 +35,11 @@ namespace CamHost
         public global::Esprit.ConfigurationAttributes ConfigurationCheckSurfaces { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationPartSurfaces { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationStockSurfaces { get; set; }
+    }
+
+    public partial class HostCustomMachineAxes
+    {
+        public global::Esprit.CustomMachineAxis Add() => throw new NotSupportedException("ICustomMachineAxes.Add is not done by the CAM host stand-in.");
     }
 
     public partial class HostDocument
@@ -46,17 +62,6 @@ namespace CamHost
         public double DefaultFeedrate { get; set; }
         public double MaximumUVOffset { get; set; }
         public double RapidRatePM { get; set; }
-    }
-
-    public partial class HostFeatureSet
-    {
-        public void Add(global::Esprit.IGraphicObject pIGraphicObject) => throw new NotSupportedException("IFeatureSet.Add is not done by the CAM host stand-in.");
-        public void Remove(int Index) => throw new NotSupportedException("IFeatureSet.Remove is not done by the CAM host stand-in.");
-    }
-
-    public partial class HostFeatureSets
-    {
-        public global::Esprit.FeatureSet Add(object FeatureType) => throw new NotSupportedException("IFeatureSets.Add is not done by the CAM host stand-in.");
     }
 
     public partial class HostFullSimu
@@ -89,9 +94,12 @@ namespace CamHost
 
     public partial class HostGraphicsCollection
     {
-        public global::Esprit.IGraphicObject Add(object pIComGeoBase) => throw new NotSupportedException("IGraphicsCollection.Add is not done by the CAM host stand-in.");
-        public Array AddElements(ref object Geos) => throw new NotSupportedException("IGraphicsCollection.AddElements is not done by the CAM host stand-in.");
         public global::Esprit.IGraphicObject FindComObject(object pUnk) => throw new NotSupportedException("IGraphicsCollection.FindComObject is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostHeads
+    {
+        public global::Esprit.Head Add() => throw new NotSupportedException("IHeads.Add is not done by the CAM host stand-in.");
     }
 
     public partial class HostLatheMachineSetup
@@ -139,10 +147,6 @@ namespace CamHost
         public string CustomSettingStr8 { get; set; }
         public string CustomSettingStr9 { get; set; }
         public string CustomSettingStr10 { get; set; }
-        public global::Esprit.Turrets Turrets { get; set; }
-        public global::Esprit.Spindles Spindles { get; set; }
-        public global::Esprit.SteadyRests SteadyRests { get; set; }
-        public global::Esprit.Heads Heads { get; set; }
         public espUnitType NCOutputUnit { get; set; }
         public espNCOutputOrder NCOutputOrder { get; set; }
         public void Save(string FileName) => throw new NotSupportedException("ILatheMachineSetup.Save is not done by the CAM host stand-in.");
@@ -194,7 +198,6 @@ namespace CamHost
         public string CustomSettingStr8 { get; set; }
         public string CustomSettingStr9 { get; set; }
         public string CustomSettingStr10 { get; set; }
-        public global::Esprit.Stations CustomTurretStations { get; set; }
         public espUnitType NCOutputUnit { get; set; }
         public bool ToolNumberMatchesStationNumberEnabled { get; set; }
         public double ToolChangeTimeInSeconds { get; set; }
@@ -269,9 +272,6 @@ namespace CamHost
 
     public partial class HostRuledFeature
     {
-        public void Add(EspritFeatures.ComFeatureElement pIComFeatureElement) => throw new NotSupportedException("IRuledFeature.Add is not done by the CAM host stand-in.");
-        public void Remove(int Index) => throw new NotSupportedException("IRuledFeature.Remove is not done by the CAM host stand-in.");
-        public void RemoveAll() => throw new NotSupportedException("IRuledFeature.RemoveAll is not done by the CAM host stand-in.");
         public void Insert(int InsertBeforeIndex, EspritFeatures.ComFeatureElement pIComFeatureElement) => throw new NotSupportedException("IRuledFeature.Insert is not done by the CAM host stand-in.");
     }
 
@@ -346,7 +346,6 @@ namespace CamHost
 
     public partial class HostSimulation
     {
-        public object CustomSimulationObject { get; set; }
         public global::Esprit.SimulationSolid AddBlock(string Name, EspritConstants.espSimSolidType Type, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddBlock is not done by the CAM host stand-in.");
         public global::Esprit.SimulationSolid AddCylinder(string Name, EspritConstants.espSimSolidType Type, double OuterRadius, double InnerRadius, global::Esprit.Point Point1, global::Esprit.Point Point2, object ParentStock) => throw new NotSupportedException("ISimulation.AddCylinder is not done by the CAM host stand-in.");
         public global::Esprit.SimulationSolid AddExtrusion(string Name, EspritConstants.espSimSolidType Type, global::Esprit.IGraphicObject Profile, double TopZ, double BottomZ, object ParentStock) => throw new NotSupportedException("ISimulation.AddExtrusion is not done by the CAM host stand-in.");
@@ -358,8 +357,6 @@ namespace CamHost
         public void ExportSimulationSolidsToSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ExportSimulationSolidsToSimulation is not done by the CAM host stand-in.");
         public void ExportAllToolsToSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ExportAllToolsToSimulation is not done by the CAM host stand-in.");
         public void ExportToolToSimulation(object Simulation, object Tool) => throw new NotSupportedException("ISimulation.ExportToolToSimulation is not done by the CAM host stand-in.");
-        public void ActivateCustomSimulation(object Simulation) => throw new NotSupportedException("ISimulation.ActivateCustomSimulation is not done by the CAM host stand-in.");
-        public void GenerateImages(string FileDirectory, string FilePrefix, EspritConstants.espImageFormatType Format, int Width, int Height) => throw new NotSupportedException("ISimulation.GenerateImages is not done by the CAM host stand-in.");
         public void SectionStock(EspritConstants.espSimSectionStockType Type) => throw new NotSupportedException("ISimulation.SectionStock is not done by the CAM host stand-in.");
         public void ShowSlugRemovalDialog() => throw new NotSupportedException("ISimulation.ShowSlugRemovalDialog is not done by the CAM host stand-in.");
     }
@@ -374,10 +371,25 @@ namespace CamHost
         public object get_SolidEntity(int Tag) => throw new NotSupportedException("ISolids.get_SolidEntity is not done by the CAM host stand-in.");
     }
 
-    public partial class HostToolBarControl
+    public partial class HostSpindle
     {
-        public void SetBitmap(string SmallBitmap, string LargeBitmap) => throw new NotSupportedException("IToolBarControl.SetBitmap is not done by the CAM host stand-in.");
-        public void GetBitmap(out string SmallBitmap, out string LargeBitmap) => throw new NotSupportedException("IToolBarControl.GetBitmap is not done by the CAM host stand-in.");
+        public global::Esprit.FeatureChain GetStartTurningProfile() => throw new NotSupportedException("ISpindle.GetStartTurningProfile is not done by the CAM host stand-in.");
+        public global::Esprit.CustomMachineAxis GetCustomMachineAxis() => throw new NotSupportedException("ISpindle.GetCustomMachineAxis is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSpindles
+    {
+        public Esprit.Spindle Add() => throw new NotSupportedException("ISpindles.Add is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostStations
+    {
+        public Esprit.Station Add() => throw new NotSupportedException("IStations.Add is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostSteadyRests
+    {
+        public Esprit.SteadyRest Add() => throw new NotSupportedException("ISteadyRests.Add is not done by the CAM host stand-in.");
     }
 
     public partial class HostToolPath
@@ -386,6 +398,11 @@ namespace CamHost
         public void AddArray(ref Array pVal) => throw new NotSupportedException("IToolPath.AddArray is not done by the CAM host stand-in.");
         public void InsertArray(int Index, ref Array pVal) => throw new NotSupportedException("IToolPath.InsertArray is not done by the CAM host stand-in.");
         public void ReplaceArray(int Index, ref Array pVal) => throw new NotSupportedException("IToolPath.ReplaceArray is not done by the CAM host stand-in.");
+    }
+
+    public partial class HostTurrets
+    {
+        public global::Esprit.Turret Add() => throw new NotSupportedException("ITurrets.Add is not done by the CAM host stand-in.");
     }
 
     public partial class HostVectorVisualAttribute

@@ -436,9 +436,14 @@ namespace CamHost
         public object this[object Index] => Elements[Convert.ToInt32(Index) - 1];
         public espFeatureType Type { get; set; }
 
-        public void Add(object Item)
+        public void Add(IGraphicObject pIGraphicObject)
         {
-            Elements.Add(Item);
+            Elements.Add(pIGraphicObject);
+        }
+
+        public void Remove(int Index)
+        {
+            Elements.RemoveAt(Index - 1);
         }
     }
 
@@ -460,6 +465,21 @@ namespace CamHost
 
         public IComPoint LeadInPoint { get; set; }
         public IComPoint LeadOutPoint { get; set; }
+
+        public void Add(EspritFeatures.ComFeatureElement pIComFeatureElement)
+        {
+            Elements.Add(pIComFeatureElement);
+        }
+
+        public void Remove(int Index)
+        {
+            Elements.RemoveAt(Index - 1);
+        }
+
+        public void RemoveAll()
+        {
+            Elements.Clear();
+        }
     }
 
     public partial class HostFreeFormFeature : HostFeature, FreeFormFeature

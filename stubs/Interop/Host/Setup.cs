@@ -9,10 +9,14 @@ namespace CamHost
 {
     public partial class HostLatheMachineSetup : LatheMachineSetup
     {
-        public HostCollectionOf<Turret> HostTurrets { get; } = new HostCollectionOf<Turret>();
-        public HostCollectionOf<Spindle> HostSpindles { get; } = new HostCollectionOf<Spindle>();
-        public HostCollectionOf<SteadyRest> HostSteadyRests { get; } = new HostCollectionOf<SteadyRest>();
-        public HostCollectionOf<Head> HostHeads { get; } = new HostCollectionOf<Head>();
+        public HostTurrets HostTurrets { get; } = new HostTurrets();
+        public Turrets Turrets => HostTurrets;
+        public HostSpindles HostSpindles { get; } = new HostSpindles();
+        public Spindles Spindles => HostSpindles;
+        public HostSteadyRests HostSteadyRests { get; } = new HostSteadyRests();
+        public SteadyRests SteadyRests => HostSteadyRests;
+        public HostHeads HostHeads { get; } = new HostHeads();
+        public Heads Heads => HostHeads;
 
         public event _IMachineSetupEvents_OnModifyEventHandler OnModify;
 
@@ -24,7 +28,8 @@ namespace CamHost
 
     public partial class HostMillMachineSetup : MillMachineSetup
     {
-        public HostCollectionOf<Station> HostCustomTurretStations { get; } = new HostCollectionOf<Station>();
+        public HostStations HostCustomTurretStations { get; } = new HostStations();
+        public Stations CustomTurretStations => HostCustomTurretStations;
 
         public event _IMachineSetupEvents_OnModifyEventHandler OnModify;
 
@@ -38,11 +43,30 @@ namespace CamHost
     {
     }
 
-    // A collection of the machine setup's turrets, stations, spindles and heads.
-    public partial class HostCollectionOf<T> : HostCollection<T> where T : class
+    // The machine setup's turrets, stations, spindles, steady rests and heads.
+    public partial class HostTurrets : HostCollection<Turret>, Turrets
     {
-        public T this[object Index] => Get(Index);
-        public T Add(T item) => AddItem(item);
+        public Turret this[object Index] => Get(Index);
+    }
+
+    public partial class HostStations : HostCollection<Station>, Stations
+    {
+        public Station this[object Index] => Get(Index);
+    }
+
+    public partial class HostSpindles : HostCollection<Spindle>, Spindles
+    {
+        public Spindle this[object Index] => Get(Index);
+    }
+
+    public partial class HostSteadyRests : HostCollection<SteadyRest>, SteadyRests
+    {
+        public SteadyRest this[object Index] => Get(Index);
+    }
+
+    public partial class HostHeads : HostCollection<Head>, Heads
+    {
+        public Head this[object Index] => Get(Index);
     }
 
     public partial class HostGroupDisplay : GroupDisplay
@@ -100,6 +124,25 @@ namespace CamHost
 
         public double Tolerance { get; set; }
         public uint ToolHolderColor { get; set; }
+        public object CustomSimulationObject { get; private set; }
+
+        // Switches to the machine simulation an add-in built.
+        public void ActivateCustomSimulation(object Simulation)
+        {
+            CustomSimulationObject = Simulation;
+        }
+
+        // The renderer is not rebuilt: one blank picture per operation, named prefix and number.
+        public void GenerateImages(string FileDirectory, string FilePrefix, espImageFormatType Format, int Width, int Height)
+        {
+            int i = 0;
+            foreach (var op in document.HostOperations.ToArray())
+            {
+                i++;
+                using (var b = new System.Drawing.Bitmap(Math.Max(1, Width), Math.Max(1, Height)))
+                    b.Save(System.IO.Path.Combine(FileDirectory, FilePrefix + i + ".bmp"), System.Drawing.Imaging.ImageFormat.Bmp);
+            }
+        }
 
         public void PlayMultiple(object Ops)
         {

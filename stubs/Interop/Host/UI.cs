@@ -164,7 +164,20 @@ namespace CamHost
         public bool Enabled { get; set; } = true;
         public string HelpString { get; set; }
         public string ScreenTip { get; set; }
-        public object Bitmap { get; set; }
+        public string SmallBitmap { get; set; }
+        public string LargeBitmap { get; set; }
+
+        public void SetBitmap(string SmallBitmap, string LargeBitmap)
+        {
+            this.SmallBitmap = SmallBitmap;
+            this.LargeBitmap = LargeBitmap;
+        }
+
+        public void GetBitmap(out string SmallBitmap, out string LargeBitmap)
+        {
+            SmallBitmap = this.SmallBitmap;
+            LargeBitmap = this.LargeBitmap;
+        }
     }
 
     public partial class HostMenus : HostCollection<Menu>, Menus
