@@ -96,6 +96,18 @@ Public MustInherit Class BaseTech
         Tool1_498 = 498
         Tool2_711 = 711
         Tool3_1707 = 1707
+        ' The pages' own names for the tool they work with: each is the CL code of the parameter
+        ' holding that tool's name. A balance rough's boring tool is its second tool.
+        AdvancedMill = 498
+        eMill = 498
+        espTechMill = 498
+        Router = 498
+        TIP_DEPENDANT = 498
+        eRoundOrBall = 498
+        tlTurningExternal = 498
+        Grooving = 498
+        TILT_TOOL_STYLE = 498
+        tlTurningBoring = 711
     End Enum
 
 
@@ -218,8 +230,8 @@ Public MustInherit Class BaseTech
     End Sub
 
     Friend Sub SetFeedBackOn(ByVal CLCode As Integer, ByVal Message As String, ByVal IsError As Boolean, ByVal IconType As Provider.FeedbackIconType)
-        ' Feedback is shown only in normal tech editing; SetFeedBackOff is always passed on.
-        If TechEditType = EspritConstants.espTechEditType.espNormalTechEdit Then
+        ' Feedback is shown only in tech editing; SetFeedBackOff is always passed on.
+        If TechEditType = EspritConstants.espTechEditType.espTechEdit Then
             Me.Provider.SetFeedbackOn(CLCode, Message, IsError, IconType)
         End If
     End Sub

@@ -2731,6 +2731,25 @@ Public Class Milling
         Return PercentageOfRadius
     End Function
 
+    ''' <summary>
+    ''' Thread milling with a single-thread tool (one without a pitch of its own, code 1856) cuts
+    ''' the thread one turn at a time, so the toolpath length (218) and its step fields are the
+    ''' user's. A thread-form tool with a pitch covers the threads in one orbit: 218 is set to 1
+    ''' and hidden together with the step-over percent (444) and the maximum distances between
+    ''' threads (359, 360, 361), as CL218 does for 1.
+    ''' </summary>
+    Public Shared Sub SetSingleTreadParameters(ByRef BaseTech As BaseTech)
+        If BaseTech.Document Is Nothing Then Exit Sub
+        Dim StepFields() As Integer = {444, 359, 360, 361}
+        If Tooling.TapToolPitch(BaseTech.eToolStyle.Tool1_498, BaseTech, BaseTech.Document.SystemUnit) = 0 Then
+            BaseTech.SetHiddenStatus(218, False)
+        Else
+            BaseTech.SetValue(218, 1)
+            BaseTech.SetHiddenStatus(218, True)
+            BaseTech.SetHiddenStatus(StepFields, True)
+        End If
+    End Sub
+
     Public Shared Sub SetTaperControls(ByRef BaseTech As BaseTech)
         'Set Taper param visibility for Thread and Chamfer milling       
         Dim GroupMillThreadTaper() As Integer = {1375, 1384}

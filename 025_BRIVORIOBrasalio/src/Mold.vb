@@ -1,3 +1,5 @@
+Imports BRIVORIO.Brasalio.MoldErrorChecking
+
 ''' <summary>
 ''' Rules for strategy 533. Each CLn method is the rule for parameter n and reads or writes
 ''' parameters by number; an empty CLn changes nothing when n changes.

@@ -86,8 +86,10 @@ Public Class Provider
             ' counts. For "A_B_12" nPos is 4 and the suffix is "12".
             nPos = InStrRev(pInfo.Name, "_")
             'Ist der Name der Klasse von der Form <irgend was>_<Int32>?
-            If (nPos > 0) Then
-                lTechTypeNum = CInt(Mid$(pInfo.Name, nPos + 1))
+            ' Compiler-generated types such as "__StaticArrayInitTypeSize=12" have no number after
+            ' their last underscore; they are skipped.
+            If (nPos > 0) AndAlso Not Integer.TryParse(Mid$(pInfo.Name, nPos + 1), lTechTypeNum) Then
+                lTechTypeNum = -1
             End If
             If (lTechTypeNum > -1) Then
                 If (lTechTypeNum.Equals(Tech.TechnologyType)) Then

@@ -7,7 +7,7 @@ Public Class Tooling
         Dim Conversion As Double
         Dim Tool As ValvaFen.Technology = Nothing
         MillToolDiameter = 0
-        Tool = BaseTech.Item(ToolStyle)
+        Tool = BaseTech.Tool(ToolStyle)
         ' For these four technology types the tool comes from the operation's parent tool instead;
         ' if that lookup fails the result is 0, not the BaseTech.Item value.
         If BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFormMill Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFromMillThread _
@@ -40,7 +40,7 @@ Public Class Tooling
         Dim Conversion As Double
         Dim Tool As ValvaFen.Technology = Nothing
         TapToolPitch = 0
-        Tool = BaseTech.Item(ToolStyle)
+        Tool = BaseTech.Tool(ToolStyle)
         If BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFormMill Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFromMillThread _
             Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillCorner Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillThread Then Tool = ReturnParentTool(ToolStyle, BaseTech)
         If Tool IsNot Nothing Then
@@ -95,7 +95,7 @@ Public Class Tooling
         Dim Conversion As Double
         Dim Tool As ValvaFen.Technology = Nothing
         LatheToolWidth = 0
-        Tool = BaseTech.Item(ToolStyle)
+        Tool = BaseTech.Tool(ToolStyle)
         If Tool IsNot Nothing Then
             If Tool.HasClCode(106) Then
                 If Unit = EspritConstants.espUnitType.espMetric Then
@@ -123,7 +123,7 @@ Public Class Tooling
     Public Shared Function MillToolFlutesNumber(ByVal ToolStyle As BaseTech.eToolStyle, ByRef BaseTech As BaseTech) As Double
         Dim ParentToolTechnology As ValvaFen.Technology = Nothing
         MillToolFlutesNumber = 0
-        ParentToolTechnology = BaseTech.Item(ToolStyle)
+        ParentToolTechnology = BaseTech.Tool(ToolStyle)
         If BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFormMill Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFromMillThread _
             Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillCorner Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillThread Then ParentToolTechnology = ReturnParentTool(ToolStyle, BaseTech)
         If ParentToolTechnology IsNot Nothing Then
@@ -138,7 +138,7 @@ Public Class Tooling
     Public Shared Function ToolLengthCompRegister(ByVal ToolStyle As BaseTech.eToolStyle, ByRef BaseTech As BaseTech) As Integer
         Dim Tool As ValvaFen.Technology = Nothing
         ToolLengthCompRegister = 0
-        Tool = BaseTech.Item(ToolStyle)
+        Tool = BaseTech.Tool(ToolStyle)
         If Tool IsNot Nothing Then
             If Tool.HasClCode(121) Then
                 ToolLengthCompRegister = CInt(Tool(121).Value)

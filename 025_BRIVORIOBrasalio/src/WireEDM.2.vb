@@ -33,7 +33,6 @@ Partial Public Class WireEDM
     Private Const CTMillenniumRegistryPath As String = "SOFTWARE\Lorvalor Robofil\CTExpert180i"
     Private Const CUT20RegistryPath As String = "Software\D.P.Technology\ESPRIT\AddInSettings\ESPRIT.CUT20Technology"
 
-    Private Shared IsInitialization As Boolean
 
     ''' <summary>
     ''' Subkey names come from HKEY_LOCAL_MACHINE. A missing key gives an empty list rather than

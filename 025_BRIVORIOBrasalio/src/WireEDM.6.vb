@@ -4,11 +4,6 @@ Imports System.IO
 
 Partial Public Class WireEDM
 #Region "Members"
-    ''' <summary>
-    ''' Compared with SetLorvalorControl results alongside espEDMMachine values, and selects
-    ''' CTMillenniumRegistryPath.
-    ''' </summary>
-    Private Const CTMillennium As Int16 = 2
 #End Region
 
 #Region "Methods"

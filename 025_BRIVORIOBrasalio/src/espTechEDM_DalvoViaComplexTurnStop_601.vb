@@ -3,7 +3,6 @@ Option Compare Text
 Imports System.Math
 Imports ESPRIT.Constants
 Imports ESPRIT.Features
-Imports ESPRIT.Gui
 Imports ESPRIT.Setup
 Imports ESPRIT.Tools
 

@@ -4,7 +4,6 @@ Imports System.IO
 Imports System.Math
 Imports ESPRIT.Constants
 Imports ESPRIT.Features
-Imports ESPRIT.Gui
 Imports ESPRIT.Setup
 Imports ESPRIT.Tools
 

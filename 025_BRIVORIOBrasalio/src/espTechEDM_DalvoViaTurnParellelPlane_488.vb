@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports System.Math
 Imports ESPRIT.Constants
-Imports ESPRIT.Gui
 Imports ESPRIT.Tools
 
 Partial Public Class espTechEDM_DalvoViaTurnParellelPlane_488
@@ -76,7 +75,7 @@ Partial Public Class espTechEDM_DalvoViaTurnParellelPlane_488
 		WireEDM.TurnPartGeometryError(Me)
 	End Sub
 
-	Sub Cl201()
+	Sub CL201()
 		WireEDM.LeadlessMovesReturn(Me)
 	End Sub
 

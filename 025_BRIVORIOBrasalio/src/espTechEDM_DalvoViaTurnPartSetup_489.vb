@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports System.Math
 Imports ESPRIT.Constants
-Imports ESPRIT.Gui
 Imports ESPRIT.Tools
 
 Partial Public Class espTechEDM_DalvoViaTurnPartSetup_489

@@ -1,7 +1,6 @@
 Imports ESPRIT.Con
 Imports ESPRIT.Doc
 Imports ESPRIT.Feat
-Imports ESPRIT.Gui
 Imports ESPRIT.Set
 Imports ESPRIT.ST
 Imports ESPRIT.Hlp

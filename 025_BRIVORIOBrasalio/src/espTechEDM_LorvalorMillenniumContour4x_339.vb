@@ -5,7 +5,6 @@ Imports ESPRIT.Con
 Imports ESPRIT.Doc
 Imports ESPRIT.Feat
 Imports ESPRIT.Fil
-Imports ESPRIT.Gui
 Imports ESPRIT.Hlp
 Imports ESPRIT.Set
 Imports ESPRIT.ST

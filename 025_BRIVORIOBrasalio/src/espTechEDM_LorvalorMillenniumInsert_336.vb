@@ -3,7 +3,6 @@ Option Explicit On
 Imports ESPRIT.Con
 Imports ESPRIT.Doc
 Imports ESPRIT.Feat
-Imports ESPRIT.Gui
 Imports ESPRIT.Hlp
 Imports ESPRIT.Set
 Imports ESPRIT.ST

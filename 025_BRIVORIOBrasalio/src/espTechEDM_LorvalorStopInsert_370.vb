@@ -6,7 +6,6 @@ Imports ESPRIT.TechnologyOutput
 Imports ESPRIT.ParameterConstants
 Imports ESPRIT.Modules
 Imports ESPRIT.Properties
-Imports ESPRIT.Solids
 Imports ESPRIT.Tooling
 
 ''' <summary>

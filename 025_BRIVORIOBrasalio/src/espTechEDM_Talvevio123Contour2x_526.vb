@@ -428,7 +428,7 @@ Public Class espTechEDM_Talvevio123Contour2x_526
         WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
 
-    Private Sub CL210() '->  ' update the S-register for Contour cutter Comp Offset Register no.
+    Public Sub CL210() '->  ' update the S-register for Contour cutter Comp Offset Register no.
         WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
 

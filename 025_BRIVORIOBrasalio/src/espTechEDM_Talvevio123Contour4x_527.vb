@@ -303,7 +303,7 @@ Public Class espTechEDM_Talvevio123Contour4x_527
     '*   Cycles called by Sequence: CORRCT_1
     '*******************************************************************************
 
-    Private Sub CL458() '-> Update S-Register
+    Public Sub CL458() '-> Update S-Register
         ' Passes its own line number so the S-register update can tell 458 from 210.
         WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
@@ -312,7 +312,7 @@ Public Class espTechEDM_Talvevio123Contour4x_527
     '*   Cycles called by Sequence: CORRCT_2
     '*******************************************************************************
 
-    Private Sub CL210() '->  ' update the S-register for Contour cutter Comp Offset Register no.
+    Public Sub CL210() '->  ' update the S-register for Contour cutter Comp Offset Register no.
         WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
 

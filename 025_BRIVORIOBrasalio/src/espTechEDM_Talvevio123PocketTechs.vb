@@ -207,10 +207,10 @@ Public Class espTechEDM_Talvevio123Pocket2x_525
     ''' <summary>
     ''' Fields 458 and 210 each pass their own field number to UpdateSRegisterTalvevio123.
     ''' </summary>
-    Private Sub CL458()
+    Public Sub CL458()
         Call WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
-    Private Sub CL210()
+    Public Sub CL210()
         Call WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
 
@@ -458,10 +458,10 @@ Public Class espTechEDM_Talvevio123Pocket4x_586
         Call WireEDMErrorChecking.CheckForZeroValue(Me, 182)
     End Sub
 
-    Private Sub CL458() 
+    Public Sub CL458() 
 		Call WireEDM.UpdateSRegisterTalvevio123(Me, 458)
 	End Sub
-    Private Sub CL210()
+    Public Sub CL210()
         Call WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
     ''' <summary>

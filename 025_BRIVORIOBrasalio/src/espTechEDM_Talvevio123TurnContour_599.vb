@@ -217,7 +217,7 @@ Public Class espTechEDM_Talvevio123TurnContour_599
     Public Sub CL458()
         Call WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
-    Private Sub CL210()
+    Public Sub CL210()
         Call WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
 

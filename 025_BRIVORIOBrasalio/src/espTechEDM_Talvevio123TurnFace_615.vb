@@ -221,7 +221,7 @@ Public Class espTechEDM_Talvevio123TurnFace_615 : Inherits BaseTech
     Public Sub CL458()
         WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
-    Private Sub CL210()
+    Public Sub CL210()
         WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
     Public Sub CL5401()

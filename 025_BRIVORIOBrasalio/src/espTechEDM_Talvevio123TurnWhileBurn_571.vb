@@ -95,10 +95,10 @@ Public Class espTechEDM_Talvevio123TurnWhileBurn_571 : Inherits BaseTech
         ' Parameter 182 is checked for a zero value on every change.
         WireEDMErrorChecking.CheckForZeroValue(Me, 182)
     End Sub
-    Private Sub CL458()
+    Public Sub CL458()
         WireEDM.UpdateSRegisterTalvevio123(Me, 458)
     End Sub
-    Private Sub CL210()
+    Public Sub CL210()
         WireEDM.UpdateSRegisterTalvevio123(Me, 210)
     End Sub
     Public Sub CL3418()

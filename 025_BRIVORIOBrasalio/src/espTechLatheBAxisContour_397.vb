@@ -11,7 +11,7 @@ Imports ESPRIT.LatheErrorChecking
 'END OF ADDINS EDITABLE REGION
 
 
-Public Class espTechLatheBAxisContour_397 :Inherits ESPRIT.BaseTech
+Public Class espTechLatheBAxisContour_397 :Inherits BaseTech
 	''' <summary>
 	''' Same guard as the other pages. DoDefaults calls this last so the null check sees the
 	''' defaults.

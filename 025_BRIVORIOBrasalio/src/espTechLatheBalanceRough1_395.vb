@@ -11,7 +11,7 @@ Imports ESPRIT.LatheErrorChecking
 'END OF ADDINS EDITABLE REGION
 
 
-Public Class espTechLatheBalanceRough1_395 :Inherits ESPRIT.BaseTech
+Public Class espTechLatheBalanceRough1_395 :Inherits BaseTech
 	''' <summary>
 	''' Returns early when IsBeforeDoDefault is set. DoDefaults calls this itself as its last step,
 	''' so the null checks still run once with every default in place.

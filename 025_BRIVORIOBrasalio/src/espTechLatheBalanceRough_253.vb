@@ -11,7 +11,7 @@ Imports ESPRIT.LatheErrorChecking
 'END OF ADDINS EDITABLE REGION
 
 
-Public Class espTechLatheBalanceRough_253 :Inherits ESPRIT.BaseTech
+Public Class espTechLatheBalanceRough_253 :Inherits BaseTech
 	''' <summary>
 	''' All hooks are empty and DoDefaults sets nothing. Only CL1762, CL1763 and CL239 act on a
 	''' change.

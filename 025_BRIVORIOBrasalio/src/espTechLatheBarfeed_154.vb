@@ -11,7 +11,7 @@ Imports ESPRIT.LatheErrorChecking
 'END OF ADDINS EDITABLE REGION
 
 
-Public Class espTechLatheBarfeed_154 :Inherits ESPRIT.BaseTech
+Public Class espTechLatheBarfeed_154 :Inherits BaseTech
 	Public Overrides Sub DoBeforeProcessOperationRules()
 	End Sub
 	Public Overrides Sub DoBeforeRebuild()

@@ -11,7 +11,7 @@ Imports ESPRIT.LatheErrorChecking
 'END OF ADDINS EDITABLE REGION
 
 
-Public Class espTechLatheCastRough4Old_216 :Inherits ESPRIT.BaseTech
+Public Class espTechLatheCastRough4Old_216 :Inherits BaseTech
 	''' <summary>
 	''' All four hooks are empty, so this page gets no defaults, field rules or checks from this
 	''' class.

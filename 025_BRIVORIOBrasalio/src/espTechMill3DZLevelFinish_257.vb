@@ -15,8 +15,8 @@ Public Class espTechMill3DZLevelFinish_257
     ' Null-feedrate checks are skipped until defaults have run.
     If IsBeforeDoDefault Then Exit Sub
     With Me
-      .IsNullAllTool1Feedrate()
-      .IsNullAllTool3Feedrate()
+      IsNullAllTool1Feedrate(Me)
+      IsNullAllTool3Feedrate(Me)
     End With
   End Sub
 
@@ -31,8 +31,8 @@ Public Class espTechMill3DZLevelFinish_257
 
   Public Overrides Sub DoDefaults()
     With Me
-      .SetLatheHeadsSpindles()
-      .UnLockAll()
+      SetLatheHeadsSpindles(Me)
+      UnLockAll(Me)
     End With
     CL1762()
     CL1766()

@@ -1,5 +1,5 @@
 Imports ESPRIT.SpeedsFeeds
-Imports ESPRIT.MoldErrorChecking
+Imports BRIVORIO.Brasalio.MoldErrorChecking
 Imports ESPRIT.Utilities
 Imports ESPRIT.Lathe
 Imports ESPRIT.Mold
@@ -14,7 +14,7 @@ Public Class espTechMill5xBlade_703
   Public Overrides Sub DoAfterSetSpeedFeeds()
     If IsBeforeDoDefault Then Exit Sub
     With Me
-      .IsNullAllTool1Feedrate()
+      IsNullAllTool1Feedrate(Me)
     End With
   End Sub
 
@@ -29,9 +29,9 @@ Public Class espTechMill5xBlade_703
 
   Public Overrides Sub DoDefaults()
     With Me
-      .UnLockAll()
-      .SetLatheHeadsSpindles()
-      .MoldOperations()
+      UnLockAll(Me)
+      SetLatheHeadsSpindles(Me)
+      MoldOperations(Me)
     End With
     CL1762()
     CL3203()
@@ -41,14 +41,14 @@ Public Class espTechMill5xBlade_703
     CL718()
     CL3254()
     ' Same call CL6631 makes when that parameter changes.
-    Me.CollisionDetectionParametersVisibility(False)
+    CollisionDetectionParametersVisibility(Me, False)
     CL3410()
     CL3411()
     CL3365()
     DoAfterSetSpeedFeeds()
     SetEnumeration(3222, New Integer() {1, 2, 6, 3, 4, 5})
     With Me
-      .DistanceBetweenPoints()
+      DistanceBetweenPoints(Me)
     End With
     ' The list for 718 holds only 0 and 2. CL718 already ran above against the stored value.
     SetEnumeration(718, New Integer() {0, 2})

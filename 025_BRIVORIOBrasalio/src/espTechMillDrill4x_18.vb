@@ -95,9 +95,9 @@ Partial Public Class espTechMillDrill4x_18
     Public Sub CL492()
         Dim PreviousTool As ValvaFen.Technology
 
-        PreviousTool = Me.Item(eToolStyle.Tool1_498)
+        PreviousTool = Me.Tool(eToolStyle.Tool1_498)
         ' A tool that is not tapping forces 492 to 0.
-        If PreviousTool.TechnologyType <> EspritConstants.espTechMillTapping Then
+        If PreviousTool.TechnologyType <> EspritConstants.espTechnologyType.espToolMillTap Then
             SetValue(492, 0)
             Exit Sub
         End If

@@ -59,8 +59,8 @@ Partial Public Class espTechMillDrillInsert_7
             If llOp Is Nothing Then GoTo exitpoint
             llTech = CType(llOp.Technology, Technology)
 
-            If Not (llTech.TechnologyType = EspritConstants.espTechMillDrillInsert) And _
-                Not (llTech.TechnologyType = EspritConstants.espTechTurnDrillInsert) Then
+            If Not (llTech.TechnologyType = EspritConstants.espTechnologyType.espTechMillDrillInsert) And _
+                Not (llTech.TechnologyType = EspritConstants.espTechnologyType.espTechLatheMillDrillInsert) Then
                 Exit Sub
             End If
 

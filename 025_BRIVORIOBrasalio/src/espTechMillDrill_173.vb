@@ -92,9 +92,9 @@ Partial Public Class espTechMillDrill_173
 
         ' With no tool, the percentage step still runs. With a tool that is not tapping, 492 is
         ' forced to 0 and nothing is scaled.
-        PreviousTool = Me.Item(eToolStyle.Tool1_498)
+        PreviousTool = Me.Tool(eToolStyle.Tool1_498)
         If Not PreviousTool Is Nothing Then
-            If PreviousTool.TechnologyType <> EspritConstants.espTechMillTapping Then
+            If PreviousTool.TechnologyType <> EspritConstants.espTechnologyType.espToolMillTap Then
                 SetValue(492, 0)
                 Exit Sub
             End If

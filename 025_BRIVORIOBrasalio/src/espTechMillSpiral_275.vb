@@ -1,4 +1,4 @@
-Imports ESPRIT.Const.Milling
+Imports BRIVORIO.Brasalio.Const.Milling
 Imports ESPRIT.Const.Feature
 Imports ESPRIT.Const.Groove
 Imports ESPRIT.Const

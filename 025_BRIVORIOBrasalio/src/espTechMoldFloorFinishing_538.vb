@@ -1,3 +1,5 @@
+Imports BRIVORIO.Brasalio.MoldErrorChecking
+
 ''' <summary>
 ''' Floor finishing setup for mold work. It sets field visibility, keeps the feed, speed and
 ''' step-over pairs in step, and runs Z and value checks.

@@ -1,3 +1,5 @@
+Imports BRIVORIO.Brasalio.MoldErrorChecking
+
 ''' <summary>
 ''' Parallel planes setup for mold work. It sets field visibility, keeps the feed, speed and
 ''' step-over pairs in step, and sets and checks the tool position on check surfaces.
