@@ -9,7 +9,6 @@ using EspritGeometryBase;
 
 namespace EspritSimulation
 {
-    // 027_EspritSimulation/src/FullSimuClass.cs
     public partial class FullSimuClass
     {
         public virtual extern event _ISimuEvents_OnActivateToolEventHandler OnActivateTool;
@@ -21,7 +20,6 @@ namespace EspritSimulation
         public virtual extern event _ISimuEvents_OnSelectToolEventHandler OnSelectTool;
     }
 
-    // 027_EspritSimulation/src/Rapid3SimuClass.cs
     public partial class Rapid3SimuClass
     {
         public virtual extern event _ISimuEvents_OnActivateToolEventHandler OnActivateTool;
@@ -33,7 +31,6 @@ namespace EspritSimulation
         public virtual extern event _ISimuEvents_OnSelectToolEventHandler OnSelectTool;
     }
 
-    // 027_EspritSimulation/src/Rapid45SimuClass.cs
     public partial class Rapid45SimuClass
     {
         public virtual extern event _ISimuEvents_OnActivateToolEventHandler OnActivateTool;
@@ -49,14 +46,12 @@ namespace EspritSimulation
 
 namespace EspritFeatures
 {
-    // 031_EspritFeatures/src/ComBridgeClass.cs
     public partial class ComBridgeClass
     {
         public virtual extern event _IOnModifyEvent_OnBeforeModifyEventHandler OnBeforeModify;
         public virtual extern event _IOnModifyEvent_OnModifyEventHandler OnModify;
     }
 
-    // 031_EspritFeatures/src/ComBridgeClass.cs
     public partial class ComBridgesClass
     {
         public virtual extern event _IOnModifyEvent_OnBeforeModifyEventHandler OnBeforeModify;
@@ -68,7 +63,6 @@ namespace EspritFeatures
 
 namespace Esprit
 {
-    // 063_Esprit/src/Esprit.2.cs
     public partial class LineClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -91,14 +85,12 @@ namespace Esprit
         extern double ILine.Z { get; set; }
     }
 
-    // 063_Esprit/src/Esprit.2.cs
     public partial class LinesClass
     {
         extern int ILines.Count { get; }
         extern Line ILines.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/Esprit1.cs
     public partial class MillMachineSetupClass
     {
         public virtual extern event _IMachineSetupEvents_OnModifyEventHandler OnModify;
@@ -151,14 +143,12 @@ namespace Esprit
         extern bool IMillMachineSetup.UseToolAxisOrientation { get; set; }
     }
 
-    // 063_Esprit/src/Esprit1.cs
     public partial class NCCodeClass
     {
         public virtual extern event _INCCodeEvents_OnCreateNCOutputEventHandler OnCreateNCOutput;
         public virtual extern event _INCCodeEvents_OnExecuteEventHandler OnExecute;
     }
 
-    // 063_Esprit/src/Esprit1.cs
     public partial class NCOutputClass
     {
         extern bool INCOutput.Enabled { get; set; }
@@ -168,14 +158,12 @@ namespace Esprit
         extern string[] INCOutput.PostProcessorFileNames { get; }
     }
 
-    // 063_Esprit/src/Esprit1.cs
     public partial class NCOutputsClass
     {
         extern int INCOutputs.Count { get; }
         extern NCOutput INCOutputs.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/FeatureSetClass.cs
     public partial class FeatureSetClass
     {
         extern espOffsetSide IFeature.CutSide { get; set; }
@@ -204,14 +192,12 @@ namespace Esprit
         extern WorkCoordinate IFeature.WorkCoordinate { get; set; }
     }
 
-    // 063_Esprit/src/FeatureSetsClass.cs
     public partial class FeatureSetsClass
     {
         extern int IFeatureSets.Count { get; }
         extern FeatureSet IFeatureSets.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/FreeFormFeatureClass.cs
     public partial class FreeFormFeatureClass
     {
         extern espOffsetSide IFeature.CutSide { get; set; }
@@ -240,20 +226,17 @@ namespace Esprit
         extern WorkCoordinate IFeature.WorkCoordinate { get; set; }
     }
 
-    // 063_Esprit/src/FreeFormFeaturesClass.cs
     public partial class FreeFormFeaturesClass
     {
         extern int IFreeFormFeatures.Count { get; }
         extern FreeFormFeature IFreeFormFeatures.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/GUIClass.cs
     public partial class GUIClass
     {
         public virtual extern event _IGUIEvents_BeforeWorkCoordinateEditEventHandler BeforeWorkCoordinateEdit;
     }
 
-    // 063_Esprit/src/GraphicObjectClass.cs
     public partial class GraphicObjectClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -273,14 +256,12 @@ namespace Esprit
         extern string IGraphicObject.TypeName { get; }
     }
 
-    // 063_Esprit/src/GraphicsArrayClass.cs
     public partial class GraphicsArrayClass
     {
         extern int IGraphicsArray.Count { get; }
         extern object IGraphicsArray.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/GraphicsCollectionClass.cs
     public partial class GraphicsCollectionClass
     {
         public virtual extern event _IGraphicEvents_OnCreateEventHandler OnCreate;
@@ -291,7 +272,6 @@ namespace Esprit
         extern GraphicObject IGraphicsCollection.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/GroupClass.cs
     public partial class GroupClass
     {
         public virtual extern event _IGroupEvents_AfterDeleteEventHandler AfterDelete;
@@ -303,7 +283,6 @@ namespace Esprit
         extern object IGroup.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/GroupDisplayClass.cs
     public partial class GroupDisplayClass
     {
         extern CurvatureParameters IGroupDisplay.CurvatureParameters { get; }
@@ -312,14 +291,12 @@ namespace Esprit
         extern ZebraParameters IGroupDisplay.ZebraParameters { get; }
     }
 
-    // 063_Esprit/src/HeadsClass.cs
     public partial class HeadsClass
     {
         extern int IHeads.Count { get; }
         extern Head IHeads.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class ApplicationClass
     {
         public virtual extern event _IApplicationEvents_AfterCommandRunEventHandler AfterCommandRun;
@@ -349,7 +326,6 @@ namespace Esprit
         extern bool IDualApplication.Processing { get; set; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class CadFeatureClass
     {
         extern CadFeatures ICadFeature.CadFeatures { get; }
@@ -360,14 +336,12 @@ namespace Esprit
         extern bool ICadFeature.Visible { get; set; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class CadFeaturesClass
     {
         extern int ICadFeatures.Count { get; }
         extern CadFeature ICadFeatures.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class CadFileClass
     {
         extern CadFeatures ICadFile.CadFeatures { get; }
@@ -381,7 +355,6 @@ namespace Esprit
         extern Array CadFile.this[bool IncludeChildren] { get; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class CadFilesClass
     {
         public virtual extern event _ICadFilesEvents_AfterRemoveEventHandler AfterRemove;
@@ -394,7 +367,6 @@ namespace Esprit
         extern CadFile ICadFiles.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class ConfigurationClass
     {
         extern espLanguage IConfiguration.Language { get; set; }
@@ -410,13 +382,11 @@ namespace Esprit
         extern bool IConfiguration.UseDefaultAttributes { get; set; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.2.cs
     public partial class CurvatureParametersClass
     {
         extern Array CurvatureParameters.Map { get; set; }
     }
 
-    // 063_Esprit/src/Interop.Esprit.cs
     public partial class AnnotationClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -436,14 +406,12 @@ namespace Esprit
         extern string IGraphicObject.TypeName { get; }
     }
 
-    // 063_Esprit/src/Interop.EspritFeatures.cs
     public partial class FeatureChainsClass
     {
         extern int IFeatureChains.Count { get; }
         extern FeatureChain IFeatureChains.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/Interop.EspritFeatures.cs
     public partial class FeaturePtopClass
     {
         extern espOffsetSide IFeature.CutSide { get; set; }
@@ -469,14 +437,12 @@ namespace Esprit
         extern WorkCoordinate IFeature.WorkCoordinate { get; set; }
     }
 
-    // 063_Esprit/src/Interop.EspritFeatures.cs
     public partial class FeaturePtopsClass
     {
         extern int IFeaturePtops.Count { get; }
         extern FeaturePtop IFeaturePtops.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/PointClass.cs
     public partial class PointClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -499,14 +465,12 @@ namespace Esprit
         extern double IPoint.Z { get; set; }
     }
 
-    // 063_Esprit/src/PointsClass.cs
     public partial class PointsClass
     {
         extern int IPoints.Count { get; }
         extern Point IPoints.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/ProjectManagerClass.cs
     public partial class ProjectManagerClass
     {
         extern int IProjectManager.MinimumWidth { get; set; }
@@ -515,7 +479,6 @@ namespace Esprit
         extern int IProjectManager.Width { get; set; }
     }
 
-    // 063_Esprit/src/RuledFeatureClass.cs
     public partial class RuledFeatureClass
     {
         extern espOffsetSide IFeature.CutSide { get; set; }
@@ -543,7 +506,6 @@ namespace Esprit
         extern WorkCoordinate IFeature.WorkCoordinate { get; set; }
     }
 
-    // 063_Esprit/src/STL_ModelClass.cs
     public partial class STL_ModelClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -563,7 +525,6 @@ namespace Esprit
         extern string IGraphicObject.TypeName { get; }
     }
 
-    // 063_Esprit/src/SyncsClass.cs
     public partial class SyncsClass
     {
         public virtual extern event _ISyncsEvents_OnCreateEventHandler OnCreate;
@@ -572,7 +533,6 @@ namespace Esprit
         public virtual extern event _ISyncsEvents_OnReorderEventHandler OnReorder;
     }
 
-    // 063_Esprit/src/ToolBarClass.cs
     public partial class ToolBarClass
     {
         extern int IToolBar.Count { get; }
@@ -586,7 +546,6 @@ namespace Esprit
         extern int IToolBar.Width { get; set; }
     }
 
-    // 063_Esprit/src/ToolBarControlClass.cs
     public partial class ToolBarControlClass
     {
         extern bool IToolBarControl.Enabled { get; set; }
@@ -597,27 +556,23 @@ namespace Esprit
         extern espToolBarControl IToolBarControl.Type { get; }
     }
 
-    // 063_Esprit/src/ToolBarsClass.cs
     public partial class ToolBarsClass
     {
         extern int IToolBars.Count { get; }
         extern ToolBar IToolBars.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/ToolPathClass.cs
     public partial class ToolPathClass
     {
         extern int IToolPath.Count { get; }
     }
 
-    // 063_Esprit/src/TurretsClass.cs
     public partial class TurretsClass
     {
         extern int ITurrets.Count { get; }
         extern Turret ITurrets.this[object Index] { get; }
     }
 
-    // 063_Esprit/src/UnknownElementClass.cs
     public partial class UnknownElementClass
     {
         extern uint IGraphicObject.Color { get; set; }
@@ -637,7 +592,6 @@ namespace Esprit
         extern string IGraphicObject.TypeName { get; }
     }
 
-    // 063_Esprit/src/VisualAttributeClass.cs
     public partial class VisualAttributeClass
     {
         extern uint IVisualAttribute.Color { get; set; }
@@ -650,7 +604,6 @@ namespace Esprit
         extern IVectorVisualAttribute IVisualAttribute.W { get; }
     }
 
-    // 063_Esprit/src/VisualAttributesClass.cs
     public partial class VisualAttributesClass
     {
         extern int IVisualAttributes.Count { get; }

@@ -8,7 +8,7 @@ using System.Threading;
 
 namespace EspritSimulation
 {
-    // 027_EspritSimulation/src/Interop.EspritSimulation.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ISimuEvents_EventProvider
     {
         event _ISimuEvents_OnCollisionEventHandler _ISimuEvents_Event.OnCollision { add { add_OnCollision(value); } remove { remove_OnCollision(value); } }
@@ -23,7 +23,7 @@ namespace EspritSimulation
 
 namespace EspritProperties
 {
-    // 032_EspritProperties/src/_IAttributeDataEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IAttributeDataEvents_EventProvider
     {
         event _IAttributeDataEvents_OnValueChangedEventHandler _IAttributeDataEvents_Event.OnValueChanged { add { add_OnValueChanged(value); } remove { remove_OnValueChanged(value); } }
@@ -73,7 +73,7 @@ namespace EspritProperties
 
 namespace EspritTools
 {
-    // 045_EspritTools/src/_IToolEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IToolEvents_EventProvider
     {
         event _IToolEvents_OnCreateEventHandler _IToolEvents_Event.OnCreate { add { add_OnCreate(value); } remove { remove_OnCreate(value); } }
@@ -147,7 +147,7 @@ namespace EspritTools
 
 namespace EspritGeometry
 {
-    // 062_EspritGeometry/src/_IOnModifyEvent_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IOnModifyEvent_EventProvider
     {
         event _IOnModifyEvent_OnBeforeModifyEventHandler _IOnModifyEvent_Event.OnBeforeModify { add { add_OnBeforeModify(value); } remove { remove_OnBeforeModify(value); } }
@@ -180,7 +180,7 @@ namespace EspritGeometry
 
 namespace Esprit
 {
-    // 063_Esprit/src/AssemblyInfo.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IGroupEvents_EventProvider
     {
         event _IGroupEvents_BeforeDeleteEventHandler _IGroupEvents_Event.BeforeDelete { add { add_BeforeDelete(value); } remove { remove_BeforeDelete(value); } }
@@ -258,7 +258,7 @@ namespace Esprit
                 m_OnAddDelegate(ref Objects, DigitizedInfo);
         }
     }
-    // 063_Esprit/src/AssemblyInfo.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ISyncsEvents_EventProvider
     {
         event _ISyncsEvents_OnReorderEventHandler _ISyncsEvents_Event.OnReorder { add { add_OnReorder(value); } remove { remove_OnReorder(value); } }
@@ -328,7 +328,7 @@ namespace Esprit
                 m_OnModifyDelegate(Sync);
         }
     }
-    // 063_Esprit/src/_IApplicationEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IApplicationEvents_EventProvider
     {
         event _IApplicationEvents_AfterCommandRunEventHandler _IApplicationEvents_Event.AfterCommandRun { add { add_AfterCommandRun(value); } remove { remove_AfterCommandRun(value); } }
@@ -470,7 +470,7 @@ namespace Esprit
                 m_AfterToolBarResetDelegate(ToolBarName);
         }
     }
-    // 063_Esprit/src/_ICadFilesEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ICadFilesEvents_EventProvider
     {
         event _ICadFilesEvents_BeforeRemoveEventHandler _ICadFilesEvents_Event.BeforeRemove { add { add_BeforeRemove(value); } remove { remove_BeforeRemove(value); } }
@@ -556,7 +556,7 @@ namespace Esprit
                 m_OnCreateDelegate(CadFile);
         }
     }
-    // 063_Esprit/src/_IDocumentEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IDocumentEvents_EventProvider
     {
         event _IDocumentEvents_AfterDocumentPrintEventHandler _IDocumentEvents_Event.AfterDocumentPrint { add { add_AfterDocumentPrint(value); } remove { remove_AfterDocumentPrint(value); } }
@@ -698,7 +698,7 @@ namespace Esprit
                 m_OnActiveSelectionSetChangedDelegate();
         }
     }
-    // 063_Esprit/src/_IGUIEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IGUIEvents_EventProvider
     {
         event _IGUIEvents_BeforeWorkCoordinateEditEventHandler _IGUIEvents_Event.BeforeWorkCoordinateEdit { add { add_BeforeWorkCoordinateEdit(value); } remove { remove_BeforeWorkCoordinateEdit(value); } }
@@ -744,7 +744,7 @@ namespace Esprit
                 m_BeforeWorkCoordinateEditDelegate(WorkCoordinate, ref bOverride);
         }
     }
-    // 063_Esprit/src/_IGraphicEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IGraphicEvents_EventProvider
     {
         event _IGraphicEvents_OnCreateEventHandler _IGraphicEvents_Event.OnCreate { add { add_OnCreate(value); } remove { remove_OnCreate(value); } }
@@ -814,7 +814,7 @@ namespace Esprit
                 m_OnFiredProgrammableEventDelegate(GraphicObject);
         }
     }
-    // 063_Esprit/src/_IMachineSetupEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IMachineSetupEvents_EventProvider
     {
         event _IMachineSetupEvents_OnModifyEventHandler _IMachineSetupEvents_Event.OnModify { add { add_OnModify(value); } remove { remove_OnModify(value); } }
@@ -860,7 +860,7 @@ namespace Esprit
                 m_OnModifyDelegate();
         }
     }
-    // 063_Esprit/src/_INCCodeEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _INCCodeEvents_EventProvider
     {
         event _INCCodeEvents_OnExecuteEventHandler _INCCodeEvents_Event.OnExecute { add { add_OnExecute(value); } remove { remove_OnExecute(value); } }
@@ -889,7 +889,7 @@ namespace Esprit
             }
         }
     }
-    // 063_Esprit/src/_IOperationEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IOperationEvents_EventProvider
     {
         event _IOperationEvents_OnReorderEventHandler _IOperationEvents_Event.OnReorder { add { add_OnReorder(value); } remove { remove_OnReorder(value); } }
@@ -1007,7 +1007,7 @@ namespace Esprit
                 m_AfterClfileOutputDelegate(Operation);
         }
     }
-    // 063_Esprit/src/_ISelectionSetEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ISelectionSetEvents_EventProvider
     {
         event _ISelectionSetEvents_OnRemoveEventHandler _ISelectionSetEvents_Event.OnRemove { add { add_OnRemove(value); } remove { remove_OnRemove(value); } }
@@ -1199,7 +1199,7 @@ namespace Esprit
                 m_OnSimulateToolPathItemDelegate(Operation, ItemIndex);
         }
     }
-    // 063_Esprit/src/_IStockAutomationEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IStockAutomationEvents_EventProvider
     {
         event _IStockAutomationEvents_OnCalculationStartEventHandler _IStockAutomationEvents_Event.OnCalculationStart { add { add_OnCalculationStart(value); } remove { remove_OnCalculationStart(value); } }
@@ -1297,7 +1297,7 @@ namespace Esprit
 
 namespace EspritCommands
 {
-    // 064_EspritCommands/src/_IAddInEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IAddInEvents_EventProvider
     {
         event _IAddInEvents_OnCommandEventHandler _IAddInEvents_Event.OnCommand { add { add_OnCommand(value); } remove { remove_OnCommand(value); } }
@@ -1340,7 +1340,7 @@ namespace EspritCommands
 
 namespace ValvaFen
 {
-    // 065_ValvaFen/src/_IParameterEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _IParameterEvents_EventProvider : _IParameterEvents_Event
     {
         private WeakReference m_wkConnectionPointContainer;
@@ -1379,7 +1379,7 @@ namespace ValvaFen
         public _IParameterEvents_OnModifyEventHandler m_OnModifyDelegate;
         public _IParameterEvents_OnUpdateEventHandler m_OnUpdateDelegate;
     }
-    // 065_ValvaFen/src/_ITechnologyEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ITechnologyEvents_EventProvider : _ITechnologyEvents_Event
     {
         event _ITechnologyEvents_OnModifyEventHandler _ITechnologyEvents_Event.OnModify { add { add_OnModify(value); } remove { remove_OnModify(value); } }
@@ -1435,7 +1435,7 @@ namespace ValvaFen
         public _ITechnologyEvents_OnGetToolEventHandler m_OnGetToolDelegate;
         public _ITechnologyEvents_OnSetToolEventHandler m_OnSetToolDelegate;
     }
-    // 065_ValvaFen/src/_ITechnologyUtilityEvents_EventProvider.cs: its events, as its _Event interface declares them, go to its add_/remove_ methods.
+    // Its events, as its _Event interface declares them, go to its add_/remove_ methods.
     internal sealed partial class _ITechnologyUtilityEvents_EventProvider : _ITechnologyUtilityEvents_Event
     {
         private WeakReference m_wkConnectionPointContainer;
