@@ -60,7 +60,7 @@ Namespace Procedures
         Public Sub New(ByVal mDType As DatabaseType, ByVal mUType As Unit, ByVal tow As TypeOfWork)
             DatabaseType = mDType
             UnitType = mUType
-            ToW = tow
+            Me.ToW = tow
             SetDataType()
         End Sub
 
