@@ -59,7 +59,7 @@ Public Class DBParams
         ht = New Hashtable
         htID = New Hashtable
         ' Default database until the DatabaseType overload of Add replaces it.
-        myDatabase = SelnoLia.DatabaseType.BraneVex
+        myDatabase = SelnoLia.DatabaseType.NorratoDefaultDatabase
     End Sub
 #End Region
 

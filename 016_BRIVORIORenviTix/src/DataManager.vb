@@ -129,13 +129,13 @@ Public Class DataManager
         End Try
     End Sub
 
-    Public Sub CancelEditOk() Handles aei.ValueCanceled
+    Public Sub CancelEditOk() Handles ei.ValueCanceled
         Me.buttonCancel.Enabled = True
         Me.buttonOk.Enabled = True
         Me.treeView1.Enabled = True
     End Sub
 
-    Public Sub ModifEditPendingEdit() Handles aei.ValueModified
+    Public Sub ModifEditPendingEdit() Handles ei.ValueModified
         Me.buttonCancel.Enabled = False
         Me.buttonOk.Enabled = False
         Me.treeView1.Enabled = False
@@ -191,7 +191,7 @@ Public Class DataManager
                         Me.ei.Dock = DockStyle.Fill
                     Else
 
-                        MessageBox.Show(NorvivikSpecRes("EditItemMess2"), NorvivikSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(SeylSpecRes("EditItemMess2"), SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Me.treeView1.SelectedNode = Me.treeView1.SelectedNode.PrevNode
                     End If
 

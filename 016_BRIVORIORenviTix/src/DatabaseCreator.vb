@@ -15,8 +15,8 @@ Public Class DatabaseCreator
 
 #Region " Constructors "
     Public Sub New()
-        Me.MasterDirectory = SettingsReader.Op.MasterDatabaseDirectory()
-        Me.UserDirectory = SettingsReader.Op.UserDatabaseDirectory() 'settings.xml Key
+        Me.MasterDirectory = SettingsReader.Op.MasterDatabaseDirectory
+        Me.UserDirectory = SettingsReader.Op.UserDatabaseDirectory 'settings.xml Key
 
         InitializeComponent()
 
@@ -44,7 +44,7 @@ Public Class DatabaseCreator
 
         Try
 
-            If MessageBox.Show(NorvivikSpecRes("DatabaseCreatorMess0"), NorvivikSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(SeylSpecRes("DatabaseCreatorMess0"), SeylSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
 
                 Me.BackgroundWorkerResetProc.RunWorkerAsync()
                 Me.mDisableControls(True)

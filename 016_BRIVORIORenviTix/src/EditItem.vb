@@ -52,7 +52,7 @@ Public Class EditItem
         ' Update and Cancel stay disabled until Apply stages a change.
         ButtonCancel.Enabled = False
         ButtonUpdate.Enabled = False
-        LabelWarning.Text = mGlobalRes.SeylSpecRes.Item("EditItemMess0")
+        LabelWarning.Text = mGlobalRes.SeylSpecRes("EditItemMess0")
     End Sub
 
 
@@ -65,7 +65,7 @@ Public Class EditItem
                     ItemNewName = textBoxNewName.Text
                     UnableDisable()
                 Else
-                    MessageBox.Show(mGlobalRes.SeylSpecRes.Item("AddItemMess1"), mGlobalRes.SeylSpecRes.Item("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("AddItemMess1"), mGlobalRes.SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             End If
         Else
@@ -143,7 +143,7 @@ Public Class EditItem
     Private Sub ButtonUpdate_Click(sender As System.Object, e As System.EventArgs) Handles ButtonUpdate.Click
         Try
 
-            Dim result As DialogResult = MessageBox.Show(mGlobalRes.SeylSpecRes.Item("EditItemMess0"), mGlobalRes.SeylSpecRes.Item("NorratoDatabaseWarning"), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+            Dim result As DialogResult = MessageBox.Show(mGlobalRes.SeylSpecRes("EditItemMess0"), mGlobalRes.SeylSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
             If result = DialogResult.Yes Then
                 If RadioButtonEdit.Checked = True Then
                     EditItems()

@@ -125,10 +125,10 @@ Public Class NorratoDBManager
     ''' Requires a prior Load call.
     ''' </summary>
     Public Function GetDouble(ByVal i As Integer) As Double() Implements INorratoDB.GetDouble
-        Dim ret(OutR.OutputValues.Item(i).Count - 1) As Double
+        Dim ret(OutR.OutputValues(i).Count - 1) As Double
         Dim I1 As Integer = 0
         ' Fill Double Array With Output
-        For Each v As Object In OutR.OutputValues.Item(i)
+        For Each v As Object In OutR.OutputValues(i)
             ret(I1) = v
             I1 += 1
         Next

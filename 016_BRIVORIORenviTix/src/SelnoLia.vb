@@ -48,9 +48,9 @@ Public Class SelnoLia
     ' Database 
     Public Enum DatabaseType
         ''' <summary>
-        ''' BraneVex is 0 and is the default for a new DBParams.
+        ''' NorratoDefaultDatabase is 0 and is the default for a new DBParams.
         ''' </summary>
-        BraneVex
+        NorratoDefaultDatabase
         UserDefinedDatabase
     End Enum
 

@@ -21,13 +21,14 @@ Partial Public Class SettingsReader
     End Sub
 
     ''' <summary>
-    ''' Fills step level with the rows under the item chosen one step up (the whole table at step 0),
+    ''' Fills step level with the rows under the item chosen one step up (the whole table at step 0 and
+    ''' where InitRKHashtable names no column),
     ''' then goes on down the chain from the item it selects: the one named by PreviousName, else the
     ''' first. The last step is the cuts, handed to ShowCuts.
     ''' </summary>
     Private Sub LoadLevel(ByVal level As Integer)
         Dim table As String = CStr(InitCrHashtable()(level))
-        If level = 0 Then
+        If level = 0 OrElse Not InitRKHashtable().Contains(table) Then
             Op.LoadAllByName(table)
         Else
             Op.LoadById(table, CStr(InitRKHashtable()(table)), SelectedId(level - 1))

@@ -116,7 +116,7 @@ Public Class VallaNixTests
                                                      Dim tree As TreeView = CType(f.Controls.Find("treeView1", True)(0), TreeView)
                                                      tree.SelectedNode = tree.Nodes(0).Nodes(1)
                                                      Dim page As EditItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of EditItem)().Single()
-                                                     page.ListBox1.SelectedIndex = page.ListBox1.FindStringExact("Steel")
+                                                     EdmFixture.Pick(page.ListBox1, "Steel")
                                                      page.Controls.Find("textBoxNewName", True)(0).Text = "Tool steel"
                                                      page.ButtonApply.PerformClick()
                                                      ' A pending rename locks the dialog until it is saved or dropped.
@@ -276,6 +276,19 @@ Friend Module EdmFixture
     End Function
 
     ''' <summary>Runs one statement on an SQLite database file and gives the first value of its answer as text.</summary>
+    ''' <summary>
+    ''' Selects the item of a list whose text is text. Mono's FindStringExact misses bound items, and its
+    ''' list shows the rows of a BindingList by their type name, so a row's DisplayMember value counts too.
+    ''' </summary>
+    Sub Pick(ByVal list As ListControl, ByVal text As String)
+        Dim items As IList = If(TypeOf list Is ListBox, CType(CType(list, ListBox).Items, IList), CType(CType(list, ComboBox).Items, IList))
+        For i As Integer = 0 To items.Count - 1
+            Dim row As DataRowView = TryCast(items(i), DataRowView)
+            If list.GetItemText(items(i)) = text OrElse (row IsNot Nothing AndAlso CStr(row(list.DisplayMember)) = text) Then list.SelectedIndex = i : Exit Sub
+        Next
+        Throw New ArgumentException(text & " is not in the list")
+    End Sub
+
     Function Query(ByVal file As String, ByVal sql As String) As String
         Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
             c.Open()

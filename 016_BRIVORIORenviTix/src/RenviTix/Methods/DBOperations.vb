@@ -45,10 +45,10 @@ Public Class DBOperations
         Dim Tt As String = ""
         Try
             If Me.UserDatabasePath = "" Then
-                Me.UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                Me.UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             End If
             If Me.MasterDatabasePath = "" Then
-                Me.MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                Me.MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             End If
         Catch
             MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess3"), mGlobalRes.SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -56,10 +56,10 @@ Namespace RenviTix.Methods
             Dim ENVIRONMENT_PATH_NAME = ""
             Try
                 If UserDatabasePath = "" Then
-                    UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                    UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
                 End If
                 If MasterDatabasePath = "" Then
-                    MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                    MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
                 End If
             Catch
                 MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess3"), mGlobalRes.SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -136,7 +136,7 @@ Namespace RenviTix.Methods
                     Case "Cleaning Type"
                         CleaningKey = mainDs.Tables(MainTableName)
                         myKey = CleaningKey
-                    Case "Technology type"
+                    Case "Technology Type"
                         TechnologyKey = mainDs.Tables(MainTableName)
                         myKey = TechnologyKey
                     Case "Workpiece Thickness"
