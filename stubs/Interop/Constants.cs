@@ -543,6 +543,8 @@ namespace EspritConstants
         espTechMoldRoughing5 = 709,
         espTechLatheMill5xRoughing = 710,
         espTechEDM_DalvoViaUpDownMovement = 1807,
+        espTechMillTapping = 1822,
+        espTechTurnDrillInsert = 1823,
     }
     public enum espToolBarControl { espButtonControl = 0, espSeperatorControl = 1, espToolBarButtonPopup = 2, espToolBarSeparator = 3 }
     public enum espToolBarPosition { espToolBarPositionBottom = 0, espToolBarPositionFloating = 1, espToolBarPositionLeft = 2, espToolBarPositionRight = 3, espToolBarPositionTop = 4 }
@@ -587,4 +589,5 @@ namespace EspritConstants
     public enum espCurveType { espCurveFaceShape, espCurveFaceShapeDrafty, espCurveFaceShapePlaneIntercept, espCurveFaceShapeShortestPath }
     public enum espMillWrapPocketMoveType { }
     public enum espCuttingCategory { espCuttingCategoryNC_PROGRAMMING }
+    public enum esProductLicense { esPM_ReportGenerator }
 }
