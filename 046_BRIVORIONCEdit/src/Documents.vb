@@ -19,7 +19,7 @@ Public Class Documents
     Public Function CloseAll() As Boolean
         Dim doc As Document
         Dim boolStatus As Boolean = False
-        For Each doc In Me
+        For Each doc In InnerList.ToArray()
             boolStatus = doc.Close()
             If boolStatus = False Then
                 Exit For
