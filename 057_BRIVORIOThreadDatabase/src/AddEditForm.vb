@@ -98,6 +98,14 @@ Public Class AddEditForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's grid binds its table again when the form is shown, which drops the column set-up made
+    ''' in the constructor; it is made again.
+    ''' </summary>
+    Private Sub AddEditForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        SetColumnsFormat()
+    End Sub
+
     Private Sub InitResStrings(ByVal dtype As ThreadEnums.Entity)
         Try
             If dtype = ThreadEnums.Entity.ALW_D Then
