@@ -2781,8 +2781,9 @@ Public Class Milling
             BaseTech.SetFeedBackOn(176, My.Resources.IDS_ChamferDepthCannotBeCalculated, False, Provider.FeedbackIconType.stWarning)
         End If
 
-        If EspTechUtil IsNot Nothing Then
-            ' Releases the TechnologyUtility COM object once the depth is read.
+        ' Releases the TechnologyUtility COM object once the depth is read; a managed one (the
+        ' host stand-in's) has nothing to release.
+        If EspTechUtil IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(EspTechUtil) Then
             Runtime.InteropServices.Marshal.ReleaseComObject(EspTechUtil) : EspTechUtil = Nothing
         End If
 

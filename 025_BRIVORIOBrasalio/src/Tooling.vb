@@ -9,7 +9,7 @@ Public Class Tooling
         MillToolDiameter = 0
         Tool = BaseTech.Tool(ToolStyle)
         ' For these four technology types the tool comes from the operation's parent tool instead;
-        ' if that lookup fails the result is 0, not the BaseTech.Item value.
+        ' if that lookup fails the result is 0, not the BaseTech.Tool value.
         If BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFormMill Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espFromMillThread _
             Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillCorner Or BaseTech.Technology.TechnologyType = EspritConstants.espTechnologyType.espRestMillThread Then Tool = ReturnParentTool(ToolStyle, BaseTech)
         If Tool IsNot Nothing Then
