@@ -365,11 +365,11 @@ Public Class CutsItems
             ' cell read-only, the same rule DBnullTreatment applies.
             If e.RowIndex = 0 AndAlso e.ColumnIndex = DataGridView1.Rows.Item(0).Cells("Offset").ColumnIndex Then
                 If Me.DataGridView1.Rows.Item(0).Cells("Offset").Value IsNot DBNull.Value Then
-                    MessageBox.Show(mGlobalRes.NorvivikSpecRes("CutsItemsMess0"), mGlobalRes.NorvivikSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("CutsItemsMess0"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.DataGridView1.Rows.Item(0).Cells("Offset").Value = DBNull.Value
                     Me.DataGridView1.Rows.Item(0).Cells("Offset").ReadOnly = True
                 Else
-                    MessageBox.Show(mGlobalRes.NorvivikSpecRes("CutsItemsMess0"), mGlobalRes.NorvivikSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("CutsItemsMess0"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.DataGridView1.Rows.Item(0).Cells("Offset").ReadOnly = True
                 End If
 

@@ -150,34 +150,6 @@ Partial Public Class SettingsReader
         Return ht
     End Function
 
-    ''' <summary>Names every table whose placeholder CreateBlankTable may make.</summary>
-    Public Shared Sub InitBKHashtable(ByVal myht As Hashtable)
-        For Each table As String In InitCrHashtable().Values
-            myht(table) = Nothing
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' A table of dt's columns holding one placeholder row: 0 in the number columns,
-    ''' "[----- blank -----]" in the others. Only for a table named in myht; it is kept there.
-    ''' </summary>
-    Public Shared Function CreateBlankTable(ByVal dt As DataTable, ByVal myht As Hashtable) As DataTable
-        Dim tab As New DataTable(dt.TableName)
-        If myht.Contains(dt.TableName) Then
-            For Each col As DataColumn In dt.Columns
-                tab.Columns.Add(col.ColumnName, col.DataType)
-            Next
-            Dim row As DataRow = tab.NewRow()
-            For Each col As DataColumn In tab.Columns
-                If col.DataType Is GetType(String) Then row(col) = "[----- blank -----]" Else row(col) = 0
-            Next
-            tab.Rows.Add(row)
-            tab.AcceptChanges()
-            myht(dt.TableName) = tab
-        End If
-        Return tab
-    End Function
-
 #End Region
 
 #Region " The chain "

@@ -2,9 +2,10 @@
 ''' The piece of the main dialog that the wire-EDM databases of this design share (the parts compile
 ''' this file in): the chain of lookup combos in InitCrHashtable order, each filled with the rows
 ''' stored under the item chosen one step up (InitRKHashtable names the column that holds that item's
-''' id), a placeholder row where a step has none, and the cuts at the end of the chain. The brand's own
-''' piece holds the controls (Levels: one combo a step, the last step has none), the tables
-''' (Init*Hashtable), Op, SortedView, PreviousName, OnParamsChanged and ShowCuts.
+''' id), a placeholder row where a step has none (CreateBlankTable), the cuts at the end of the chain, and
+''' the strategy names of a count of cuts (Convert). The brand's own piece holds the controls (Levels: one
+''' combo a step, the last step has none), the tables (InitCr/ID/RK/CD/DTHashtable), Op, SortedView,
+''' PreviousName, OnParamsChanged and ShowCuts.
 ''' </summary>
 Partial Public Class SettingsReader
 
@@ -68,6 +69,45 @@ Partial Public Class SettingsReader
     Private Sub Level_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         If Not Loading Then LevelChanged(Array.IndexOf(Levels, sender))
     End Sub
+
+    ''' <summary>Names every table of the chain, for which CreateBlankTable (and CreateDefaultTable) may make a table.</summary>
+    Public Shared Sub InitBKHashtable(ByVal myht As Hashtable)
+        For Each table As String In InitCrHashtable().Values
+            myht(table) = Nothing
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A table of dt's columns holding one placeholder row: 0 in the number columns,
+    ''' "[----- blank -----]" in the others. Only for a table named in myht; it is kept there.
+    ''' </summary>
+    Public Shared Function CreateBlankTable(ByVal dt As DataTable, ByVal myht As Hashtable) As DataTable
+        Dim tab As New DataTable(dt.TableName)
+        If myht.Contains(dt.TableName) Then
+            For Each col As DataColumn In dt.Columns
+                tab.Columns.Add(col.ColumnName, col.DataType)
+            Next
+            Dim row As DataRow = tab.NewRow()
+            For Each col As DataColumn In tab.Columns
+                If col.DataType Is GetType(String) Then row(col) = "[----- blank -----]" Else row(col) = 0
+            Next
+            tab.Rows.Add(row)
+            tab.AcceptChanges()
+            myht(dt.TableName) = tab
+        End If
+        Return tab
+    End Function
+
+    ''' <summary>
+    ''' The strategy names of length cuts: "Rough" for the first, "rs_1", "rs_2", ... for the skims.
+    ''' </summary>
+    Public Shared Function Convert(ByVal length As Integer) As String()
+        Dim names(length - 1) As String
+        For i As Integer = 0 To length - 1
+            If i = 0 Then names(i) = mGlobalRes.SeylSpecRes("Rough") Else names(i) = mGlobalRes.SeylSpecRes("rs_" & i.ToString())
+        Next
+        Return names
+    End Function
 
     ''' <summary>The text of the item chosen at step level ("" when none).</summary>
     Friend Function SelectedName(ByVal level As Integer) As String

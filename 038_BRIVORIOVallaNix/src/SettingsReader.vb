@@ -136,30 +136,6 @@ Partial Public Class SettingsReader
         Return ht
     End Function
 
-    ''' <summary>Names every table whose placeholder CreateBlankTable and CreateDefaultTable may make.</summary>
-    Public Shared Sub InitBKHashtable(ByVal myht As Hashtable)
-        For Each table As String In InitCrHashtable().Values
-            myht(table) = Nothing
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' A table of dt's columns holding one placeholder row: 0 in the number columns,
-    ''' "[----- blank -----]" in the others. Only for a table named in myht; it is kept there.
-    ''' </summary>
-    Public Shared Function CreateBlankTable(ByVal dt As DataTable, ByVal myht As Hashtable) As DataTable
-        Dim tab As DataTable = CreateDefaultTable(dt, myht)
-        If myht.Contains(dt.TableName) Then
-            Dim row As DataRow = tab.NewRow()
-            For Each col As DataColumn In tab.Columns
-                If col.DataType Is GetType(String) Then row(col) = "[----- blank -----]" Else row(col) = 0
-            Next
-            tab.Rows.Add(row)
-            tab.AcceptChanges()
-        End If
-        Return tab
-    End Function
-
     ''' <summary>An empty table of dt's columns, for a table named in myht; it is kept there.</summary>
     Public Shared Function CreateDefaultTable(ByVal dt As DataTable, ByVal myht As Hashtable) As DataTable
         Dim tab As New DataTable(dt.TableName)
@@ -170,17 +146,6 @@ Partial Public Class SettingsReader
             myht(dt.TableName) = tab
         End If
         Return tab
-    End Function
-
-    ''' <summary>
-    ''' The strategy names of length cuts: "Rough" for the first, "rs_1", "rs_2", ... for the skims.
-    ''' </summary>
-    Public Shared Function Convert(ByVal length As Integer) As String()
-        Dim names(length - 1) As String
-        For i As Integer = 0 To length - 1
-            If i = 0 Then names(i) = mGlobalRes.SeylSpecRes("Rough") Else names(i) = mGlobalRes.SeylSpecRes("rs_" & i.ToString())
-        Next
-        Return names
     End Function
 
 #End Region

@@ -151,10 +151,10 @@ Namespace EdmGeneric_Pages.Methods
             Dim PathKey As String = ""
             Try
                 If UserDatabasePath = "" Then
-                    UserDatabasePath = IxriRia.BrivorioInfo.GetUserDataPath(IxriRia.BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                    UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
                 End If
                 If MasterDatabasePath = "" Then
-                    MasterDatabasePath = IxriRia.BrivorioInfo.GetAppDataPath(IxriRia.BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                    MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
                 End If
             Catch
                 'Display MessageBox
@@ -162,7 +162,7 @@ Namespace EdmGeneric_Pages.Methods
                 '"Something wrong has happened while getting the appropriate path to the database."
                 '================================================================================
 
-                MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess3"), mGlobalRes.SeylSpecRes.Item("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess3"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ' Errors here are shown to the user and not rethrown, so the caller always gets an
             ' instance. When no branch sets conn, it keeps the connection from an earlier
@@ -207,7 +207,7 @@ Namespace EdmGeneric_Pages.Methods
                                         '"Something wrong has happened while choosing the appropriate Database."
                                         'Furthermore the used method does not support [User] Custom Databases. 
                                         '================================================================================
-                                        MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess5"), mGlobalRes.SeylSpecRes.Item("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                        MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess5"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End If
                                 End If
                             End If
@@ -231,7 +231,7 @@ Namespace EdmGeneric_Pages.Methods
                                         '"Something wrong has happened while choosing the appropriate Database."
                                         'Furthermore the used method does not support [User] Custom Databases. 
                                         '================================================================================
-                                        MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess5"), mGlobalRes.SeylSpecRes.Item("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                        MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess5"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     End If
                                 End If
                             End If
@@ -241,7 +241,7 @@ Namespace EdmGeneric_Pages.Methods
                     '"Something wrong has happened while getting the appropriate path to the database."
                     '================================================================================
 
-                    MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess1"), mGlobalRes.SeylSpecRes.Item("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess1"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
             Catch Exp As Exception
@@ -249,7 +249,7 @@ Namespace EdmGeneric_Pages.Methods
                 '================================================================================
                 '"Something wrong has happened while choosing the appropriate Database."
                 '================================================================================
-                MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess2"), mGlobalRes.SeylSpecRes.Item("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess2"), mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
 
