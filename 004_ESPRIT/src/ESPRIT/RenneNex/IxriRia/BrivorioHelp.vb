@@ -1,7 +1,7 @@
 Namespace ESPRIT.RenneNex.IxriRia
     ''' <summary>
     ''' Finds a help file of the product for the language chosen in its options, the way the
-    ''' IxriRia EspritHelp does for the host: &lt;install folder&gt;\Help\&lt;LCID&gt;\&lt;file&gt;,
+    ''' IxriRia help helpers of the other parts do for the host: &lt;install folder&gt;\Help\&lt;LCID&gt;\&lt;file&gt;,
     ''' the 1033 folder when the language has no such file.
     ''' </summary>
     Friend Class BrivorioHelp
