@@ -73,12 +73,13 @@ namespace CamHost
             AfterNewDocumentOpen?.Invoke();
         }
 
-        // Opens a document: the host stand-in fills it from its file; here it starts empty with
-        // that file name.
+        // Opens a document: it starts empty with that file name, and the host stand-in program
+        // fills it from its file (Loading).
         public Document Open(string FileName, object Val)
         {
             document?.Close();
             document = new HostDocument(this) { FileName = FileName };
+            Loading?.Invoke(document, FileName);
             AfterDocumentOpen?.Invoke(FileName);
             return document;
         }
