@@ -99,8 +99,9 @@ Partial Class frmOptions
         Me.CheckBoxCopyBlankLine.Text = "Cut and copy a blank line without a selection"
         Me.CheckBoxCopyBlankLine.Location = New System.Drawing.Point(12, 228)
         For Each chk As System.Windows.Forms.CheckBox In New System.Windows.Forms.CheckBox() {Me.CheckBoxLineNumbers, Me.CheckBoxIndicatorMargin, Me.CheckBoxCurrentLine, Me.CheckBoxModifiedLines, Me.CheckBoxIndentationGuides, Me.CheckBoxWhiteSpace, Me.CheckBoxTabs, Me.CheckBoxLineEnds, Me.CheckBoxAcceptTabs, Me.CheckBoxCopyBlankLine}
-            chk.Size = New System.Drawing.Size(300, 22)
+            chk.Size = New System.Drawing.Size(235, 22)
         Next
+        Me.CheckBoxCopyBlankLine.Size = New System.Drawing.Size(420, 22)
         Me.LabelTabSize.Text = "Tab size:"
         Me.LabelTabSize.Location = New System.Drawing.Point(250, 14)
         Me.LabelTabSize.Size = New System.Drawing.Size(110, 20)
