@@ -189,16 +189,17 @@ namespace CamHost
             return type.GetMethods().FirstOrDefault(m => m.Name == name && m.GetParameters().Length == parameters);
         }
 
-        // Calls the public method of that name and number of parameters whose parameters take the
-        // arguments; ByRef arguments come back changed. Nothing happens when there is none.
+        // Calls the public method of that name and number of parameters (optional ones left out
+        // take their default) whose parameters take the arguments. Nothing happens when there is none.
         public static object Call(object target, string name, params object[] args)
         {
-            foreach (var m in target.GetType().GetMethods().Where(m => m.Name == name && m.GetParameters().Length == args.Length))
+            foreach (var m in target.GetType().GetMethods().Where(m => m.Name == name && m.GetParameters().Length >= args.Length
+                && m.GetParameters().Skip(args.Length).All(p => p.IsOptional)).OrderBy(m => m.GetParameters().Length))
             {
                 object[] converted;
                 try
                 {
-                    converted = m.GetParameters().Select((p, i) => Convert(args[i], p.ParameterType)).ToArray();
+                    converted = m.GetParameters().Select((p, i) => i < args.Length ? Convert(args[i], p.ParameterType) : Type.Missing).ToArray();
                 }
                 catch (Exception e) when (e is FormatException || e is InvalidCastException || e is ArgumentException || e is OverflowException)
                 {

@@ -91,7 +91,10 @@ namespace CamHost
                     else if (a.Key == "--create")
                         app.HostOutputWindow.Text("Created " + a.Value + ": " + addIns.Create(a.Value).GetType().FullName);
                     else
-                        app.HostOutputWindow.Text(a.Value + " = " + addIns.CallText(a.Value));
+                    {
+                        string result = addIns.CallText(a.Value);
+                        app.HostOutputWindow.Text(a.Value + (result == null ? "" : " = " + result));
+                    }
                 });
             ScheduleList();
         }

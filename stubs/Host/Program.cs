@@ -32,6 +32,7 @@ namespace CamHost
                     actions.Add(new KeyValuePair<string, string>(option, args[i + 1]));
             }
             var app = new HostApplication();
+            app.HostOutputWindow.Written += Console.WriteLine;
             string installed = Install.Write(app.Path);
             System.Windows.Forms.Application.EnableVisualStyles();
             var form = new MainForm(app, document, actions);
