@@ -4,7 +4,9 @@ Imports Xunit
 Imports DepthForm = BRIVORIO.ThreadSpecifyDepth.MainForm
 Imports E = BRIVORIO.ThreadSpecifyDepth.ThreadSpecifyDepthEnum.Entity
 
-' 024: the dialog the CAM host creates with the thread's depths and shows (New MainForm(params).ShowDialog()).
+' 024: the dialog the CAM host creates with the thread's depths and shows (New MainForm(params).ShowDialog());
+' in the Registry collection so that its windows never run beside another test's.
+<Collection("Registry")>
 Public Class ThreadSpecifyDepthTests
 
     ''' <summary>What the host hands over the first time: 4 rough passes, 0.2 first cut, 1.0 total depth.</summary>
