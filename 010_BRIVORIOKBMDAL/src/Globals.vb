@@ -18,7 +18,7 @@ Module Globals
     Friend ReadOnly Property [Strings](ByVal Id As String) As String
         Get
             If Not m_CultureSet Then
-                My.Resources.Resources.Culture = ESPRITResouceUtility.GetCultureFromEspritRegistrySetting(BRIVORIO.KBMDAL.IxriRia.EspritInfo.CurrentLanguageLCID)
+                My.Resources.Resources.Culture = ESPRITResouceUtility.GetCultureFromEspritRegistrySetting(EspritInfo.CurrentLanguageLCID)
                 m_CultureSet = True
             End If
             Dim result As String = Id

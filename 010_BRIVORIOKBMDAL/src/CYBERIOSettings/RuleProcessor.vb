@@ -1,5 +1,5 @@
 Imports BRIVORIO.KBMDAL.IxriRia
-Imports BRIVORIO.KBMDAL.IxriRia.EspritInfo
+Imports BRIVORIO.RunOnceSetup.IxriRia.EspritInfo
 Namespace CYBERIOSettings
     ''' <summary>
     ''' The rule and VB module folders come from the user data paths, not from this class's registry

@@ -16,7 +16,7 @@ Namespace Database
             ExecuteQuery = 3
         End Enum
 
-        Public Shared Function ExecuteSql(ByVal CommandText As String, ByVal CommandType As System.Data.CommandType, ByVal ExecutionType As SQLType, ByVal Parameters As SqlParameter()) As Object
+        Public Shared Function ExecuteSql(ByVal CommandText As String, ByVal CommandType As System.Data.CommandType, ByVal ExecutionType As SQLType, Optional ByVal Parameters As SqlParameter() = Nothing) As Object
             Select Case DataConnection.ConnectionMode
                 Case DataConnection.SQLMode.SQLServer
                     Return ExecuteStandardSql(CommandText, CommandType, ExecutionType, Parameters)

@@ -13,7 +13,7 @@ Public Class TechnologyCategories
     Public Sub New(ByVal OperationsOnly As Boolean, ByVal CheckSecurity As Boolean)
         Dim isDordatra As Boolean = False
         Try
-            isDordatra = BRIVORIO.KBMDAL.IxriRia.EspritSetupInfo.OEMInstall = BRIVORIO.KBMDAL.IxriRia.EspritSetupInfo.InstallType.Dordatra
+            isDordatra = EspritSetupInfo.OEMInstall = EspritSetupInfo.InstallType.Dordatra
         Catch ex As Exception
 
         End Try

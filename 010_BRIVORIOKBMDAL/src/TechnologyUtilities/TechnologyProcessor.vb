@@ -375,7 +375,7 @@ LoopEnd:
         For Each oOperation As BRIVORIO.KBMDAL.Collections.SpeedsFeeds.Operation In oOperations
             ' The pair's identity is built from the operation's Guid string, and its name comes
             ' from the operation.
-            espemp = KBMDAL.EnumPairHelper.GuidToIdentity(oOperation.Id.ToString)
+            espemp = EnumPairHelper.GuidToIdentity(oOperation.Id.ToString)
 
             ' Create an EspritConstants enum pair for each item, put it into an ENUMPAIR array
             espemp.Name = oOperation.Name
@@ -428,7 +428,7 @@ LoopEnd:
         i = 0
         Dim espemp As EspritConstants.ENUMPAIR
         For Each oCutterMaterial As BRIVORIO.KBMDAL.Collections.SpeedsFeeds.CutterMaterial In oCutterMaterials
-            espemp = KBMDAL.EnumPairHelper.GuidToIdentity(oCutterMaterial.Id.ToString)
+            espemp = EnumPairHelper.GuidToIdentity(oCutterMaterial.Id.ToString)
 
             ' Create an EspritConstants enum pair for each item, put it into an ENUMPAIR array
             espemp.Name = oCutterMaterial.Name
@@ -1039,7 +1039,7 @@ SkipThisParam:
         Dim FolderName As String
 
         ' Get the name of the last saved user default folder
-        FolderName = KBMDAL.IxriRia.EspritInfo.GetUserDataPath(KBMDAL.IxriRia.EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder)
+        FolderName = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder)
 
         If Not System.IO.Directory.Exists(FolderName) Then
             ' A failure to create the folder is ignored here, and the check below reports it.

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports System
 Imports System.Data
 Imports System.Collections
-Imports BRIVORIO.Utils
+Imports BRIVORIO.KBMDAL.Database.DataBaseUtilities
 
 Namespace Collections.Constants
     ''' <summary>
@@ -198,7 +198,7 @@ Namespace Collections.Constants
         ''' Saving is allowed only while the KnowledgeBase_Engine licence feature is valid.
         ''' </summary>
         Public Overrides Function CanSave() As Boolean
-            Return Globals.BRIVORIOLicense.FeatureValid(LicenseUtilities.BRIVORIOLicense.LicenseFeature.KnowledgeBase_Engine, True)
+            Return Globals.ESPRITLicense.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.KnowledgeBase_Engine, True)
         End Function
     End Class
 

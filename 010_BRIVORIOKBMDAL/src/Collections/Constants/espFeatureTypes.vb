@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports System
 Imports System.Data
 Imports System.Collections
-Imports BRIVORIO.Utils
+Imports BRIVORIO.KBMDAL.Database.DataBaseUtilities
 
 Namespace Collections.Constants
     ''' <summary>
@@ -30,7 +30,7 @@ Namespace Collections.Constants
         ''' collection do not affect it.
         ''' </summary>
         Public Overrides Function CanSave() As Boolean
-            Return Globals.BRIVORIOLicense.FeatureValid(LicenseUtilities.BRIVORIOLicense.LicenseFeature.KnowledgeBase_Engine, True)
+            Return Globals.ESPRITLicense.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.KnowledgeBase_Engine, True)
         End Function
         ''' <summary>
         ''' Loads a single feature type by Id. The collection is cleared first, so an unknown Id

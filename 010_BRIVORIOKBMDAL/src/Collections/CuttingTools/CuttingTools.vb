@@ -993,6 +993,7 @@ Namespace Collections.CuttingTools
         End Sub
 
 
+        Private m_GroupID As Guid
         Public ReadOnly Property GroupID() As Guid
             Get
                 Return m_GroupID

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports ValvaFen.ITechnology
+Imports ValvaFen
 
 Namespace Collections.DefaultTechnology
 ''' <summary>

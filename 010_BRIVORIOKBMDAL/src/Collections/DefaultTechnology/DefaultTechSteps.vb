@@ -180,7 +180,7 @@ Namespace Collections.DefaultTechnology
 
 #Region "AddAll"  'Fills default steps with all cutting cycles
         Private m_Internal_GroupId As Guid   'used by internal add all
-        Private m_Internal_DefaultUnit As espUnit
+        Private m_Internal_DefaultUnit As Database.DataBaseConstants.espUnit
         Private Sub Internal_AddAll()
             If m_Internal_GroupId = Guid.Empty Then Exit Sub
 
@@ -189,9 +189,9 @@ Namespace Collections.DefaultTechnology
             Dim Cycles As New espCuttingCycles
             Cycles.Fill()
 
-            For Each Cycle As espCuttingCycle In Cycles
+            For Each Cycle As Constants.espCuttingCycle In Cycles
                 ' NC programming cycles never get a default step.
-                Dim s As Boolean = Cycle.Category <> espCuttingCategory.espCuttingCategoryNC_PROGRAMMING
+                Dim s As Boolean = Cycle.Category <> EspritConstants.espCuttingCategory.espCuttingCategoryNC_PROGRAMMING
 
                 If s = True Then
                     ' Add drops cycles that already have a step, so calling AddAll twice adds
@@ -207,7 +207,7 @@ Namespace Collections.DefaultTechnology
         ''' <summary>
         ''' Arguments go into fields because the thread entry point takes no parameters.
         ''' </summary>
-        Public Sub AddAll(ByVal GroupId As Guid, ByVal DefaultUnit As espUnit)
+        Public Sub AddAll(ByVal GroupId As Guid, ByVal DefaultUnit As Database.DataBaseConstants.espUnit)
             m_Internal_GroupId = GroupId
             m_Internal_DefaultUnit = DefaultUnit
             If Asynchronous = True Then

@@ -209,6 +209,7 @@ Namespace Collections.PartsFeaturesProcesses
       End Sub
 
 
+      Private m_PartTypeID As System.Guid
       Public ReadOnly Property PartTypeID() As System.Guid
          Get
             Return m_PartTypeID

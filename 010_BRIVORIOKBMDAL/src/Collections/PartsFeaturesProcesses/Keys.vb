@@ -76,6 +76,7 @@ Namespace Collections.PartsFeaturesProcesses
             End If
         End Function
 
+        Private m_FeatureTypeID As Guid
         Public ReadOnly Property FeatureTypeID() As Guid
             Get
                 Return m_FeatureTypeID
@@ -343,7 +344,7 @@ Namespace Collections.PartsFeaturesProcesses
             Return Key
         End Function
 
-        Private Sub CancelAddNew(ByVal Sender As Object, ByVal e As BRIVORIO.KBMDAL.Collections.Base.DataObjectBase.DataObjectCancelEventArgs)
+        Private Sub CancelAddNew(ByVal Sender As Object, ByVal e As DataObjectBase.DataObjectCancelEventArgs)
             Dim Key As Key = CType(Sender, Key)
             If e.Remove = True Then
                 List.Remove(Key)

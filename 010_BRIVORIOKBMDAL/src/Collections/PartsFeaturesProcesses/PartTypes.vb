@@ -232,7 +232,7 @@ Namespace Collections.PartsFeaturesProcesses
             Return PartType
         End Function
 
-        Private Sub CancelAddNew(ByVal Sender As Object, ByVal e As BRIVORIO.KBMDAL.Collections.Base.DataObjectBase.DataObjectCancelEventArgs)
+        Private Sub CancelAddNew(ByVal Sender As Object, ByVal e As DataObjectBase.DataObjectCancelEventArgs)
             Dim PartType As PartType = CType(Sender, PartType)
             If e.Remove = True Then
                 List.Remove(PartType)

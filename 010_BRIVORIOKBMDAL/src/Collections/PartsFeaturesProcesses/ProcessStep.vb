@@ -12,7 +12,7 @@ Namespace Collections.PartsFeaturesProcesses
 <System.ComponentModel.TypeDescriptionProvider(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ProcessStepTypeDescriptionProvider))> _
     <System.ComponentModel.TypeConverter(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ProcessStepPropertySorter))> _
 Public Class ProcessStep
-    Inherits BRIVORIO.KBMDAL.DataObjectBase
+    Inherits Collections.DataObjectBase
 
     ''' <summary>
     ''' Used only when FillFromTable builds a technology from database rows. Call

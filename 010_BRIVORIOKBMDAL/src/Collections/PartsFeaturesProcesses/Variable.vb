@@ -10,7 +10,7 @@ Namespace Collections.PartsFeaturesProcesses
 <System.ComponentModel.TypeDescriptionProvider(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.VariableTypeDescriptionProvider)), _
     System.ComponentModel.TypeConverter(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.VariablePropertySorter))> _
 Public Class Variable
-    Inherits BRIVORIO.KBMDAL.DataObjectBase
+    Inherits Collections.DataObjectBase
 
     ''' <summary>
     ''' This constructor always throws, so a Variable cannot be made without its ids.

@@ -37,7 +37,7 @@ Namespace Collections.Security
 			RaiseEvent BeforeExportXML(Me, Nothing)
 
 			Dim DataSet As New dsSecurity
-			DataSet.FillAll()
+			DataSet.FillAll(True)
 			Try
 				' Only the write is guarded; a failed write is dropped silently, but
 				' AfterExportXML is still raised.
@@ -73,7 +73,7 @@ Namespace Collections.Security
 			RaiseEvent BeforeImportXML(Me, Nothing)
 
 			Dim DataSet As New dsSecurity
-			DataSet.FillAll()
+			DataSet.FillAll(True)
 
 			Dim ImportDataSet As New dsSecurity
 			Try
@@ -102,7 +102,7 @@ Namespace Collections.Security
 				MessageBox.Show(Globals.Strings("String7"), AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Exit Sub
 			End Try
-			DataSet.UpdateAll(True)
+			DataSet.UpdateAll(True, False)
 
 			ImportDataSet.Dispose()
 			DataSet.Dispose()

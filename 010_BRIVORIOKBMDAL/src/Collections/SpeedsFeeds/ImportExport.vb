@@ -171,7 +171,7 @@ Namespace Collections.SpeedsFeeds
 
 			' UpdateAll has no catch. A database error propagates, on the worker thread when
 			' asynchronous, and AfterImportXML is not raised.
-			DsDb.UpdateAll()
+			DsDb.UpdateAll(True, False)
 			DsXml.Dispose()
 			DsDb.Dispose()
 

@@ -30,6 +30,16 @@ Public Class Standards
         Return SpeedFeedNames
     End Function
 
+    ''' <summary>
+    ''' The standard that holds the licensed cut data: the one SQLProcedures.PartMaterialStandard
+    ''' GetAllNoCutData leaves out.
+    ''' </summary>
+    Public ReadOnly Property CutDataId() As Guid
+        Get
+            Return New Guid("9fbcf5b2-248a-4113-b7a2-c7469fa844f3")
+        End Get
+    End Property
+
     Public Overrides Function CanSave() As Boolean
         Return (True)
     End Function

@@ -68,7 +68,7 @@ Namespace DataSets.Constants
             End With
         End Sub
 
-        Public Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As Int32) As Integer
+        Public Overloads Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As Int32) As Integer
             If Not (Me.TableName = dataTable.TableName) Then
                 Throw New System.Exception(("Invalid Table: expected type (" & (Me.TableName & ").")))
             End If
@@ -228,7 +228,7 @@ Namespace DataSets.Constants
             End With
         End Sub
 
-        Public Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As Int32) As Integer
+        Public Overloads Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As Int32) As Integer
             If Not (Me.TableName = dataTable.TableName) Then
                 Throw New System.Exception(("Invalid Table: expected type (" & (Me.TableName & ").")))
             End If

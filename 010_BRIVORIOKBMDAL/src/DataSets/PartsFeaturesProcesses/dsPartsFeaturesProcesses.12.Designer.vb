@@ -84,7 +84,7 @@ Namespace DataSets.PartsFeaturesProcesses
         End Sub
         
         
-        Public Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As System.Guid) As Integer
+        Public Overloads Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Id As System.Guid) As Integer
             If (Me.TableName <> dataTable.TableName) Then
                 Throw New System.Exception("Invalid Table: expected type ("+Me.TableName+").")
             Else

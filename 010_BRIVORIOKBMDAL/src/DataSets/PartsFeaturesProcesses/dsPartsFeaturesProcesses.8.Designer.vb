@@ -4,7 +4,7 @@ Option Explicit On
 Namespace DataSets.PartsFeaturesProcesses
 Partial Public Class dsPartsFeaturesProcesses
     Inherits Global.System.Data.DataSet
-    Implements Global.DPTechnology.SecSystem.IDataSet
+    Implements IDataSet
     
     '''<summary>
     '''Represents the strongly named DataTable class.

@@ -115,7 +115,7 @@ Namespace DataSets.PartsFeaturesProcesses
         ''' Replaces the contents of dataTable with the key whose Id matches; dataTable must be the
         ''' typed key table, checked by name.
         ''' </summary>
-        Public Function Fill(ByVal dataTable As DataTable, ByVal Id As Guid) As Integer
+        Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal Id As Guid) As Integer
             ' Check table
             If TableName <> dataTable.TableName Then
                 Throw New Exception("Invalid Table: expected type (" & TableName & ").")
@@ -331,7 +331,7 @@ Namespace DataSets.PartsFeaturesProcesses
         ''' <summary>
         ''' Replaces the contents of dataTable with the part type whose Id matches.
         ''' </summary>
-        Public Function Fill(ByVal dataTable As DataTable, ByVal Id As Guid) As Integer
+        Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal Id As Guid) As Integer
             ' Check table
             If TableName <> dataTable.TableName Then
                 Throw New Exception("Invalid Table: expected type (" & TableName & ").")
@@ -662,7 +662,7 @@ Namespace DataSets.PartsFeaturesProcesses
         ''' Loads the link that matches both identifiers, so at most the rows for that exact pair
         ''' are returned.
         ''' </summary>
-        Public Function Fill(ByVal dataTable As DataTable, ByVal ProcessId As Guid, ByVal MaterialClassId As Guid) As Integer
+        Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal ProcessId As Guid, ByVal MaterialClassId As Guid) As Integer
             ' Check Table
             If TableName <> dataTable.TableName Then
                 Throw New Exception("Invalid Table: expected type (" & TableName & ").")

@@ -4,7 +4,7 @@ Option Explicit On
 Namespace DataSets.SpeedFeeds
 
 Public Class tblPartMaterialStandardTableAdapter
-    Inherits BRIVORIO.KBMDAL.TableAdapterBase
+    Inherits TableAdapterBase
 
     Private m_Connection As SqlClient.SqlConnection
     Private m_SelectAllCommand As SqlClient.SqlCommand
@@ -100,7 +100,7 @@ Public Class tblPartMaterialStandardTableAdapter
 End Class
 
 Public Class tblPartMaterialTableAdapter
-    Inherits BRIVORIO.KBMDAL.TableAdapterBase
+    Inherits TableAdapterBase
 
     Private m_Connection As SqlClient.SqlConnection
     Private m_SelectAllCommand As SqlClient.SqlCommand
@@ -274,7 +274,7 @@ Public Class tblPartMaterialTableAdapter
 End Class
 
 Public Class tblProcessMaterialClassIndexTableAdapter
-    Inherits BRIVORIO.KBMDAL.TableAdapterBase
+    Inherits TableAdapterBase
 
     Private m_Connection As SqlClient.SqlConnection
     Private m_SelectAllCommand As SqlClient.SqlCommand
