@@ -93,13 +93,13 @@ Public Class Operations
         'Database Location (User, Default)
         Try
             If UserDatabasePath = "" Then
-                UserDatabasePath = BrivorioInfo.GetUserDataPath(BrivorioInfo.BRIVORIODataPaths.UserDatabases)
+                UserDatabasePath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.UserDatabases)
             End If
             If MasterDatabasePath = "" Then
-                MasterDatabasePath = BrivorioInfo.GetAppDataPath(BrivorioInfo.BRIVORIODataPaths.TechnologyFolder)
+                MasterDatabasePath = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
             End If
         Catch
-            MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess3"), mGlobalRes.SeylSpecRes.Item("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess3"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
         ' If either path lookup above threw, MasterDatabasePath is still "", so this block also
@@ -139,7 +139,7 @@ Public Class Operations
                             Else
                                 ' Reached only when the user data path could not be resolved; conn
                                 ' is left unchanged.
-                                MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess5"), mGlobalRes.SeylSpecRes.Item("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess5"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
 
                         End If
@@ -163,16 +163,16 @@ Public Class Operations
                                 DB_CONN_STRING = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UserDatabaseDirectory & "\UFanuc-EDM_Metric.mdb"
                                 conn = New OleDbConnection(DB_CONN_STRING)
                             Else
-                                MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess5"), mGlobalRes.SeylSpecRes.Item("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess5"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
                         End If
 
                 End Select
             Else 'MasterDatabasePath = "" (If the Brivorio database is not create the conection is not create)
-                MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess1"), mGlobalRes.SeylSpecRes.Item("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess1"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
-            MessageBox.Show(mGlobalRes.SeylSpecRes.Item("ReadingOperationMess2"), mGlobalRes.SeylSpecRes.Item("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(mGlobalRes.SeylSpecRes("ReadingOperationMess2"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
