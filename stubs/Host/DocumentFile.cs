@@ -28,8 +28,8 @@ namespace CamHost
         {
             app.Loading += (d, file) =>
             {
-                Read(d, file);
                 d.Saving += (doc, f) => Write(doc, f);
+                Read(d, file);
             };
             app.AfterNewDocumentOpen += () => app.HostDocument.Saving += (doc, f) => Write(doc, f);
             app.HostDocument.Saving += (doc, f) => Write(doc, f);

@@ -52,6 +52,7 @@ namespace CamHost
             file.DropDownItems.Add("E&xit", null, (s, e) => Close());
             var edit = new ToolStripMenuItem("&Edit");
             edit.DropDownItems.Add("&Rebuild operations", null, (s, e) => Run(() => app.HostDocument.HostOperations.RebuildAllDirty()));
+            edit.DropDownItems.Add("Re&fresh", null, (s, e) => Run(() => app.HostDocument.Refresh(Type.Missing, Type.Missing)));
             addInMenu.DropDownOpening += (s, e) => FillAddInMenu();
             menu.Items.AddRange(new ToolStripItem[] { file, edit, addInMenu });
             Controls.Add(main);
