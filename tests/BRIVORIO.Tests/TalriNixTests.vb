@@ -32,6 +32,7 @@ Public Class TalriNixTests
                                                         main.cbControl.SelectedIndex = 1
                                                         TalriNixSetup.Pump(1500)
                                                         main.btnOK.PerformClick()
+                                                        main.FileSystemWatcherAV.Dispose()
                                                     End Sub)
                     Assert.True(manager.LoadExpertSystem(DalvoViaEnums.Unit.Metric))
                 End Using
@@ -53,72 +54,68 @@ Public Class TalriNixTests
 
     <Fact>
     Public Sub SetupListsMachinesMaterialsAndWiresOfTheChosenControlAndDatabase()
-        TalriNixSetup.OnUiThread(
-            Sub()
-                Using main As TalvevioExpertMain = TalriNixSetup.OpenMain()
-                    ' VISION: the lists of the VISION data file.
-                    Assert.IsType(Of OldVisionGui)(main.VisionControlPanel.Controls(0))
-                    Assert.Equal({"Aluminum", "Brass", "Cold Die Steel", "Electrolytic Cu"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
-                    Assert.Equal({"Berco Cut 0.20", "Berco Cut 0.25", "Cobra Cut A 0.25"}, TalriNixSetup.Texts(main.cbWireType))
+        TalriNixSetup.WithMain(
+            Sub(main)
+                ' VISION: the lists of the VISION data file.
+                Assert.IsType(Of OldVisionGui)(main.VisionControlPanel.Controls(0))
+                Assert.Equal({"Aluminum", "Brass", "Cold Die Steel", "Electrolytic Cu"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
+                Assert.Equal({"Berco Cut 0.20", "Berco Cut 0.25", "Cobra Cut A 0.25"}, TalriNixSetup.Texts(main.cbWireType))
 
-                    ' VISION-5: the machines of the master database, each with its own materials and wires.
-                    main.cbControl.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    Assert.IsType(Of NewVisionGui)(main.VisionControlPanel.Controls(0))
-                    Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Texts(main.cbMachines))
-                    Assert.Equal("2.0", main.lblVersion.Text)
-                    main.cbMachines.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    Assert.Equal("3.1", main.lblVersion.Text)
-                    Assert.Equal({"Cold Die Steel", "Electrolytic Cu"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
-                    Assert.Equal({"Berco Cut 0.25", "Cobra Cut A 0.20"}, TalriNixSetup.Texts(main.cbWireType))
-                    Assert.Equal("[ Br-H, 0.250 ]", main.lblWireCaption.Text)
+                ' VISION-5: the machines of the master database, each with its own materials and wires.
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Assert.IsType(Of NewVisionGui)(main.VisionControlPanel.Controls(0))
+                Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Texts(main.cbMachines))
+                Assert.Equal("2.0", main.lblVersion.Text)
+                main.cbMachines.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Assert.Equal("3.1", main.lblVersion.Text)
+                Assert.Equal({"Cold Die Steel", "Electrolytic Cu"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
+                Assert.Equal({"Berco Cut 0.25", "Cobra Cut A 0.20"}, TalriNixSetup.Texts(main.cbWireType))
+                Assert.Equal("[ Br-H, 0.250 ]", main.lblWireCaption.Text)
 
-                    ' The user database is made from the master on first use.
-                    Assert.False(File.Exists(Path.Combine(Users, "UDalvoVia-EDM.mdb")))
-                    main.cbDatabases.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    main.cbControl.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    Assert.True(File.Exists(Path.Combine(Users, "UDalvoVia-EDM.mdb")))
-                End Using
+                ' The user database is made from the master on first use.
+                Assert.False(File.Exists(Path.Combine(Users, "UDalvoVia-EDM.mdb")))
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Assert.True(File.Exists(Path.Combine(Users, "UDalvoVia-EDM.mdb")))
             End Sub)
     End Sub
 
     <Fact>
     Public Sub Vision5RowWalksFromPieceHeightToTheCutsOfTheChosenSettings()
-        TalriNixSetup.OnUiThread(
-            Sub()
-                Using main As TalvevioExpertMain = TalriNixSetup.OpenMain()
-                    main.cbControl.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    main.cbMachines.SelectedIndex = 1
-                    TalriNixSetup.Pump(800)
-                    Dim gui = DirectCast(main.VisionControlPanel.Controls(0), NewVisionGui)
-                    Dim row As DataGridViewRow = gui.settingsDatagrid.Rows(1)
-                    Assert.Equal({"10", "50"}, TalriNixSetup.Items(row.Cells("clPieceHeight")))
-                    Assert.Equal({"0.5", "1.2"}, TalriNixSetup.Items(row.Cells("clTolerance")))
-                    Assert.Equal(New Double() {3.492, 7.384, 5.912}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbMachines.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Dim gui = DirectCast(main.VisionControlPanel.Controls(0), NewVisionGui)
+                Dim row As DataGridViewRow = gui.settingsDatagrid.Rows(1)
+                Assert.Equal({"10", "50"}, TalriNixSetup.Items(row.Cells("clPieceHeight")))
+                Assert.Equal({"0.5", "1.2"}, TalriNixSetup.Items(row.Cells("clTolerance")))
+                Assert.Equal(New Double() {3.492, 7.384, 5.912}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
 
-                    ' A higher Ra: the same cut numbers, faster.
-                    row.Cells("clTolerance").Value = "1.2"
-                    TalriNixSetup.Pump(500)
-                    Assert.Equal("STANDARD", row.Cells("clTechnologyPriority").Value)
-                    Assert.Equal("Touching at 4mm", row.Cells("clNozzleType").Value)
-                    Assert.Equal(New Double() {3.841, 8.122, 6.503}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
+                ' A higher Ra: the same cut numbers, faster.
+                row.Cells("clTolerance").Value = "1.2"
+                TalriNixSetup.Pump(500)
+                Assert.Equal("STANDARD", row.Cells("clTechnologyPriority").Value)
+                Assert.Equal("Touching at 4mm", row.Cells("clNozzleType").Value)
+                Assert.Equal(New Double() {3.841, 8.122, 6.503}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
 
-                    ' The other cut setting of the same form tolerance (R module) has four cuts.
-                    Assert.Equal({"None", "R-Module"}, TalriNixSetup.Texts(gui.cbOptionsCyl))
-                    gui.cbOptionsCyl.SelectedIndex = 1
-                    TalriNixSetup.Pump(500)
-                    Assert.Equal(New Double() {4.016, 8.492, 6.799, 6.325}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
+                ' The other cut setting of the same form tolerance (R module) has four cuts.
+                Assert.Equal({"None", "R-Module"}, TalriNixSetup.Texts(gui.cbOptionsCyl))
+                gui.cbOptionsCyl.SelectedIndex = 1
+                TalriNixSetup.Pump(500)
+                Assert.Equal(New Double() {4.016, 8.492, 6.799, 6.325}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
 
-                    ' Another piece height has its own tolerances and cuts.
-                    row.Cells("clPieceHeight").Value = "50"
-                    TalriNixSetup.Pump(500)
-                    Assert.Equal({"0.5"}, TalriNixSetup.Items(row.Cells("clTolerance")))
-                    Assert.Equal(0.2121, CDbl(gui.offsetsGridCyl.Rows(0).Cells("Offset").Value), 4)
-                End Using
+                ' Another piece height has its own tolerances and cuts.
+                row.Cells("clPieceHeight").Value = "50"
+                TalriNixSetup.Pump(500)
+                Assert.Equal({"0.5"}, TalriNixSetup.Items(row.Cells("clTolerance")))
+                Assert.Equal(0.2121, CDbl(gui.offsetsGridCyl.Rows(0).Cells("Offset").Value), 4)
             End Sub)
     End Sub
 
@@ -126,30 +123,28 @@ Public Class TalriNixTests
     Public Sub OldVisionRowGivesTheChosenQualityAndOffsets()
         Dim rows As New List(Of Double)
         Dim params As DBParams = Nothing
-        TalriNixSetup.OnUiThread(
-            Sub()
-                Using main As TalvevioExpertMain = TalriNixSetup.OpenMain()
-                    Dim gui = DirectCast(main.VisionControlPanel.Controls(0), OldVisionGui)
-                    Dim row As DataGridViewRow = gui.settingsDataGrid.Rows(1)
-                    Assert.Equal("0.5", row.Cells("clRa").Value)
-                    row.Cells("clRa").Value = "1.2"
-                    row.Cells("clTkm").Value = "10"
+        TalriNixSetup.WithMain(
+            Sub(main)
+                Dim gui = DirectCast(main.VisionControlPanel.Controls(0), OldVisionGui)
+                Dim row As DataGridViewRow = gui.settingsDataGrid.Rows(1)
+                Assert.Equal("0.5", row.Cells("clRa").Value)
+                row.Cells("clRa").Value = "1.2"
+                row.Cells("clTkm").Value = "10"
 
-                    ' Offsetting the wire path shows the offsets grid: two cuts with their offsets.
-                    Assert.False(gui.PanelOffsetWirePath.Visible)
-                    gui.cbOffsetWirePath.SelectedIndex = 1
-                    TalriNixSetup.Pump(300)
-                    Assert.True(gui.PanelOffsetWirePath.Visible)
-                    Dim offsets As DataGridViewRow = gui.offsetsDataGrid.Rows(1)
-                    offsets.Cells("clNumberOfCuts").Value = 2
-                    offsets.Cells("clRough").Value = 0.21
-                    offsets.Cells("clSkim1").Value = 0.15
-                    TalriNixSetup.Pump(300)
+                ' Offsetting the wire path shows the offsets grid: two cuts with their offsets.
+                Assert.False(gui.PanelOffsetWirePath.Visible)
+                gui.cbOffsetWirePath.SelectedIndex = 1
+                TalriNixSetup.Pump(300)
+                Assert.True(gui.PanelOffsetWirePath.Visible)
+                Dim offsets As DataGridViewRow = gui.offsetsDataGrid.Rows(1)
+                offsets.Cells("clNumberOfCuts").Value = 2
+                offsets.Cells("clRough").Value = 0.21
+                offsets.Cells("clSkim1").Value = 0.15
+                TalriNixSetup.Pump(300)
 
-                    main.btnOK.PerformClick()
-                    rows.AddRange(main.OutputValues2.SelectMany(Function(cut) cut.Cast(Of Double)()))
-                    params = main.DefaultData.CylindricalParams
-                End Using
+                main.btnOK.PerformClick()
+                rows.AddRange(main.OutputValues2.SelectMany(Function(cut) cut.Cast(Of Double)()))
+                params = main.DefaultData.CylindricalParams
             End Sub)
 
         Assert.Equal(New Double() {0, 0, 0.21, 0, 0, 0.15}, rows)
@@ -158,6 +153,190 @@ Public Class TalriNixTests
         Assert.Equal("10", keys(6))
         Assert.Equal("4", keys(7))
         Assert.Equal("1", keys(23))
+    End Sub
+
+    <Fact>
+    Public Sub QualityTargetIsSavedRestoredAndDeleted()
+        Dim file As String = Path.Combine(Users, "UQualityTargetData.xml")
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbMachines.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Dim gui = DirectCast(main.VisionControlPanel.Controls(0), NewVisionGui)
+                Dim row As DataGridViewRow = gui.settingsDatagrid.Rows(1)
+                row.Cells("clTolerance").Value = "1.2"
+                TalriNixSetup.Pump(300)
+
+                ' Saving without a name is refused.
+                Using answers As New Dialogs(DialogResult.OK)
+                    main.btnSave.PerformClick()
+                    TalriNixSetup.Pump(600)
+                    Assert.Equal({"DalvoVia Expert System|Enter a quality target name for every active row."}, answers.Shown)
+                End Using
+                Assert.DoesNotContain("QualityTargetNameData", IO.File.ReadAllText(file))
+
+                row.Cells("clQualityTargetName").Value = "fine 1.2"
+                main.btnSave.PerformClick()
+                TalriNixSetup.Pump(300)
+                Assert.Contains("name=""fine 1.2""", IO.File.ReadAllText(file))
+
+                ' Back to the first Ra; the saved target brings its settings back as an existing entry.
+                row.Cells("clTolerance").Value = "0.5"
+                TalriNixSetup.Pump(300)
+                main.cbSource.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                row = gui.settingsDatagrid.Rows(1)
+                Assert.Equal("fine 1.2", row.Cells("clQualityTargetName").FormattedValue)
+                Assert.Equal("1.2", row.Cells("clTolerance").Value)
+                Assert.Equal(New Double() {3.841, 8.122, 6.503}, TalriNixSetup.Speeds(gui.offsetsGridCyl))
+
+                ' Editing the targets of this machine deletes it.
+                Dim listed As String() = Nothing
+                Using New Dialogs(DialogResult.OK, Sub(window)
+                                                        Dim editor = DirectCast(window, EditQualityTarget)
+                                                        listed = editor.lbQtdItems.Items.Cast(Of Object)().Select(Function(q) q.ToString()).ToArray()
+                                                        editor.lbQtdItems.SelectedIndex = 0
+                                                        editor.btnDelete.PerformClick()
+                                                        editor.btnOk.PerformClick()
+                                                    End Sub)
+                    main.btnEditQuality.PerformClick()
+                End Using
+                Assert.Equal({"fine 1.2"}, listed)
+            End Sub)
+        Assert.DoesNotContain("fine 1.2", IO.File.ReadAllText(file))
+    End Sub
+
+    <Fact>
+    Public Sub MaterialAndWireListsAreEditedIntoTheUserCopy()
+        TalriNixSetup.WithMain(
+            Sub(main)
+                Assert.False(main.btnEditMaterial.Enabled)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using New Dialogs(DialogResult.OK, Sub(window)
+                                                        Dim editor = DirectCast(window, EditItems)
+                                                        editor.rbAdd.Checked = True
+                                                        editor.txtName.Text = "Titanium"
+                                                        editor.txtValue.Text = "0000"
+                                                        editor.btnAddNew.PerformClick()
+                                                        editor.btnOK.PerformClick()
+                                                    End Sub)
+                    main.btnEditMaterial.PerformClick()
+                End Using
+                TalriNixSetup.Pump(500)
+                Assert.Equal({"Aluminum", "Brass", "Cold Die Steel", "Electrolytic Cu", "Titanium"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
+
+                Using New Dialogs(DialogResult.OK, Sub(window)
+                                                        Dim editor = DirectCast(window, EditItems)
+                                                        ' A diameter that is no number is not taken.
+                                                        editor.rbAdd.Checked = True
+                                                        editor.txtName.Text = "SP Wire 0.05"
+                                                        editor.txtValue.Text = "thin"
+                                                        editor.btnAddNew.PerformClick()
+                                                        Assert.Equal("SP Wire 0.05", editor.txtName.Text)
+                                                        editor.txtValue.Text = "0.05"
+                                                        editor.btnAddNew.PerformClick()
+                                                        editor.lslListed.SelectedIndex = 0
+                                                        editor.btnRemove.PerformClick()
+                                                        editor.btnOK.PerformClick()
+                                                    End Sub)
+                    main.btnEditWire.PerformClick()
+                End Using
+                TalriNixSetup.Pump(500)
+                Assert.Equal({"Berco Cut 0.25", "Cobra Cut A 0.25", "SP Wire 0.05"}, TalriNixSetup.Texts(main.cbWireType))
+            End Sub)
+        ' The master list stays as shipped.
+        Assert.Equal(3, VisionDataManager.LoadVisionWire(False).Count())
+        Assert.Contains("<Material Value=""0000"">Titanium</Material>", File.ReadAllText(Path.Combine(Users, "UDalvoViaData.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub MachineFileIsImportedRenamedAndDeletedInTheUserDatabase()
+        Dim machineFile As String = Path.Combine(Users, "classic.dat")
+        File.WriteAllLines(machineFile, {
+            "MACH=32768,1.4",
+            "MAT=1,HEI=20,MAF1=20,DIF1=0.25,MAF2=$,DIF2=0,RUG_RA=0.8,TF=5,PRIOR=2001,CONIC=0,VARIO=1,PALL=0,HEAD=1008,NBS=2,RUG_RA=0.8,TF=5,TKM=8,SPD=5.2,PALL=0,OPTION=1,TINFO=0,NS=1;TOOL=W1;SPD_ALL=4.1;OFS=2050,NS=2;TOOL=W2;SPD_ALL=8.3;OFS=1420",
+            "MAT=11,HEI=30,MAF=0,DIF=0.2,RUG_RA=1.2,TF=5,PRIOR=2001,CONIC=0,VARIO=1,PALL=0,HEAD=1008,NBS=1,RUG_RA=1.2,TF=5,TKM=12,SPD=6.0,PALL=0,OPTION=1,TINFO=0,NS=1;TOOL=W1;SPD_ALL=6.6;OFS=1900"})
+        Dim database As String = Path.Combine(Users, "UDalvoVia-EDM.mdb")
+        Dim proposed As String = Nothing
+        Dim afterImport As String() = Nothing
+        Dim afterRename As String() = Nothing
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using New Dialogs(DialogResult.Yes, Sub(window)
+                                                         Dim import = DirectCast(window, ImportData)
+                                                         import.txtMachineFile.Text = machineFile
+                                                         proposed = import.txtMachineName.Text & " " & import.lblImportVersion.Text
+                                                         import.btnImport.PerformClick()
+                                                         Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                         TalriNixSetup.Pump(300)
+                                                         afterImport = TalriNixSetup.Rows(database, "SELECT Description || ' ' || ItemValue || ' ' || Version FROM Machines")
+
+                                                         import.tbOptions.SelectedIndex = 1
+                                                         TalriNixSetup.Pump(300)
+                                                         import.cbMachines.SelectedIndex = TalriNixSetup.Texts(import.cbMachines).ToList().IndexOf("CLASSIC V")
+                                                         import.txtUpdatedMachineName.Text = "CLASSIC V2"
+                                                         import.btnRename.PerformClick()
+                                                         Assert.True(TalriNixSetup.WaitFor(Function() import.tbOptions.Enabled))
+                                                         afterRename = TalriNixSetup.Texts(import.cbMachines)
+
+                                                         import.cbMachines.SelectedIndex = afterRename.ToList().IndexOf("CLASSIC V2")
+                                                         import.btnDelete.PerformClick()
+                                                         Assert.True(TalriNixSetup.WaitFor(Function() import.tbOptions.Enabled))
+                                                         import.btnCancel.PerformClick()
+                                                     End Sub)
+                    main.btnAddMachines.PerformClick()
+                End Using
+            End Sub)
+
+        Assert.Equal("CLASSIC V 1.4", proposed)
+        Assert.Contains("CLASSIC V 32768 1.4", afterImport)
+        Assert.Equal({"CLASSIC V2", "CUT 1000", "VERTEX 2/3"}, afterRename.OrderBy(Function(name) name, StringComparer.Ordinal))
+        ' Deleting takes the machine's whole tree; the master's machines stay.
+        Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Rows(database, "SELECT Description FROM Machines ORDER BY Description"))
+        Dim master As String = Path.Combine(Path.GetDirectoryName(GetType(DalvoViaDBManager).Assembly.Location), "Data/Technology/DalvoVia/CYBERIO/DalvoVia-EDM.mdb")
+        For Each table As String In {"Workpiece", "Wires", "PieceHeight", "CutSettings", "Cuts"}
+            Assert.Equal(TalriNixSetup.Rows(master, "SELECT COUNT(*) FROM " & table), TalriNixSetup.Rows(database, "SELECT COUNT(*) FROM " & table))
+        Next
+        Assert.False(File.Exists(Path.Combine(Users, "tempTalvevioCompacted.mdb")))
+    End Sub
+
+    <Fact>
+    Public Sub ResetCopiesTheMasterOverTheUserDatabase()
+        Dim database As String = Path.Combine(Users, "UDalvoVia-EDM.mdb")
+        TalriNixSetup.WithMain(
+            Sub(main)
+                Assert.False(main.btnReset.Enabled)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                mGlobalRes.MainDatabaseConnection.Close()
+                TalriNixSetup.Rows(database, "DELETE FROM Machines WHERE Description = 'CUT 1000'")
+                main.cbControl.SelectedIndex = 0
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Assert.Equal({"VERTEX 2/3"}, TalriNixSetup.Texts(main.cbMachines))
+
+                ' Answering No keeps the user's database.
+                Using New Dialogs(DialogResult.No)
+                    main.btnReset.PerformClick()
+                End Using
+                Assert.Equal({"VERTEX 2/3"}, TalriNixSetup.Rows(database, "SELECT Description FROM Machines"))
+
+                Using New Dialogs(DialogResult.Yes)
+                    main.btnReset.PerformClick()
+                    Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso main.Enabled AndAlso Not main.BackgroundWorkerResetProc.IsBusy))
+                    TalriNixSetup.Pump(800)
+                End Using
+                Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Texts(main.cbMachines))
+            End Sub)
     End Sub
 
 End Class
@@ -258,13 +437,23 @@ Friend Module TalriNixSetup
         Assert.True(WaitFor(Function() Not main.PictureBox1.Visible))
         Pump(300)
     End Sub
-    ''' <summary>Opens the program's window as Program.Main does and waits for its lists.</summary>
-    Function OpenMain() As TalvevioExpertMain
-        Dim main As New TalvevioExpertMain()
-        main.Show()
-        WaitLoaded(main)
-        Return main
-    End Function
+    ''' <summary>
+    ''' Opens the program's window as Program.Main does, waits for its lists and runs the body on it. The
+    ''' window's file watcher keeps a thread of its own until it is disposed, which a test process must do.
+    ''' </summary>
+    Sub WithMain(ByVal body As Action(Of TalvevioExpertMain))
+        OnUiThread(Sub()
+                       Dim main As New TalvevioExpertMain()
+                       Try
+                           main.Show()
+                           WaitLoaded(main)
+                           body(main)
+                       Finally
+                           main.FileSystemWatcherAV.Dispose()
+                           main.Dispose()
+                       End Try
+                   End Sub)
+    End Sub
 
     Function Texts(ByVal box As ComboBox) As String()
         Return box.Items.Cast(Of Object)().Select(Function(item) box.GetItemText(item)).ToArray()
@@ -277,5 +466,31 @@ Friend Module TalriNixSetup
 
     Function Speeds(ByVal grid As DataGridView) As Double()
         Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CDbl(r.Cells("StepSpeed").Value)).ToArray()
+    End Function
+    ''' <summary>Answers the message boxes that background work shows on its own thread; always True.</summary>
+    Function AnswerOtherThreads(ByVal answer As DialogResult) As Boolean
+        For Each box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If box.InvokeRequired AndAlso box.GetType().Name = "MessageBoxForm" Then
+                Dim shown As Form = box
+                shown.BeginInvoke(New MethodInvoker(Sub() shown.DialogResult = answer))
+            End If
+        Next
+        Return True
+    End Function
+
+    ''' <summary>The first column of every row a query gives, read from the SQLite file behind an .mdb.</summary>
+    Function Rows(ByVal file As String, ByVal sql As String) As String()
+        Dim result As New List(Of String)
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
+            connection.Open()
+            Using command As New Mono.Data.Sqlite.SqliteCommand(sql, connection)
+                Using reader = command.ExecuteReader()
+                    While reader.Read()
+                        result.Add(Convert.ToString(reader(0), Globalization.CultureInfo.InvariantCulture))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return result.ToArray()
     End Function
 End Module

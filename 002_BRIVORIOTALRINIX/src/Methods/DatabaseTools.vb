@@ -87,7 +87,7 @@ Public Class DatabaseTools
             End If
 
             Dim sourceFolder As String = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder)
-            Dim sourcePath As String = sourceFolder & "\DalvoVia\Cyberio\"
+            Dim sourcePath As String = sourceFolder & "\DalvoVia\CYBERIO\"
 
             File.Copy(sourcePath + "\DalvoVia-EDM.mdb", destinationFileName, True)
 
