@@ -36,9 +36,9 @@ Public Class DatabaseCreator
                 ComboBoxDatabase.SelectedIndex = 0
                 LabelUnit.Text = mGlobalRes.SeylSpecRes("Inch")
                 DefaultDatabaseName = "NFenrilia-EDM_Inch.mdb"
-            Case "Metric", mGlobalRes.SeylSpecRes("Inch")
+            Case "Metric", mGlobalRes.SeylSpecRes("Metric")
                 ComboBoxDatabase.SelectedIndex = 1
-                LabelUnit.Text = mGlobalRes.SeylSpecRes("Inch")
+                LabelUnit.Text = mGlobalRes.SeylSpecRes("Metric")
                 DefaultDatabaseName = "NFenrilia-EDM_Metric.mdb"
             Case "Metric_USA", mGlobalRes.SeylSpecRes("Metric_USA")
                 ComboBoxDatabase.SelectedIndex = 2

@@ -23,7 +23,7 @@ Imports System.Runtime.InteropServices
     ''' Gets the parameters.
     ''' </summary>
     ''' <returns>DBParams.</returns>
-    Public Function GetParams() As DBParams
+    Public Function GetParams() As DBParams Implements IFenriliaDB.GetParams
         If params Is Nothing Then Return Nothing
         Return params
     End Function
@@ -32,7 +32,7 @@ Imports System.Runtime.InteropServices
     ''' Gets the length of the Value.
     ''' </summary>
     ''' <returns>Int32.</returns>
-    Public Function GetValueLength() As <MarshalAs(UnmanagedType.U4)> Int32
+    Public Function GetValueLength() As <MarshalAs(UnmanagedType.U4)> Int32 Implements IFenriliaDB.GetValueLength
         ' Before the dialog has raised any values, OutR or its OutputValues can be Nothing; any
         ' exception here gives 0.
         Try
@@ -48,7 +48,7 @@ Imports System.Runtime.InteropServices
     ''' </summary>
     ''' <param name="i">The index.</param>
     ''' <returns>Double.</returns>
-    Public Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Int32) As <MarshalAs(UnmanagedType.R8)> Double
+    Public Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Int32) As <MarshalAs(UnmanagedType.R8)> Double Implements IFenriliaDB.GetValues
         ' Index i runs over the flattened OutputItem array. Before any Load call this returns
         ' Nothing, which a Double function returns as 0.
         If Not OutR Is Nothing Then
@@ -94,7 +94,7 @@ Imports System.Runtime.InteropServices
     ''' </summary>
     ''' <param name="en">The unit of the system. Inch = 0, Metric = 1.</param>
     ''' <returns>Boolean, <c>true</c> in case loading succeeded, otherwise <c>false</c>.</returns>
-    Public Function LoadExpertTracking(Optional ByVal en As FenriliaEnums.Unit = FenriliaEnums.Unit.Inch, Optional ByVal dType As FenriliaEnums.DatabaseType = FenriliaEnums.DatabaseType.FenriliaDefaultDatabase, <[In](), Out()> Optional ByVal dbp As DBParams = Nothing) As Boolean
+    Public Function LoadExpertTracking(Optional ByVal en As FenriliaEnums.Unit = FenriliaEnums.Unit.Inch, Optional ByVal dType As FenriliaEnums.DatabaseType = FenriliaEnums.DatabaseType.FenriliaDefaultDatabase, <[In](), Out()> Optional ByVal dbp As DBParams = Nothing) As Boolean Implements IFenriliaDB.LoadExpertTracking
         Try
 
             ' params takes the caller's object first, so after a cancelled dialog GetParams

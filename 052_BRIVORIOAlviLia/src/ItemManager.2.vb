@@ -19,11 +19,11 @@ Public Class DatabaseManager
         ' Any type other than the default database is treated as user-defined, with index 1 and
         ' the "CustomText" resource.
         If DbType = FenriliaEnums.DatabaseType.FenriliaDefaultDatabase Then
-            DefaultText = mGlobalRes.NorvivikSpecRes("DefaultText")
+            DefaultText = mGlobalRes.SeylSpecRes("DefaultText")
             DatabaseIndex = 0
             DbType = FenriliaEnums.DatabaseType.FenriliaDefaultDatabase
         Else
-            DefaultText = mGlobalRes.NorvivikSpecRes("CustomText")
+            DefaultText = mGlobalRes.SeylSpecRes("CustomText")
             DatabaseIndex = 1
             DbType = FenriliaEnums.DatabaseType.UserDefinedDatabase
         End If
@@ -185,7 +185,7 @@ Public Class UnitManager
                     Case FenriliaEnums.DatabaseType.UserDefinedDatabase
                         CustomDatabaseName = "UFenrilia-EDM_Inch.mdb"
                 End Select
-                UnitName = mGlobalRes.NorvivikSpecRes("Inch")
+                UnitName = mGlobalRes.SeylSpecRes("Inch")
                 BaseDatabaseName = "NFenrilia-EDM_Inch.mdb"
                 ' UnitIndex equals the numeric value of the Unit member: 0, 1 or 2.
                 UnitIndex = 0
@@ -196,7 +196,7 @@ Public Class UnitManager
                     Case FenriliaEnums.DatabaseType.UserDefinedDatabase
                         CustomDatabaseName = "UFenrilia-EDM_Metric.mdb"
                 End Select
-                UnitName = mGlobalRes.NorvivikSpecRes("Metric")
+                UnitName = mGlobalRes.SeylSpecRes("Metric")
                 BaseDatabaseName = "NFenrilia-EDM_Metric.mdb"
                 UnitIndex = 1
             Case FenriliaEnums.Unit.MetricUSA
@@ -207,7 +207,7 @@ Public Class UnitManager
                         CustomDatabaseName = "UFenrilia-EDM_Metric_USA.mdb"
                 End Select
 
-                UnitName = mGlobalRes.NorvivikSpecRes("Metric_USA")
+                UnitName = mGlobalRes.SeylSpecRes("Metric_USA")
                 BaseDatabaseName = "NFenrilia-EDM_Metric_USA.mdb"
                 UnitIndex = 2
         End Select

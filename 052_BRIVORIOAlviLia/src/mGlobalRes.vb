@@ -3,5 +3,5 @@ Friend Module mGlobalRes
 ''' <summary>
 ''' Shared resource lookup for the localized unit and database labels.
 ''' </summary>
-Public NorvivikSpecRes As New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
+Public SeylSpecRes As New ResourceHelper(ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
 End Module
