@@ -20,6 +20,8 @@ Public Class Mold
         RetractOptimizationList(BaseTech)
         'Is mold tool supported
         IsToolSupportedByMold(BaseTech)
+        'Roughing cutting strategies the licence allows
+        InitRoughingCuttingStrategyCombo(BaseTech)
         'Init Collision detection enum depending on 5Axis machine or no
         InitCollisionDetection(BaseTech)
     End Sub
@@ -463,7 +465,7 @@ Public Class Mold
         ' inversion turns into False.
         If Not bOptionOk Then
             result = True
-            Return result
+            Return Not result
         End If
 
         Dim ToolCheck As ValvaFen.Tool = Nothing
