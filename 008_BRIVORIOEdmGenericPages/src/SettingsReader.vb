@@ -125,15 +125,6 @@ Partial Public Class SettingsReader
 
 #Region " Database "
 
-    ''' <summary>Set once the window has opened its first database.</summary>
-    Private Opened As Boolean
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-        Opened = True
-        OpenDatabase()
-    End Sub
-
     ''' <summary>Opens the database of the chosen unit and type and fills the chain from its machines.</summary>
     Private Sub OpenDatabase()
         If Operations.conn IsNot Nothing Then Operations.conn.Close()
@@ -146,10 +137,6 @@ Partial Public Class SettingsReader
             Exit Sub
         End Try
         LoadLevel(0)
-    End Sub
-
-    Private Sub cbDatabase_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
-        If Not Loading AndAlso Opened Then OpenDatabase()
     End Sub
 
     ''' <summary>Edits the standard cuts of the chosen tolerance (CutsItems) and saves them, in the custom database only.</summary>
@@ -179,11 +166,6 @@ Partial Public Class SettingsReader
 
     Private Sub buttonOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonOk.Click
         DialogResult = DialogResult.OK
-        Close()
-    End Sub
-
-    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
-        DialogResult = DialogResult.Cancel
         Close()
     End Sub
 

@@ -115,15 +115,6 @@ Partial Public Class SettingsReader
 
 #Region " Database "
 
-    ''' <summary>Set once the window has opened its first database.</summary>
-    Private Opened As Boolean
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-        Opened = True
-        OpenDatabase()
-    End Sub
-
     ''' <summary>Opens the database of the chosen unit and type and fills the chain from its wires.</summary>
     Private Sub OpenDatabase()
         If Operations.conn IsNot Nothing Then Operations.conn.Close()
@@ -136,10 +127,6 @@ Partial Public Class SettingsReader
             Exit Sub
         End Try
         LoadLevel(0)
-    End Sub
-
-    Private Sub cbDatabase_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
-        If Not Loading AndAlso Opened Then OpenDatabase()
     End Sub
 
     ''' <summary>
@@ -173,11 +160,6 @@ Partial Public Class SettingsReader
 
     Private Sub buttonOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonOk.Click
         DialogResult = DialogResult.OK
-        Close()
-    End Sub
-
-    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
-        DialogResult = DialogResult.Cancel
         Close()
     End Sub
 

@@ -186,15 +186,6 @@ Partial Public Class SettingsReader
 
 #Region " Database "
 
-    ''' <summary>Set once the dialog has opened its first database.</summary>
-    Private Opened As Boolean
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-        Opened = True
-        OpenDatabase()
-    End Sub
-
     Private ReadOnly Property SelectedDatabase() As SelnoLia.DatabaseType
         Get
             Return CType(CInt(CType(cbDatabase.SelectedItem, DatabaseManager).Index), SelnoLia.DatabaseType)
@@ -217,10 +208,6 @@ Partial Public Class SettingsReader
         InputParams.Add(SelnoLia.Table.Unit, CType(cbUnit.SelectedItem, UnitManager).SelectedUnitName)
         InputParams.Add(SelnoLia.Table.Database, SelectedDatabase)
         LoadLevel(0)
-    End Sub
-
-    Private Sub cbDatabase_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
-        If Not Loading AndAlso Opened Then OpenDatabase()
     End Sub
 
     ''' <summary>Items are changed in the custom database only.</summary>
@@ -321,11 +308,6 @@ Partial Public Class SettingsReader
         End If
         OnExpertSystemLaunch()
         DialogResult = DialogResult.OK
-    End Sub
-
-    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
-        DialogResult = DialogResult.Cancel
-        Close()
     End Sub
 
 #End Region

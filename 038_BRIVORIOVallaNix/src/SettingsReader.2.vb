@@ -4,8 +4,8 @@
 ''' stored under the item chosen one step up (InitRKHashtable names the column that holds that item's
 ''' id), a placeholder row where a step has none (CreateBlankTable), the cuts at the end of the chain, and
 ''' the strategy names of a count of cuts (Convert). The brand's own piece holds the controls (Levels: one
-''' combo a step, the last step has none), the tables (InitCr/ID/RK/CD/DTHashtable), Op, SortedView,
-''' PreviousName, OnParamsChanged and ShowCuts.
+''' combo a step, the last step has none, and cbUnit, cbDatabase, buttonCancel), the tables
+''' (InitCr/ID/RK/CD/DTHashtable), Op, OpenDatabase, SortedView, PreviousName, OnParamsChanged and ShowCuts.
 ''' </summary>
 Partial Public Class SettingsReader
 
@@ -68,6 +68,25 @@ Partial Public Class SettingsReader
 
     Private Sub Level_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         If Not Loading Then LevelChanged(Array.IndexOf(Levels, sender))
+    End Sub
+
+    ''' <summary>Set once the dialog has opened its first database (OpenDatabase, the brand's).</summary>
+    Private Opened As Boolean
+
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
+        Opened = True
+        OpenDatabase()
+    End Sub
+
+    ''' <summary>Another unit or database opens that database.</summary>
+    Private Sub cbDatabase_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
+        If Not Loading AndAlso Opened Then OpenDatabase()
+    End Sub
+
+    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
+        DialogResult = DialogResult.Cancel
+        Close()
     End Sub
 
     ''' <summary>Names every table of the chain, for which CreateBlankTable (and CreateDefaultTable) may make a table.</summary>

@@ -186,15 +186,6 @@ Partial Public Class SettingsReader
 
 #Region " Database "
 
-    ''' <summary>Set once the dialog has opened its first database.</summary>
-    Private Opened As Boolean
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-        Opened = True
-        OpenDatabase()
-    End Sub
-
     Private ReadOnly Property SelectedUnit() As SelvotroEnums.Unit
         Get
             Return CType(cbUnit.SelectedItem, UnitManager).SelectedUnit
@@ -221,10 +212,6 @@ Partial Public Class SettingsReader
         InputParams.Add(SelvotroEnums.Table.Unit, SelectedUnit)
         InputParams.Add(SelvotroEnums.Table.Database, SelectedDatabase)
         LoadLevel(0)
-    End Sub
-
-    Private Sub cbUnit_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
-        If Not Loading AndAlso Opened Then OpenDatabase()
     End Sub
 
     ''' <summary>Items and cuts are changed in the custom database only.</summary>
@@ -328,11 +315,6 @@ Partial Public Class SettingsReader
         End If
         OnExpertSystemLaunch()
         DialogResult = DialogResult.OK
-    End Sub
-
-    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
-        DialogResult = DialogResult.Cancel
-        Close()
     End Sub
 
 #End Region

@@ -146,15 +146,6 @@ Partial Public Class SettingsReader
 
 #Region " Database "
 
-    ''' <summary>Set once the dialog has opened its first database.</summary>
-    Private Opened As Boolean
-
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-        Opened = True
-        OpenDatabase()
-    End Sub
-
     Private ReadOnly Property SelectedUnit() As FenriliaEnums.Unit
         Get
             Return CType(cbUnit.SelectedItem, UnitManager).SelectedUnit
@@ -181,10 +172,6 @@ Partial Public Class SettingsReader
         InputParams.Add(FenriliaEnums.Table.Unit, SelectedUnit)
         InputParams.Add(FenriliaEnums.Table.Database, SelectedDatabase)
         LoadLevel(0)
-    End Sub
-
-    Private Sub cbDatabase_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbUnit.SelectedIndexChanged, cbDatabase.SelectedIndexChanged
-        If Not Loading AndAlso Opened Then OpenDatabase()
     End Sub
 
     ''' <summary>Resets a custom database from the default one (DatabaseCreator), then opens the chosen one again.</summary>
@@ -218,11 +205,6 @@ Partial Public Class SettingsReader
         End If
         OnExpertSystemLaunch()
         DialogResult = DialogResult.OK
-    End Sub
-
-    Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click
-        DialogResult = DialogResult.Cancel
-        Close()
     End Sub
 
 #End Region
