@@ -339,6 +339,120 @@ Public Class TalriNixTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SettingsPassedInAreSelectedAgainAndAMissingOneIsWarned()
+        Dim speeds As New List(Of Double)
+        Dim warning As String = Nothing
+        TalriNixSetup.OnUiThread(
+            Sub()
+                Dim manager As IDalvoViaDB = CType(TalriNixSetup.CreateByProgId("TalriNix.DalvoViaDBManager"), IDalvoViaDB)
+                Using New Dialogs(DialogResult.OK, Sub(window) TalriNixSetup.Confirm(DirectCast(window, TalvevioExpertMain), warning))
+                    Assert.True(manager.LoadExpertTracking(DalvoViaEnums.ExpertSystemLoadType.Pocket, DalvoViaEnums.ExpertSystemCutType.Cylindrical, DalvoViaEnums.Unit.Metric,
+                                                           DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase, TalriNixSetup.Vision5Settings("0.25;0"), TalriNixSetup.Vision5Settings("0.25;0"), New DBParams()))
+                End Using
+                Assert.Equal(String.Empty, warning)
+                ' VERTEX 2/3, Cold Die Steel, Br-H 0.25, height 50, Ra 0.5, R module: four cuts.
+                For i As Integer = 0 To manager.GetValueLength(1) - 1
+                    speeds.Add(manager.GetValues(1, 3 * i + 1))
+                Next
+                Assert.Equal("2", manager.GetParams(1).GetParamsHashTable()(28))
+
+                ' A wire the database does not have: the first wire of the material, and a warning.
+                Using New Dialogs(DialogResult.OK, Sub(window) TalriNixSetup.Confirm(DirectCast(window, TalvevioExpertMain), warning))
+                    manager.LoadExpertTracking(DalvoViaEnums.ExpertSystemLoadType.Pocket, DalvoViaEnums.ExpertSystemCutType.Cylindrical, DalvoViaEnums.Unit.Metric,
+                                               DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase, TalriNixSetup.Vision5Settings("0.3;0"), TalriNixSetup.Vision5Settings("0.3;0"), New DBParams())
+                End Using
+                Assert.Equal("Br-H;", manager.GetParams(1).GetParamsHashTable()(3))
+                Assert.Equal("0.25;0", manager.GetParams(1).GetParamsHashTable()(4))
+            End Sub)
+        Assert.Equal(New Double() {3.667, 7.753, 6.208, 5.775}, speeds)
+        Assert.Equal("Some of the data passed in were not found; the first entries are used instead.", warning)
+    End Sub
+
+    <Fact>
+    Public Sub TechnologyTypeCodesAndMachineNamesReadBackAsWritten()
+        Dim passed As New DBParams()
+        passed.Add(DalvoViaEnums.Table.TechnologyType, "3")
+        passed.Add(DalvoViaEnums.Table.Machines, "VERTEX")
+        Dim data As New DalvoViaDefaultData(passed, New DBParams(), New DBParams())
+        Assert.Equal(DalvoViaEnums.UpdateType.ExistingEntry, data.TechnologyType)
+        Assert.Equal(DalvoViaEnums.VisionSettingsMode.UserMode, data.ModeType)
+        ' An old machine name without its number gets the number of that name.
+        Assert.Equal("512", data.MachineIndex)
+        data.UpdateChanges(False)
+        Assert.Equal(3, passed.GetParamsHashTable()(20))
+        Assert.Equal("VERTEX;512", passed.GetParamsHashTable()(1))
+
+        passed.Add(DalvoViaEnums.Table.TechnologyType, "2")
+        data = New DalvoViaDefaultData(passed, New DBParams(), New DBParams())
+        Assert.Equal(DalvoViaEnums.UpdateType.NewEntry, data.TechnologyType)
+        Assert.Equal(DalvoViaEnums.VisionSettingsMode.UserMode, data.ModeType)
+        data.UpdateChanges(False)
+        Assert.Equal(2, passed.GetParamsHashTable()(20))
+    End Sub
+
+    <Fact>
+    Public Sub UserDatabaseOfAnOldFormatIsReplacedOnlyWhenTheUserAgrees()
+        Dim database As String = Path.Combine(Users, "UDalvoVia-EDM.mdb")
+        TalriNixSetup.Rows(database, "CREATE TABLE Machines (Id TEXT PRIMARY KEY, Description TEXT, ItemValue TEXT, DatasourceId INT)")
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using answers As New Dialogs(DialogResult.No)
+                    main.cbControl.SelectedIndex = 1
+                    TalriNixSetup.Pump(800)
+                    Assert.Equal({"DalvoVia Expert System|The user database has an old format. Replace it with the default database?"}, answers.Shown)
+                End Using
+                ' No: back to the default database, the user's file as it was.
+                Assert.Equal(0, main.cbDatabases.SelectedIndex)
+                Assert.Empty(TalriNixSetup.Rows(database, "SELECT name FROM pragma_table_info('Machines') WHERE name = 'Version'"))
+
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using New Dialogs(DialogResult.Yes)
+                    main.cbControl.SelectedIndex = 1
+                    TalriNixSetup.Pump(800)
+                End Using
+                mGlobalRes.MainDatabaseConnection.Close()
+                Assert.Equal({"Version"}, TalriNixSetup.Rows(database, "SELECT name FROM pragma_table_info('Machines') WHERE name = 'Version'"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MachineImportRefusesABrokenFileAndAsksBeforeOverwriting()
+        Dim database As String = Path.Combine(Users, "UDalvoVia-EDM.mdb")
+        Dim broken As String = Path.Combine(Users, "broken.dat")
+        File.WriteAllLines(broken, {"MACH=512,2.1", "MAT=1,HEI=10"})
+        Dim existing As String = Path.Combine(Users, "cut1000.dat")
+        File.WriteAllLines(existing, {"MACH=512,2.1",
+            "MAT=1,HEI=10,MAF=20,DIF=0.2,RUG_RA=1.5,TF=5,PRIOR=2001,CONIC=0,VARIO=1,PALL=0,HEAD=1008,NBS=1,RUG_RA=1.5,TF=5,TKM=12,SPD=3.5,PALL=0,OPTION=1,TINFO=0,NS=1;TOOL=W1;SPD_ALL=3.5;OFS=2000"})
+        Dim messages As New List(Of String)
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using answers As New Dialogs(DialogResult.No, Sub(window)
+                                                                  Dim import = DirectCast(window, ImportData)
+                                                                  import.txtMachineFile.Text = broken
+                                                                  import.txtMachineFile.Text = existing
+                                                                  Assert.Equal("CUT 1000", import.txtMachineName.Text)
+                                                                  import.btnImport.PerformClick()
+                                                                  Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.No) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                                  import.btnCancel.PerformClick()
+                                                              End Sub)
+                    main.btnAddMachines.PerformClick()
+                    messages.AddRange(answers.Shown)
+                End Using
+            End Sub)
+        Assert.Equal({"DalvoVia Expert System|The machine file could not be read."}, messages)
+        ' No to the overwrite question: the machine stays as the master has it.
+        Assert.Equal({"1"}, TalriNixSetup.Rows(database, "SELECT COUNT(*) FROM Machines WHERE Description = 'CUT 1000'"))
+        Assert.Equal({"2.0"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
+    End Sub
+
 End Class
 
 Friend Module TalriNixSetup
@@ -493,4 +607,24 @@ Friend Module TalriNixSetup
         End Using
         Return result.ToArray()
     End Function
+    ''' <summary>The keys a VISION-5 section writes (the common ones are read from the upper section), for VERTEX 2/3 / Cold Die Steel / Br-H / height 50 / Ra 0.5 / R module.</summary>
+    Function Vision5Settings(ByVal wireDiameters As String) As DBParams
+        Dim settings As New DBParams()
+        Dim keys As New Dictionary(Of Integer, String) From {{0, "1"}, {1, "VERTEX 2/3;16384"}, {2, "Cold Die Steel"}, {3, "Br-H;"},
+            {4, wireDiameters}, {10, "50"}, {11, "0.5"}, {12, "2001;STANDARD"}, {13, "0"}, {14, "0;No"}, {15, "Variocut1"},
+            {16, "1008;Touching at 4mm"}, {17, "5;5"}, {19, "4"}, {28, "2"}, {29, "0"}}
+        For Each pair In keys
+            settings.Add(CType(pair.Key, DalvoViaEnums.Table), pair.Value)
+        Next
+        Return settings
+    End Function
+
+    ''' <summary>Waits for the dialog's lists, notes the warning it shows and confirms it with OK.</summary>
+    Sub Confirm(ByVal main As TalvevioExpertMain, ByRef warning As String)
+        WaitLoaded(main)
+        Pump(800)
+        warning = If(main.panelWarning.Visible, main.lblWarning.Text, String.Empty)
+        main.btnOK.PerformClick()
+        main.FileSystemWatcherAV.Dispose()
+    End Sub
 End Module
