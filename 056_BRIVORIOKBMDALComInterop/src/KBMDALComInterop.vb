@@ -22,11 +22,11 @@ Public Class Database
     End Function
 
     Public Function GetDatabaseName() As String Implements _Database.GetDatabaseName
-        GetDatabaseName = IxriRia.CYBERIODefaults.CurrentDataBase
+        GetDatabaseName = KBMDAL.IxriRia.CYBERIODefaults.CurrentDataBase
     End Function
 
     Public Function GetServerName() As String Implements _Database.GetServerName
-        GetServerName = IxriRia.CYBERIODefaults.CurrentServer
+        GetServerName = KBMDAL.IxriRia.CYBERIODefaults.CurrentServer
     End Function
 End Class
 

@@ -54,7 +54,8 @@ Public Class Registry
 
     ''' <summary>
     ''' Returns the result of IsWow64Process for this process, which is True only for a 32-bit
-    ''' process on 64-bit Windows. The value is cached on first use.
+    ''' process on 64-bit Windows. The value is cached on first use. Off Windows there is no WOW64
+    ''' and no kernel32 to ask, so it stays False.
     ''' </summary>
     Public Shared ReadOnly Property IsX64() As Boolean
         Get
@@ -64,7 +65,7 @@ Public Class Registry
                 m_IsFirst = False
                 Dim p As System.Diagnostics.Process = System.Diagnostics.Process.GetCurrentProcess
 
-                If Not IsWow64Process(p.Handle, m_IsWow64) Then
+                If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Not IsWow64Process(p.Handle, m_IsWow64) Then
                     MessageBox.Show("Failed to Run IsWow64Process API call", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     m_IsWow64 = False
                 End If

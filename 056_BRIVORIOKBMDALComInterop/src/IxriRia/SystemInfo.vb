@@ -26,7 +26,7 @@ Public Class SystemInfo
     ''' </summary>
     Public Shared Function HasTempFolderPriveleges() As Boolean
         Try
-            FileIO.WriteTextFile(TempPath & "\test.txt", "", False)
+            KBMDAL.IxriRia.FileIO.WriteTextFile(TempPath & "\test.txt", "", False)
             HasTempFolderPriveleges = True
         Catch ex As Exception
             HasTempFolderPriveleges = False

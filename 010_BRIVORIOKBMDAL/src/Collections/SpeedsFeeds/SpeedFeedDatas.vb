@@ -150,7 +150,7 @@ Namespace Collections.SpeedsFeeds
             Params(1) = New SqlParameter("@ConditionId", ConditionId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId_ClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
             Me.FillFromTable(dummy)
 
@@ -172,7 +172,7 @@ Namespace Collections.SpeedsFeeds
             Params(1) = New SqlParameter("@ToolMaterialId", CutterMaterialId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
             Me.FillFromTable(dummy)
 
@@ -252,7 +252,7 @@ Namespace Collections.SpeedsFeeds
             Dim Params(0) As SqlParameter
             Params(0) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.Operation.GetAllByStandard, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetAllByStandard, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
             Me.FillFromTable(dummy)
 

@@ -148,8 +148,10 @@ Namespace DataSets.ImportExport
 
                     RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsConstants))
                     ' RemotingFormat only has to be set before Serialize runs. Some datasets set
-                    ' it before FillAll and some after.
-                    mCYBERIODatasets.dsConstants.RemotingFormat = System.Data.SerializationFormat.Binary
+                    ' it before FillAll and some after. The DataSets go into the file in their XML
+                    ' form: the binary form writes each length-limited column's SimpleType, which
+                    ' Mono's System.Data cannot serialize.
+                    mCYBERIODatasets.dsConstants.RemotingFormat = System.Data.SerializationFormat.Xml
                     mCYBERIODatasets.dsConstants.FillAll(False)
 
                 Catch ex As Exception
@@ -170,7 +172,7 @@ Namespace DataSets.ImportExport
                     Try
 
                         RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsCuttingTools))
-                        mCYBERIODatasets.dsCuttingTools.RemotingFormat = System.Data.SerializationFormat.Binary
+                        mCYBERIODatasets.dsCuttingTools.RemotingFormat = System.Data.SerializationFormat.Xml
                         mCYBERIODatasets.dsCuttingTools.FillAll(False)
 
                     Catch ex As Exception
@@ -190,7 +192,7 @@ Namespace DataSets.ImportExport
                     Try
 
                         RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsDefaultTech))
-                        mCYBERIODatasets.dsDefaultTech.RemotingFormat = System.Data.SerializationFormat.Binary
+                        mCYBERIODatasets.dsDefaultTech.RemotingFormat = System.Data.SerializationFormat.Xml
                         mCYBERIODatasets.dsDefaultTech.FillAll(False)
 
                     Catch ex As Exception
@@ -209,7 +211,7 @@ Namespace DataSets.ImportExport
                     Try
                         RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsSecurity))
                         mCYBERIODatasets.dsSecurity.FillAll(False)
-                        mCYBERIODatasets.dsSecurity.RemotingFormat = System.Data.SerializationFormat.Binary
+                        mCYBERIODatasets.dsSecurity.RemotingFormat = System.Data.SerializationFormat.Xml
                     Catch ex As Exception
                         RaiseEvent OnDataSetFillError(Me, New DataSetEventArgs(mCYBERIODatasets.dsSecurity, ex))
                         HasError = True
@@ -228,7 +230,7 @@ Namespace DataSets.ImportExport
 
                         RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsPartsFeaturesProcesses))
                         mCYBERIODatasets.dsPartsFeaturesProcesses.FillAll(False)
-                        mCYBERIODatasets.dsPartsFeaturesProcesses.RemotingFormat = System.Data.SerializationFormat.Binary
+                        mCYBERIODatasets.dsPartsFeaturesProcesses.RemotingFormat = System.Data.SerializationFormat.Xml
 
                     Catch ex As Exception
                         RaiseEvent OnDataSetFillError(Me, New DataSetEventArgs(mCYBERIODatasets.dsPartsFeaturesProcesses, ex))
@@ -248,7 +250,7 @@ Namespace DataSets.ImportExport
 
                         RaiseEvent OnDataSetFill(Me, New DataSetEventArgs(mCYBERIODatasets.dsSpeedFeeds))
                         mCYBERIODatasets.dsSpeedFeeds.FillAll(False)
-                        mCYBERIODatasets.dsSpeedFeeds.RemotingFormat = System.Data.SerializationFormat.Binary
+                        mCYBERIODatasets.dsSpeedFeeds.RemotingFormat = System.Data.SerializationFormat.Xml
 
                     Catch ex As Exception
                         RaiseEvent OnDataSetFillError(Me, New DataSetEventArgs(mCYBERIODatasets.dsSpeedFeeds, ex))

@@ -454,13 +454,14 @@ Public Class Import
         End If
     End Sub
 
-    'only lets the export file load types of this library and of System.Data
+    'only lets the export file load types of this library, of System.Data and of the core library,
+    'whose types (Version, Hashtable, arrays...) the DataSets' binary form is written with
     Private NotInheritable Class ImportBinder
         Inherits SerializationBinder
 
         Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
             Dim simpleName As String = New AssemblyName(assemblyName).Name
-            If simpleName = GetType(Import).Assembly.GetName().Name OrElse simpleName = "System.Data" Then
+            If simpleName = GetType(Import).Assembly.GetName().Name OrElse simpleName = "System.Data" OrElse simpleName = GetType(Object).Assembly.GetName().Name Then
                 Return Nothing
             End If
             Throw New SerializationException("Type not allowed in import file: " & typeName)
