@@ -52,7 +52,7 @@ Public Class Documents
             Dim i As IEnumerator, oFileInfo As IO.FileInfo
             Dim Files As Array = Data.GetData(DataFormats.FileDrop)
             i = Files.GetEnumerator
-            While i.MoveNext And Not (i.Current Is Nothing)
+            While i.MoveNext AndAlso Not (i.Current Is Nothing)
                 oFileInfo = New IO.FileInfo(i.Current)
                 ' Directories and missing paths among the dropped items are skipped, as
                 ' FileInfo.Exists is False for them.
