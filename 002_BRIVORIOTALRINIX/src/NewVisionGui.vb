@@ -1,4 +1,4 @@
-Imports BRIVORIO.TALRINIX.DataGridViewAdvancedTextboxColumn
+Imports BRIVORIO.TALRINIX.NewVisionGui.DataGridViewAdvancedTextboxColumn
 Imports BRIVORIO.TALRINIX.WireProjectPartDescriptionPresenter
 Imports System.ComponentModel
 
