@@ -984,19 +984,19 @@ TestVal:
 #Region " PUBLIC PROPERTIES "
     Public ReadOnly Property ShowProjectinVBE As Boolean
         Get
-            Return CBool(IxriRia.Registry.GetRegValue(IxriRia.Registry.RootNode.CurrentUser, "Software\CallaNia\esprit\Knowledgebase\RuleProcessor", "ShowKBMVBAProject", False))
+            Return CBool(Registry.GetRegValue(Registry.RootNode.CurrentUser, "Software\CallaNia\esprit\Knowledgebase\RuleProcessor", "ShowKBMVBAProject", False))
         End Get
     End Property
 
     Public ReadOnly Property UserVBModules As String
         Get
-            Return IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
+            Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
         End Get
     End Property
 
     Public ReadOnly Property EspritVBModules As String
         Get
-            Return IxriRia.EspritInfo.GetAppDataPath(IxriRia.EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
+            Return EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
         End Get
     End Property
 

@@ -80,7 +80,7 @@ Friend Class frmExpressionEditor
 
     ReadOnly Property DataPath() As String
         Get
-            Return IxriRia.EspritInfo.CurrentPath & "\Prog\ExpressionBuilder.xml"
+            Return EspritInfo.CurrentPath & "\Prog\ExpressionBuilder.xml"
         End Get
     End Property
 

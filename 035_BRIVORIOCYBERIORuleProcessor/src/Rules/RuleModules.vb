@@ -63,13 +63,13 @@ Public Class RuleModules
             ' The extension test ignores case. Every .bas file becomes a class-type code module
             ' named after the file.
             If oFileInfo.Extension.ToLower = ".bas" Then
-                Dim oCodeModule As New CYBERIORuleProcessor.Rules.CodeModule(System.IO.Path.GetFileNameWithoutExtension(oFileInfo.FullName), CYBERIORuleProcessor.Constants.CodeModuleType.ClassModuleType)
+                Dim oCodeModule As New CYBERIORuleProcessor.Rules.CodeModule(System.IO.Path.GetFileNameWithoutExtension(oFileInfo.FullName), CYBERIORuleProcessor.Rules.Constants.CodeModuleType.ClassModuleType)
                 oCodeModule.Parent = oRuleModule.CodeModules
                 oCodeModule.ESPRITCodeModule = True
                 oRuleModule.CodeModules.Add(oCodeModule)
 
                 Dim ItemName As String = ""
-                Dim CodeItemType As BRIVORIO.CYBERIORuleProcessor.Constants.CodeItemType = Constants.CodeItemType.MethodCodeItem
+                Dim CodeItemType As BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType = Constants.CodeItemType.MethodCodeItem
                 Dim OneLiner As String = ""
                 Dim HelpString2 As String = ""
                 Dim ItemDefinition As String = ""
@@ -134,7 +134,7 @@ Public Class RuleModules
     ''' Throws if the interop assembly is missing or if this has already run on the collection.
     ''' </summary>
     Public Sub LoadESPRITConstants()
-        Dim sConstantFile As String = IxriRia.EspritInfo.CurrentPath & "\prog\Interop.EspritConstants.dll"
+        Dim sConstantFile As String = EspritInfo.CurrentPath & "\prog\Interop.EspritConstants.dll"
         If (Not System.IO.File.Exists(sConstantFile)) Then
             Throw New System.IO.FileNotFoundException("Missing file! " + vbCrLf + vbCrLf + sConstantFile)
         End If
@@ -202,22 +202,22 @@ Public Class RuleModules
     End Sub
     Public ReadOnly Property DefaultESPRITVBModulesFolder() As String
         Get
-            Return IxriRia.EspritInfo.GetAppDataPath(IxriRia.EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
+            Return EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
         End Get
     End Property
     Public ReadOnly Property DefaultESPRITRulesFolder() As String
         Get
-            Return IxriRia.EspritInfo.GetAppDataPath(IxriRia.EspritInfo.ESPRITDataPaths.CYBERIORulesFolder)
+            Return EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder)
         End Get
     End Property
     Public ReadOnly Property DefaultUserRulesFolder() As String
         Get
-            Return IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.CYBERIORulesFolder)
+            Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder)
         End Get
     End Property
     Public ReadOnly Property DefaultUserVBModulesFolder() As String
         Get
-            Return IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
+            Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder)
         End Get
     End Property
     ''' <summary>
@@ -326,7 +326,7 @@ Public Class RuleModules
         Dim sModuleName As String = ""
         Dim sRuleModuleName As String = ""
         ' With no CODE_MODULE_TYPE line, the type stays at the enum's zero value.
-        Dim oCodeModuleType As BRIVORIO.CYBERIORuleProcessor.Constants.CodeModuleType
+        Dim oCodeModuleType As BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType
 
         For I = iBeginCodeModule + 1 To iEndCodeModule - 1
             Dim sLine As String = CStr(FileLines.Item(I))
@@ -339,7 +339,7 @@ Public Class RuleModules
             End If
             If InStr(sLine, "CODE_MODULE_TYPE:") <> 0 Then
                 Try
-                    oCodeModuleType = CType(CInt(Replace(LCase(sLine), LCase("CODE_MODULE_TYPE:"), "").Trim), BRIVORIO.CYBERIORuleProcessor.Constants.CodeModuleType)
+                    oCodeModuleType = CType(CInt(Replace(LCase(sLine), LCase("CODE_MODULE_TYPE:"), "").Trim), BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType)
                 Catch ex As Exception
                     Throw New Exception("Invalid CODE_MODULE_TYPE definition")
                 End Try
@@ -420,7 +420,7 @@ Public Class RuleModules
         Dim _HelpString1 As String = ""
         Dim _HelpString2 As String = ""
         Dim _Name As String = ""
-        Dim _Type As BRIVORIO.CYBERIORuleProcessor.Constants.CodeItemType = Constants.CodeItemType.PropertyCodeItem
+        Dim _Type As BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType = Constants.CodeItemType.PropertyCodeItem
 
         Dim I As Integer
         For I = 0 To Lines.Count - 1
@@ -430,7 +430,7 @@ Public Class RuleModules
             End If
             If InStr(sLine, "TYPE:") <> 0 Then
                 Try
-                    _Type = CType(CInt(Replace(sLine, "TYPE:", "").Trim), BRIVORIO.CYBERIORuleProcessor.Constants.CodeItemType)
+                    _Type = CType(CInt(Replace(sLine, "TYPE:", "").Trim), BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType)
                 Catch ex As Exception
                     Throw New Exception("Invalid TYPE definition for" & _Name)
                 End Try
