@@ -172,10 +172,10 @@ namespace EspritUtils
             }
         }
 
-        // The macro (VBA) host is not part of this stand-in.
+        // The macro (VBA) host: the VBA stand-in's APC host of the application (Host/ForVba.cs).
         public object GetAPCHost(object Application)
         {
-            return null;
+            return ApcHost(Application);
         }
 
         public Array OpenProcess(string FileName)
