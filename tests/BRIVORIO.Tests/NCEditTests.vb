@@ -656,12 +656,13 @@ Friend Module NCEditApp
                             shown = d.Shown
                             action()
                             If onWindow IsNot Nothing Then
-                                ' Windows that stay open (not modal) are answered once they show.
-                                Dim until As Date = Date.Now.AddMilliseconds(600)
-                                While Date.Now < until
+                                ' A window that stays open (not modal) is answered once it shows; the test's answer closes it.
+                                Dim until As Date = Date.Now.AddSeconds(20)
+                                Do
                                     Application.DoEvents()
                                     Thread.Sleep(20)
-                                End While
+                                Loop While Date.Now < until AndAlso Application.OpenForms.Cast(Of Form)().Any(
+                                    Function(f) f.Visible AndAlso Not (TypeOf f Is frmMain OrElse TypeOf f Is frmDocument))
                             End If
                         End Using
                     End Sub)
