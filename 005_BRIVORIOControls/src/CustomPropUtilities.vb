@@ -1,4 +1,3 @@
-Imports Esprit = ESPRIT
 Imports EMCS = EspritConstants
 Imports EMS = EspritSolids
 Imports EMG = EspritGeometry
@@ -10,13 +9,13 @@ Imports EMP = EspritProperties
 ''' values keep them in these slots, so moving a value to another slot makes its getter return the
 ''' empty default for those documents.
 ''' </summary>
-Friend Class CustomPropUtilities
+Public Class CustomPropUtilities
 
 ' Custom Property in Document
     Friend Const CP_SF_ZFEEDRATEFACTOR As String = "CYBERIO_ZFeedRateFactor"
 
 #Region "Document"
-    Friend Shared Property cyberioTechDefaultId(ByVal Doc As Esprit.Document) As Guid
+    Public Shared Property cyberioTechDefaultId(ByVal Doc As Esprit.Document) As Guid
         Get
             If Doc Is Nothing Then Return Guid.Empty
             Return GetGUIDProperty(Doc.CustomProperties, EMP.espReservedCustomPropertyType.espRCPTAdditional2)
@@ -104,7 +103,7 @@ Friend Class CustomPropUtilities
         End Set
     End Property
 
-    Friend Shared Property cyberioStandardId(ByVal Doc As Esprit.Document) As Guid
+    Public Shared Property cyberioStandardId(ByVal Doc As Esprit.Document) As Guid
         Get
             If Doc Is Nothing Then Return Guid.Empty
             Return GetGUIDProperty(Doc.CustomProperties, EMP.espReservedCustomPropertyType.espRCPTOriginNumber)
@@ -198,7 +197,7 @@ Friend Class CustomPropUtilities
     ''' Returns "" when the property is missing or no file exists at its path, so callers only need
     ''' to test for "". Tech must not be Nothing, because there is no guard here.
     ''' </summary>
-    Friend Shared Function GetTechCustomFile(ByRef Tech As EMT.Technology) As String
+    Public Shared Function GetTechCustomFile(ByRef Tech As EMT.Technology) As String
         Dim cps As EMP.CustomProperties = Tech.CustomProperties
         Dim CP As EMP.CustomProperty = Nothing
         CP = GetCustomProperty("CustomDefaultsFile", cps)

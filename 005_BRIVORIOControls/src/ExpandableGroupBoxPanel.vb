@@ -229,6 +229,10 @@ Friend Property CurveMode() As ExpandableGroupBoxPanel.CornerCurveMode
     ' Summary:
     '     No gradient.
     None = 4
+    '
+    ' Summary:
+    '     The property's default: no gradient.
+    [Default] = None
 
   End Enum
   ''' <summary>

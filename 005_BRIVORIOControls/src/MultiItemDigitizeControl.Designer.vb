@@ -16,6 +16,12 @@ Partial Class MultiItemDigitizeControl
         Me.PanelSelectionArrow = New System.Windows.Forms.Panel()
         Me.ButtonDigitize = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.DeleteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.SelectAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InverSelectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ContextMenuStrip1.SuspendLayout()
         Me.PanelDigitizeControl.SuspendLayout()
         CType(Me.UltraTree1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PanelSelectionArrow.SuspendLayout()
@@ -32,6 +38,7 @@ Partial Class MultiItemDigitizeControl
         '
         'UltraTree1
         '
+        Me.UltraTree1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.UltraTree1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.UltraTree1.Location = New System.Drawing.Point(0, 0)
         Me.UltraTree1.Name = "UltraTree1"
@@ -61,6 +68,37 @@ Partial Class MultiItemDigitizeControl
         Me.ToolTip1.SetToolTip(Me.ButtonDigitize, "Select item")
         Me.ButtonDigitize.UseVisualStyleBackColor = True
         '
+        'ContextMenuStrip1
+        '
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DeleteToolStripMenuItem, Me.ToolStripMenuItem1, Me.SelectAllToolStripMenuItem, Me.InverSelectionToolStripMenuItem})
+        Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
+        Me.ContextMenuStrip1.Size = New System.Drawing.Size(165, 76)
+        '
+        'DeleteToolStripMenuItem
+        '
+        Me.DeleteToolStripMenuItem.Name = "DeleteToolStripMenuItem"
+        Me.DeleteToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.Delete
+        Me.DeleteToolStripMenuItem.Size = New System.Drawing.Size(164, 22)
+        Me.DeleteToolStripMenuItem.Text = "Delete"
+        '
+        'ToolStripMenuItem1
+        '
+        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(161, 6)
+        '
+        'SelectAllToolStripMenuItem
+        '
+        Me.SelectAllToolStripMenuItem.Name = "SelectAllToolStripMenuItem"
+        Me.SelectAllToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.SelectAllToolStripMenuItem.Size = New System.Drawing.Size(164, 22)
+        Me.SelectAllToolStripMenuItem.Text = "Select All"
+        '
+        'InverSelectionToolStripMenuItem
+        '
+        Me.InverSelectionToolStripMenuItem.Name = "InverSelectionToolStripMenuItem"
+        Me.InverSelectionToolStripMenuItem.Size = New System.Drawing.Size(164, 22)
+        Me.InverSelectionToolStripMenuItem.Text = "Invert Selection"
+        '
         'MultiItemDigitizeControl
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -69,6 +107,7 @@ Partial Class MultiItemDigitizeControl
         Me.Controls.Add(Me.PanelSelectionArrow)
         Me.Name = "MultiItemDigitizeControl"
         Me.Size = New System.Drawing.Size(460, 150)
+        Me.ContextMenuStrip1.ResumeLayout(False)
         Me.PanelDigitizeControl.ResumeLayout(False)
         CType(Me.UltraTree1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PanelSelectionArrow.ResumeLayout(False)
@@ -80,5 +119,10 @@ Partial Class MultiItemDigitizeControl
     Public WithEvents ButtonDigitize As System.Windows.Forms.Button
     Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents UltraTree1 As Infragistics.Win.UltraWinTree.UltraTree
+    Public WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents DeleteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents InverSelectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

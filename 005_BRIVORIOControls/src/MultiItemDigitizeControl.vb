@@ -58,6 +58,49 @@ Partial Public Class MultiItemDigitizeControl
     End Sub
 #End Region
 
+#Region "Document"
+    ''' <summary>
+    ''' Binds the control to a document: the digitize mask when one is given, the control's own
+    ''' selection set (see SelectionSet) and the events of the set, the document and its graphics
+    ''' collection. A second call first lets go of the document bound before.
+    ''' </summary>
+    Public Sub InitializeControl(ByVal Document As Esprit.Document, Optional ByVal DigitizeMask() As EspritConstants.espDigitizeType = Nothing)
+        ReleaseDocument()
+        m_Document = Document
+        If Not DigitizeMask Is Nothing Then Me.DigitizeMask = DigitizeMask
+        Dim ss As Esprit.SelectionSet = Me.SelectionSet
+        AddHandler ss.OnAdd, AddressOf ss_OnAdd
+        AddHandler ss.OnRemove, AddressOf ss_OnRemove
+        AddHandler ss.OnAbort, AddressOf ss_OnAbort
+        AddHandler m_Document.OnActiveSelectionSetChanged, AddressOf OnActiveSelectionSetChanged
+        m_GOC = m_Document.GraphicsCollection
+        AddHandler m_GOC.OnDelete, AddressOf GraphicsCollection_OnDelete
+    End Sub
+
+    ''' <summary>
+    ''' Stops listening to the document and removes the control's selection set from it.
+    ''' </summary>
+    Private Sub ReleaseDocument()
+        If m_Document Is Nothing Then Exit Sub
+        RemoveHandler m_SelectionSet.OnAdd, AddressOf ss_OnAdd
+        RemoveHandler m_SelectionSet.OnRemove, AddressOf ss_OnRemove
+        RemoveHandler m_SelectionSet.OnAbort, AddressOf ss_OnAbort
+        RemoveHandler m_Document.OnActiveSelectionSetChanged, AddressOf OnActiveSelectionSetChanged
+        RemoveHandler m_GOC.OnDelete, AddressOf GraphicsCollection_OnDelete
+        DeleteSelectionSet()
+        m_SelectionSet = Nothing
+        m_Document = Nothing
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            ReleaseDocument()
+            If components IsNot Nothing Then components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+#End Region
+
 #Region "Properties"
     ''' <summary>
     ''' Maps each listed object to the visual attribute this control added for it, so only those
@@ -321,20 +364,21 @@ Public ReadOnly Property Objects() As Object()
         If Not m_Document Is Nothing Then m_Document.InvalidateWindows()
     End Sub
 
-    Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
 
         DeleteSelected()
     End Sub
 
-    Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
-
+    Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+        ' The owner may add its own items to the menu (sender) before it shows.
+        RaiseEvent BeforeContextMenuOpen(sender, e)
     End Sub
 
-    Private Sub SelectAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SelectAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllToolStripMenuItem.Click
         SelectAll()
     End Sub
 
-    Private Sub InverSelectionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InverSelectionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InverSelectionToolStripMenuItem.Click
         InvertSelection()
     End Sub
 
@@ -461,7 +505,7 @@ Public ReadOnly Property Objects() As Object()
         Next
 
         For Each obj In Objects
-            Dim VA As Esprit.VisualAttribute = New Esprit.VisualAttributeClass
+            Dim VA As Esprit.VisualAttribute = New Esprit.VisualAttribute
             VA.Color = Drawing.ColorTranslator.ToWin32(ItemSelectionColor)
             VA.Object = obj
             ' Every item is drawn thick, but vertices get line weight 5 instead. Faces, solids and

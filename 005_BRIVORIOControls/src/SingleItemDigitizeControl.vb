@@ -66,6 +66,51 @@ Public Class SingleItemDigitizeControl
 
 #End Region
 
+#Region "Document"
+
+    ''' <summary>
+    ''' Binds the control to a document: a selection set of its own (named by a new GUID), the
+    ''' digitize mask when one is given, and the events of the set, the document and its graphics
+    ''' collection. A second call first lets go of the document bound before.
+    ''' </summary>
+    Public Sub InitializeControl(ByVal Document As Document, Optional ByVal DigitizeMask() As espDigitizeType = Nothing)
+        ReleaseDocument()
+        m_Document = Document
+        If Not DigitizeMask Is Nothing Then Me.DigitizeMask = DigitizeMask
+        m_SSName = Guid.NewGuid.ToString
+        m_SelectionSet = m_Document.SelectionSets.Add(m_SSName)
+        AddHandler m_SelectionSet.OnAdd, AddressOf ss_OnAdd
+        AddHandler m_SelectionSet.OnRemove, AddressOf ss_OnRemove
+        AddHandler m_SelectionSet.OnAbort, AddressOf ss_OnAbort
+        AddHandler m_Document.OnActiveSelectionSetChanged, AddressOf m_Document_OnActiveSelectionSetChanged
+        m_GOC = m_Document.GraphicsCollection
+        AddHandler m_GOC.OnDelete, AddressOf GraphicsCollection_OnDelete
+    End Sub
+
+    ''' <summary>
+    ''' Stops listening to the document and removes the control's selection set from it.
+    ''' </summary>
+    Private Sub ReleaseDocument()
+        If m_Document Is Nothing Then Exit Sub
+        RemoveHandler m_SelectionSet.OnAdd, AddressOf ss_OnAdd
+        RemoveHandler m_SelectionSet.OnRemove, AddressOf ss_OnRemove
+        RemoveHandler m_SelectionSet.OnAbort, AddressOf ss_OnAbort
+        RemoveHandler m_Document.OnActiveSelectionSetChanged, AddressOf m_Document_OnActiveSelectionSetChanged
+        RemoveHandler m_GOC.OnDelete, AddressOf GraphicsCollection_OnDelete
+        DeleteSelectionSet()
+        m_Document = Nothing
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            ReleaseDocument()
+            If components IsNot Nothing Then components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+#End Region
+
 #Region "Properties"
 
     Public Property SelectionStyle() As eSelectionStyle
@@ -83,7 +128,7 @@ Public Class SingleItemDigitizeControl
         ' Graphic-object mode shows a read-only name. Real mode accepts typed numbers with 6
         ' decimals.
         Select Case SelectionStyle
-            Case eSelectionStyle.GraphicObjectString
+            Case eSelectionStyle.GraphicObjectString, eSelectionStyle.SS_BEGIN, eSelectionStyle.Outlined, eSelectionStyle.SingleEntitySelectionNotHighlighted
                 ValidatedTextBox1.TextStyle = ValidatedTextBox.Style.Text
                 Me.ValidatedTextBox1.ReadOnly = True
                 Me.ValidatedTextBox1.Text = ""
@@ -676,7 +721,7 @@ Public Class SingleItemDigitizeControl
             ' width.
             txtr.Width -= ButtonDigitize.Width + 2
         End If
-        btnr.Location = New Point(txtr.Right + 2, txtr.Top)
+        btnr.Location = New Drawing.Point(txtr.Right + 2, txtr.Top)
         ValidatedTextBox1.Bounds = txtr
         ButtonDigitize.Bounds = btnr
     End Sub
@@ -684,9 +729,21 @@ Public Class SingleItemDigitizeControl
 
 #End Region
 
+    ''' <summary>
+    ''' Real takes a typed number; the other styles pick a document object. SS_BEGIN, Outlined and
+    ''' SingleEntitySelectionNotHighlighted show the picked object's name; Digitize, SelectObject,
+    ''' Style1 and Style2 keep the number box, which the caller fills from the picked object.
+    ''' </summary>
     Enum eSelectionStyle
         Real
         GraphicObjectString
+        SS_BEGIN
+        Outlined
+        SingleEntitySelectionNotHighlighted
+        Digitize
+        SelectObject
+        Style1
+        Style2
     End Enum
 
 End Class

@@ -53,6 +53,40 @@ Public Class SingleValuePointDigitizeControl
 
 #Region " selectionsets "
 
+    ''' <summary>
+    ''' Binds the control to a document: a selection set of its own (named by a new GUID) and the
+    ''' events of the set and the document. A second call first lets go of the document bound before.
+    ''' </summary>
+    Public Sub InitializeControl(ByVal Document As Esprit.Document)
+        ReleaseDocument()
+        m_document = Document
+        m_SSName = Guid.NewGuid.ToString
+        m_SelectionSet = m_document.SelectionSets.Add(m_SSName)
+        AddHandler m_SelectionSet.OnAdd, AddressOf ss_OnAdd
+        AddHandler m_SelectionSet.OnAbort, AddressOf ss_OnAbort
+        AddHandler m_document.OnActiveSelectionSetChanged, AddressOf m_Document_OnActiveSelectionSetChanged
+    End Sub
+
+    ''' <summary>
+    ''' Stops listening to the document and removes the control's selection set from it.
+    ''' </summary>
+    Private Sub ReleaseDocument()
+        If m_document Is Nothing Then Exit Sub
+        RemoveHandler m_SelectionSet.OnAdd, AddressOf ss_OnAdd
+        RemoveHandler m_SelectionSet.OnAbort, AddressOf ss_OnAbort
+        RemoveHandler m_document.OnActiveSelectionSetChanged, AddressOf m_Document_OnActiveSelectionSetChanged
+        DeleteSelectionSet()
+        m_document = Nothing
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            ReleaseDocument()
+            If components IsNot Nothing Then components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     Private m_SelectionSet As Esprit.SelectionSet
     <System.ComponentModel.Browsable(False)> _
     Private ReadOnly Property SelectionSet() As Esprit.SelectionSet

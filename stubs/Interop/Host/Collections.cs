@@ -3,6 +3,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Linq;
 using Esprit;
 using EspritConstants;
 
@@ -375,22 +376,36 @@ namespace CamHost
         public espDigitizeType[] DigitizeMask { get; set; }
         public string DigitizePrompt { get; set; }
 
+        // Item is one object or an array of them; those already in the set are left out.
         public void Add(object Item, object DigitizeInformation)
         {
-            if (Items.Contains(Item))
+            var added = new List<object>();
+            foreach (var o in Item is Array many ? many.Cast<object>() : new[] { Item })
+                if (!Items.Contains(o) && !added.Contains(o))
+                    added.Add(o);
+            if (added.Count == 0)
                 return;
-            Items.Add(Item);
-            var objects = (Array)new[] { Item };
+            Items.AddRange(added);
+            var objects = (Array)added.ToArray();
             OnAdd?.Invoke(ref objects, DigitizeInformation);
             groupOnAdd?.Invoke(ref objects, DigitizeInformation);
             OnChanged?.Invoke();
         }
 
+        // An array removes those of its objects that are in the set.
         public override void Remove(object vIndex)
         {
-            var item = Get(vIndex);
-            base.Remove(vIndex);
-            var objects = (Array)new[] { item };
+            object[] removed;
+            if (vIndex is Array many)
+                removed = many.Cast<object>().Where(Items.Remove).ToArray();
+            else
+            {
+                removed = new[] { Get(vIndex) };
+                base.Remove(vIndex);
+            }
+            if (removed.Length == 0)
+                return;
+            var objects = (Array)removed;
             OnRemove?.Invoke(ref objects);
             groupOnRemove?.Invoke(ref objects);
             OnChanged?.Invoke();
@@ -421,7 +436,7 @@ namespace CamHost
                 return;
             foreach (var o in Items.ToArray())
                 if (o is HostGraphicObject g)
-                    document.HostGraphicsCollection.RemoveObject(g);
+                    document.DeleteObject(g);
             RemoveAll();
             AfterDelete?.Invoke();
         }

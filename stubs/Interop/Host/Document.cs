@@ -127,10 +127,10 @@ namespace CamHost
         public HostSimulation HostSimulation { get; }
         public Simulation Simulation => HostSimulation;
 
-        // The active selection set; with none set, the document's group.
+        // The active selection set (the one the user's picks go to); Nothing when none is.
         public SelectionSet ActiveSelectionSet
         {
-            get => activeSelectionSet ?? HostGroup;
+            get => activeSelectionSet;
             set
             {
                 activeSelectionSet = value;
