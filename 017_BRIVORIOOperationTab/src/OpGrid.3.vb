@@ -17,7 +17,7 @@ Partial Friend Class OpGrid
             Dim oOpItem As OperationItem
 
             Dim pt As New System.Drawing.Point(e.X, e.Y)
-            Dim MousePoint As Point = .PointToClient(pt)
+            Dim MousePoint As System.Drawing.Point = .PointToClient(pt)
 
             Dim elem As Infragistics.Win.UIElement
             elem = CType(sender, Infragistics.Win.UltraWinGrid.UltraGrid).DisplayLayout.UIElement.ElementFromPoint(MousePoint)
@@ -594,29 +594,30 @@ Partial Friend Class OpGrid
     '
     'Zoom
     '
-    Private Sub MenuItemZoom50_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemZoom50_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemZoom50.Click
         Zoom(50)
     End Sub
-    Private Sub MenuItemZoom75_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemZoom75_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemZoom75.Click
         Zoom(75)
     End Sub
-    Private Sub MenuItemZoom100_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemZoom100_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemZoom100.Click
         Zoom(100)
     End Sub
-    Private Sub MenuItemZoom200_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemZoom200_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemZoom200.Click
         Zoom(200)
     End Sub
-    Private Sub MenuItemZoomCustom_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemZoomCustom_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemZoomCustom.Click
 
     End Sub
     '
     'Header menu
     '
-    Private Sub CellsMenuItemOptions_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemOptions_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemOptions.Click
         ShowOptions()
     End Sub
-    Private Sub CellsMenuItemShowToolChanges_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemShowToolChanges_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemShowToolChanges.Click
         AddInApp.Settings.ShowToolChanges = Not AddInApp.Settings.ShowToolChanges
+        RefreshOps()
     End Sub
 
     Private Sub CellsMenuItemSelectAll_Click(sender As Object, e As EventArgs) Handles CellsMenuItemSelectAll.Click
@@ -625,31 +626,31 @@ Partial Friend Class OpGrid
     Private Sub CellsMenuItemInvertSelection_Click(sender As Object, e As EventArgs) Handles CellsMenuItemInvertSelection.Click
         SelectAll(True)
     End Sub
-    Private Sub CellsMenuItemRefresh_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemRefresh_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemRefresh.Click
         RefreshOps()
     End Sub
-    Private Sub MenuItemExportGrid_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub MenuItemExportGrid_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemExportGrid.Click
         ExportGrid()
     End Sub
-    Private Sub CellsMenuItemPrint_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemPrint_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemPrint.Click
         PrintGrid()
     End Sub
-    Private Sub CellsMenuItemSaveTools_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemSaveTools_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemSaveTools.Click
         SaveTools()
     End Sub
     '
     'Cells Menu
     '
-    Private Sub CellsMenuItemAdvancedSorting_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemAdvancedSorting_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemAdvancedSorting.Click
         ShowAdvancedSort()
     End Sub
 
 
-    Private Sub CellsMenuItemHide_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemHide_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemHide.Click
         HideSelected(True)
     End Sub
 
-    Private Sub CellsMenuItemShow_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemShow_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemShow.Click
         HideSelected(False)
     End Sub
 
@@ -659,7 +660,7 @@ Partial Friend Class OpGrid
     Private Sub CellsMenuItemUnsuppress_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CellsMenuItemUnsuppress.Click
         SupressSelected(False)
     End Sub
-    Private Sub CellsMenuItemEditOp_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemEditOp_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemEditOp.Click
         EditSelected()
     End Sub
     Private Sub CellsMenuItemEditTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CellsMenuItemEditTool.Click
@@ -703,11 +704,11 @@ Partial Friend Class OpGrid
         CopyPRCFileToClipboard()
     End Sub
 
-    Private Sub CellsMenuItemEditParentOperation_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemEditParentOperation_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemEditParentOperation.Click
         EditOpParent()
     End Sub
 
-    Private Sub CellsMenuItemGroupBy_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CellsMenuItemGroupBy_Click(sender As System.Object, e As System.EventArgs) Handles CellsMenuItemGroupBy.Click
         Grid.BeginUpdate()
 
         Dim doc As Esprit.Document = AddInApp.espApplication.Document

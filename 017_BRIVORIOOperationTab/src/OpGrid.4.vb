@@ -282,7 +282,7 @@ Partial Friend Class OpGrid
         UltraGrid1.PerformAction(UltraGridAction.EnterEditMode, False, False)
     End Sub
 
-    Private Sub CellsMenuItemRename_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CellsMenuItemRename_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CellsMenuItemRename.Click
         Rename()
     End Sub
 
@@ -393,7 +393,7 @@ Partial Friend Class OpGrid
     ''' <summary>
     ''' Each image is disposed and then set to Nothing, so a repeated call skips it.
     ''' </summary>
-    Private Sub OpGrid_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpGrid_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
 
         Try
 
@@ -436,7 +436,7 @@ Partial Friend Class OpGrid
 #Region "CellMenu Event Handlers"
 
 
-    Private Sub CellsMenuItemAdvancedNCCode_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CellsMenuItemAdvancedNCCode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CellsMenuItemAdvancedNCCode.Click
         NCCodeSelected(True)
     End Sub
 

@@ -1,5 +1,4 @@
 Imports System.Drawing.Printing
-Imports Esprit = ESPRIT
 
 ''' <summary>
 ''' Prints plain text through a PrintDocument. The page handler draws the whole text on a single

@@ -148,8 +148,8 @@ Partial Friend Class OperationItem
         Try
             ' If either icon fails, that image stays Nothing. The IsSimulating setter then assigns
             ' Nothing as the row image.
-            m_TechImage = Utilities.IcontoImage(OpTech.Icon())
-            m_TechImageDirty = Utilities.IcontoImage(OpTech.Icon(True))
+            m_TechImage = Utilities.IcontoImage(OpTech.Icon(False, 16))
+            m_TechImageDirty = Utilities.IcontoImage(OpTech.Icon(True, 16))
         Catch ex As Exception
             'This probably errored because of aligning components, plane matrix, etc... It is a method of WCS, the technology object is just displaying improperly for the icon.
 
@@ -163,15 +163,15 @@ Partial Friend Class OperationItem
         'Add the tool change row into the operation item list if we found different tool.
         If Commands.AddInApp.Settings.ShowToolChanges Then
             If MachineType <> EspritConstants.espMachiningType.espWire Then
-                PreviousToolId = Me.Parent.GetLastToolId()
+                PreviousToolId = CType(Me.Parent, OperationItems).GetLastToolId()
                 ' A tool change is only recorded when the ids differ. Equal ids, including both
                 ' empty, add no row.
                 If PreviousToolId <> ToolId Then
                     ' If the tool wasn't found, no tool-change row is added even though the id
                     ' changed.
                     If Not ToolTech Is Nothing Then
-                        Dim ToolChangeItem As New OperationItem(ToolTech, Me.Parent)
-                        Me.Parent.InternalList.Add(ToolChangeItem)
+                        Dim ToolChangeItem As New OperationItem(ToolTech, CType(Me.Parent, OperationItems))
+                        CType(Me.Parent, OperationItems).InternalList.Add(ToolChangeItem)
                         ToolTech = Nothing
                     End If
                 End If
@@ -226,7 +226,7 @@ Partial Friend Class OperationItem
             .Key = TOOL_PREFIX & ToolId
 
             'Get the image
-            .Image = Utilities.IcontoImage(ToolTech.Icon())
+            .Image = Utilities.IcontoImage(ToolTech.Icon(False, 16))
 
             'General properties for the row caption etc.
             .ToolStyle = ToolTech.Name

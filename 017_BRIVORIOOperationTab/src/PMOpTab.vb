@@ -1,5 +1,3 @@
-Imports Esprit = ESPRIT
-
 ''' <summary>
 ''' Hosts frmMain as a tab inside the project manager. DisposeTab saves settings and removes the
 ''' tab.
@@ -32,7 +30,11 @@ Friend Class PMOpTab
         m_espProjectManagerTab = m_espProjectManager.PMTabs.Add(m_TabWindow.Handle.ToInt32, My.Resources.Operations, m_TabIcon.Handle.ToInt32, "50*Pelravo")
 
         'Sets the window's parent as a pointer to the Tab.
-        SetParent(m_TabWindow.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+        Try
+            SetParent(m_TabWindow.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+        Catch ex As EntryPointNotFoundException
+            ' Without user32 (Mono) the host puts the window on its tab itself.
+        End Try
 
         Try
             ' Activation can fail depending on the application's state. The error is ignored so

@@ -53,6 +53,7 @@ namespace CamHost
             var edit = new ToolStripMenuItem("&Edit");
             edit.DropDownItems.Add("&Rebuild operations", null, (s, e) => Run(() => app.HostDocument.HostOperations.RebuildAllDirty()));
             edit.DropDownItems.Add("Re&fresh", null, (s, e) => Run(() => app.HostDocument.Refresh(Type.Missing, Type.Missing)));
+            edit.DropDownItems.Add("&Delete grouped objects", null, (s, e) => Run(() => app.HostDocument.HostGroup.DeleteAll()));
             addInMenu.DropDownOpening += (s, e) => FillAddInMenu();
             menu.Items.AddRange(new ToolStripItem[] { file, edit, addInMenu });
             Controls.Add(main);
@@ -165,7 +166,8 @@ namespace CamHost
             g.OnModify += x => ScheduleList();
             g.OnDelete += x => ScheduleList();
             d.HostTools.OnCreate += x => ScheduleList();
-            d.HostTools.OnModify += x => ScheduleList();
+            d.HostTools.OnModify += (name, code, x) => ScheduleList();
+            HostPages.Watch(d, this);
             d.HostTools.OnDelete += x => ScheduleList();
             d.HostTools.OnReorder += ScheduleList;
             d.HostOperations.OnReorder += ScheduleList;

@@ -96,9 +96,10 @@ namespace EspritTools
             OnReorder?.Invoke();
         }
 
-        public void RaiseModify(object Tool)
+        // A tool changed: its ID before the change, the CL code changed (0 for several).
+        public void RaiseModify(string OldName, int CLCode, object Tool)
         {
-            OnModify?.Invoke(Tool);
+            OnModify?.Invoke(OldName, CLCode, Tool);
         }
 
         public event _IToolEvents_OnCreateEventHandler OnCreate;

@@ -122,6 +122,7 @@ namespace Esprit
         IWindows Windows { get; }
         Simulation Simulation { get; }
         NCCode NCCode { get; }
+        StockAutomation StockAutomation { get; }
         TechnologyCuttingDatabase TechnologyCuttingDatabase { get; }
         void Refresh([In, Optional] object RefreshType, [In, Optional] object RefreshHint);
         void InvalidateWindows();

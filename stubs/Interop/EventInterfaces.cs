@@ -39,14 +39,14 @@ namespace EspritProperties
 namespace EspritTools
 {
     public delegate void _IToolEvents_OnCreateEventHandler(object Tool);
-    public delegate void _IToolEvents_OnModifyEventHandler(object Tool);
+    public delegate void _IToolEvents_OnModifyEventHandler(string OldName, int CLCode, object Tool);
     public delegate void _IToolEvents_OnDeleteEventHandler(object Tool);
     public delegate void _IToolEvents_OnReorderEventHandler();
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _IToolEvents
     {
         void OnCreate(object Tool);
-        void OnModify(object Tool);
+        void OnModify(string OldName, int CLCode, object Tool);
         void OnDelete(object Tool);
         void OnReorder();
     }
@@ -297,23 +297,23 @@ namespace Esprit
         event _ISimulationEvents_OnMultiStepBackEventHandler OnMultiStepBack;
         event _ISimulationEvents_OnSimulateToolPathItemEventHandler OnSimulateToolPathItem;
     }
-    public delegate void _IStockAutomationEvents_OnCalculationStartEventHandler();
-    public delegate void _IStockAutomationEvents_OnCalculationEndEventHandler();
-    public delegate void _IStockAutomationEvents_OnCalculationAbortEventHandler();
-    public delegate void _IStockAutomationEvents_OnCalculationErrorEventHandler(string Message);
-    public delegate void _IStockAutomationEvents_OnCalculationProgressEventHandler(int Percent);
-    public delegate void _IStockAutomationEvents_OnNeedsRecalculationEventHandler();
-    public delegate void _IStockAutomationEvents_OnModeChangeEventHandler(int Mode);
+    public delegate void _IStockAutomationEvents_OnCalculationStartEventHandler(object Operation);
+    public delegate void _IStockAutomationEvents_OnCalculationEndEventHandler(object Operation);
+    public delegate void _IStockAutomationEvents_OnCalculationAbortEventHandler(object Operation);
+    public delegate void _IStockAutomationEvents_OnCalculationErrorEventHandler(object Operation);
+    public delegate void _IStockAutomationEvents_OnCalculationProgressEventHandler(object Operation, int Progress);
+    public delegate void _IStockAutomationEvents_OnNeedsRecalculationEventHandler(object Operation);
+    public delegate void _IStockAutomationEvents_OnModeChangeEventHandler(ref bool isEnabled);
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _IStockAutomationEvents
     {
-        void OnCalculationStart();
-        void OnCalculationEnd();
-        void OnCalculationAbort();
-        void OnCalculationError(string Message);
-        void OnCalculationProgress(int Percent);
-        void OnNeedsRecalculation();
-        void OnModeChange(int Mode);
+        void OnCalculationStart(object Operation);
+        void OnCalculationEnd(object Operation);
+        void OnCalculationAbort(object Operation);
+        void OnCalculationError(object Operation);
+        void OnCalculationProgress(object Operation, int Progress);
+        void OnNeedsRecalculation(object Operation);
+        void OnModeChange(ref bool isEnabled);
     }
     [ComEventInterface(typeof(_IStockAutomationEvents), typeof(_IStockAutomationEvents_EventProvider)), TypeLibType(TypeLibTypeFlags.FHidden), ComVisible(false)]
     public interface _IStockAutomationEvents_Event

@@ -125,10 +125,10 @@ namespace EspritTools
                 m_OnCreateDelegate(Tool);
         }
 
-        public void OnModify(object Tool)
+        public void OnModify(string OldName, int CLCode, object Tool)
         {
             if (m_OnModifyDelegate != null)
-                m_OnModifyDelegate(Tool);
+                m_OnModifyDelegate(OldName, CLCode, Tool);
         }
 
         public void OnDelete(object Tool)
@@ -1251,46 +1251,46 @@ namespace Esprit
             m_dwCookie = 0;
         }
 
-        public void OnCalculationStart()
+        public void OnCalculationStart(object Operation)
         {
             if (m_OnCalculationStartDelegate != null)
-                m_OnCalculationStartDelegate();
+                m_OnCalculationStartDelegate(Operation);
         }
 
-        public void OnCalculationEnd()
+        public void OnCalculationEnd(object Operation)
         {
             if (m_OnCalculationEndDelegate != null)
-                m_OnCalculationEndDelegate();
+                m_OnCalculationEndDelegate(Operation);
         }
 
-        public void OnCalculationAbort()
+        public void OnCalculationAbort(object Operation)
         {
             if (m_OnCalculationAbortDelegate != null)
-                m_OnCalculationAbortDelegate();
+                m_OnCalculationAbortDelegate(Operation);
         }
 
-        public void OnCalculationError(string Message)
+        public void OnCalculationError(object Operation)
         {
             if (m_OnCalculationErrorDelegate != null)
-                m_OnCalculationErrorDelegate(Message);
+                m_OnCalculationErrorDelegate(Operation);
         }
 
-        public void OnCalculationProgress(int Percent)
+        public void OnCalculationProgress(object Operation, int Progress)
         {
             if (m_OnCalculationProgressDelegate != null)
-                m_OnCalculationProgressDelegate(Percent);
+                m_OnCalculationProgressDelegate(Operation, Progress);
         }
 
-        public void OnNeedsRecalculation()
+        public void OnNeedsRecalculation(object Operation)
         {
             if (m_OnNeedsRecalculationDelegate != null)
-                m_OnNeedsRecalculationDelegate();
+                m_OnNeedsRecalculationDelegate(Operation);
         }
 
-        public void OnModeChange(int Mode)
+        public void OnModeChange(ref bool isEnabled)
         {
             if (m_OnModeChangeDelegate != null)
-                m_OnModeChangeDelegate(Mode);
+                m_OnModeChangeDelegate(ref isEnabled);
         }
     }
 }

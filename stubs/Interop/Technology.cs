@@ -168,7 +168,7 @@ namespace ValvaFen
             if (clCode is IParameter p)
                 code = p.ClCode;
             else if (!int.TryParse(System.Convert.ToString(clCode, CultureInfo.InvariantCulture), NumberStyles.Integer, CultureInfo.InvariantCulture, out code))
-                return null;
+                return clCode is string name ? List.FirstOrDefault(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase)) : null;
             return List.FirstOrDefault(x => x.ClCode == code);
         }
 

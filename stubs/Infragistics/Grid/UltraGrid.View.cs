@@ -791,8 +791,11 @@ namespace Infragistics.Win.UltraWinGrid
             {
                 var bytes = v as byte[];
                 if (bytes != null && bytes.Length > 0) { try { return Image.FromStream(new MemoryStream(bytes)); } catch (ArgumentException) { return null; } }
-                return Util.ResolveImage(v, list);
+                // Mono draws its error picture for an image cell without a value: an empty cell gets a blank one.
+                return Util.ResolveImage(v, list) ?? BlankImage;
             }
+
+            private static readonly Image BlankImage = new Bitmap(1, 1);
 
             protected override void OnCellValuePushed(DataGridViewCellValueEventArgs e)
             {

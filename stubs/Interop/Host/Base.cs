@@ -36,7 +36,21 @@ namespace CamHost
         public uint Color { get; set; }
         public espLineType LineType { get; set; }
         public espLineWeight LineWeight { get; set; }
-        public bool Grouped { get; set; }
+        // An object is grouped while the document's group holds it.
+        public bool Grouped
+        {
+            get => HostDocument != null ? HostDocument.HostGroup.Contains(this) : grouped;
+            set
+            {
+                if (HostDocument == null)
+                    grouped = value;
+                else if (value)
+                    HostDocument.HostGroup.Add(this, Type.Missing);
+                else if (HostDocument.HostGroup.Contains(this))
+                    HostDocument.HostGroup.Remove(this);
+            }
+        }
+        private bool grouped;
         public int Number { get; set; }
         public virtual object ComGraphicObject { get; set; }
         public int GraphicsCollectionIndex => HostDocument == null ? 0 : HostDocument.HostGraphicsCollection.IndexOf(this);

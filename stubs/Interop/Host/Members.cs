@@ -45,9 +45,9 @@ namespace CamHost
     public partial class HostDocument
     {
         public global::Esprit.FeatureRecognition FeatureRecognition { get; set; }
-        public global::Esprit.GUI GUI { get; set; }
+        public global::Esprit.GUI GUI => HostGUI;
         public global::Esprit.IWindows Windows { get; set; }
-        public global::Esprit.NCCode NCCode { get; set; }
+        public global::Esprit.NCCode NCCode => HostNCCode;
         public global::Esprit.TechnologyCuttingDatabase TechnologyCuttingDatabase { get; set; }
     }
 

@@ -49,6 +49,7 @@ namespace CamHost
             owner?.RaiseRebuild(this);
             NeedsRebuild = false;
             NeedsPartialRebuild = false;
+            HostDocument?.HostGraphicsCollection.RaiseModify(this);
         }
 
         public void PartialRebuild()

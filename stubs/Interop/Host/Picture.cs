@@ -10,6 +10,7 @@ namespace CamHost
         private readonly Bitmap bitmap;
         private readonly bool icon;
         private int handle;
+        private bool handleMade;
 
         public HostPicture(int width, int height, bool icon)
         {
@@ -24,8 +25,15 @@ namespace CamHost
         {
             get
             {
-                if (handle == 0)
-                    handle = (icon ? bitmap.GetHicon() : bitmap.GetHbitmap()).ToInt32();
+                // The handle is a 32-bit OLE handle. Where the graphics library's handle is a 64-bit
+                // pointer that does not fit, the picture has none (0): turning it into an image then
+                // fails with an exception instead of reading a cut pointer.
+                if (!handleMade)
+                {
+                    long h = (icon ? bitmap.GetHicon() : bitmap.GetHbitmap()).ToInt64();
+                    handle = h >= int.MinValue && h <= int.MaxValue ? (int)h : 0;
+                    handleMade = true;
+                }
                 return handle;
             }
         }
