@@ -105,7 +105,9 @@ namespace CamHost
 
         public int Find(object Index)
         {
-            if (Index is T item)
+            // (In a collection of any objects, a number or text that is not one of them is a
+            // position or key.)
+            if (Index is T item && (typeof(T) != typeof(object) || Items.Contains(item)))
                 return Items.IndexOf(item);
             if (Index is string s)
             {
