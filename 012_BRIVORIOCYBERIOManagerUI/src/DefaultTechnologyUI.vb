@@ -21,11 +21,11 @@ Public Class DefaultTechnologyUI
         ' A Unit outside these three leaves the combo with no selection (index -1). On OK the
         ' group's Unit is then left unchanged.
         Select Case DefaultGroup.Unit
-            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.MM2IN
+            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Inch
                 oForm.ComboBoxUnit.SelectedIndex = 1
-            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.MMIN
+            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Metric
                 oForm.ComboBoxUnit.SelectedIndex = 2
-            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.NOUNITS
+            Case BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Neutral
                 oForm.ComboBoxUnit.SelectedIndex = 0
         End Select
 
@@ -43,11 +43,11 @@ Public Class DefaultTechnologyUI
             Case Windows.Forms.DialogResult.OK
                 Select Case oForm.ComboBoxUnit.SelectedIndex
                     Case 0
-                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.NOUNITS
+                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Neutral
                     Case 1
-                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.MM2IN
+                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Inch
                     Case 2
-                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.MMIN
+                        DefaultGroup.Unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.SysUnit.Metric
                 End Select
                 ' Mid truncates the text: description to 1000 characters and name to 500. Shorter
                 ' or empty text passes through unchanged.

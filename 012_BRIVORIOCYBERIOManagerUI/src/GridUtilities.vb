@@ -576,8 +576,8 @@ Friend Class GridUtilities
         End If
         Dim vl As Infragistics.Win.ValueList
         vl = Grid.DisplayLayout.ValueLists.Add("VLUnit")
-        vl.ValueListItems.Add(espUnit.eUNIT_INCH, My.Resources.String73)
-        vl.ValueListItems.Add(espUnit.eUNIT_MM, My.Resources.String74)
+        vl.ValueListItems.Add(espUnit.espInch, My.Resources.String73)
+        vl.ValueListItems.Add(espUnit.espMetric, My.Resources.String74)
         gridColumn = Grid.DisplayLayout.Bands(Band).Columns(ColumnKey)
         gridColumn.ValueList = vl
         gridColumn.Style = Infragistics.Win.UltraWinGrid.ColumnStyle.DropDownValidate

@@ -24,7 +24,7 @@ Partial Friend Class PartsFeatures
     Public Sub Paste()
         ' Without write permission on the parts, features and processes data the paste does
         ' nothing and gives no message.
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.PartsFeaturesProcesses, Database.SecurityUtilities.DBOperation.Write) Then Exit Sub
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         Dim customClpObj As CustomClipboardObject = CopyPasteHelper.GetCustomClipBoardObject()
         ' An empty clipboard, or one holding no custom object, also ends the paste before
         ' processing starts.

@@ -12,7 +12,7 @@ Partial Class PartsFeatures
     ''' </summary>
     Private Sub Selection_Delete_Thread()
         If m_binrename Then Exit Sub
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO_Manager, KBMDAL.Database.SecurityUtilities.DBOperation.DeleteOp) = False Then Exit Sub
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) = False Then Exit Sub
         ' All three lists are built before any node is removed, so the loops below work on a fixed
         ' snapshot of the selection rather than on a selection that changes as nodes disappear.
         Dim lstValueNodes, lstKeyNodes, lstFeatureTypeNodes As List(Of TreeNode)
@@ -304,7 +304,7 @@ Partial Class PartsFeatures
     ''' and a selection that resolves to a key; otherwise it returns without change.
     ''' </summary>
     Public Sub Values_AddNew()
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO_Manager, KBMDAL.Database.SecurityUtilities.DBOperation.CreateOp) = False Then Exit Sub
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
         Dim oValue As PartsFeaturesProcesses.Value
         Dim oKey As PartsFeaturesProcesses.Key
         Dim oKeyNode As TreeNode = Nothing

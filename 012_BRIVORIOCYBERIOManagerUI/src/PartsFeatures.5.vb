@@ -124,7 +124,7 @@ Partial Class PartsFeatures
 
     Private Sub RenameNode()
         ' Rename is blocked without update permission before label editing is switched on.
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DatabaseChanges, SecurityUtilities.DBOperation.Update) Then
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 
@@ -137,7 +137,7 @@ Partial Class PartsFeatures
     End Sub
 
     Private Sub ToolStripMenuItemFT_Rename_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemFT_Rename.Click
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DatabaseChanges, SecurityUtilities.DBOperation.Update) Then
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 
@@ -289,7 +289,7 @@ Partial Class PartsFeatures
 
     Private Sub KeyValue_Move(ByVal MoveUp As Boolean)
         ' Reordering writes priorities to the database, so update permission is required.
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DatabaseChanges, SecurityUtilities.DBOperation.Update) Then
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 

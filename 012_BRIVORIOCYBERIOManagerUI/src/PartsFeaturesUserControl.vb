@@ -117,7 +117,7 @@ Partial Friend Class PartsFeatures
         Dim oFT As FeatureType
 
         ' Removing a link counts as an update, so it needs Update permission, not Delete.
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Update) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) = False Then Exit Sub
 
         Dim Nodes As List(Of TreeNode) = Selection_GetParentFeatureTypeNodes()
         For Each ParentNode As TreeNode In Nodes
@@ -143,7 +143,7 @@ Partial Friend Class PartsFeatures
     ''' <param name="FeatureTypeFilter"></param>
     ''' ---------------------------------------------------------------------------------
     Public Sub FeatureTypes_AddNew(ByVal FeatureTypeFilter As TypeFilter)
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         ' FeatureUnitFilter is read as an integer unit. Any value below 70 is not used as a unit
         ' for a new feature type and is replaced below.
@@ -358,7 +358,7 @@ Partial Friend Class PartsFeatures
 #End Region
 
     Public Sub PartTypes_AddNew()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim f As New ProcessTechnologyUI
         Dim p As New PartType(Guid.NewGuid(), My.Resources.String118)
@@ -384,7 +384,7 @@ Partial Friend Class PartsFeatures
     End Sub
 
     Public Sub PartTypes_Edit()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Update) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) = False Then Exit Sub
 
         Dim fe As New ProcessTechnologyUI
         Dim PT As PartType = PartTypes_GetCurrent()
@@ -399,7 +399,7 @@ Partial Friend Class PartsFeatures
     End Sub
 
     Public Sub PartTypes_Delete()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Delete) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Delete) = False Then Exit Sub
 
         Dim PT As PartType = PartTypes_GetCurrent()
         If PT Is Nothing Then Exit Sub
@@ -505,7 +505,7 @@ Partial Friend Class PartsFeatures
     End Function
 
     Public Sub Keys_EditKeys_FT()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim k As Key = Selection_GetSingleSelectedKey()
         If k Is Nothing Then Exit Sub
@@ -522,7 +522,7 @@ Partial Friend Class PartsFeatures
 #Region "Bottom-Up Functions"
 
     Public Sub PartTypes_EditPartTypes_FT()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim PT As PartType = PartTypes_GetCurrent()
         If PT Is Nothing Then Exit Sub
@@ -533,7 +533,7 @@ Partial Friend Class PartsFeatures
     End Sub
 
     Public Sub FeatureTypes_EditFT_Keys()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim rootNode As TreeNode = Selection_GetRootFeatureTypeNode()
         If rootNode Is Nothing Then Exit Sub
@@ -559,7 +559,7 @@ Partial Friend Class PartsFeatures
 #Region "Relationship Functions"
 
     Public Sub FeatureTypes_EditPartTypeRelationShips()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim rootNode As TreeNode = Selection_GetRootFeatureTypeNode()
         If rootNode Is Nothing Then Exit Sub
@@ -578,7 +578,7 @@ Partial Friend Class PartsFeatures
 #Region "Keys"
 
     Public Sub Keys_AddNew()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim ftn As TreeNode = Selection_GetFeatureTypeNode()
         If ftn Is Nothing Then Exit Sub
@@ -601,7 +601,7 @@ Partial Friend Class PartsFeatures
     End Sub
 
     Public Sub Keys_RemoveFromFeatureTypes()
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ManagerUI, SecurityUtilities.DBOperation._Update) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.PartFeatureKBManager, SecurityUtilities.DBOperation.Update) = False Then Exit Sub
 
         Dim k As Key
 

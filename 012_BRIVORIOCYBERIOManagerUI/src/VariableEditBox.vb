@@ -40,7 +40,7 @@ Friend Class VariableEditBox
 
             ' Without Update permission on Setup, a click selects the row instead of entering edit
             ' mode.
-            If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.Setup, Database.SecurityUtilities.DBOperation.Update, False) = False Then
+            If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Update, False) = False Then
                 .CellClickAction = CellClickAction.RowSelect
             Else
                 .CellClickAction = CellClickAction.EditAndSelectText
@@ -270,7 +270,7 @@ Friend Class VariableEditBox
     ''' and a default of "0".
     ''' </summary>
     Private Sub AddNewVariable()
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.Setup, Database.SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         Dim ParentKey As KBMDAL.Collections.PartsFeaturesProcesses.Key
         ParentKey = UltraGrid1.Tag
@@ -700,7 +700,7 @@ Friend Class VariableEditBox
     ''' case returns without change, so a change in case alone is not applied.
     ''' </summary>
     Private Sub EditVariable()
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.Setup, Database.SecurityUtilities.DBOperation.Update) = False Then Exit Sub
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Update) = False Then Exit Sub
         If m_CurrentHElement Is Nothing Then Exit Sub
         Dim VariableName As String = m_CurrentHElement.Header.Column.Key
         Dim ParentKey As KBMDAL.Collections.PartsFeaturesProcesses.Key
@@ -751,7 +751,7 @@ Friend Class VariableEditBox
     ''' every row, with a save per row.
     ''' </summary>
     Private Sub DeleteVariable(ByVal Col As UltraGridColumn)
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.Setup, Database.SecurityUtilities.DBOperation.Delete) = False Then Exit Sub
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Delete) = False Then Exit Sub
         Dim VariableName As String = Col.Key
         Dim r As DialogResult = DialogResult.No
         r = MessageBox.Show(My.Resources.String67 & " " & VariableName & My.Resources.String121, BRIVORIO.CYBERIOManagerUI.UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -781,7 +781,7 @@ Friend Class VariableEditBox
     ''' without Delete permission nothing else happens.
     ''' </summary>
     Private Sub UltraGrid1_BeforeRowFilterDropDown(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BeforeRowFilterDropDownEventArgs) Handles UltraGrid1.BeforeRowFilterDropDown
-        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.Setup, Database.SecurityUtilities.DBOperation.Delete) = False Then
+        If BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Delete) = False Then
             e.Cancel = True
             Exit Sub
         End If

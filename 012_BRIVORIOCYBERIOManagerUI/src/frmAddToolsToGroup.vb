@@ -93,7 +93,7 @@ Friend Class frmAddToolsToGroup
     End Sub
 
     Private Sub ToolGroups_Edit()
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingTools, Database.SecurityUtilities.DBOperation.Write) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         Dim cuttingToolsUI As New CuttingToolsUI
         Dim toolgroup As Collections.CuttingTools.CuttingToolGroup = Nothing
         toolgroup = ToolGroups_GetCurrent()
@@ -119,7 +119,7 @@ Friend Class frmAddToolsToGroup
         Return toolgroup
     End Function
     Private Sub ToolGroups_Add()
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingTools, Database.SecurityUtilities.DBOperation.Add) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
         Dim cuttingToolsUI As New CuttingToolsUI
         'Return value from addgroupdialog
         Dim blnAddReturn As Boolean

@@ -959,7 +959,7 @@ Friend Class frmCalculator
         Dim PitchIsEqual As Boolean
 
         ' Permission check
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingData, Database.SecurityUtilities.DBOperation.Write) = False Then Exit Sub
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) = False Then Exit Sub
 
         Dim thisCutDepthInch As Double
         Dim thisToolDiameterInch As Double

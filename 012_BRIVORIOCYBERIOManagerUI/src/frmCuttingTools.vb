@@ -190,7 +190,7 @@ Friend Class frmCuttingTools
 
     Private Sub ToolGroups_Edit()
 
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Update) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Update) = False Then
             Exit Sub
         End If
 
@@ -209,7 +209,7 @@ Friend Class frmCuttingTools
 
     Private Sub ToolGroups_Add()
 
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
 
@@ -648,7 +648,7 @@ Friend Class frmCuttingTools
     ''' extension shows an error.
     ''' </summary>
     Private Sub Tools_OpenFile(ByVal Filename As String)
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         If Filename = "" OrElse Filename = String.Empty Then
@@ -677,7 +677,7 @@ Friend Class frmCuttingTools
         End Select
     End Sub
     Private Sub Tools_OpenCSV(ByVal FileName As String)
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         ' A file that does not exist is skipped without a message.
@@ -692,7 +692,7 @@ Friend Class frmCuttingTools
         End Try
     End Sub
     Private Sub Tools_OpenPRC(ByVal FileName As String)
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         If System.IO.File.Exists(FileName) = False Then Exit Sub
@@ -764,7 +764,7 @@ Friend Class frmCuttingTools
     ''' the removal loop does not walk the grid's live selection.
     ''' </summary>
     Private Sub Tools_RemoveSelectedFromGroup()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Update) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Update) = False Then
             Exit Sub
         End If
         Dim CurrentTools As New List(Of KBMDAL.Collections.CuttingTools.CuttingTool)
@@ -778,7 +778,7 @@ Friend Class frmCuttingTools
         SaveChanges()
     End Sub
     Private Sub Tools_Delete()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Delete) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Delete) = False Then
             Exit Sub
         End If
         ' The confirmation text includes the number of selected rows.
@@ -932,7 +932,7 @@ Friend Class frmCuttingTools
     End Function
 
     Friend Sub Tools_Paste()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         ' Paste does nothing when the tool copy buffer is empty.
@@ -1051,7 +1051,7 @@ Friend Class frmCuttingTools
     End Sub
 
     Private Sub ToolGroups_ImportXML()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         Dim result As System.Windows.Forms.DialogResult
@@ -1139,7 +1139,7 @@ Friend Class frmCuttingTools
     End Function
 
     Private Sub Tools_AddToGroups()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         Dim passed_groupids As New List(Of Guid)
@@ -1264,7 +1264,7 @@ Friend Class frmCuttingTools
     ''' either way.
     ''' </summary>
     Private Sub Tools_EditTech()
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Update) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Update) = False Then
             Exit Sub
         End If
 
@@ -1293,7 +1293,7 @@ Friend Class frmCuttingTools
     ''' is cancelled, the tool is discarded.
     ''' </summary>
     Private Sub Tools_AddTech(ByVal techtype As Integer, ByVal bSilent As Boolean)
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         Dim uimgr As New KBMDAL.CYBERIOSettings.UserTechnology
@@ -1581,7 +1581,7 @@ Friend Class frmCuttingTools
     ''' Each .etl file is imported in turn and then saved once.
     ''' </summary>
     Private Sub m_ToolGrid_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles m_ToolGrid.DragDrop
-        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ToolList, SecurityUtilities.DBOperation.Add) = False Then
+        If Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, SecurityUtilities.DBOperation.Insert) = False Then
             Exit Sub
         End If
         Dim TG As Collections.CuttingTools.CuttingToolGroup = ToolGroups_GetCurrent()

@@ -160,7 +160,7 @@ Friend Class frmDefaultTechnology
         Dim userpermission As SecurityUtilities.UserPermission
 
         Username = SecurityUtilities.GetUsername()
-        userpermission = SecurityUtilities.GetUserPermission(Username, SecurityUtilities.DBApplication.CYBERIO)
+        userpermission = SecurityUtilities.GetUserPermission(Username, SecurityUtilities.DBApplication.DefaultProcessManager)
 
         ' This starts the first group fill; its completion ends the initializing phase and
         ' restores the saved position.
@@ -438,7 +438,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultGroups_ImportXML()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -492,7 +492,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultGroups_Edit()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 
@@ -538,7 +538,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultGroups_Delete_Thread()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then
             Exit Sub
         End If
 
@@ -560,7 +560,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultGroups_Add()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -573,7 +573,7 @@ Friend Class frmDefaultTechnology
         Try
             ' A new group starts as a neutral-unit group with the resource default name. It joins
             ' the collection only when the dialog returns True; an exception leaves bReturn False.
-            DefaultGroup = New DefaultTechGroup(Guid.NewGuid(), My.Resources.NewTechnologyGroup, "", DataBaseConstants.SysUnit.espNeutral)
+            DefaultGroup = New DefaultTechGroup(Guid.NewGuid(), My.Resources.NewTechnologyGroup, "", DataBaseConstants.SysUnit.Neutral)
             bReturn = DefaultTechnologyUI.AddDefaultGroup(DefaultGroup)
         Catch ex As Exception
         End Try
@@ -1000,7 +1000,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultSteps_AddTechOld(ByVal techtype As Integer, ByVal bSilent As Boolean)
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -1074,7 +1074,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultSteps_AddTech(ByVal techtype As Integer, ByVal bSilent As Boolean)
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -1150,7 +1150,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultSteps_EditTech_Old()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 
@@ -1207,7 +1207,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultSteps_EditTech()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then
             Exit Sub
         End If
 
@@ -1519,7 +1519,7 @@ Friend Class frmDefaultTechnology
     Private Sub DefaultSteps_ImportPRC(ByVal Filename As String)
 
         'check permissions
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -1639,7 +1639,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub DefaultSteps_Delete()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then
             Exit Sub
         End If
 
@@ -1687,7 +1687,7 @@ Friend Class frmDefaultTechnology
     Private Sub DefaultSteps_AddAll()
 
         'chek permissions
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -1833,7 +1833,7 @@ Friend Class frmDefaultTechnology
 
     Private Sub m_StepGrid_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles m_StepGrid.DragDrop
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -1907,7 +1907,7 @@ Friend Class frmDefaultTechnology
 
     Friend Sub DefaultSteps_Paste()
 
-        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.CYBERIO, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Add) Then
+        If Not BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.DefaultProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then
             Exit Sub
         End If
 
@@ -2007,15 +2007,15 @@ Friend Class frmDefaultTechnology
 
 
     Private Sub ToolStripMenuItemGroupFilterNeutral_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemGroupFilterNeutral.Click
-        SetGroupUnitFilter(DataBaseConstants.SysUnit.espNeutral)
+        SetGroupUnitFilter(DataBaseConstants.SysUnit.Neutral)
     End Sub
 
     Private Sub ToolStripMenuItemGroupFilterMetric_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemGroupFilterMetric.Click
-        SetGroupUnitFilter(DataBaseConstants.SysUnit.espMetricUB)
+        SetGroupUnitFilter(DataBaseConstants.SysUnit.Metric)
     End Sub
 
     Private Sub ToolStripMenuItemGroupFilterInch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemGroupFilterInch.Click
-        SetGroupUnitFilter(DataBaseConstants.SysUnit.espInch)
+        SetGroupUnitFilter(DataBaseConstants.SysUnit.Inch)
     End Sub
 
     Private Sub SetGroupUnitFilter(ByVal Unit As DataBaseConstants.SysUnit)
@@ -2029,10 +2029,10 @@ Friend Class frmDefaultTechnology
 
         'set filter on presentation
         Select Case Unit
-            Case DataBaseConstants.SysUnit.espInch
+            Case DataBaseConstants.SysUnit.Inch
                 strText = ToolStripMenuItemGroupFilterInch.Text
 
-            Case DataBaseConstants.SysUnit.espMetricUB
+            Case DataBaseConstants.SysUnit.Metric
                 strText = ToolStripMenuItemGroupFilterMetric.Text
 
             Case Else  'espNeutral, espDefault
@@ -2055,11 +2055,11 @@ Friend Class frmDefaultTechnology
 
         Select Case Me.m_GroupUnit
 
-            Case DataBaseConstants.SysUnit.espInch
+            Case DataBaseConstants.SysUnit.Inch
                 Return DataBaseConstants.espUnit.espInch
 
-            Case DataBaseConstants.SysUnit.espMetricUB
-                Return DataBaseConstants.espUnit.espMetricUB
+            Case DataBaseConstants.SysUnit.Metric
+                Return DataBaseConstants.espUnit.espMetric
 
             Case Else
                 Dim defaults As New CYBERIOSettings.UserTechnology

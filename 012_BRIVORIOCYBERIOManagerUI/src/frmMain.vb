@@ -63,9 +63,9 @@ Friend Class frmMain
         ' The status text shows the server and database in server mode, or the SQL CE file in
         ' compact mode. Any other mode leaves the label as designed.
         Select Case Database.DataConnection.ConnectionMode
-            Case Database.DataConnection.SQLMode.Server
+            Case Database.DataConnection.SQLMode.SQLServer
                 ToolStripStatusLabel2.Text = My.Resources.String499 & " " & IxriRia.CYBERIODefaults.CurrentServer & "\" & IxriRia.CYBERIODefaults.CurrentDataBase
-            Case Database.DataConnection.SQLMode.Compact
+            Case Database.DataConnection.SQLMode.SQLCompactEdition
                 ToolStripStatusLabel2.Text = My.Resources.String500 & " " & Database.DataConnection.SQLCEFile
         End Select
         SetInfragisticsStrings()
@@ -223,7 +223,7 @@ Friend Class frmMain
                 ' License returns Nothing when the licence could not be opened. The error has
                 ' already been shown, so the window is simply not opened.
                 If License Is Nothing Then Exit Sub
-                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.CuttingTools, True) Then
+                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.Cutting_Tool_KB, True) Then
                     ' Each child window is created once and then reused, so later calls only show
                     ' it again. BeginProcessing runs only on creation, and the matching
                     ' EndProcessing comes from the child's InitializeComplete event, which must
@@ -240,7 +240,7 @@ Friend Class frmMain
                 End If
             Case "defaulttechnology"
                 If License Is Nothing Then Exit Sub
-                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.DefaultTechnology, True) Then
+                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.Default_KB, True) Then
                     If m_frmDefaultTechnology Is Nothing Then
                         BeginProcessing()
                         m_frmDefaultTechnology = New frmDefaultTechnology
@@ -253,7 +253,7 @@ Friend Class frmMain
                 End If
             Case "processtechnology"
                 If License Is Nothing Then Exit Sub
-                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.ProcessTechnology, True) Then
+                If License.FeatureValid(LicenseUtilities.ESPRITLicense.LicenseFeature.KnowledgeBase_Engine, True) Then
                     If m_frmProcesstechnology Is Nothing Then
                         BeginProcessing()
                         m_frmProcesstechnology = New frmProcessTechnology

@@ -335,26 +335,26 @@ Friend Class frmProcessTechnology
             ' ModifyTechnologyInstance. Type checks use GetType.Equals, so a subclass of these
             ' types matches none of the branches.
             If e.SelectedNodes.Item(0).Tag.GetType.Equals(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.Key)) Then
-                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.TechnologyManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.CustomerOperation, False)
+                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
 
                 strText = My.Resources.String109
             End If
             If e.SelectedNodes.Item(0).Tag.GetType.Equals(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.Value)) Then
-                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.TechnologyManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.ModifyTechnologyInstance, False)
+                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
 
                 strText = My.Resources.String110
             End If
             If e.SelectedNodes.Item(0).Tag.GetType.Equals(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType)) Then
-                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.TechnologyManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.ModifyTechnologyInstance, False)
+                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
                 strText = My.Resources.String111
             End If
             If e.SelectedNodes.Item(0).Tag.GetType.Equals(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.Process)) Then
-				Dim blnAssignProcess As Boolean = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.ModifyTechnologyInstance, False)
-				Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.ModifyTechnologyInstance, False)
+				Dim blnAssignProcess As Boolean = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
+				Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
                 strText = My.Resources.String112
             End If
             If e.SelectedNodes.Item(0).Tag.GetType.Equals(GetType(BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ProcessStep)) Then
-                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.ModifyTechnologyInstance, False)
+                Me.PropertyGrid1.Enabled = BRIVORIO.KBMDAL.Database.SecurityUtilities.CheckPermission(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBOperation.Update, False)
                 strText = My.Resources.String113
             End If
             ' This compares the types of the TreeNode objects, not of their tags. If any node

@@ -106,9 +106,9 @@ Friend Class frmSettingsManager
             ' Index 0 is inch and 1 is metric, matching the order the items are added in
             ' ResetSettings. With no selection (-1), the stored unit stays unchanged.
             Case 0
-                m_CYBERIOSettings.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espUnitINCH
+                m_CYBERIOSettings.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espInch
             Case 1
-                m_CYBERIOSettings.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espUnitMETRIC
+                m_CYBERIOSettings.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espMetric
         End Select
 
         Dim s As String
@@ -194,7 +194,7 @@ Friend Class frmSettingsManager
 
         With m_CYBERIOSettings
             ' Any unit other than inch is shown as metric.
-            If (.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espUnitINCH) Then
+            If (.UserTechnology.DefaultNewTechnologyUnit = DataBaseConstants.espUnit.espInch) Then
                 ComboBoxDefaultUnit.SelectedIndex = 0
             Else
                 ComboBoxDefaultUnit.SelectedIndex = 1

@@ -276,7 +276,7 @@ Friend Class frmSpeedFeedDatagraph
 
   Private Sub UltraChart3_ChartDataDoubleClicked(ByVal sender As Object, ByVal e As Infragistics.UltraChart.Shared.Events.ChartDataEventArgs) Handles UltraChart3.ChartDataDoubleClicked
     ' Users without Edit permission are ignored silently, with no message.
-    If (SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.Esprit, SecurityUtilities.DBOperation.Edit) = False) Then Return
+    If (SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, SecurityUtilities.DBOperation.Update) = False) Then Return
 
     ' Subtracting 2 skips the Feed and Name columns, so chart column 2 maps to view row 0. This
     ' holds only while the DefaultView keeps the sort that DrawChart set.

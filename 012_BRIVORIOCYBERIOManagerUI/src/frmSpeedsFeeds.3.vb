@@ -154,7 +154,7 @@ Partial Friend Class frmSpeedsFeeds
         End With
 
         Dim username As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
-        Dim userPermission As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(username, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeeds)
+        Dim userPermission As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(username, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager)
 
         ' Pending window messages are handled here, so other event handlers can run before user
         ' options are applied and before the lists are filled.
@@ -178,7 +178,7 @@ Partial Friend Class frmSpeedsFeeds
     Private Sub SetUserOptions()
         ' Without update permission the grid is read-only with row selection. Inline cell editing
         ' is turned on only when the user has permission and AllowInlineEditing is set.
-        If Not CheckPermission(GetUsername(), DBApplication.SpeedFeeds, DBOperation.Update, False) Then
+        If Not CheckPermission(GetUsername(), DBApplication.SpeedFeedsKBManager, DBOperation.Update, False) Then
             m_SpeedFeedGrid.DisplayLayout.Override.AllowUpdate = Infragistics.Win.DefaultableBoolean.False
             m_SpeedFeedGrid.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.RowSelect
         Else

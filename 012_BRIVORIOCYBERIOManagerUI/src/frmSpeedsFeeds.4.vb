@@ -409,8 +409,8 @@ Partial Friend Class frmSpeedsFeeds
     End Sub
 
     Private Sub Standards_AddNew()
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedsFeeds, _
-            SecurityUtilities.DBOperation.ADDNEW) Then Return
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, _
+            SecurityUtilities.DBOperation.Insert) Then Return
         Dim u As SpeedsFeedsUI = New SpeedsFeedsUI
         Dim item As Standard = New Standard(Guid.NewGuid, My.Resources.NewStandard)
         Dim added As Boolean = u.AddStandard(item, Me)
@@ -431,8 +431,8 @@ Partial Friend Class frmSpeedsFeeds
     End Sub
 
     Private Sub Standards_Edit()
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedsFeeds, _
-           SecurityUtilities.DBOperation.ADDNEW) Then Return
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, _
+           SecurityUtilities.DBOperation.Insert) Then Return
         Dim u As SpeedsFeedsUI = New SpeedsFeedsUI
         Dim item As Standard = Standards_GetCurrent()
         Dim changed As Boolean = False
@@ -446,8 +446,8 @@ Partial Friend Class frmSpeedsFeeds
     End Sub
 
     Private Sub Standards_Delete()
-        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedsFeeds, _
-            SecurityUtilities.DBOperation.DELETE) Then Return
+        If Not SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, _
+            SecurityUtilities.DBOperation.Delete) Then Return
         Dim item As Standard = Standards_GetCurrent()
         Dim _Result As DialogResult
         If item Is Nothing Then Return

@@ -67,7 +67,7 @@ Partial Friend Class frmSpeedsFeeds
 
         ' The method stops without change when the Update permission check fails. The same pattern
         ' guards every add, edit and delete here with the matching operation.
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Update) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) Then
             Return
         End If
 
@@ -87,7 +87,7 @@ Partial Friend Class frmSpeedsFeeds
     '''-----------------------------------------------------------------------------
     Private Sub MaterialClasses_Delete()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Delete) Then
             Return
         End If
 
@@ -115,7 +115,7 @@ Partial Friend Class frmSpeedsFeeds
     '''-----------------------------------------------------------------------------
     Private Sub MaterialClasses_AddNew()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Create) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Insert) Then
             Return
         End If
 
@@ -200,7 +200,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Materials_DeleteRelationsShip()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Delete) Then
             Return
         End If
 
@@ -263,7 +263,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Materials_Edit()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Update) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) Then
             Return
         End If
 
@@ -280,7 +280,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Materials_Delete()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Delete) Then
             Return
         End If
 
@@ -328,7 +328,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Materials_AddNew()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Create) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Insert) Then
             Return
         End If
 
@@ -360,7 +360,7 @@ Partial Friend Class frmSpeedsFeeds
 
         ' This check asks for Update permission, unlike the Delete check used by
         ' MaterialConditions_Delete.
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Update) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) Then
             Return
         End If
 
@@ -401,7 +401,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub MaterialConditions_Edit()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Update) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) Then
             Return
         End If
 
@@ -418,7 +418,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub MaterialConditions_Delete()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Delete) Then
             Return
         End If
 
@@ -473,7 +473,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub MaterialConditions_AddNew()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Create) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Insert) Then
             Return
         End If
 
@@ -634,7 +634,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Operations_AddNew()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Create) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Insert) Then
             Return
         End If
 
@@ -662,7 +662,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Operations_Edit()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Update) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Update) Then
             Return
         End If
 
@@ -679,7 +679,7 @@ Partial Friend Class frmSpeedsFeeds
 
     Private Sub Operations_Delete()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.Speeds_Feeds, Database.SecurityUtilities.DBOperation.Delete) Then
+        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, Database.SecurityUtilities.DBOperation.Delete) Then
             Return
         End If
 

@@ -6,7 +6,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' returns True.
     ''' </summary>
     Private Sub CutterMaterials_Edit()
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim xCutterMaterial As KBMDAL.Collections.SpeedsFeeds.CutterMaterial
         Dim xRes As Boolean
@@ -30,7 +30,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub CutterMaterials_Delete()
         'check permission
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
 
         Dim xCutterMaterial As KBMDAL.Collections.SpeedsFeeds.CutterMaterial = CutterMaterials_GetCurrent()
         Dim xRes As DialogResult
@@ -56,7 +56,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub CutterMaterials_AddNew()
         'check permission
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
 
         Dim xCutterMaterial As KBMDAL.Collections.SpeedsFeeds.CutterMaterial
         Dim xRes As Boolean
@@ -210,7 +210,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub SpeedFeedData_Paste()
         'check permission
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
 
         BeginProcessing()
 
@@ -363,7 +363,7 @@ Partial Friend Class frmSpeedsFeeds
             End If
         Else
             'check permission
-            If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
+            If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
 
             If MessageBox.Show(My.Resources.String67 & " " & m_SpeedFeedGrid.Selected.Rows.Count & " " & My.Resources.String466 & ControlChars.CrLf & ControlChars.CrLf & My.Resources.String5, _
                                                UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
@@ -440,7 +440,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub SpeedFeedData_Edit()
         'check permission
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim xSpeedFeedData As KBMDAL.Collections.SpeedsFeeds.SpeedFeedData
         Dim xRes As Boolean
@@ -464,7 +464,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub SpeedFeedData_AddNew()
         'check permission
-        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.KBMDAL, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.SpeedFeedsKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Insert) Then Exit Sub
 
         Dim xStandard As KBMDAL.Collections.SpeedsFeeds.Standard = Standards_GetCurrent()
         Dim xMaterialCondition As KBMDAL.Collections.SpeedsFeeds.MaterialCondition = MaterialConditions_GetCurrent()

@@ -615,7 +615,7 @@ Partial Class frmSpeedsFeeds
     Private Sub Paste(ByVal Files As System.Collections.Specialized.StringCollection)
         ' Without write permission on SpeedFeeds the paste ends silently, before any file
         ' prompt or processing state.
-        If Database.SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeeds, SecurityUtilities.DBOperation.Write) = False Then Return
+        If Database.SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, SecurityUtilities.DBOperation.Update) = False Then Return
         If Files Is Nothing Then
             ' When no list is passed in, GetXMLImportFiles supplies it, so clipboard paste and
             ' file import share this path.

@@ -178,7 +178,7 @@ Partial Friend Class frmSpeedsFeeds
         ' Nothing is pasted without files or without create permission for speed/feed data.
         If m_XMLImportFiles Is Nothing Then Exit Sub
         If m_XMLImportFiles.Count = 0 Then Exit Sub
-        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.Speedfeed, SecurityUtilities.DBOperation.Create) = False Then Exit Sub
+        If SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.SpeedFeedsKBManager, SecurityUtilities.DBOperation.Insert) = False Then Exit Sub
 
         ' The current selections are captured before pasting so SetFavorite can restore them after
         ' m_Standards.Fill reloads the lists.

@@ -89,9 +89,9 @@ Partial Public Class FeatureItem
     Public Function ValidCYBERIOInsertPermission() As Boolean
         Dim strUsername As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
         Dim uPerm As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission
-        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartsFeaturesProcesses)
+        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager)
         Select Case uPerm
-            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.DeveloperAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SaveToDatabase, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SysAdmin
+            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All
                 Return True
             Case Else
                 Return False
@@ -100,9 +100,9 @@ Partial Public Class FeatureItem
     Public Function ValidCYBERIOUpdatePermission() As Boolean
         Dim strUsername As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
         Dim uPerm As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission
-        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartsFeaturesProcesses)
+        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager)
         Select Case uPerm
-            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.DeveloperAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SaveToDatabase, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SysAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.UpdateAccess
+            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdate
                 Return True
             Case Else
                 Return False
@@ -614,9 +614,9 @@ Partial Public Class ProcessItem
     Public Function ValidCYBERIOInsertPermission() As Boolean
         Dim strUsername As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
         Dim uPerm As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission
-        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartsFeaturesProcesses_Processes)
+        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager)
         Select Case uPerm
-            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.DeveloperAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SaveToDatabase, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SysAdmin
+            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All
                 Return True
             Case Else
                 Return False
@@ -625,9 +625,9 @@ Partial Public Class ProcessItem
     Public Function ValidCYBERIOUpdatePermission() As Boolean
         Dim strUsername As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
         Dim uPerm As BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission
-        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.PartsFeaturesProcesses_Processes)
+        uPerm = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUserPermission(strUsername, BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager)
         Select Case uPerm
-            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.DeveloperAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SaveToDatabase, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.SysAdmin, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.UpdateAccess
+            Case BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All, BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdate
                 Return True
             Case Else
                 Return False

@@ -141,15 +141,15 @@ Public Class ProcessStepItem
         Dim PartPermission As KBMDAL.Database.SecurityUtilities.UserPermission
         PartPermission = KBMDAL.Database.SecurityUtilities.GetUserPermission( _
                            Username, _
-                           KBMDAL.Database.SecurityUtilities.DBApplication.PartsDb)
+                           KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager)
 
         ' Only let users with write permission or higher save processes.
         Select Case PartPermission
             ' Updater is not in this list, so an Updater may change steps already in the CYBERIO but
             ' may not add new ones.
-            Case KBMDAL.Database.SecurityUtilities.UserPermission.Admin, _
-            KBMDAL.Database.SecurityUtilities.UserPermission.Manager, _
-            KBMDAL.Database.SecurityUtilities.UserPermission.Writer
+            Case KBMDAL.Database.SecurityUtilities.UserPermission.All, _
+            KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, _
+            KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete
                 Return True
             Case Else
                 Return False
@@ -164,14 +164,14 @@ Public Class ProcessStepItem
         Dim PartPermission As KBMDAL.Database.SecurityUtilities.UserPermission
         PartPermission = KBMDAL.Database.SecurityUtilities.GetUserPermission( _
                            Username, _
-                           KBMDAL.Database.SecurityUtilities.DBApplication.PartsDb)
+                           KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager)
 
         ' Only let users with write permission or higher save processes.
         Select Case PartPermission
-            Case KBMDAL.Database.SecurityUtilities.UserPermission.Admin, _
-            KBMDAL.Database.SecurityUtilities.UserPermission.Manager, _
-            KBMDAL.Database.SecurityUtilities.UserPermission.Writer, _
-            KBMDAL.Database.SecurityUtilities.UserPermission.Updater
+            Case KBMDAL.Database.SecurityUtilities.UserPermission.All, _
+            KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, _
+            KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, _
+            KBMDAL.Database.SecurityUtilities.UserPermission.ReadUpdate
                 Return True
             Case Else
                 Return False

@@ -135,15 +135,15 @@ Friend Class ProcessTree
         Dim check As Boolean = True
 
         ' Check to make sure user has database insert permission
-        check = CheckPermission(DBApplication.ProcessManager, DBOperation.Insert, True)
+        check = CheckPermission(DBApplication.ProcessKBManager, DBOperation.Insert, True)
         If Not check Then Exit Sub
 
         ' Check to make sure user has database update permission
-        check = CheckPermission(DBApplication.ProcessManager, DBOperation.UpDate, True)
+        check = CheckPermission(DBApplication.ProcessKBManager, DBOperation.Update, True)
         If Not check Then Exit Sub
 
         ' Check to make sure user has database delete permission
-        check = CheckPermission(DBApplication.ProcessManager, DBOperation.Delete, True)
+        check = CheckPermission(DBApplication.ProcessKBManager, DBOperation.Delete, True)
         If Not check Then Exit Sub
 
         Dim sb As New StringBuilder
@@ -1282,7 +1282,7 @@ Friend Class ProcessTree
         node.Remove()
         If SaveChangestoCYBERIO AndAlso PSI.FromCYBERIO Then
             Dim check As Boolean = True
-            check = CheckPermission(DBApplication.ProcessManager, DBOperation.Delete, False)
+            check = CheckPermission(DBApplication.ProcessKBManager, DBOperation.Delete, False)
             If Not check Then Exit Sub
             Dim theSteps As New Collections.PartsFeaturesProcesses.ProcessSteps
             Dim theStep As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ProcessStep = Nothing
@@ -1318,7 +1318,7 @@ Friend Class ProcessTree
         node.Remove()
         If SaveChangestoCYBERIO AndAlso PI.FromCYBERIO Then
             Dim check As Boolean = True
-            check = CheckPermission(DBApplication.ProcessManager, DBOperation.Delete, False)
+            check = CheckPermission(DBApplication.ProcessKBManager, DBOperation.Delete, False)
             If Not check Then Exit Sub
 
             Dim theProcesses As New Collections.PartsFeaturesProcesses.Processes

@@ -21,14 +21,14 @@ Public Class SecurityUtilities
         bAllowed = False
 
         'if ADMIN then readonly is NOT applied
-        If userpermission = Database.SecurityUtilities.UserPermission.Admin Then
+        If userpermission = Database.SecurityUtilities.UserPermission.All Then
             Return True
         End If
 
         Select Case OpType
             Case Database.SecurityUtilities.DBOperation.Insert, Database.SecurityUtilities.DBOperation.Update
                 Select Case userpermission
-                    Case Database.SecurityUtilities.UserPermission.EDIT, Database.SecurityUtilities.UserPermission.Full
+                    Case Database.SecurityUtilities.UserPermission.ReadUpdate, Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete
                         bAllowed = True
                     Case Else
                         bAllowed = False
@@ -36,7 +36,7 @@ Public Class SecurityUtilities
                 End Select
             Case Database.SecurityUtilities.DBOperation.Delete
                 Select Case userpermission
-                    Case Database.SecurityUtilities.UserPermission.Full, Database.SecurityUtilities.UserPermission.EDIT, Database.SecurityUtilities.UserPermission.DELETE
+                    Case Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete, Database.SecurityUtilities.UserPermission.ReadUpdate, Database.SecurityUtilities.UserPermission.ReadUpdateInsertDelete
                         bAllowed = True
                 End Select
 

@@ -267,18 +267,18 @@ Friend Class TechCYBERIO
             Case EspritConstants.espUnitType.espInch
                 Return KBMDAL.Database.DataBaseConstants.espUnit.espInch
             Case EspritConstants.espUnitType.espMetric
-                Return KBMDAL.Database.DataBaseConstants.espUnit.espMM
+                Return KBMDAL.Database.DataBaseConstants.espUnit.espMetric
         End Select
     End Function
     Friend Sub SaveItemAsDefault(ByVal ClCode As Integer)
         Dim error_Renamed As Boolean = True
         ' Despite its name, error_Renamed is True when permission is granted. Both insert and
         ' update rights are required before saving.
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultTechnology, SecurityUtilities.DBOperation.Insert, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultProcessManager, SecurityUtilities.DBOperation.Insert, True)
         If Not error_Renamed Then
             Exit Sub
         End If
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultTechnology, SecurityUtilities.DBOperation.Update, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultProcessManager, SecurityUtilities.DBOperation.Update, True)
         If Not error_Renamed Then
             Exit Sub
         End If
@@ -289,11 +289,11 @@ Friend Class TechCYBERIO
     End Sub
     Friend Sub SaveAsDefaultAll()
         Dim error_Renamed As Boolean = True
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultTechnology, SecurityUtilities.DBOperation.Insert, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultProcessManager, SecurityUtilities.DBOperation.Insert, True)
         If Not error_Renamed Then
             Exit Sub
         End If
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultTechnology, SecurityUtilities.DBOperation.Update, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.DefaultProcessManager, SecurityUtilities.DBOperation.Update, True)
         If Not error_Renamed Then
             Exit Sub
         End If
@@ -304,11 +304,11 @@ Friend Class TechCYBERIO
     End Sub
     Friend Sub SaveItemAsStep(ByVal ClCode As Integer)
         Dim error_Renamed As Boolean = True
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessStep, SecurityUtilities.DBOperation.Insert, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Insert, True)
         If Not error_Renamed Then
             Exit Sub
         End If
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessStep, SecurityUtilities.DBOperation.Update, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Update, True)
         If Not error_Renamed Then
             Exit Sub
         End If
@@ -326,11 +326,11 @@ Friend Class TechCYBERIO
     End Sub
     Friend Sub SaveAsStepAll()
         Dim error_Renamed As Boolean = True
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessStep, SecurityUtilities.DBOperation.Insert, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Insert, True)
         If Not error_Renamed Then
             Exit Sub
         End If
-        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessStep, SecurityUtilities.DBOperation.Update, True)
+        error_Renamed = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Update, True)
         If Not error_Renamed Then
             Exit Sub
         End If

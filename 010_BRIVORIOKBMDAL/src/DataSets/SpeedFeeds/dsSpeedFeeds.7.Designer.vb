@@ -538,6 +538,11 @@ Partial Public Class dsSpeedFeeds
             End Get
         End Property
         
+        Private Sub tblSpeedFeedDataDataTable_ColumnChanging(ByVal sender As Object, ByVal e As Global.System.Data.DataColumnChangeEventArgs) Handles Me.ColumnChanging
+            If (e.Column.ColumnName = Me.StandardColumn.ColumnName) Then
+            End If
+        End Sub
+        
     End Class
     
 End Class
