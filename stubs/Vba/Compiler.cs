@@ -33,6 +33,7 @@ namespace MSAPC
         private const string GlobalsModule = "_ApcAppObject";
         // The compiler's errors for VBA's statement forms: a numbered line, Variant, Set/Let.
         private const string NumberedLine = "BC30801", VariantType = "BC30804", SetOrLet = "BC30807";
+        private static readonly System.Text.RegularExpressions.Regex LabelAfterNumber = new System.Text.RegularExpressions.Regex(@"^[ \t]+[A-Za-z_]\w*:(?!=)");
 
         internal static object Run(Project project, ProjectItem item, string name, object[] args)
         {
@@ -126,7 +127,12 @@ namespace MSAPC
                         int end = span.Start;
                         while (end < text.Length && char.IsDigit(text[end]))
                             end++;
-                        sb.Insert(end, ":");
+                        // .NET takes one label a line: a number before a named label (a line
+                        // that holds no statement of its own) is left out.
+                        if (LabelAfterNumber.IsMatch(text.Substring(end)))
+                            sb.Remove(span.Start, end - span.Start).Insert(span.Start, new string(' ', end - span.Start));
+                        else
+                            sb.Insert(end, ":");
                     }
                     else if (d.Id == VariantType)
                         sb.Remove(span.Start, span.Length).Insert(span.Start, "Object");
