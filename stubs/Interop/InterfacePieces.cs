@@ -554,7 +554,7 @@ namespace EspritProperties
     public partial interface ICustomProperties
     {
         int Count { get; }
-        CustomProperty this[object Index] { get; }
+        CustomProperty this[object Key] { get; }
     }
 
     public partial interface ICustomPropertyList
