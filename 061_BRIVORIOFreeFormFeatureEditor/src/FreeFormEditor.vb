@@ -851,7 +851,12 @@ EspritConstants.espDigitizeType.espSolidEdge}
         End If
 
     End Sub
+    ''' <summary>
+    ''' The item SetDigitizeMenu adds to the part list's own menu reverses as the editor's menu item
+    ''' does.
+    ''' </summary>
     Private Sub ReverseNormalMenuItem_Click(ByVal sender As Object, e As System.EventArgs)
+        ReverseNormalToolStripMenuItem_Click(sender, e)
     End Sub
 
     Private Sub DisposeTab()

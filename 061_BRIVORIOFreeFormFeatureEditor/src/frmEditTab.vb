@@ -62,7 +62,11 @@ Friend Class frmEditTab
                     m_TabIcon.Handle.ToInt32(), "300*Krunchy")
 
 
-            SetParent(Me.Handle.ToInt32(), m_espProjectManager.PMTabs.HWND)
+            Try
+                SetParent(Me.Handle.ToInt32(), m_espProjectManager.PMTabs.HWND)
+            Catch ex As EntryPointNotFoundException
+                ' Without user32 (Mono) the host puts the window on its tab itself.
+            End Try
 
         Catch ex As Exception
             ' On failure the constructor returns without creating the editor; KillTab checks each

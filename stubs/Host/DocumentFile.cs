@@ -77,6 +77,8 @@ namespace CamHost
                 e.Add(TechnologyUtilityClass.ToElement(t));
             if (g is HostSolid solid && solid.SolidBody is HostSolidEntity body)
                 e.Add(Entity("Body", body));
+            if (g is HostSolid withFaces)
+                e.Add(withFaces.Entities.Select(x => Entity(x.Type.ToString().Replace("espSolid", ""), x)));
             if (g is HostFeature f)
                 foreach (var item in f.Elements)
                     e.Add(Element(item, d));
@@ -275,6 +277,7 @@ namespace CamHost
                     case "FreeFormFeature": return new HostFreeFormFeature(d);
                     case "RuledFeature": return new HostRuledFeature(d);
                     case "Solid": return new HostSolid(d);
+                    case "Surface": return new HostSurface(d);
                     case "WorkCoordinate": return new HostWorkCoordinate(d, (string)e.Attribute("Name"));
                     case "Operation":
                         var t = e.Element("Technology");
@@ -335,6 +338,14 @@ namespace CamHost
                     r.Props(e.Element("Plane"), w.HostPlane);
                 if (g is HostSolid s && e.Element("Body") != null)
                     s.SolidBody = r.Entity(e.Element("Body"));
+                // A solid's faces, edges and vertices (Face, Edge, Vertex elements) belong to its body.
+                if (g is HostSolid topology)
+                    foreach (var c in e.Elements().Where(x => x.Name == "Face" || x.Name == "Edge" || x.Name == "Vertex"))
+                    {
+                        var entity = r.Entity(c);
+                        entity.SolidBody = topology.SolidBody as EspritSolids.SolidBody;
+                        topology.Entities.Add(entity);
+                    }
                 if (g is HostFeature f)
                     foreach (var c in e.Elements().Where(x => x.Name != "CustomProperties"))
                     {
@@ -409,6 +420,7 @@ namespace CamHost
                 case HostFreeFormFeature f: d.HostFreeFormFeatures.AddItem(f); break;
                 case HostRuledFeature f: d.HostRuledFeatures.AddItem(f); break;
                 case HostSolid s: d.HostSolids.AddItem(s); break;
+                case HostSurface s: d.HostSurfaces.AddItem(s); break;
                 case HostWorkCoordinate w: d.HostWorkCoordinates.AddItem(w); break;
                 case HostOperation o:
                     if (o.Technology is ITechnology t)

@@ -67,6 +67,8 @@ namespace CamHost
             app.AfterDocumentOpen += f => DocumentChanged();
             app.AfterNewDocumentOpen += DocumentChanged;
             list.SelectedIndexChanged += (s, e) => SelectInDocument();
+            KeyPreview = true;
+            KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape) Run(AbortPick); };
             Watch(app.HostDocument);
         }
 
@@ -173,6 +175,7 @@ namespace CamHost
             d.HostOperations.OnReorder += ScheduleList;
             d.HostGroup.OnChanged += ScheduleList;
             d.OnRefresh += (t, hint) => ScheduleList();
+            d.OnActiveSelectionSetChanged += () => Ui(() => ShowPrompt(d));
         }
 
         private void AddTab(HostPMTab tab)
@@ -256,8 +259,12 @@ namespace CamHost
                 Row(l.Key, "Layer", l.Name, l.Visible ? "visible" : "hidden", l);
             foreach (var g in d.HostGraphicsCollection.ToArray())
             {
-                var row = Row(g.Key, (g as HostGraphicObject)?.TypeName ?? g.GraphicObjectType.ToString(), Convert.ToString(g.GetType().GetProperty("Name")?.GetValue(g, null)), Describe(g), g);
+                var row = Row(g.Key, (g as HostGraphicObject)?.TypeName ?? g.GraphicObjectType.ToString(), Convert.ToString(g.GetType().GetProperty("Name")?.GetValue(g, null)), Describe(g) + Highlight(d, g), g);
                 row.Selected = d.HostGroup.Contains(g);
+                // The faces, edges and vertices of a solid, which the add-ins pick too.
+                if (g is HostSolid solid)
+                    foreach (var x in solid.Entities)
+                        Row("", x.Type.ToString().Replace("espSolid", ""), "", "of solid " + g.Key + ", tag " + x.Tag + Highlight(d, x), x).Selected = d.HostGroup.Contains(x);
             }
             foreach (ValvaFen.ITechnology t in d.HostTools)
                 Row("", "Tool", (t as ValvaFen.Tool)?.ToolID, t.Name + " (" + t.TechnologyType + ")", t);
@@ -284,19 +291,55 @@ namespace CamHost
                 case HostArc a: return "center " + P(a.CenterPoint) + " radius " + a.Radius + " from " + a.StartAngle + " to " + a.EndAngle;
                 case HostCircle c: return "center " + P(c.CenterPoint) + " radius " + c.Radius;
                 case HostOperation o: return (o.Technology as ValvaFen.ITechnology)?.TechnologyType + " on " + (o.Feature == null ? "no feature" : o.Feature.Key);
+                case HostRuledFeature r when r.Inputs.Count > 0: return "cut " + r.CutSide + ", made from " + r.Inputs.Count + " objects";
                 case HostFeature f: return f.Count + " elements" + (f.Layer == null ? "" : ", layer " + f.Layer.Name);
+                case HostSurface s when s.Origin != null: return s.Origin;
                 case HostWorkCoordinate w: return "origin " + string.Format("({0}, {1}, {2})", w.HostPlane.X, w.HostPlane.Y, w.HostPlane.Z);
                 default: return g.Layer == null ? "" : "layer " + g.Layer.Name;
             }
         }
 
-        // Selecting rows selects those objects in the document's group (its events tell the add-ins).
+        // An object the document draws highlighted (an add-in gave it a visual attribute).
+        private static string Highlight(HostDocument d, object o) => d.HostVisualAttributes.Find(o) == null ? "" : " (highlighted)";
+
+        // While an add-in's selection set is active, the prompt says what to pick.
+        private void ShowPrompt(HostDocument d)
+        {
+            if (d.ActiveSelectionSet is HostSelectionSet s)
+                app.HostOutputWindow.Text("Pick: " + (s.DigitizePrompt ?? "any object") + " (Esc ends the pick)");
+            ScheduleList();
+        }
+
+        // Esc: the active selection set is told the pick was aborted and is no longer active.
+        private void AbortPick()
+        {
+            if (app.HostDocument.ActiveSelectionSet is HostSelectionSet s)
+            {
+                s.FireOnAbort();
+                app.HostDocument.ActiveSelectionSet = null;
+            }
+        }
+
+        // Selecting rows picks those objects into the active selection set of an add-in (the
+        // ones its digitize mask refuses are reported); with none active, it selects them in the
+        // document's group (its events tell the add-ins).
         private void SelectInDocument()
         {
             if (filling)
                 return;
+            var picked = list.SelectedItems.Cast<ListViewItem>().Select(i => i.Tag).Where(o => o is IGraphicObject || o is EspritSolids.SolidEntity).ToList();
+            if (app.HostDocument.ActiveSelectionSet is HostSelectionSet active)
+            {
+                Run(() =>
+                {
+                    foreach (var o in picked.Where(o => !active.Contains(o)))
+                        if (!active.Digitize(o))
+                            app.HostOutputWindow.Text("Pick refused: " + o.GetType().Name.Replace("Host", "") + " " + ((o as IGraphicObject)?.Key ?? (o as EspritSolids.SolidEntity)?.Tag.ToString()) + " is not what is asked for.");
+                });
+                return;
+            }
             var group = app.HostDocument.HostGroup;
-            var wanted = list.SelectedItems.Cast<ListViewItem>().Select(i => i.Tag).OfType<IGraphicObject>().ToList();
+            var wanted = picked;
             if (wanted.Count == group.Count && wanted.All(group.Contains))
                 return;
             group.RemoveAll();

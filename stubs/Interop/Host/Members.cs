@@ -28,13 +28,13 @@ namespace CamHost
     {
         public global::Esprit.BmpFile BmpFile { get; set; }
         public bool UseDefaultAttributes { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationGroupItems { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationGroupItems { get; set; } = new HostConfigurationAttributes(0x000080FF);
         public global::Esprit.ConfigurationAttributes ConfigurationOperations { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationPoints { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationFeaturePtops { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationCheckSurfaces { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationPartSurfaces { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationStockSurfaces { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationCheckSurfaces { get; set; } = new HostConfigurationAttributes(0x000000FF);
+        public global::Esprit.ConfigurationAttributes ConfigurationPartSurfaces { get; set; } = new HostConfigurationAttributes(0x0000C000);
+        public global::Esprit.ConfigurationAttributes ConfigurationStockSurfaces { get; set; } = new HostConfigurationAttributes(0x00FF0000);
     }
 
     public partial class HostCustomMachineAxes
@@ -44,7 +44,6 @@ namespace CamHost
 
     public partial class HostDocument
     {
-        public global::Esprit.FeatureRecognition FeatureRecognition { get; set; }
         public global::Esprit.GUI GUI => HostGUI;
         public global::Esprit.IWindows Windows { get; set; }
         public global::Esprit.NCCode NCCode => HostNCCode;
