@@ -54,7 +54,7 @@ Public Class Utilities
     ''' or in binary form, replacing any existing file. When writing fails it returns False instead
     ''' of throwing. A folder that cannot be created is only noticed when the file is opened.
     ''' </summary>
-    Friend Shared Function SerializeObject(ByVal Instance As Object, ByVal Filename As String, ByVal BinarySerialization As Boolean) As Boolean
+    Friend Shared Function SerializeObject(ByVal Instance As Object, ByVal Filename As String, Optional ByVal BinarySerialization As Boolean = False) As Boolean
         Dim bRet As Boolean = True
 
         Dim FolderName As String = System.IO.Path.GetDirectoryName(Filename)
@@ -115,7 +115,7 @@ Public Class Utilities
     ''' <param name="BinarySerialization"></param>
     ''' <returns>Object</returns>
     ''' <remarks></remarks>
-    Friend Shared Function DeSerializeObject(ByVal Filename As String, ByVal ObjectType As Type, ByVal BinarySerialization As Boolean) As Object
+    Friend Shared Function DeSerializeObject(ByVal Filename As String, ByVal ObjectType As Type, Optional ByVal BinarySerialization As Boolean = False) As Object
 
         ' Any failure, including a missing file, gives Nothing in both branches, so the result
         ' alone does not tell a bad file from an absent one.

@@ -59,7 +59,7 @@ End Structure
         ' before falling back to the default.
         Path = IxriRia.Registry.GetRegValue(IxriRia.Registry.RootNode.LocalMachine,
             "SOFTWARE\CallaNia\BRIVORIO\ExternalDBBrowser\ToolBrowser", "Path",
-            IxriRia.BrivorioInfo.CurrentPath & "Prog\" & "BRIVORIO.CYBERIOToolBrowser.ToolBrowser")
+            EspritInfo.CurrentPath & "Prog\" & "BRIVORIO.CYBERIOToolBrowser.ToolBrowser")
 
         [NameSpace] = IxriRia.Registry.GetRegValue(IxriRia.Registry.RootNode.LocalMachine,
             "SOFTWARE\CallaNia\BRIVORIO\ExternalDBBrowser\ToolBrowser", "Namespace",
@@ -68,7 +68,7 @@ End Structure
         ' paired with the default DLL.
         If IO.File.Exists(Path) = False Then
             'Use default
-            Path = IxriRia.BrivorioInfo.CurrentPath & "prog\" & "BRIVORIO.CYBERIOToolBrowser.dll"
+            Path = EspritInfo.CurrentPath & "prog\" & "BRIVORIO.CYBERIOToolBrowser.dll"
             [NameSpace] = "BRIVORIO.CYBERIOToolBrowser.ToolBrowser"
             DefaultUsed = True
         End If

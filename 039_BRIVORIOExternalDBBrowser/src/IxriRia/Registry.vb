@@ -68,7 +68,7 @@ Namespace IxriRia
                 If m_IsFirst Then
                     m_IsFirst = False
                     Dim MyProc As Process = Process.GetCurrentProcess
-                    If (IsWow64Process(MyProc.Handle, m_IsWow64) = False) Then
+                    If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso (IsWow64Process(MyProc.Handle, m_IsWow64) = False) Then
                         MessageBox.Show("Failed to Run IsWow64Process API call", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         m_IsWow64 = False
                     End If
