@@ -18,9 +18,39 @@ Public Class RuledFeatureEditor
     End Enum
     Private m_InEditMode As Boolean = False
     Private m_App As Esprit.Application
+    Private m_Doc As Esprit.Document
 
     Public Sub New()
         InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the combos (which builds the pick boxes of the chosen mode and prefills them from the
+    ''' group), restores the boxes' states, proposes a feature name and listens to the host: another
+    ''' command or closing the document ends the edit.
+    ''' </summary>
+    Friend Sub InitializeControl()
+        m_App = AddInApp.espApplication
+        m_Doc = m_App.Document
+        m_Doc.ActiveSelectionSet = Nothing
+        SetComboBoxes()
+        LoadSettings()
+        TextBoxName.Text = Utilities.GetFeatureName()
+        AddHandler m_App.BeforeCommandRun, AddressOf m_App_BeforeCommandRun
+        AddHandler m_Doc.BeforeDocumentClose, AddressOf m_Doc_BeforeDocumentClose
+    End Sub
+
+    ''' <summary>
+    ''' Stops listening to the host and ends the session, which saves the settings and removes
+    ''' the tab.
+    ''' </summary>
+    Private Sub DisposeTab()
+        If m_App IsNot Nothing Then
+            RemoveHandler m_App.BeforeCommandRun, AddressOf m_App_BeforeCommandRun
+            RemoveHandler m_Doc.BeforeDocumentClose, AddressOf m_Doc_BeforeDocumentClose
+            m_App = Nothing
+        End If
+        Commands.AddInApp.Dispose()
     End Sub
 
 

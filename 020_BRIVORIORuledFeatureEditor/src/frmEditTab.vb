@@ -19,10 +19,14 @@ Friend Class frmEditTab
   Try
    ' If adding or activating the tab throws, the constructor returns early and the editor control
    ' is never created.
-   m_espProjectManagerTab = m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, My.Resources.Tab_Caption, m_TabIcon.Handle.ToInt32, "ADDIN_PASSWORD_PLACEHOLDER")
+   m_espProjectManagerTab = m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, My.Resources.Tab_Caption, m_TabIcon.Handle.ToInt32, "300*Krunchy")
    ' Reparent this borderless form into the host's tab strip window so it draws inside the project
    ' manager.
-   SetParent(Me.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+   Try
+    SetParent(Me.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+   Catch ex As EntryPointNotFoundException
+    ' Without user32 (Mono) the host puts the window on its tab itself.
+   End Try
   Catch ex As Exception
    Exit Sub
   End Try

@@ -65,6 +65,8 @@ namespace CamHost
             root.Add(Props(new XElement("MillMachineSetup"), d.HostMillMachineSetup, d,
                 d.HostMillMachineSetup.HostCustomTurretStations.ToArray().Select(s => Props(new XElement("Station"), s, d))));
             root.Add(Props(new XElement("EDMMachineSetup"), d.HostEDMMachineSetup, d));
+            root.Add(GroupDisplayFile.Element(d.HostGroupDisplay));
+            NCOutputsFile.Write(d, root);
             new XDocument(root).Save(file);
         }
 
@@ -78,7 +80,7 @@ namespace CamHost
             if (g is HostSolid solid && solid.SolidBody is HostSolidEntity body)
                 e.Add(Entity("Body", body));
             if (g is HostSolid withFaces)
-                e.Add(withFaces.Entities.Select(x => Entity(x.Type.ToString().Replace("espSolid", ""), x)));
+                e.Add(withFaces.Entities.Select(x => Entity(HostSolidKinds.Name(x.Type), x)));
             if (g is HostFeature f)
                 foreach (var item in f.Elements)
                     e.Add(Element(item, d));
@@ -278,6 +280,7 @@ namespace CamHost
                     case "RuledFeature": return new HostRuledFeature(d);
                     case "Solid": return new HostSolid(d);
                     case "Surface": return new HostSurface(d);
+                    case "Curve": return new HostCurve(d);
                     case "WorkCoordinate": return new HostWorkCoordinate(d, (string)e.Attribute("Name"));
                     case "Operation":
                         var t = e.Element("Technology");
@@ -401,6 +404,8 @@ namespace CamHost
             }
             if (root.Element("EDMMachineSetup") != null)
                 r.Props(root.Element("EDMMachineSetup"), d.HostEDMMachineSetup);
+            GroupDisplayFile.Read(d.HostGroupDisplay, root.Element("GroupDisplay"));
+            NCOutputsFile.Read(d, root);
             d.Modified = false;
         }
 
@@ -421,6 +426,7 @@ namespace CamHost
                 case HostRuledFeature f: d.HostRuledFeatures.AddItem(f); break;
                 case HostSolid s: d.HostSolids.AddItem(s); break;
                 case HostSurface s: d.HostSurfaces.AddItem(s); break;
+                case HostCurve c: d.HostCurves.AddItem(c); break;
                 case HostWorkCoordinate w: d.HostWorkCoordinates.AddItem(w); break;
                 case HostOperation o:
                     if (o.Technology is ITechnology t)

@@ -59,6 +59,7 @@ namespace CamHost
             Controls.Add(main);
             Controls.Add(menu);
             MainMenuStrip = menu;
+            ToolBarView.Attach(this, app);
 
             app.HostOutputWindow.Written += text => Ui(() => output.AppendText(text + Environment.NewLine));
             app.HostProjectManager.HostPMTabs.TabAdded += tab => Ui(() => AddTab(tab));
@@ -67,6 +68,7 @@ namespace CamHost
             app.AfterDocumentOpen += f => DocumentChanged();
             app.AfterNewDocumentOpen += DocumentChanged;
             list.SelectedIndexChanged += (s, e) => SelectInDocument();
+            list.MouseClick += (s, e) => Pick(list.GetItemAt(e.X, e.Y)?.Tag);
             KeyPreview = true;
             KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape) Run(AbortPick); };
             Watch(app.HostDocument);
@@ -264,8 +266,10 @@ namespace CamHost
                 // The faces, edges and vertices of a solid, which the add-ins pick too.
                 if (g is HostSolid solid)
                     foreach (var x in solid.Entities)
-                        Row("", x.Type.ToString().Replace("espSolid", ""), "", "of solid " + g.Key + ", tag " + x.Tag + Highlight(d, x), x).Selected = d.HostGroup.Contains(x);
+                        Row("", HostSolidKinds.Name(x.Type), "", "of solid " + g.Key + ", tag " + x.Tag + Highlight(d, x), x).Selected = d.HostGroup.Contains(x);
             }
+            foreach (NCOutput o in d.MachineNCOutputs)
+                Row("", "NC output", "", o.ToString(), o);
             foreach (ValvaFen.ITechnology t in d.HostTools)
                 Row("", "Tool", (t as ValvaFen.Tool)?.ToolID, t.Name + " (" + t.TechnologyType + ")", t);
             foreach (EspritProperties.CustomProperty p in d.HostCustomProperties)
@@ -320,26 +324,27 @@ namespace CamHost
             }
         }
 
-        // Selecting rows picks those objects into the active selection set of an add-in (the
-        // ones its digitize mask refuses are reported); with none active, it selects them in the
-        // document's group (its events tell the add-ins).
+        // While an add-in's selection set is active, a click on a row picks that object into it
+        // (one its digitize mask refuses is reported).
+        private void Pick(object o)
+        {
+            if (!(app.HostDocument.ActiveSelectionSet is HostSelectionSet active) || !(o is IGraphicObject || o is EspritSolids.SolidEntity) || active.Contains(o))
+                return;
+            Run(() =>
+            {
+                if (!active.Digitize(o))
+                    app.HostOutputWindow.Text("Pick refused: " + o.GetType().Name.Replace("Host", "") + " " + ((o as IGraphicObject)?.Key ?? (o as EspritSolids.SolidEntity)?.Tag.ToString()) + " is not what is asked for.");
+            });
+        }
+
+        // Selecting rows selects those objects in the document's group (its events tell the
+        // add-ins); while an add-in's selection set is active, clicks pick instead.
         private void SelectInDocument()
         {
-            if (filling)
+            if (filling || app.HostDocument.ActiveSelectionSet != null)
                 return;
-            var picked = list.SelectedItems.Cast<ListViewItem>().Select(i => i.Tag).Where(o => o is IGraphicObject || o is EspritSolids.SolidEntity).ToList();
-            if (app.HostDocument.ActiveSelectionSet is HostSelectionSet active)
-            {
-                Run(() =>
-                {
-                    foreach (var o in picked.Where(o => !active.Contains(o)))
-                        if (!active.Digitize(o))
-                            app.HostOutputWindow.Text("Pick refused: " + o.GetType().Name.Replace("Host", "") + " " + ((o as IGraphicObject)?.Key ?? (o as EspritSolids.SolidEntity)?.Tag.ToString()) + " is not what is asked for.");
-                });
-                return;
-            }
             var group = app.HostDocument.HostGroup;
-            var wanted = picked;
+            var wanted = list.SelectedItems.Cast<ListViewItem>().Select(i => i.Tag).Where(o => o is IGraphicObject || o is EspritSolids.SolidEntity).ToList();
             if (wanted.Count == group.Count && wanted.All(group.Contains))
                 return;
             group.RemoveAll();

@@ -112,6 +112,7 @@ namespace Esprit
         FeaturePtops FeaturePtops { get; }
         FeatureSets FeatureSets { get; }
         FreeFormFeatures FreeFormFeatures { get; }
+        RuledFeatures RuledFeatures { get; }
         Solids Solids { get; }
         CadFiles CadFiles { get; }
         object CustomProperties { get; }

@@ -103,9 +103,9 @@ namespace Esprit
         event _ISyncsEvents_OnDeleteEventHandler OnDelete;
         event _ISyncsEvents_OnModifyEventHandler OnModify;
     }
-    public delegate void _IApplicationEvents_AfterCommandRunEventHandler(int CommandID);
+    public delegate void _IApplicationEvents_AfterCommandRunEventHandler(int CommandID, int AuxID);
     public delegate void _IApplicationEvents_BeforeQuitEventHandler();
-    public delegate void _IApplicationEvents_BeforeCommandRunEventHandler(int CommandID, ref bool bOverride);
+    public delegate void _IApplicationEvents_BeforeCommandRunEventHandler(int CommandID, int AuxID, ref bool bOverride);
     public delegate void _IApplicationEvents_AfterDocumentOpenEventHandler(string FileName);
     public delegate void _IApplicationEvents_AfterNewDocumentOpenEventHandler();
     public delegate void _IApplicationEvents_AfterTemplateOpenEventHandler(string FileName);
@@ -119,9 +119,9 @@ namespace Esprit
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _IApplicationEvents
     {
-        void AfterCommandRun(int CommandID);
+        void AfterCommandRun(int CommandID, int AuxID);
         void BeforeQuit();
-        void BeforeCommandRun(int CommandID, ref bool bOverride);
+        void BeforeCommandRun(int CommandID, int AuxID, ref bool bOverride);
         void AfterDocumentOpen(string FileName);
         void AfterNewDocumentOpen();
         void AfterTemplateOpen(string FileName);

@@ -392,10 +392,10 @@ namespace Esprit
             m_dwCookie = 0;
         }
 
-        public void AfterCommandRun(int CommandID)
+        public void AfterCommandRun(int CommandID, int AuxID)
         {
             if (m_AfterCommandRunDelegate != null)
-                m_AfterCommandRunDelegate(CommandID);
+                m_AfterCommandRunDelegate(CommandID, AuxID);
         }
 
         public void BeforeQuit()
@@ -404,10 +404,10 @@ namespace Esprit
                 m_BeforeQuitDelegate();
         }
 
-        public void BeforeCommandRun(int CommandID, ref bool bOverride)
+        public void BeforeCommandRun(int CommandID, int AuxID, ref bool bOverride)
         {
             if (m_BeforeCommandRunDelegate != null)
-                m_BeforeCommandRunDelegate(CommandID, ref bOverride);
+                m_BeforeCommandRunDelegate(CommandID, AuxID, ref bOverride);
         }
 
         public void AfterDocumentOpen(string FileName)

@@ -6,20 +6,22 @@ using System.Runtime.InteropServices;
 
 namespace EspritSolids
 {
+    // The parts use these values as digitize types too (a face is espDigitizeType 2002, a vertex
+    // 2010), so they share those numbers; a face entity is a face and a face edge an edge.
     public enum SolidEntityType
     {
-        espSolidBody,
-        espSolidFace,
-        espSolidLoop,
-        espSolidFin,
-        espSolidEdge,
-        espSolidVertex,
-        espSolidSurface,
-        espSolidCurve,
-        espSolidGroup,
-        espFaceEntity,
-        espFaceEdge,
-        espSolidDigitizeInfo,
+        espSolidBody = 2001,
+        espSolidFace = 2002,
+        espSolidFin = 2003,
+        espSolidLoop = 2004,
+        espSolidEdge = 2005,
+        espSolidSurface = 2006,
+        espSolidCurve = 2007,
+        espSolidGroup = 2008,
+        espSolidDigitizeInfo = 2009,
+        espSolidVertex = 2010,
+        espFaceEntity = espSolidFace,
+        espFaceEdge = espSolidEdge,
     }
 
     public enum SolidSurfaceType { espSurfacePlane, espSurfaceCylinder }

@@ -14,7 +14,8 @@ Friend Class EditorHost
 
     Public ReadOnly App As New HostApplication()
     Public ReadOnly Doc As HostDocument = App.HostDocument
-    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The dialog windows shown so far, with their grid rows.</summary>
+    Public ReadOnly Windows As New List(Of String)
     Private ReadOnly m_Dialogs As Dialogs
     Private ReadOnly m_Tabs As New List(Of Form)
 
@@ -22,7 +23,20 @@ Friend Class EditorHost
         For Each key As String In {"Software\CallaNia\esprit\ExtensionSettings", "Software\D.P.Technology"}
             Registry.CurrentUser.DeleteSubKeyTree(key, False)
         Next
-        m_Dialogs = New Dialogs(DialogResult.OK)
+        ' A dialog window of an editor (not a message box) is read: its title and the texts of
+        ' its grid's rows, then closed.
+        m_Dialogs = New Dialogs(DialogResult.OK,
+            Sub(f)
+                If Not f.Modal Then Return
+                Dim texts As New List(Of String) From {f.Text}
+                For Each grid In f.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.Cast(Of Control)()).OfType(Of DataGridView)()
+                    For Each row As DataGridViewRow In grid.Rows
+                        texts.Add(String.Join("|", row.Cells.Cast(Of DataGridViewCell)().Skip(1).Select(Function(c) CStr(c.Value).Trim())))
+                    Next
+                Next
+                Windows.Add(String.Join(" / ", texts))
+                f.Close()
+            End Sub)
         ' The host puts the window of a new tab on its tab area and shows it.
         AddHandler App.HostProjectManager.HostPMTabs.TabAdded,
             Sub(t)

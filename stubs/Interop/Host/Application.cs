@@ -88,11 +88,11 @@ namespace CamHost
         {
             int id = Convert.ToInt32(Command);
             bool cancel = false;
-            BeforeCommandRun?.Invoke(id, ref cancel);
+            BeforeCommandRun?.Invoke(id, 0, ref cancel);
             if (cancel)
                 return;
             HostAddIn.Run(id);
-            AfterCommandRun?.Invoke(id);
+            AfterCommandRun?.Invoke(id, 0);
         }
 
         public void RecalcLayout()
@@ -150,6 +150,9 @@ namespace CamHost
         {
             if (folders.TryGetValue(FileType, out var folder))
                 return folder;
+            // The NC editor that the host installs beside itself: the suite's NC editor program.
+            if (FileType == espFileType.espFileTypeNCEditor)
+                return System.IO.Path.Combine(application.Path, "BRIVORIO.NCEdit.exe");
             return System.IO.Path.Combine(application.Path, "Data", FileType.ToString().Replace("espFileType", "").Replace("esp", "")) + System.IO.Path.DirectorySeparatorChar;
         }
 

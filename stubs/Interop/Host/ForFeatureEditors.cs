@@ -37,8 +37,57 @@ namespace CamHost
         }
     }
 
+    // A wireframe curve of the document: segments and arcs end to end, like a chain.
+    public partial class HostCurve : HostFeature
+    {
+        public HostCurve(HostDocument document) : base(document, espGraphicObjectType.espCurve, "Curve")
+        {
+        }
+
+        // Closed when the last element ends where the first begins.
+        public override bool IsClosed
+        {
+            get
+            {
+                if (Elements.Count == 0)
+                    return false;
+                var a = EndOf(Elements[0], false);
+                var b = EndOf(Elements[Elements.Count - 1], true);
+                return a != null && b != null && Math.Abs(a.X - b.X) < 1e-6 && Math.Abs(a.Y - b.Y) < 1e-6 && Math.Abs(a.Z - b.Z) < 1e-6;
+            }
+            set { }
+        }
+    }
+
+    public partial class HostCurves : HostObjectCollection<HostCurve>
+    {
+        public HostCurves(HostDocument document) : base(document)
+        {
+        }
+    }
+
+    // The kind of a solid's entity as the document file and the host's list name it.
+    public static class HostSolidKinds
+    {
+        public static string Name(SolidEntityType type)
+        {
+            switch (type)
+            {
+                case SolidEntityType.espSolidBody: return "Body";
+                case SolidEntityType.espSolidFace: return "Face";
+                case SolidEntityType.espSolidEdge: return "Edge";
+                case SolidEntityType.espSolidVertex: return "Vertex";
+                case SolidEntityType.espSolidLoop: return "Loop";
+                default: return "Entity";
+            }
+        }
+    }
+
     public partial class HostDocument
     {
+        private HostCurves curves;
+        public HostCurves HostCurves => curves ?? (curves = new HostCurves(this));
+
         private HostSurfaces surfaces;
         private HostFeatureRecognition featureRecognition;
 
@@ -56,6 +105,37 @@ namespace CamHost
     {
         // What the feature was made from: the chains and match lines, or the faces and lower edge.
         public readonly List<object> Inputs = new List<object>();
+
+        // The feature as geometry; its name is the feature's.
+        public override object ComGraphicObject
+        {
+            get => new HostComFeature(this);
+            set { }
+        }
+    }
+
+    // A feature as geometry (EspritFeatures.ComFeature): a view of a document feature.
+    public partial class HostComFeature : EspritFeatures.ComFeature
+    {
+        private readonly HostFeature feature;
+
+        public HostComFeature(HostFeature feature)
+        {
+            this.feature = feature;
+        }
+
+        public string Name
+        {
+            get => feature.Name;
+            set => feature.Name = value;
+        }
+
+        public int Count => feature.Count;
+        public bool IsClosed => feature.IsClosed;
+        public EspritFeatures.IComFeatureElement this[object Index] => throw new NotSupportedException("IComFeature.Item is not done by the CAM host stand-in.");
+        public EspritFeatures.ComBridges Bridges => throw new NotSupportedException("IComFeature.Bridges is not done by the CAM host stand-in.");
+        public EspritGeometryBase.IComPoint ExtremityPoint(EspritGeometryBase.geoExtremityType Extremity) => throw new NotSupportedException("IComFeature.ExtremityPoint is not done by the CAM host stand-in.");
+        public System.Collections.IEnumerator GetEnumerator() => feature.GetEnumerator();
     }
 
     // The display attributes the configuration gives a kind of object.
@@ -106,6 +186,7 @@ namespace CamHost
                 case (int)espDigitizeType.espSegment: return kind == espGraphicObjectType.espSegment;
                 case (int)espDigitizeType.espArc: return kind == espGraphicObjectType.espArc;
                 case (int)espDigitizeType.espFeatureChain: return kind == espGraphicObjectType.espFeatureChain;
+                case (int)espDigitizeType.espCurve: return kind == espGraphicObjectType.espCurve;
                 case (int)espDigitizeType.espFeaturePtop: return kind == espGraphicObjectType.espFeaturePTOP;
                 case (int)espDigitizeType.espFeatureSet: return kind == espGraphicObjectType.espFeatureSet;
                 case (int)espDigitizeType.espFreeFormFeature: return kind == espGraphicObjectType.espFreeFormFeature;
@@ -117,7 +198,8 @@ namespace CamHost
                 case (int)espDigitizeType.espDigitizeSurfaces: return kind == espGraphicObjectType.espNurbsSurface || kind == espGraphicObjectType.espSurface;
                 case (int)espDigitizeType.espGeometry:
                     return kind == espGraphicObjectType.espPoint || kind == espGraphicObjectType.espLine || kind == espGraphicObjectType.espCircle
-                        || kind == espGraphicObjectType.espSegment || kind == espGraphicObjectType.espArc || kind == espGraphicObjectType.espNurbsSurface;
+                        || kind == espGraphicObjectType.espSegment || kind == espGraphicObjectType.espArc || kind == espGraphicObjectType.espCurve
+                        || kind == espGraphicObjectType.espNurbsSurface;
                 case (int)espDigitizeType.espSolidFace: return entity == SolidEntityType.espSolidFace;
                 case (int)espDigitizeType.espSolidEdge: return entity == SolidEntityType.espSolidEdge;
                 case (int)espDigitizeType.espSolidLoop: return entity == SolidEntityType.espSolidLoop;
@@ -128,8 +210,8 @@ namespace CamHost
     }
 
     // Feature recognition: knitted surfaces from faces and vertices, ruled features from two
-    // chains or from faces. What it makes joins the document; inputs that do not fit give error
-    // faults and nothing is made.
+    // chains or from faces. What it makes joins the document; inputs that do not fit give faults
+    // (errors for a surface, severe faults for a ruled feature) and nothing is made.
     public partial class HostFeatureRecognition : FeatureRecognition
     {
         private readonly HostDocument document;
@@ -143,6 +225,14 @@ namespace CamHost
 
         private static bool IsFace(object o) => (o as SolidEntity)?.Type == SolidEntityType.espSolidFace
             || (o as IGraphicObject)?.GraphicObjectType == espGraphicObjectType.espNurbsSurface;
+
+        private static bool IsChain(object o) => o is HostFeatureChain || o is HostCurve;
+
+        private static bool IsMatchLine(object o)
+        {
+            var kind = (o as IGraphicObject)?.GraphicObjectType;
+            return kind == espGraphicObjectType.espLine || kind == espGraphicObjectType.espSegment || kind == espGraphicObjectType.espArc;
+        }
 
         private static bool IsVertex(object o) => (o as SolidEntity)?.Type == SolidEntityType.espSolidVertex;
 
@@ -158,7 +248,7 @@ namespace CamHost
             if (o is IGraphicObject g)
                 return ((o as HostGraphicObject)?.TypeName ?? g.GraphicObjectType.ToString()) + " " + g.Key;
             if (o is SolidEntity s)
-                return s.Type.ToString().Replace("espSolid", "") + " " + s.Identity;
+                return HostSolidKinds.Name(s.Type) + " " + s.Identity;
             return o == null ? "nothing" : o.GetType().Name;
         }
 
@@ -237,20 +327,20 @@ namespace CamHost
         {
             var faults = new ComFaultsClass();
             Faults = faults;
-            var lower = LowerChain as HostFeatureChain;
-            var upper = UpperChain as HostFeatureChain;
+            var lower = IsChain(LowerChain) ? (HostFeature)LowerChain : null;
+            var upper = IsChain(UpperChain) ? (HostFeature)UpperChain : null;
             if (lower == null)
-                faults.Add(espFaultSeverity.espFaultSeverityError, "The lower element is not a chain: " + Describe(LowerChain) + ".");
+                faults.Add(espFaultSeverity.espFaultSevere, "The lower element is not a chain or curve: " + Describe(LowerChain) + ".");
             if (upper == null)
-                faults.Add(espFaultSeverity.espFaultSeverityError, "The upper element is not a chain: " + Describe(UpperChain) + ".");
+                faults.Add(espFaultSeverity.espFaultSevere, "The upper element is not a chain or curve: " + Describe(UpperChain) + ".");
             if (lower != null && ReferenceEquals(lower, upper))
-                faults.Add(espFaultSeverity.espFaultSeverityError, "The upper and lower chains are the same.");
+                faults.Add(espFaultSeverity.espFaultSevere, "The upper and lower chains are the same.");
             else if (lower != null && upper != null && lower.IsClosed != upper.IsClosed)
-                faults.Add(espFaultSeverity.espFaultSeverityError, "One chain is closed and the other is open.");
+                faults.Add(espFaultSeverity.espFaultSevere, "One chain is closed and the other is open.");
             var sync = Items(SyncGeometry);
-            foreach (var o in sync.Where(o => (o as IGraphicObject)?.GraphicObjectType != espGraphicObjectType.espSegment))
-                faults.Add(espFaultSeverity.espFaultSeverityWarning, "Match line ignored, not a segment: " + Describe(o) + ".");
-            return Ruled(faults, Side, new object[] { lower, upper }.Concat(sync.Where(o => (o as IGraphicObject)?.GraphicObjectType == espGraphicObjectType.espSegment)));
+            foreach (var o in sync.Where(o => !IsMatchLine(o)))
+                faults.Add(espFaultSeverity.espFaultSeverityWarning, "Match line ignored, not a line, segment or arc: " + Describe(o) + ".");
+            return Ruled(faults, Side, new object[] { lower, upper }.Concat(sync.Where(IsMatchLine)));
         }
 
         public IGraphicObject CreateRuledFeatureFromFaces(ref Array FacesArray, object LowerElement, espOffsetSide Side, out ComFaults Faults)
@@ -259,10 +349,10 @@ namespace CamHost
             Faults = faults;
             var faces = Items(FacesArray);
             if (faces.Length == 0)
-                faults.Add(espFaultSeverity.espFaultSeverityError, "No faces.");
+                faults.Add(espFaultSeverity.espFaultSevere, "No faces.");
             Check(faults, faces, IsFace, "a face");
             if ((LowerElement as SolidEntity)?.Type != SolidEntityType.espSolidEdge)
-                faults.Add(espFaultSeverity.espFaultSeverityError, "The lower element is not an edge: " + Describe(LowerElement) + ".");
+                faults.Add(espFaultSeverity.espFaultSevere, "The lower element is not an edge: " + Describe(LowerElement) + ".");
             return Ruled(faults, Side, faces.Concat(new[] { LowerElement }));
         }
     }
