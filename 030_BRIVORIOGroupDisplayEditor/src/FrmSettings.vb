@@ -6,9 +6,14 @@ Public Class FrmSettings
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
 
+        ' The window edits the display settings of the host's active document.
+        m_Doc = Commands.AddInApp.espApplication.Document
+        AddHandler m_Doc.BeforeDocumentClose, AddressOf m_Doc_BeforeDocumentClose
+
         Dim RestoreSettings As Boolean = False
 
-        m_Settings = New Settings
+        ' The add-in's settings object, so the place saved here is the one the add-in saves on exit.
+        m_Settings = Commands.AddInApp.Settings
 
         ' The saved position is reused only if a screen with the same device name and the same
         ' pixel size still exists. Otherwise the form is centred, so it cannot open off screen
@@ -69,6 +74,58 @@ Public Class FrmSettings
         m_NormalArrowHeight = m_Doc.GroupDisplay.NormalsParameters.Height
         m_PlottingMethod = m_Doc.GroupDisplay.PlottingMethod
         m_Map = m_Doc.GroupDisplay.CurvatureParameters.Map
+    End Sub
+
+    ''' <summary>
+    ''' Writes the values that SetBackupParameters kept back to the document and shows them in the
+    ''' window. OriginalMap takes the curvature map the window opened with instead of the kept one.
+    ''' </summary>
+    Private Sub RestoreDefaults(ByVal OriginalMap As Boolean)
+        Dim Map As Esprit.COLORVALUEPAIR() = If(OriginalMap, m_OriginalMap, m_Map)
+
+        With m_Doc.GroupDisplay
+            .ZebraParameters.Color1 = m_ZebraColor1
+            .ZebraParameters.Color2 = m_ZebraColor2
+            .ZebraParameters.Resolution = m_ZebraStripResolution
+            .ZebraParameters.StripWidth = m_ZebraStripWidth
+            .NormalsParameters.Color = m_NormalArrowColor
+            .NormalsParameters.Height = m_NormalArrowHeight
+            .PlottingMethod = m_PlottingMethod
+            .CurvatureParameters.Map = Map
+        End With
+
+        Zebra_ButtonColor1.BackColor = ColorTranslator.FromOle(CInt(m_ZebraColor1))
+        Zebra_ButtonColor2.BackColor = ColorTranslator.FromOle(CInt(m_ZebraColor2))
+        Normal_ButtonArrowColor.BackColor = ColorTranslator.FromOle(CInt(m_NormalArrowColor))
+        Zebra_TrackBarResolution.Value = m_ZebraStripResolution
+        Zebra_TrackBarWidth.Value = m_ZebraStripWidth
+        Normal_TrackBarArrowHeight.Value = m_NormalArrowHeight
+        InitializeMap(Map)
+    End Sub
+
+    Private Sub RemoveDocHandler()
+        If m_Doc IsNot Nothing Then
+            RemoveHandler m_Doc.BeforeDocumentClose, AddressOf m_Doc_BeforeDocumentClose
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The zebra and normals values reach the document as they change; the edited curvature map is
+    ''' written on OK.
+    ''' </summary>
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        m_Doc.GroupDisplay.CurvatureParameters.Map = m_CMdata.GetColorMap
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Undoes the edits, as Escape does.
+    ''' </summary>
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        RestoreDefaults(False)
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -349,8 +406,10 @@ Public Class FrmSettings
         If Rslt = Windows.Forms.DialogResult.No Then Exit Sub
 
         Me.DataGridView1.SuspendLayout()
-        For I As Integer = Me.DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-            Me.DataGridView1.Rows.RemoveAt(Me.DataGridView1.SelectedRows.Item(I).Index)
+        ' The selected rows' entries are taken first and removed from the bound list: under Mono,
+        ' removing a grid row leaves its entry in the list and changes the selection.
+        For Each Row As DataGridViewRow In Me.DataGridView1.SelectedRows.Cast(Of DataGridViewRow)().ToList()
+            m_CMdata.Remove(CType(Row.DataBoundItem, ColorMapData))
         Next
         Me.DataGridView1.ResumeLayout()
     End Sub
@@ -400,7 +459,14 @@ Public Class FrmSettings
 
     Private Sub SortGrid()
         If m_LockSort Then Exit Sub
-        DataGridView1.Sort(DataGridView1.Columns("Curvature"), System.ComponentModel.ListSortDirection.Ascending)
+        ' Sort ends a cell edit first; under Mono that raises CellValueChanged again before the
+        ' edit ends, so the sort is locked while it runs.
+        m_LockSort = True
+        Try
+            DataGridView1.Sort(DataGridView1.Columns("Curvature"), System.ComponentModel.ListSortDirection.Ascending)
+        Finally
+            m_LockSort = False
+        End Try
     End Sub
 
     ''' <summary>

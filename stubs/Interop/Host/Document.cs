@@ -66,7 +66,12 @@ namespace CamHost
         public bool Modified { get; set; }
         public espUnitType SystemUnit { get; set; }
         public espMachiningType MachiningType { get; set; }
-        public espMachiningMode MachiningMode { get; set; }
+        private espMachiningMode machiningMode;
+        public espMachiningMode MachiningMode
+        {
+            get => machiningMode;
+            set => ChangeMachiningMode(value);
+        }
 
         public HostGraphicsCollection HostGraphicsCollection { get; }
         public GraphicsCollection GraphicsCollection => HostGraphicsCollection;
@@ -238,8 +243,10 @@ namespace CamHost
         public void RaiseDigitizeAbort() => OnDigitizeAbort?.Invoke();
         public void RaiseMachineModeChange(espMachiningMode Mode)
         {
-            MachiningMode = Mode;
-            OnMachineModeChange?.Invoke(Mode);
+            if (MachiningMode != Mode)
+                MachiningMode = Mode;
+            else
+                OnMachineModeChange?.Invoke(Mode);
         }
         public void RaiseActiveWorkCoordinateChanged(object WorkCoordinate) => OnActiveWorkCoordinateChanged?.Invoke(WorkCoordinate);
         public void RaiseDocumentMerge(string MergeFileName) => OnDocumentMerge?.Invoke(MergeFileName);
