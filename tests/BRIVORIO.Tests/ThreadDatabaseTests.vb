@@ -1,7 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.InteropServices
-Imports Microsoft.Win32
 Imports BRIVORIO.ThreadDatabase
 Imports BRIVORIO.ThreadLayer.Data
 Imports Xunit
@@ -16,7 +14,7 @@ Public Class ThreadDatabaseTests
     Private ReadOnly UserData As String = ThreadDatabaseFixture.NewUserData()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ThreadDatabaseFixture.Clean(UserData)
+        EdmFixture.Clean(UserData)
     End Sub
 
     <Fact>
@@ -35,7 +33,7 @@ Public Class ThreadDatabaseTests
             ok = manager.LoadExpertSystem(ThreadEnums.Unit.Metric)
             Assert.Empty(d.Shown)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
 
         Assert.True(ok)
         Assert.Equal(4, manager.GetValueLength())
@@ -64,7 +62,7 @@ Public Class ThreadDatabaseTests
             Launcher.Main()
             Assert.Empty(d.Shown)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         Assert.Equal({"Default database|ISO Metric Coarse|M6 x 1,M8 x 1.25,M10 x 1.5,M12 x 1.75,M16 x 2,M20 x 2.5",
                       "Designation=Designation,NominalDiameterMetric=Nominal diameter,LeadMetric=Lead,ETMajorDiameterMetric=Major diameter (external),ETMinorDiameterMetric=Minor diameter (external)",
                       "False|False|False"}, seen)
@@ -103,7 +101,7 @@ Public Class ThreadDatabaseTests
             End Sub)))
             Assert.False(ThreadDatabaseFixture.Host().LoadExpertTracking(dbp))
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         ' 11 mm lies between M10 and M12; without the filter all six show; the allowances follow the thread.
         Assert.Equal({"M10 x 1.5,M12 x 1.75", "M6 x 1,M8 x 1.25,M10 x 1.5,M12 x 1.75,M16 x 2,M20 x 2.5", "M12 x 1.75 6g"}, seen)
         Assert.Equal("MC12", dbp.ItemsName(Entity.ThreadAttr))
@@ -128,7 +126,7 @@ Public Class ThreadDatabaseTests
             End Sub)))
             ok = manager.LoadExpertTracking(dbp)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         Assert.True(ok)
         ' The inside minor diameters around 10.2 mm are M12's and M16's; only the inside allowance table is offered.
         Assert.Equal({"M12 x 1.75,M16 x 2", "6G"}, seen)
@@ -148,7 +146,7 @@ Public Class ThreadDatabaseTests
             End Sub)))
             Assert.True(ThreadDatabaseFixture.Host().LoadExpertTracking(dbp))
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         Assert.Equal({"6|M6 x 1"}, seen)
         Assert.Equal("0", dbp.ItemsName(Entity.ThreadFilterAttr))
     End Sub
@@ -194,7 +192,7 @@ Public Class ThreadDatabaseTests
             Assert.Equal({"Thread Database Error|A table of this name already exists.",
                           "Thread Database Message|Save the changed tables?" & Environment.NewLine & "Yes saves them, No discards the changes, Cancel goes back to editing."}, d.Shown)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         ' The new table is empty and has to be saved before OK; the main window lists the saved tables.
         Assert.Equal({"Shop threads|0|False", "ISO Metric Coarse,Shop threads,Unified coarse"}, seen)
         Dim saved As New DataSet
@@ -234,7 +232,7 @@ Public Class ThreadDatabaseTests
                 End Sub)))
             ThreadDatabaseFixture.Host().LoadExpertSystem(ThreadEnums.Unit.Metric)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         Dim saved As New DataSet
         saved.ReadXml(Path.Combine(UserData, "UAllowanceTables.xml"), XmlReadMode.ReadSchema)
         Dim table As DataTable = saved.Tables("6G")
@@ -273,7 +271,7 @@ Public Class ThreadDatabaseTests
             ' The main window reads the saved custom table: the lead is 0.05 in = 1.27 mm.
             Assert.Equal(1.27, CDbl(manager.GetValues(0)), 6)
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
     End Sub
 
     <Fact>
@@ -304,7 +302,7 @@ Public Class ThreadDatabaseTests
                 ThreadDatabaseFixture.Host().LoadExpertSystem(ThreadEnums.Unit.Metric)
                 Assert.Equal({"Thread Database Warning|The chosen custom tables will be replaced by the default ones. Continue?"}, d.Shown)
             End Using
-            ThreadDatabaseFixture.Rethrow()
+            EdmFixture.Check()
             ' Only the thread tables are reset: the allowance table removed by the user stays away.
             If answer = DialogResult.No Then
                 Assert.Equal({"ISO Metric Coarse,ISO Metric Fine", "6g"}, seen)
@@ -321,28 +319,17 @@ End Class
 ''' Data/Technology/SolidTurn - Thread Database), each test gets a user databases folder of its own.
 ''' </summary>
 Friend Module ThreadDatabaseFixture
-    Private m_Failure As Exception
 
+    ''' <summary>EdmFixture's install and user folders; the user databases folder exists, as 042's setup makes it.</summary>
     Function NewUserData() As String
-        SetupFixture.Clean(Nothing)
-        Dim bin As String = Path.GetDirectoryName(GetType(ThreadDBManager).Assembly.Location) & "/"
-        Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", bin)
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "threads-" & Guid.NewGuid().ToString("N"))
+        Dim dir As String = EdmFixture.NewUserData()
         Directory.CreateDirectory(dir)
-        SetupFixture.SetUserPath("UserDatabaseData", dir)
-        m_Failure = Nothing
         Return dir
     End Function
 
-    Sub Clean(ByVal dir As String)
-        If Directory.Exists(dir) Then Directory.Delete(dir, True)
-        SetupFixture.Clean(Nothing)
-    End Sub
-
-    ''' <summary>What the host's CreateObject("ThreadDatabase.ThreadDBManager") gives: the class with that ProgId.</summary>
+    ''' <summary>What the host's CreateObject("ThreadDatabase.ThreadDBManager") gives.</summary>
     Function Host() As Object
-        Return Activator.CreateInstance(GetType(ThreadDBManager).Assembly.GetTypes().Single(
-            Function(t) t.GetCustomAttributes(GetType(ProgIdAttribute), False).Cast(Of ProgIdAttribute)().Any(Function(a) a.Value = "ThreadDatabase.ThreadDBManager")))
+        Return EdmFixture.CreateByProgId(GetType(ThreadDBManager).Assembly, "ThreadDatabase.ThreadDBManager")
     End Function
 
     ''' <summary>A window handler that runs body on the windows of type T.</summary>
@@ -352,23 +339,14 @@ Friend Module ThreadDatabaseFixture
                End Sub
     End Function
 
-    ''' <summary>Runs the handlers on each window; a failure closes the window and is kept for Rethrow.</summary>
+    ''' <summary>EdmFixture's steps (a failure ends the dialogs and is thrown by EdmFixture.Check) over several handlers.</summary>
     Function Guard(ByVal ParamArray handlers() As Action(Of Form)) As Action(Of Form)
-        Return Sub(f)
-                   Try
-                       For Each h In handlers
-                           h(f)
-                       Next
-                   Catch ex As Exception
-                       If m_Failure Is Nothing Then m_Failure = ex
-                       f.Close()
-                   End Try
-               End Sub
+        Return EdmFixture.Steps(Sub(f)
+                                    For Each h In handlers
+                                        h(f)
+                                    Next
+                                End Sub)
     End Function
-
-    Sub Rethrow()
-        If m_Failure IsNot Nothing Then Throw New Exception(m_Failure.Message, m_Failure)
-    End Sub
 
     ''' <summary>The designations of the rows a grid shows.</summary>
     Function Designations(ByVal grid As DataGridView) As String()

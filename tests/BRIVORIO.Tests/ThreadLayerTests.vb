@@ -13,7 +13,7 @@ Public Class ThreadLayerTests
     Private ReadOnly UserData As String = ThreadDatabaseFixture.NewUserData()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ThreadDatabaseFixture.Clean(UserData)
+        EdmFixture.Clean(UserData)
     End Sub
 
     Private Shared Function Loaded(ByVal database As ThreadEnums.DatabaseType, ByVal typeOfWork As ThreadEnums.TypeOfWork) As ThreadOperations

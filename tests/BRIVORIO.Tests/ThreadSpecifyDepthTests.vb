@@ -37,7 +37,7 @@ Public Class ThreadSpecifyDepthTests
         Using d As New Dialogs(DialogResult.OK, ThreadDatabaseFixture.Guard(ThreadDatabaseFixture.[On](Of DepthForm)(body)))
             result = f.ShowDialog()
         End Using
-        ThreadDatabaseFixture.Rethrow()
+        EdmFixture.Check()
         Return result
     End Function
 
