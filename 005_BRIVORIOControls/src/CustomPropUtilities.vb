@@ -125,7 +125,7 @@ Public Class CustomPropUtilities
         End Set
     End Property
 
-    Friend Shared Property ZFeedRateFactor(ByVal Doc As Esprit.Document) As Integer
+    Public Shared Property ZFeedRateFactor(ByVal Doc As Esprit.Document) As Integer
         Get
             ' -1 means the property is absent or Doc is Nothing. A stored value that is not
             ' numeric makes CInt throw instead of returning -1.

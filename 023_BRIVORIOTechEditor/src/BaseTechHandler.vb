@@ -1,5 +1,4 @@
 Option Explicit On
-Imports Esprit = ESPRIT
 Imports System.IO
 Imports BRIVORIO.TechEditor.IxriRia
 Imports BRIVORIO.TechEditor.TechControls
@@ -54,6 +53,36 @@ Partial Public MustInherit Class BaseTechHandler
         CL_SF_USE_SPEED_FEED_1762 = 1762
         CL_SF_USE_SPEED_FEED_FINISH_1763 = 1763
         CL_SF_USE_SPEED_FEED_FLOOR_1766 = 1766
+        ' Speed and feed inputs (TechSpeedsFeeds); each value is the code its name ends in.
+        CL_DIAMETER_1704 = 1704
+        CL_MATERIALCONDITIONID_221 = 221
+        CL_MATERIALCONDITIONID_222 = 222
+        CL_MATERIALCONDITIONID_335 = 335
+        CL_MATERIALSTANDARDID_194 = 194
+        CL_MATERIALSTANDARDID_333 = 333
+        CL_MATERIALTYPE_334 = 334
+        CL_MATERIALTYPE_418 = 418
+        CL_MATERIAL_1723 = 1723
+        CL_MATERIAL_1724 = 1724
+        CL_MATERIAL_FREE_1727 = 1727
+        CL_MATERIAL_FREE_1730 = 1730
+        CL_NBOFTEETH_1722 = 1722
+        CL_PITCH_1720 = 1720
+        CL_PITCH_1725 = 1725
+        CL_PITCH_1726 = 1726
+        CL_SPEEDFEEDCALCUNIT_493 = 493
+        CL_TIP_1702 = 1702
+        CL_TOOLDIAM_218 = 218
+        CL_TOOLMATERIAL_191 = 191
+        CL_TOOLNOFLUTES_1711 = 1711
+        CL_TOOLNOFLUTES_239 = 239
+        CL_TOOLPITCH_240 = 240
+        CL_TOTALTIPDESPESS_1721 = 1721
+        CL_TYPEAOFCUT2_258 = 258
+        CL_TYPEAOFCUT3_1718 = 1718
+        CL_TYPEAOFCUT_192 = 192
+        ' The tool material kept as a knowledge-base id (the database control of code 420).
+        CL_TOOLMATERIAL = CL_TOOL_MATERIAL_420
     End Enum
 #Region "Events"
     Public Event OnEditTechnologyModified(ByVal Sender As Object, ByVal e As EventArgs)
@@ -352,7 +381,7 @@ Partial Public MustInherit Class BaseTechHandler
         GetSelectionFilter = New EspritConstants.espGraphicObjectType() {}
         Dim count As Integer = 0
         For Each t As Techpagegui.TechInfo.FeatureType In Me.TechGUIInfo.AllowedFeatures
-            If t = TechPageGUI.TechInfo.FeatureType.Undefined Then
+            If t = TechPageGUI.TechInfo.FeatureType.espFeatureNone Then
 
             Else
                 ' Grows the array by one per accepted entry; for example, three allowed types of

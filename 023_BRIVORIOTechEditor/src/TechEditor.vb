@@ -276,7 +276,7 @@ Public Class Commands
     End Sub
 
     Public Shared Function XMLFolder() As String
-        Return EspritInfo.GetAppDataPath(IxriRia.EspritInfo.ESPRITDataPaths.TechnologyFolder) & "\TechPageGUI"
+        Return EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.TechnologyFolder) & "\TechPageGUI"
     End Function
     Public Shared Function XMLFileName(ByVal TechType As Integer) As String
         ' Combines the enum name and the numeric value. A type 5 named N gives "N_5.xml". A
@@ -350,5 +350,8 @@ Public Class TechPageExitEventArgs
     Public Enum DlgExitCode As Integer
         OK = 1
         Cancel = 0
+        ' The names the knowledge-base manager (012) tests for an accepted page: the page raises OK.
+        espDLGOK = OK
+        espNext = OK
     End Enum
 End Class

@@ -15,7 +15,7 @@ Public Class TechHelper
 
 		Dim AppSetting As New BRIVORIO.KBMDAL.CYBERIOSettings.SpeedFeeds()
 		Dim fac As Double = -1
-		fac = BRIVORIO.KBMDAL.CustomPropUtilities.ZFeedRateFactor(Doc)
+		fac = BRIVORIO.Controls.CustomPropUtilities.ZFeedRateFactor(Doc)
 
 		If fac < 1 OrElse fac > 1000 Then
 			fac = AppSetting.ZFeedRateFactor

@@ -1,5 +1,5 @@
 Imports ESPRIT.UTechno
-Imports BRIVORIO.Brasalio.BaseTechHandler
+Imports BRIVORIO.TechEditor.BaseTechHandler
 Imports Esprit
 Imports BRIVORIO.KBMDAL.Database.DataBaseConstants
 Imports BRIVORIO.KBMDAL.Collections
@@ -187,7 +187,7 @@ Public Class TechSpeedsFeeds
         ' The Z feeds below are the plane feeds times this factor, e.g. feed 1000 and factor 0.5
         ' give a Z feed of 500. A factor of 0 is treated as 1, so the Z feeds copy the plane feeds
         ' instead of becoming zero.
-        Dim FPMConvFactor As Double = TechControls.TechHelper.GetDocZFeedrateFactor(TechHandler.espDocument)
+        Dim FPMConvFactor As Double = TechHelper.GetDocZFeedrateFactor(TechHandler.espDocument)
         If FPMConvFactor = 0.0 Then
             FPMConvFactor = 1.0
         End If
@@ -608,13 +608,13 @@ Public Class TechSpeedsFeeds
 
         'récupération de l'unité
         If Tech.HasClCode(CLCodes.CL_SPEEDFEEDCALCUNIT_493) Then
-            ' Code 493 maps 1 to SI and 2 to English. Any other value, or a missing code, gives
+            ' Code 493 maps 1 to metric and 2 to inch. Any other value, or a missing code, gives
             ' Undefined.
             Select Case CInt(Tech.Parameter(CStr(CLCodes.CL_SPEEDFEEDCALCUNIT_493)).Value)
                 Case 1
-                    techParameters.unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit.SI
+                    techParameters.unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit.Metric
                 Case 2
-                    techParameters.unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit.English
+                    techParameters.unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit.Inch
                 Case Else
                     techParameters.unit = BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit.Undefined
             End Select
@@ -624,35 +624,35 @@ Public Class TechSpeedsFeeds
 
         'Recuperation du code_chemin
         If Tech.HasClCode("228") Then
-            ' No, left or right compensation gives Slot when 399 is missing or 0, and Solid
-            ' otherwise. Any other compensation gives Solid. Without code 228 the cut style keeps
-            ' its default value.
+            ' The knowledge base calculates slot (no, left or right compensation with 399 missing
+            ' or 0) and solid cuts alike as milling. Without code 228 the cut style keeps its
+            ' default value.
             Select Case CInt(Tech.Parameter("228").Value)
-                Case Constants.espCutterCompNone, Constants.espCutterCompLeft, Constants.espCutterCompRight
+                Case EspritConstants.espCutterComp.espCutterCompNone, EspritConstants.espCutterComp.espCutterCompLeft, EspritConstants.espCutterComp.espCutterCompRight
                     If Tech.HasClCode("399") Then
                         Select Case CInt(Tech.Parameter("399").Value)
                             Case 0
-                                techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Slot
+                                techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Milling
                             Case Else
-                                techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Solid
+                                techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Milling
                         End Select
                     Else
-                        techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Slot
+                        techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Milling
                     End If
                 Case Else
-                    techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Solid
+                    techParameters.CalculationCutStyle = KBMDAL.Database.DataBaseConstants.CalculationCutStyle.Milling
             End Select
         End If
 
         'récupération du type de matériau
         If Tech.HasClCode(CLCodes.CL_MATERIALTYPE_418) Then
             ' The material class falls back from 418 to 334. Any other value, or neither code
-            ' present, uses the KBAll id.
+            ' present, uses the empty id (any class).
             Select Case CDbl(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_418)).Value)
                 Case 1, 2
                     techParameters.MaterialClassId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_418)).Value))
                 Case Else
-                    techParameters.MaterialClassId = New Guid(KBMDAL.Database.DataBaseConstants.FixedEntityId.KBAll)
+                    techParameters.MaterialClassId = Guid.Empty
             End Select
         Else
             If Tech.HasClCode(CLCodes.CL_MATERIALTYPE_334) Then
@@ -660,23 +660,23 @@ Public Class TechSpeedsFeeds
                     Case 1, 2
                         techParameters.MaterialClassId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_334)).Value))
                     Case Else
-                        techParameters.MaterialClassId = New Guid(KBMDAL.Database.DataBaseConstants.FixedEntityId.KBAll)
+                        techParameters.MaterialClassId = Guid.Empty
                 End Select
             Else
-                techParameters.MaterialClassId = New Guid(KBMDAL.Database.DataBaseConstants.FixedEntityId.KBAll)
+                techParameters.MaterialClassId = Guid.Empty
             End If
         End If
-        ' The material standard falls back from 194 to 333, then to KBAll.
+        ' The material standard falls back from 194 to 333, then to the empty id.
         If Tech.HasClCode(CLCodes.CL_MATERIALSTANDARDID_194) Then
             techParameters.MaterialStandardId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALSTANDARDID_194)).Value))
         Else
             If Tech.HasClCode(CLCodes.CL_MATERIALSTANDARDID_333) Then
                 techParameters.MaterialStandardId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALSTANDARDID_333)).Value))
             Else
-                techParameters.MaterialStandardId = New Guid(KBMDAL.Database.DataBaseConstants.FixedEntityId.KBAll)
+                techParameters.MaterialStandardId = Guid.Empty
             End If
         End If
-        ' The material condition falls back from 221 to 222 to 335, then to KBAll.
+        ' The material condition falls back from 221 to 222 to 335, then to the empty id.
         If Tech.HasClCode(CLCodes.CL_MATERIALCONDITIONID_221) Then
             techParameters.MaterialConditionId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALCONDITIONID_221)).Value))
         Else
@@ -686,11 +686,29 @@ Public Class TechSpeedsFeeds
                 If Tech.HasClCode(CLCodes.CL_MATERIALCONDITIONID_335) Then
                     techParameters.MaterialConditionId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALCONDITIONID_335)).Value))
                 Else
-                    techParameters.MaterialConditionId = New Guid(KBMDAL.Database.DataBaseConstants.FixedEntityId.KBAll)
+                    techParameters.MaterialConditionId = Guid.Empty
                 End If
             End If
         End If
         Return techParameters
+    End Function
+    ''' <summary>
+    ''' The knowledge-base id of the tool material a material parameter names: its value when that
+    ''' is an id, else the cutter material of that name (or, when the parameter is empty, of the name
+    ''' in the free-text parameter); the empty id when none is found.
+    ''' </summary>
+    Friend Function SelectedToolMaterial(ByVal ClCode As Integer, ByRef Tech As ValvaFen.Technology, ByVal Handler As BaseTechHandler, ByVal FreeClCode As Integer) As Guid
+        Dim Name As String = CStr(Tech.Parameter(CStr(ClCode)).Value)
+        Dim Id As Guid
+        If Guid.TryParse(Name, Id) Then Return Id
+        If Name = "" AndAlso Tech.HasClCode(FreeClCode) Then Name = CStr(Tech.Parameter(CStr(FreeClCode)).Value)
+        If Name = "" Then Return Guid.Empty
+        Dim Materials As New KBMDAL.Collections.SpeedsFeeds.CutterMaterials
+        Materials.Fill()
+        For i As Integer = 0 To Materials.Count - 1
+            If String.Compare(Materials(i).Name, Name, True) = 0 Then Return Materials(i).Id
+        Next
+        Return Guid.Empty
     End Function
 #End Region
 #Region "Constructor"
@@ -698,7 +716,7 @@ Public Class TechSpeedsFeeds
     ''' Every method that checks tools, reads the document or notifies the provider goes through
     ''' this handler.
     ''' </summary>
-    Sub New(ByVal handler As BRIVORIO.Brasalio.BaseTechHandler)
+    Sub New(ByVal handler As BaseTechHandler)
         m_techHandler = handler
     End Sub
 

@@ -77,6 +77,17 @@ Friend Class TechTools
         End With
     End Function
 
+    ''' <summary>
+    ''' The value of one parameter of the document's tool with that ID, as a number; 0 when there
+    ''' is no document, no such tool or the tool lacks the parameter.
+    ''' </summary>
+    Friend Function GetParamValue(ByVal ToolId As String, ByVal Param As String) As Double
+        If Not ToolExistsInEsprit(ToolId) Then Return 0
+        Dim Tool As ValvaFen.Technology = CType(TechHandler.espDocument.Tools.Item(ToolId), ValvaFen.Technology)
+        If Not Tool.HasClCode(Param) Then Return 0
+        Return CDbl(Tool(Param).Value)
+    End Function
+
     Private Sub AddTools(ByVal ClCode As Int32, ByVal tls As EspritTools.Tools)
 
     End Sub

@@ -88,9 +88,9 @@ Public Class TechUserRules
                     ' Module types other than class and enum get the "unknown" image.
                     imageKey = "unknown"
                     Select Case currentCodeModule.ModuleType
-                        Case CodeModuleType.ClassModule
+                        Case CodeModuleType.ClassModuleType
                             imageKey = "class"
-                        Case CodeModuleType.Enum
+                        Case CodeModuleType.EnumModuleType
                             imageKey = "enum"
                     End Select
 
@@ -100,11 +100,11 @@ Public Class TechUserRules
 
                         iType = "unknown"
                         Select Case currentCodeItem.CodeItemType
-                            Case CodeItemType.Enumeration
+                            Case CodeItemType.EnumItemCodeitem
                                 imageKey = "enumitem"
-                            Case CodeItemType.Method
+                            Case CodeItemType.MethodCodeItem
                                 imageKey = "method"
-                            Case CodeItemType.Property
+                            Case CodeItemType.PropertyCodeItem
                                 imageKey = "property"
                         End Select
 

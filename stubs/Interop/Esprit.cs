@@ -80,6 +80,7 @@ namespace Esprit
         bool OptionIsValid([In] int OptionNumber);
         void EnableServerBusyDialog([In] bool newVal);
         bool OptionLicensed([In] int OptionNumber);
+        object LicenseRequest { get; }
     }
 
     public interface IDualDocument

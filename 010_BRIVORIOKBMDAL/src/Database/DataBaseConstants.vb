@@ -70,6 +70,7 @@ Namespace Database
         End Enum
 
         Enum CalculationUnit
+            Undefined = -1
             Inch = 0
             Metric = 1
         End Enum

@@ -160,11 +160,11 @@ Friend Class BaseTechParameterControl
 
         ' When the icon type matches no case, the previous icon is kept.
         Select Case Icon
-            Case Utechno.Provider.FeedbackIconType.ErrorMessage
+            Case Utechno.Provider.FeedbackIconType.stError
                 ErrorProvider1.Icon = AddInApp.Images.Error
-            Case Utechno.Provider.FeedbackIconType.InfoMessage
+            Case Utechno.Provider.FeedbackIconType.stInformation
                 ErrorProvider1.Icon = AddInApp.Images.Information
-            Case Utechno.Provider.FeedbackIconType.WarningMessage
+            Case Utechno.Provider.FeedbackIconType.stWarning
                 ErrorProvider1.Icon = AddInApp.Images.Warning
         End Select
         ErrorProvider1.SetError(Me, Message)

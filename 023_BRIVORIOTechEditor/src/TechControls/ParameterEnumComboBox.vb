@@ -80,7 +80,7 @@ Namespace TechControls
                 If ShowValue(AllowedValues, fi.Value) Then
                     Try
                         If fi.Bitmap IsNot Nothing Then
-                            Img = Utilities.Utilities.IpictureBMPtoImage(fi.Bitmap)
+                            Img = Utilities.IpictureBMPtoImage(fi.Bitmap)
                             ' A single option with a bitmap is enough to build the picture popup.
                             showImages = True
                         Else

@@ -24,7 +24,7 @@ Partial Class TechEDMCutSettingsGrid
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.CutSettingsGrid1 = New BRIVORIO.TechEditor.TechControls.CutSettingsGrid(Me.components)
+        Me.CutSettingsGrid1 = New BRIVORIO.TechEditor.CutSettingsGrid(Me.components)
         CType(Me.CutSettingsGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -55,7 +55,7 @@ Partial Class TechEDMCutSettingsGrid
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents CutSettingsGrid1 As BRIVORIO.TechEditor.TechControls.CutSettingsGrid
+    Friend WithEvents CutSettingsGrid1 As BRIVORIO.TechEditor.CutSettingsGrid
 
 End Class
 End Namespace

@@ -243,14 +243,14 @@ Public Class TechExpandableGroupBox
     '=============================================================================================
     Public Sub EndInit() Implements ISupportInitialize.EndInit
         Me.ResumeLayout(False)
-        BRIVORIO.Controls.IxriRia.WinApi.ResumePainting(Me.Handle)
+        WinApi.ResumePainting(Me.Handle)
     End Sub
     '=============================================================================================
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         If Me.DesignMode Then Exit Sub
         Me.SuspendLayout()
         ' Reading Handle creates the window handle if needed. Painting stays off until EndInit.
-        BRIVORIO.Controls.IxriRia.WinApi.SuspendPainting(Me.Handle)
+        WinApi.SuspendPainting(Me.Handle)
     End Sub
 
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)

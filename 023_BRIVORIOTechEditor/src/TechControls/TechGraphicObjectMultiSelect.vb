@@ -174,7 +174,7 @@ Partial Friend Class TechGraphicObjectMultiSelect
         End If
     End Sub
 
-    Public Overrides Sub MenuOpening(ByVal tp As TechEditor.TechPage)
+    Public Overrides Sub MenuOpening(ByVal tp As TechPage)
         MyBase.MenuOpening(tp)
         Dim bLocked As Boolean = False
         If ActiveParameter IsNot Nothing Then

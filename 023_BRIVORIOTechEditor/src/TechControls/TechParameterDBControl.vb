@@ -267,7 +267,7 @@ Partial Class TechParameterDBControl : Inherits BaseTechParameterControl
 
         'set the common Tools 
         Dim ItemList As ToolStripItemCollection = tp.ContextMenuStrip1.Items
-        BRIVORIO.TechEditor.TechControls.Utilities.SetMenuCollectionVisibleStatus(ItemList)
+        BRIVORIO.TechEditor.Utilities.SetMenuCollectionVisibleStatus(ItemList)
     End Sub
 
     Protected Overrides Sub OnLayout(ByVal e As System.Windows.Forms.LayoutEventArgs)

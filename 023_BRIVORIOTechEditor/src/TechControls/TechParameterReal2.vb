@@ -300,7 +300,7 @@ Friend Class TechParameterReal2
             tp.ToolStripMenuItemSaveItemAsDefault.Enabled = False
         End If
 
-        TechControls.Utilities.SetMenuCollectionVisibleStatus(tp.ContextMenuStrip1.Items)
+        Utilities.SetMenuCollectionVisibleStatus(tp.ContextMenuStrip1.Items)
     End Sub
 #End Region
 

@@ -37,7 +37,7 @@ Partial Class TechParameterText
         Me.CustomTextBox1.Size = New System.Drawing.Size(209, 20)
         Me.CustomTextBox1.TabIndex = 1
         Me.CustomTextBox1.Text = "0.000000"
-        Me.CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.[Single]
+        Me.CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.Text
         Me.CustomTextBox1.ToolTipText = Nothing
         Me.CustomTextBox1.TrailingDigits = 6
         '

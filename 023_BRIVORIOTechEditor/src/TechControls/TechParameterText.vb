@@ -56,11 +56,10 @@ Namespace TechControls
     End Property
 
     ''' <summary>
-    ''' Values mirror ValidatedTextBox.Style so the property below passes them straight through;
-    ''' Text maps to Single.
+    ''' Values mirror ValidatedTextBox.Style so the property below passes them straight through.
     ''' </summary>
     Enum Style
-      Text = BRIVORIO.Controls.ValidatedTextBox.Style.Single
+      Text = BRIVORIO.Controls.ValidatedTextBox.Style.Text
       Numeric = BRIVORIO.Controls.ValidatedTextBox.Style.Numeric
     End Enum
 
@@ -87,7 +86,7 @@ Namespace TechControls
         Else
           Select Case Parameter1.TechnologyCodeType
             Case espTechnologyCodeType.espCLTString
-              CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.Single
+              CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.Text
               If CustomTextBox1.Text <> CStr(Parameter1.Value) Then CustomTextBox1.Text = CStr(Parameter1.Value)
             Case Else
               CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.Numeric

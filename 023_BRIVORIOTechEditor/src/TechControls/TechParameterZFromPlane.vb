@@ -303,7 +303,7 @@ Partial Friend Class TechParameterZFromPlane
 
     End Sub
 
-    Public Overrides Sub MenuOpening(ByVal tp As BRIVORIO.TechEditor.TechPage)
+    Public Overrides Sub MenuOpening(ByVal tp As TechPage)
 
         ' The base call runs first so the settings below override what it enabled. When the
         ' parameter is locked, the clipboard items keep the base state.

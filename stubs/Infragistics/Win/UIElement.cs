@@ -335,10 +335,32 @@ namespace Infragistics.Win
     /// <summary>Draws the check box glyph of the check editor.</summary>
     public class CheckBoxImageGlyphInfo
     {
-        public Size GlyphSize { get { return new Size(13, 13); } }
+        private readonly Bitmap image;
+
+        public CheckBoxImageGlyphInfo() { }
+
+        /// <summary>Glyphs from one image: a grid of 3 rows (unchecked, checked, indeterminate) by
+        /// 5 columns (disabled, normal, mouse over, mouse down, mouse over and down).</summary>
+        public CheckBoxImageGlyphInfo(Bitmap combinedGlyphImage, string description)
+        {
+            image = combinedGlyphImage;
+            Description = description;
+        }
+
+        public string Description { get; }
+
+        public Size GlyphSize { get { return image == null ? new Size(13, 13) : new Size(image.Width / 5, image.Height / 3); } }
 
         public void DrawGlyph(Graphics g, Rectangle rect, UIElementButtonState state)
         {
+            if (image != null)
+            {
+                var size = GlyphSize;
+                int row = (state & UIElementButtonState.Indeterminate) != 0 ? 2 : (state & UIElementButtonState.Checked) != 0 ? 1 : 0;
+                int col = 1 + ((state & UIElementButtonState.MouseOver) != 0 ? 1 : 0) + ((state & UIElementButtonState.MouseDown) != 0 ? 2 : 0);
+                g.DrawImage(image, rect, new Rectangle(col * size.Width, row * size.Height, size.Width, size.Height), GraphicsUnit.Pixel);
+                return;
+            }
             var s = ButtonState.Normal;
             if ((state & UIElementButtonState.Checked) != 0) s |= ButtonState.Checked;
             if ((state & UIElementButtonState.MouseDown) != 0) s |= ButtonState.Pushed;
