@@ -64,7 +64,11 @@ Friend Class frmEditTab
 
             ' Reparents this borderless form under the project manager's tab container so it draws
             ' inside the docked tab rather than as a top-level window.
-            SetParent(Me.Handle.ToInt32(), m_espProjectManager.PMTabs.HWND)
+            Try
+                SetParent(Me.Handle.ToInt32(), m_espProjectManager.PMTabs.HWND)
+            Catch ex As EntryPointNotFoundException
+                ' Without user32 (Mono) the host puts the window on its tab itself.
+            End Try
 
         Catch ex As Exception
             ' On failure the constructor stops here, so no editor is created and the project

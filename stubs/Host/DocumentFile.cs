@@ -58,7 +58,7 @@ namespace CamHost
                 root.Add(CadFile(f));
             var lathe = Props(new XElement("LatheMachineSetup"), d.HostLatheMachineSetup, d);
             foreach (HostTurret t in d.HostLatheMachineSetup.HostTurrets)
-                lathe.Add(Props(new XElement("Turret"), t, d, t.HostStations.ToArray().Select(s => Props(new XElement("Station"), s, d))));
+                lathe.Add(Props(new XElement("Turret"), t, d, t.HostStations.ToArray().Select(s => Props(new XElement("Station"), s, d)), CustomTurretFile.Element(t)));
             lathe.Add(d.HostLatheMachineSetup.HostSpindles.ToArray().Select(s => Props(new XElement("Spindle"), s, d)));
             lathe.Add(d.HostLatheMachineSetup.HostHeads.ToArray().Select(h => Props(new XElement("Head"), h, d)));
             root.Add(lathe);
@@ -305,7 +305,7 @@ namespace CamHost
                 var f = Props(e, new HostCadFeature());
                 Properties(e.Element("CustomProperties"), f.CustomProperties);
                 foreach (var c in e.Elements("Face"))
-                    f.HostFaces.AddItem(Entity(c));
+                    f.HostFaces.AddItem((EspritSolids.SolidFace)Entity(c));
                 foreach (var c in e.Elements("CadFeature"))
                     f.HostCadFeatures.Add(CadFeature(c));
                 return f;
@@ -313,7 +313,7 @@ namespace CamHost
 
             public HostSolidEntity Entity(XElement e)
             {
-                var s = new HostSolidEntity((EspritSolids.SolidEntityType)Enum.Parse(typeof(EspritSolids.SolidEntityType), (string)e.Attribute("Type")), (int)e.Attribute("Tag"));
+                var s = HostSolidEntity.Create((EspritSolids.SolidEntityType)Enum.Parse(typeof(EspritSolids.SolidEntityType), (string)e.Attribute("Type")), (int)e.Attribute("Tag"));
                 return Props(e, s);
             }
         }
@@ -386,6 +386,7 @@ namespace CamHost
                 foreach (var e in lathe.Elements("Turret"))
                 {
                     var t = r.Props(e, new HostTurret());
+                    CustomTurretFile.Read(t, e.Element("CustomTurret"));
                     foreach (var s in e.Elements("Station"))
                         t.HostStations.AddItem(r.Props(s, new HostStation()));
                     setup.HostTurrets.AddItem(t);

@@ -179,7 +179,7 @@ Public Class ControlsTests
         Dim changed As Integer
         AddHandler z.AfterSelectionChanged, Sub() changed += 1
         z.BeginSelection()
-        Pick(New HostSolidEntity(EspritSolids.SolidEntityType.espSolidVertex, 7) With {.Geometry = New EspritGeometry.ComPointClass(4, 5, 6)})
+        Pick(New HostSolidVertex(7) With {.Geometry = New EspritGeometry.ComPointClass(4, 5, 6)})
         Assert.Equal(1, changed)
         Assert.Equal({4.0, 5.0, 6.0}, {z.SelectedPoint.X, z.SelectedPoint.Y, z.SelectedPoint.Z})
         Assert.Equal(6.0, z.ValidatedTextBox.NumericValue())
@@ -304,7 +304,7 @@ Public Class ControlsTests
         Dim chain = Doc.HostFeatureChains.Add(Nothing)
         chain.Name = "Outside contour"
         Dim segment = Doc.HostSegments.Add(Doc.HostPoints.Add(0, 0, 0), Doc.HostPoints.Add(1, 0, 0))
-        Dim face As New HostSolidEntity(EspritSolids.SolidEntityType.espSolidFace, 11)
+        Dim face As New HostSolidFace(11)
 
         Assert.Equal("Outside contour (" & chain.Key & ")", Utilities.GetESPRITObjectName(chain))
         Assert.Equal("Segment (" & segment.Key & ")", Utilities.GetESPRITObjectName(segment))

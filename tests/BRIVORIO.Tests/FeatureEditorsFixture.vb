@@ -78,10 +78,13 @@ Friend Class EditorHost
     ''' <summary>A solid with a body of that kind and the faces, edges or vertices of these tags.</summary>
     Public Function Solid(ByVal closed As Boolean, ByVal type As EspritSolids.SolidEntityType, ByVal ParamArray tags() As Integer) As HostSolid
         Dim s As New HostSolid(Doc) With {.IsClosed = closed}
-        Dim body As New HostSolidEntity(EspritSolids.SolidEntityType.espSolidBody, tags(0) * 10) With {.BodyType = If(closed, EspritSolids.espSolidBodyType.espSolid, EspritSolids.espSolidBodyType.espSheet)}
+        Dim body As New HostSolidBody(tags(0) * 10) With {.BodyType = If(closed, EspritSolids.espSolidBodyType.espSolid, EspritSolids.espSolidBodyType.espSheet)}
         s.SolidBody = body
         For Each t In tags
-            s.Entities.Add(New HostSolidEntity(type, t) With {.SolidBody = body, .Geometry = New EspritGeometry.ComPointClass(t, 0, 0)})
+            Dim entity As HostSolidEntity = HostSolidEntity.Create(type, t)
+            entity.SolidBody = body
+            entity.Geometry = New EspritGeometry.ComPointClass(t, 0, 0)
+            s.Entities.Add(entity)
         Next
         Return Doc.HostSolids.AddItem(s)
     End Function

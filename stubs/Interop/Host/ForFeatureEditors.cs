@@ -66,6 +66,49 @@ namespace CamHost
         }
     }
 
+    // The entities of a solid by kind: each is of the kind its interfaces say (a vertex is no face).
+    public partial class HostSolidEntity
+    {
+        public static HostSolidEntity Create(SolidEntityType type, int tag)
+        {
+            switch (type)
+            {
+                case SolidEntityType.espSolidBody: return new HostSolidBody(tag);
+                case SolidEntityType.espSolidFace: return new HostSolidFace(tag);
+                case SolidEntityType.espSolidEdge: return new HostSolidEdge(tag);
+                case SolidEntityType.espSolidVertex: return new HostSolidVertex(tag);
+                case SolidEntityType.espSolidSurface: return new HostSolidSurface(tag);
+                default: return new HostSolidEntity(type, tag);
+            }
+        }
+    }
+
+    public partial class HostSolidBody : HostSolidEntity, SolidBody
+    {
+        public HostSolidBody(int tag) : base(SolidEntityType.espSolidBody, tag) { }
+    }
+
+    public partial class HostSolidFace : HostSolidEntity, SolidFace
+    {
+        public HostSolidFace(int tag) : base(SolidEntityType.espSolidFace, tag) { }
+    }
+
+    public partial class HostSolidEdge : HostSolidEntity, SolidEdge
+    {
+        public HostSolidEdge(int tag) : base(SolidEntityType.espSolidEdge, tag) { }
+    }
+
+    public partial class HostSolidVertex : HostSolidEntity, SolidVertex
+    {
+        public HostSolidVertex(int tag) : base(SolidEntityType.espSolidVertex, tag) { }
+        EspritGeometryBase.IComPoint SolidVertex.Geometry => Geometry as EspritGeometryBase.IComPoint;
+    }
+
+    public partial class HostSolidSurface : HostSolidEntity, SolidSurface
+    {
+        public HostSolidSurface(int tag) : base(SolidEntityType.espSolidSurface, tag) { }
+    }
+
     // The kind of a solid's entity as the document file and the host's list name it.
     public static class HostSolidKinds
     {
@@ -252,7 +295,7 @@ namespace CamHost
             return o == null ? "nothing" : o.GetType().Name;
         }
 
-        private static string Count(int n, string what) => n + " " + what + (n == 1 ? "" : "s");
+        private static string Count(int n, string what) => n + " " + (n == 1 ? what : what == "vertex" ? "vertices" : what + "s");
 
         // The surface made when no error fault was reported.
         private IGraphicObject Knit(ComFaultsClass faults, string mode, object[] faces, object[] vertices, params object[] more)

@@ -186,8 +186,9 @@ namespace CamHost
         }
     }
 
-    // An entity of a solid model; its kind says which it is.
-    public partial class HostSolidEntity : SolidBody, SolidFace, SolidEdge, SolidVertex, SolidSurface
+    // An entity of a solid model; its kind says which it is (a body, face, edge, vertex or surface
+    // is an object of that kind's class: HostSolidEntity.Create).
+    public partial class HostSolidEntity : SolidEntity
     {
         public HostSolidEntity(SolidEntityType type, int tag)
         {
@@ -205,7 +206,6 @@ namespace CamHost
         public SolidSurface SolidSurface { get; set; }
         public SolidSurfaceType SurfaceType { get; set; }
         public object Geometry { get; set; }
-        EspritGeometryBase.IComPoint SolidVertex.Geometry => Geometry as EspritGeometryBase.IComPoint;
 
         // A cylinder of radius R about Z: the point at angle U and height V.
         public Array Evaluate(double U, double V)
