@@ -81,6 +81,8 @@ Public Class AdvanceNcCodeFrm
             _previewBinding = New Windows.Forms.Binding("Text", _ncoi, "NcFileFullName")
             _previewBinding.ControlUpdateMode = Windows.Forms.ControlUpdateMode.OnPropertyChanged
             lblPreviewValue.DataBindings.Add(_previewBinding)
+            AddHandler _ncoi.PropertyChanged, Sub(sender, e) UpdateLabelValue()
+            AddHandler _ncoi.PostsList.ListChanged, Sub(sender, e) UpdateLabelValue()
         End If 'If _ncoi IsNot Nothing Then
     End Sub
 
@@ -380,7 +382,13 @@ Public Class AdvanceNcCodeFrm
         ContextMenuStripNCFile.Show(btnNcFileName, New Point(btnNcFileName.Width, 0))
     End Sub
 
+    ''' <summary>
+    ''' Reads the preview again: Mono's bindings don't follow a plain object's PropertyChanged, and
+    ''' the posts (the post name keyword) raise none.
+    ''' </summary>
     Private Sub UpdateLabelValue()
-
+        If _previewBinding IsNot Nothing AndAlso Not Me.IsDisposed Then
+            _previewBinding.ReadValue()
+        End If
     End Sub
 End Class
