@@ -264,6 +264,15 @@ Partial Friend Class OpGrid
         AddInApp.Settings.Zoom = Percent
     End Sub
 
+    ''' <summary>
+    ''' The cells' menu is the grid's context menu; over a column header the header's menu, which
+    ''' MouseUp opens, stands instead.
+    ''' </summary>
+    Private Sub ContextMenuStripCells_OpeningOverHeader(ByVal sender As Object, ByVal e As CancelEventArgs) Handles ContextMenuStripCells.Opening
+        Dim Element As UIElement = Grid.DisplayLayout.UIElement.ElementFromPoint(Grid.PointToClient(Cursor.Position))
+        If Element IsNot Nothing AndAlso Element.GetAncestor(GetType(HeaderUIElement)) IsNot Nothing Then e.Cancel = True
+    End Sub
+
     Private Sub ShowOptions()
         Dim OptionDlg As New FrmOptions
         If OptionDlg.ShowDialog(Me) = DialogResult.OK Then

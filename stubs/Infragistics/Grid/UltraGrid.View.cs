@@ -549,7 +549,8 @@ namespace Infragistics.Win.UltraWinGrid
 
         private void OnViewSelectionChanged()
         {
-            if (changingSelection || programmatic) return;
+            // A grid being disposed clears its view's selection; that is no change of the user's.
+            if (changingSelection || programmatic || Disposing || IsDisposed) return;
             var newRows = new List<UltraGridRow>();
             var newCells = new List<UltraGridCell>();
             foreach (DataGridViewRow r in view.SelectedRows)
