@@ -360,9 +360,9 @@ Friend Class CustomizeAddin
         Dim mResult As DialogResult
 
         Try
-            Settings.FormLeft = Left
-            Settings.FormTop = Top
-            Settings.Save()
+            GeneralModule.Settings.FormLeft = Left
+            GeneralModule.Settings.FormTop = Top
+            GeneralModule.Settings.Save()
             'update
             If NeedtoRestartTB = True Then
                 mResult = MessageBox.Show(LoadToolBar.Strings("IDS_7"), Me.Text, MessageBoxButtons.YesNo)
@@ -390,8 +390,8 @@ Friend Class CustomizeAddin
 
         Try
             Call UpdateReference()
-            Me.Top = Settings.FormTop
-            Me.Left = Settings.FormLeft
+            Me.Top = GeneralModule.Settings.FormTop
+            Me.Left = GeneralModule.Settings.FormLeft
 
             ComboMachineMode.Items.Add(LoadToolBar.Strings("IDS_2"))
             ComboMachineMode.Items.Add(LoadToolBar.Strings("IDS_4"))
@@ -839,12 +839,14 @@ Friend Class CustomizeAddin
     End Sub
 
     ''' <summary>
-    ''' FakeExit is the form's CancelButton, so Esc also lands here. Dispose raises Disposed, which
-    ''' saves the position and asks about pending changes.
+    ''' FakeExit is the form's CancelButton, so Esc also lands here. It ends the dialog; the
+    ''' command that showed it then disposes it, which raises Disposed, which saves the position and
+    ''' asks about pending changes. (Disposing the window inside its own modal loop takes the host's
+    ''' main window down under Mono.)
     ''' </summary>
     Private Sub FakeExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FakeExit.Click
         Try
-            Me.Dispose()
+            Me.Close()
 
         Catch ex As Exception
 

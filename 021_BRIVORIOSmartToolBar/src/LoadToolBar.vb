@@ -40,6 +40,80 @@ Partial Public Class LoadToolBar
     Public Sub OnAddInsUpdate(ByRef custom As System.Array) Implements AddInDesignerObjects.IDTExtensibility2.OnAddInsUpdate
     End Sub
 
+    ''' <summary>
+    ''' The host connects the add-in: it keeps the application, its command registry and cookie,
+    ''' the add-in's folder (where ToolBarAddin.ini lies) and strings, follows the host's events,
+    ''' registers the commands, adds the View menu entry and builds the toolbar.
+    ''' </summary>
+    Public Sub OnConnection(ByVal Application As Object, ByVal ConnectMode As AddInDesignerObjects.ext_ConnectMode, ByVal AddInInst As Object, ByRef custom As System.Array) Implements AddInDesignerObjects.IDTExtensibility2.OnConnection
+        EspritApp = CType(Application, Esprit.Application)
+        MyAddIn = EspritApp.AddIn
+        MyCookie = MyAddIn.GetCookie()
+        MainPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\"
+        Strings = New IxriRia.ResourceHelper(IxriRia.ResourceHelper.CultureSource.CurrentBrivorioCulture, "Resources")
+        FirstInit = True
+        LastMachineMode = CType(-1, espMachiningType)
+
+        AddHandler MyAddIn.OnCommand, AddressOf OnCommand
+        AddHandler MyAddIn.OnCommandUI, AddressOf OnCommandUI
+        AddHandler EspritApp.AfterDocumentOpen, AddressOf EspritApp_AfterDocumentOpen
+        AddHandler EspritApp.AfterNewDocumentOpen, AddressOf EspritApp_AfterNewDocumentOpen
+        AddHandler EspritApp.AfterTemplateOpen, AddressOf EspritApp_AfterTemplateOpen
+        AddHandler EspritApp.BeforeQuit, AddressOf EspritApp_BeforeQuit
+        NewDoc()
+
+        CreateToolBarStructure()
+        AddMenuItems()
+        CreateToolBar(ToolbarItem, False)
+    End Sub
+
+    ''' <summary>
+    ''' The host disconnects the add-in: the layout is kept, the events, the menu entry, the
+    ''' commands and the add-in's own toolbar go.
+    ''' </summary>
+    Public Sub OnDisconnection(ByVal RemoveMode As AddInDesignerObjects.ext_DisconnectMode, ByRef custom As System.Array) Implements AddInDesignerObjects.IDTExtensibility2.OnDisconnection
+        Try
+            UpdateReference()
+            SaveEspritToolbar(EspritApp.ToolBars(TBreference))
+        Catch ex As Exception
+        End Try
+        KillDoc()
+        RemoveHandler MyAddIn.OnCommand, AddressOf OnCommand
+        RemoveHandler MyAddIn.OnCommandUI, AddressOf OnCommandUI
+        RemoveHandler EspritApp.AfterDocumentOpen, AddressOf EspritApp_AfterDocumentOpen
+        RemoveHandler EspritApp.AfterNewDocumentOpen, AddressOf EspritApp_AfterNewDocumentOpen
+        RemoveHandler EspritApp.AfterTemplateOpen, AddressOf EspritApp_AfterTemplateOpen
+        RemoveHandler EspritApp.BeforeQuit, AddressOf EspritApp_BeforeQuit
+        CleanMenu()
+        For Each Command As Integer In MyCommand
+            If Command <> 0 Then MyAddIn.DeleteCommand(Command)
+        Next
+        If TBreference > NbExistingEspToolBar Then
+            Try
+                EspritApp.ToolBars.Remove(TBreference)
+            Catch ex As Exception
+            End Try
+        End If
+        Me.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Follows the active document: its machining-mode changes and its closing.
+    ''' </summary>
+    Private Sub NewDoc()
+        mDocument = EspritApp.Document
+        If mDocument Is Nothing Then Exit Sub
+        AddHandler mDocument.OnMachineModeChange, AddressOf OnMachineModeChange
+        AddHandler mDocument.BeforeDocumentClose, AddressOf BeforeDocumentClose
+    End Sub
+
+    Private Sub KillDoc()
+        If mDocument Is Nothing Then Exit Sub
+        RemoveHandler mDocument.OnMachineModeChange, AddressOf OnMachineModeChange
+        RemoveHandler mDocument.BeforeDocumentClose, AddressOf BeforeDocumentClose
+        mDocument = Nothing
+    End Sub
+
     Public Sub OnBeginShutdown(ByRef custom As System.Array) Implements AddInDesignerObjects.IDTExtensibility2.OnBeginShutdown
     End Sub
 

@@ -1,7 +1,7 @@
 // Part of the CAM host stand-in: the application's visible toolbars (the host's and those the
 // add-ins build through App.ToolBars) as tool strips under the menu. A button runs its command
 // (the add-in's OnCommand); the host asks the add-ins for each command's state as it idles.
-// Docked and floating toolbars are all shown in the one strip panel, in the collection's order.
+// Docked and floating toolbars are all shown, one under the other, by their top and left.
 using System;
 using System.Drawing;
 using System.IO;
@@ -14,7 +14,7 @@ namespace CamHost
     internal class ToolBarView
     {
         private readonly HostApplication app;
-        private readonly ToolStripPanel panel = new ToolStripPanel { Dock = DockStyle.Top };
+        private readonly Panel panel = new Panel { Dock = DockStyle.Top, AutoSize = true, AutoSizeMode = AutoSizeMode.GrowAndShrink };
         private readonly Timer timer = new Timer { Interval = 300 };
         private string shown = "";
 
@@ -34,7 +34,7 @@ namespace CamHost
             this.app = app;
         }
 
-        private HostToolBar[] Visible() => app.HostToolBars.Cast<HostToolBar>().Where(t => t.Visible).ToArray();
+        private HostToolBar[] Visible() => app.HostToolBars.Cast<HostToolBar>().Where(t => t.Visible).OrderBy(t => t.Top).ThenBy(t => t.Left).ToArray();
 
         private void Update()
         {
@@ -44,9 +44,10 @@ namespace CamHost
             {
                 shown = now;
                 panel.SuspendLayout();
-                panel.Controls.Clear();
-                foreach (var bar in bars)
-                    panel.Join(Strip(bar), panel.Rows.Length);
+                foreach (var old in panel.Controls.Cast<Control>().ToList())
+                    old.Dispose();
+                foreach (var bar in bars.AsEnumerable().Reverse())
+                    panel.Controls.Add(Strip(bar));
                 panel.ResumeLayout();
             }
             foreach (ToolStrip strip in panel.Controls)
@@ -62,7 +63,7 @@ namespace CamHost
 
         private ToolStrip Strip(HostToolBar bar)
         {
-            var strip = new ToolStrip { Name = bar.Name, GripStyle = ToolStripGripStyle.Visible };
+            var strip = new ToolStrip { Name = bar.Name, Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Visible };
             strip.Items.Add(new ToolStripLabel(bar.Name + ":") { ForeColor = SystemColors.GrayText });
             foreach (HostToolBarControl c in bar)
             {

@@ -200,9 +200,10 @@ namespace CamHost
             var item = new HostMenuItem { Type = Type, Caption = Caption, CommandID = CommandID };
             if (Type == espMenuItemType.espMenuPopup)
                 item.HostSubMenu = new HostMenu { Caption = Caption };
-            int i = Index == null || Index == System.Type.Missing ? 0 : Convert.ToInt32(Index);
-            if (i >= 1 && i <= Count)
-                Insert(i, item);
+            // Index: the position (from 0) the item goes before; without one it goes last.
+            int i = Index == null || Index == System.Type.Missing ? -1 : Convert.ToInt32(Index);
+            if (i >= 0 && i < Count)
+                Insert(i + 1, item);
             else
                 AddItem(item);
             return item;
