@@ -27,6 +27,7 @@ Public Class AddInApplication
         System.Windows.Forms.Application.EnableVisualStyles()
         System.Windows.Forms.Application.DoEvents()
         m_AutoSave = New AutoSave()
+        m_AutoSave.Initialize()
     End Sub
 
     Public ReadOnly Property AutoSave As AutoSave

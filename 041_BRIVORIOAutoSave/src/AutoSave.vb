@@ -31,6 +31,12 @@ Public Class AutoSave
     End Sub
     Friend Sub Initialize()
         m_CommandCount = 0
+        ' The backups follow the host's commands and the saves of the active document.
+        RemoveHandler Commands.AddInApp.espApplication.AfterCommandRun, AddressOf App_AfterCommandRun
+        AddHandler Commands.AddInApp.espApplication.AfterCommandRun, AddressOf App_AfterCommandRun
+        If m_Doc IsNot Nothing Then RemoveHandler m_Doc.AfterDocumentSave, AddressOf Doc_AfterDocumentSave
+        m_Doc = Commands.AddInApp.espApplication.Document
+        AddHandler m_Doc.AfterDocumentSave, AddressOf Doc_AfterDocumentSave
         If System.IO.File.Exists(Commands.AddInApp.espApplication.Document.FileName) Then
             m_FileName = Commands.AddInApp.espApplication.Document.FileName
         Else
@@ -278,6 +284,11 @@ NextFile:
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If m_Timer IsNot Nothing Then m_Timer.Dispose()
+                If m_Doc IsNot Nothing Then
+                    RemoveHandler m_Doc.AfterDocumentSave, AddressOf Doc_AfterDocumentSave
+                    RemoveHandler Commands.AddInApp.espApplication.AfterCommandRun, AddressOf App_AfterCommandRun
+                End If
             End If
         End If
         Me.disposedValue = True
