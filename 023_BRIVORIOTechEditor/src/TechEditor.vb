@@ -148,9 +148,9 @@ Public Class Commands
 
         Dim bOverride As Boolean = False
         Dim ExitCode As Integer = 0
-        Dim t As ITechnologyUtilityFireEvent = Nothing
+        Dim t As ValvaFen.TechnologyUtility = Nothing
         Try
-            t = CType(Me.TechHandler.TechUtils, ITechnologyUtilityFireEvent)
+            t = Me.TechHandler.TechUtils
         Catch ex As Exception
 
         End Try

@@ -58,7 +58,11 @@ Friend Class frmTechPage
             m_Tabwidth = m_espProjectManager.Width()
             m_espProjectManagerTab = m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, oTechHandler.EditTechnology.Name, m_TabIcon.Handle, "400*Krunchy")
             ' Handle setzen
-            SetParent(Me.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+            Try
+                SetParent(Me.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+            Catch ex As EntryPointNotFoundException
+                ' Without user32 (Mono) the host puts the window on its tab itself.
+            End Try
         Else
             Me.FormBorderStyle = FormBorderStyle.Sizable
             Me.MaximizeBox = False

@@ -16,7 +16,7 @@ using AddInDesignerObjects;
 
 namespace CamHost
 {
-    public class AddIns
+    public partial class AddIns
     {
         private readonly HostApplication app;
         private object current;
@@ -152,6 +152,10 @@ namespace CamHost
                 return app;
             if (token == "Document")
                 return app.HostDocument;
+            if (token == "NCOutputs")
+                return app.HostDocument.MachineNCOutputs;
+            if (token.StartsWith("App.") || token.StartsWith("Document."))
+                return PathArg(token);
             if (token == "Nothing" || token == "null")
                 return null;
             return token.Length >= 2 && token[0] == '"' && token[token.Length - 1] == '"' ? token.Substring(1, token.Length - 2) : token;

@@ -178,6 +178,8 @@ namespace CamHost
             d.HostGroup.OnChanged += ScheduleList;
             d.OnRefresh += (t, hint) => ScheduleList();
             d.OnActiveSelectionSetChanged += () => Ui(() => ShowPrompt(d));
+            // The list stands in for the document's graphics window.
+            d.Windows = new HostWindows(list.Handle.ToInt32());
         }
 
         private void AddTab(HostPMTab tab)

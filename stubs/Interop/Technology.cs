@@ -27,24 +27,40 @@ namespace ValvaFen
 
         public int ClCode { get; }
         public string Name { get; set; }
-        public string Caption { get; set; }
+        public string Caption { get => caption; set => Set(ref caption, value, 64); }
         public espTechnologyCodeType TechnologyCodeType { get; set; }
-        public string Expression { get; set; } = "";
-        public espTechItemSourceType Source { get; set; }
-        public bool Hidden { get; set; }
-        public bool Locked { get; set; }
+        public string Expression { get => expression; set => Set(ref expression, value, 128); }
+        public espTechItemSourceType Source { get => source; set => Set(ref source, value, 16); }
+        public bool Hidden { get => hidden; set => Set(ref hidden, value, 2); }
+        public bool Locked { get => locked; set => Set(ref locked, value, 1); }
         public bool InternalLocked { get; set; }
         public bool LockValue { get; set; }
         public bool Modified { get; set; }
         public bool HasUnit { get; set; }
         public bool UserAdded { get; set; }
         public int Flag { get; set; }
-        public int Background { get; set; }
-        public int Foreground { get; set; }
+        // A parameter nobody coloured shows as the host's page shows it: black on white.
+        public int Background { get => background; set => Set(ref background, value, 4); }
+        public int Foreground { get => foreground; set => Set(ref foreground, value, 8); }
+
+        private string caption, expression = "";
+        private espTechItemSourceType source;
+        private bool hidden, locked;
+        private int background = 0xFFFFFF, foreground;
+
+        // A change of what the page shows raises the parameter's OnUpdate with its flag (locked 1,
+        // hidden 2, back colour 4, fore colour 8, source 16, value 32, caption 64, expression 128).
+        private void Set<T>(ref T field, T value, int flag)
+        {
+            if (Equals(field, value))
+                return;
+            field = value;
+            OnUpdate?.Invoke(flag);
+        }
         internal List<string> ComboStrings { get; } = new List<string>();
 
         // Setting a value converts it to the parameter's type, marks it modified and raises the
-        // parameter's and its technology's OnModify.
+        // parameter's and its technology's OnModify, then the parameter's OnUpdate.
         public object Value
         {
             get => value;
@@ -54,6 +70,7 @@ namespace ValvaFen
                 Modified = true;
                 OnModify?.Invoke();
                 Technology?.RaiseModify(ClCode);
+                OnUpdate?.Invoke(32);
             }
         }
 
