@@ -378,6 +378,7 @@ namespace CamHost
             }
             foreach (var e in root.Elements("CadFile"))
                 d.HostCadFiles.AddItem(r.CadFile(e));
+            CadFileLinks.Join(d);
 
             var lathe = root.Element("LatheMachineSetup");
             if (lathe != null)

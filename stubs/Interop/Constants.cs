@@ -71,7 +71,7 @@ namespace EspritConstants
     public enum cyberioItemMenuCommand { cyberioItemReset = 0, cyberioItemResetSystem = 1, cyberioItemSaveAsCYBERIODefault = 2, cyberioItemSaveAsCYBERIOStep = 3, espCYBERIOCancel = 4, espCYBERIOCleanItem = 5, espCYBERIOItemMenuCmdClear = 6, espCYBERIOItemMenuCmdSetOriginal = 7 }
     public enum cyberioPageMenuCommand { cyberioResetOnCutOff = 0, cyberioResetOnCutOffToSystemDefault = 1, cyberioSaveAsCYBERIODefault = 2, cyberioSaveAsCYBERIOStep = 3, espCYBERIOPageMenuCmdClear = 4, espCYBERIOPageMenuCmdSetOriginal = 5, espPageCancel = 6, espPageCleanAll = 7 }
     public enum espAppOptions { espAppOptionEDMKBMAdmin = 0 }
-    public enum espCadFileStatus { espCadFileStatusUnchanged = 0 }
+    public enum espCadFileStatus { espCadFileStatusUnchanged = 1 }
     public enum espCommands { espCmdCancel = 0, espCmdContourMove = 1, espCmdContourOnly = 2, espCmdDrawColorSelected = 3, espCmdImportAcisSatFile = 4, espCmdImportDXFFile = 5, espCmdImportIgesFile = 6, espCmdImportStlFile = 7, espCmdNCOptimization = 8, espCmdOperationAdd = 9, espCmdPolyline = 10, espCmdSelectLines = 11, espCmdSketchMode = 12, espCommandSelect = 13 }
     public enum espCoordinateSystem { espMachine = 0, espWorkCoordinate = 1 }
     public enum espCurveFromSurfaceType { espSurfaceEdgeCurves = 0 }

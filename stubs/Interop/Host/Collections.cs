@@ -344,6 +344,8 @@ namespace CamHost
         public override CadFile AddItem(CadFile item)
         {
             base.AddItem(item);
+            if (item is HostCadFile file)
+                Joined(file);
             OnCreate?.Invoke(item);
             return item;
         }

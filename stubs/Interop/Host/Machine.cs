@@ -122,12 +122,18 @@ namespace CamHost
 
         public void Update()
         {
-            Status = 0;
+            if (Collection != null)
+                Collection.Updated(this);
+            else
+                Status = espCadFileStatus.espCadFileStatusUnchanged;
         }
 
         public void Restore()
         {
-            Status = 0;
+            if (Collection != null)
+                Collection.Restored(this);
+            else
+                Status = espCadFileStatus.espCadFileStatusUnchanged;
         }
     }
 

@@ -420,8 +420,6 @@ namespace CamHost
     public partial class HostWorkCoordinate
     {
         public void Save(string File) => throw new NotSupportedException("IWorkCoordinate.Save is not done by the CAM host stand-in.");
-        public global::Esprit.ESPPLANE get_WorkPlane() => throw new NotSupportedException("IWorkCoordinate.get_WorkPlane is not done by the CAM host stand-in.");
-        public void set_WorkPlane(ref global::Esprit.ESPPLANE pVal) => throw new NotSupportedException("IWorkCoordinate.set_WorkPlane is not done by the CAM host stand-in.");
     }
 
     public partial class HostWorkCoordinates
