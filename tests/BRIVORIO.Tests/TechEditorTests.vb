@@ -1,0 +1,142 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports BRIVORIO.TechEditor
+Imports BRIVORIO.TechEditor.TechControls
+Imports CamHost
+Imports EspritConstants
+Imports Microsoft.Win32
+Imports Xunit
+
+''' <summary>
+''' The technology editor (023) as the host joins it: the host stand-in's application opens the
+''' sample document (stubs/Host/Samples/techeditor.xml) and calls Commands.EditTech and the other
+''' entries on its operations' and tools' technologies; the pages are built from the layouts under
+''' bin/Data/Technology/TechPageGUI and run 025's rules; the knowledge base is the SQL Server
+''' stand-in's.
+''' </summary>
+Friend Class TechEditorHost
+    Implements IDisposable
+
+    Public ReadOnly App As New HostApplication()
+    Public ReadOnly Cmds As New Commands()
+    Public ReadOnly Exits As New List(Of TechPageExitEventArgs)
+    Public ReadOnly UserFolder As String = Path.Combine(Path.GetTempPath(), "techeditor-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_Dialogs As Dialogs
+    Private ReadOnly m_Tabs As New List(Of Form)
+
+    ''' <param name="OnWindow">What the user does in a dialog window the editor shows.</param>
+    Public Sub New(Optional ByVal OnWindow As Action(Of Form) = Nothing, Optional ByVal Answer As DialogResult = DialogResult.OK)
+        KnowledgeBase.Ensure()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\D.P.Technology\esprit\ExtensionSettings\EspritTechEditor", False)
+        Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        Directory.CreateDirectory(UserFolder)
+        Registry.CurrentUser.CreateSubKey("SOFTWARE\D.P.Technology\esprit\esprit").SetValue("TechnologyFolder", UserFolder)
+        m_Dialogs = New Dialogs(Answer, OnWindow)
+        ' The host puts the window of a new tab on its tab area and shows it.
+        AddHandler App.HostProjectManager.HostPMTabs.TabAdded,
+            Sub(t)
+                Dim f As Form = CType(Control.FromHandle(New IntPtr(t.HWND)), Form)
+                m_Tabs.Add(f)
+                f.Show()
+            End Sub
+        DocumentFile.Attach(App)
+        App.Open(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.xml")), Type.Missing)
+        AddHandler Cmds.OnTechPageExit, Sub(s, e) Exits.Add(CType(e, TechPageExitEventArgs))
+    End Sub
+
+    Public ReadOnly Property Doc As HostDocument
+        Get
+            Return App.HostDocument
+        End Get
+    End Property
+
+    ''' <summary>The technology of the document's operation of that key.</summary>
+    Public Function Op(ByVal key As String) As ValvaFen.Technology
+        Return CType(CType(Doc.Operations(key), Esprit.Operation).Technology, ValvaFen.Technology)
+    End Function
+
+    Public Function Tool(ByVal id As String) As ValvaFen.Technology
+        Return CType(Doc.Tools(id), ValvaFen.Technology)
+    End Function
+
+    ''' <summary>The window on the project manager's tab of that caption, or Nothing.</summary>
+    Public Function Tab(ByVal caption As String) As Form
+        For Each t As HostPMTab In App.HostProjectManager.HostPMTabs
+            If t.Caption = caption Then Return CType(Control.FromHandle(New IntPtr(t.HWND)), Form)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The page control of the parameter of that CL code on the open page.</summary>
+    Public Function Item(ByVal clCode As Integer) As BaseTechParameterControl
+        For Each c As BaseTechParameterControl In Cmds.TechHandler.TechUserControls
+            If c.Parameter1 IsNot Nothing AndAlso c.Parameter1.ClCode = clCode Then Return c
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The message boxes shown so far ("title|text").</summary>
+    Public ReadOnly Property Shown As List(Of String)
+        Get
+            Return m_Dialogs.Shown
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Dialogs.Dispose()
+        For Each f In m_Tabs
+            If Not f.IsDisposed Then f.Dispose()
+        Next
+        App.Quit()
+        Registry.CurrentUser.DeleteSubKey("SOFTWARE\D.P.Technology\esprit\esprit", False)
+        If Directory.Exists(UserFolder) Then Directory.Delete(UserFolder, True)
+    End Sub
+End Class
+
+<Collection("Registry")>
+Public Class TechEditorTests
+    Implements IDisposable
+
+    Private ReadOnly H As New TechEditorHost()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        H.Dispose()
+    End Sub
+
+#Region "J023.1 Edit technology in tab or dialog"
+
+    <Fact>
+    Public Sub OperationPageInTheTabRunsTheRulesAndKeepsTheValuesOnOK()
+        Dim tech = H.Op("19")
+        H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
+        Dim tab = H.Tab("Contour 1")
+        Assert.NotNull(tab)
+        ' One control per layout item, tabs for the groups: no compensation hides the first offset.
+        Assert.Equal("Contour 1", CType(H.Item(613), TechParameterText).CustomTextBox1.Text)
+        Assert.True(tech("225").Hidden)
+        Assert.False(H.Item(225).Visible)
+        ' The user switches the compensation on: 025's rule shows the offset, half the tool's 10.
+        CType(H.Item(245), TechParameterEnum).ParameterEnumComboBox1.SetValue(1)
+        Assert.Equal(1, tech("245").Value)
+        Assert.False(tech("225").Hidden)
+        Assert.Equal(5.0, tech("225").Value)
+        Assert.Equal("5.000000", CType(H.Item(225), TechParameterText).CustomTextBox1.Text)
+        H.Cmds.TechHandler.TechPage.OK()
+        Dim e = H.Exits.Single()
+        Assert.Equal(TechPageExitEventArgs.DlgExitCode.OK, e.ExitCode)
+        Assert.Same(tech, e.Technology)
+        Assert.Null(H.Tab("Contour 1"))
+        Assert.Equal(1, H.Op("19")("245").Value)
+    End Sub
+
+    <Fact>
+    Public Sub MissingPageLayoutIsReportedWithItsFile()
+        Dim tech = CType(H.Doc.TechnologyUtility, ValvaFen.TechnologyUtility).CreateTechnology(espTechnologyType.espTechMillFace, espUnitType.espMetric)
+        Dim ex = Assert.Throws(Of FileNotFoundException)(Sub() H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1))
+        Assert.Contains("espTechMillFace_273.xml", ex.Message)
+        Assert.Null(H.Tab("espTechMillFace"))
+    End Sub
+
+#End Region
+
+End Class
