@@ -75,9 +75,13 @@ Friend Class frmTechPage
             Me.AutoSize = True
             ' The COM picture is converted to a Bitmap and then to an Icon handle for the dialog's
             ' title bar.
-            Dim tab_icon_bm = New Bitmap(IxriRia.Imaging.IpictureIcontoImage(m_TabIcon))
-            Dim sIcon = System.Drawing.Icon.FromHandle(tab_icon_bm.GetHicon)
-            Me.Icon = sIcon
+            ' A picture whose handle cannot be read (a 64-bit handle under Mono) leaves the default icon.
+            Dim tab_icon_image = IxriRia.Imaging.IpictureIcontoImage(m_TabIcon)
+            If tab_icon_image IsNot Nothing Then
+                Dim tab_icon_bm = New Bitmap(tab_icon_image)
+                Dim sIcon = System.Drawing.Icon.FromHandle(tab_icon_bm.GetHicon)
+                Me.Icon = sIcon
+            End If
         End If
         m_TechPage = CType(oTechHandler.GetTechPage(True, True, True), BRIVORIO.TechEditor.TechControls.TechPage)
         ' Kept in update mode until after the caption alignment and DoDefaults below, which end

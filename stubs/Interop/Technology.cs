@@ -257,6 +257,9 @@ namespace ValvaFen
         public void CopyTo(ITechnology Destination, bool WithEvents)
         {
             var d = (TechnologyClass)Destination;
+            // A technology copied onto itself stays as it is.
+            if (ReferenceEquals(d, this))
+                return;
             d.TechnologyType = TechnologyType;
             d.Unit = Unit;
             d.Name = Name;

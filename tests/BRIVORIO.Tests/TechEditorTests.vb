@@ -95,46 +95,93 @@ End Class
 
 <Collection("Registry")>
 Public Class TechEditorTests
-    Implements IDisposable
-
-    Private ReadOnly H As New TechEditorHost()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        H.Dispose()
-    End Sub
 
 #Region "J023.1 Edit technology in tab or dialog"
 
     <Fact>
     Public Sub OperationPageInTheTabRunsTheRulesAndKeepsTheValuesOnOK()
-        Dim tech = H.Op("19")
-        H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
-        Dim tab = H.Tab("Contour 1")
-        Assert.NotNull(tab)
-        ' One control per layout item, tabs for the groups: no compensation hides the first offset.
-        Assert.Equal("Contour 1", CType(H.Item(613), TechParameterText).CustomTextBox1.Text)
-        Assert.True(tech("225").Hidden)
-        Assert.False(H.Item(225).Visible)
-        ' The user switches the compensation on: 025's rule shows the offset, half the tool's 10.
-        CType(H.Item(245), TechParameterEnum).ParameterEnumComboBox1.SetValue(1)
-        Assert.Equal(1, tech("245").Value)
-        Assert.False(tech("225").Hidden)
-        Assert.Equal(5.0, tech("225").Value)
-        Assert.Equal("5.000000", CType(H.Item(225), TechParameterText).CustomTextBox1.Text)
-        H.Cmds.TechHandler.TechPage.OK()
-        Dim e = H.Exits.Single()
-        Assert.Equal(TechPageExitEventArgs.DlgExitCode.OK, e.ExitCode)
-        Assert.Same(tech, e.Technology)
-        Assert.Null(H.Tab("Contour 1"))
-        Assert.Equal(1, H.Op("19")("245").Value)
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("19")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
+            Assert.NotNull(H.Tab("Contour 1"))
+            ' One control per layout item: no compensation hides the first offset.
+            Assert.Equal("Contour 1", CType(H.Item(613), TechParameterText).CustomTextBox1.Text)
+            Assert.True(tech("225").Hidden)
+            Assert.False(H.Item(225).Visible)
+            ' The user switches the compensation on: 025's rule shows the offset, half the tool's 10.
+            CType(H.Item(245), TechParameterEnum).ParameterEnumComboBox1.SetValue(1)
+            Assert.Equal(1, tech("245").Value)
+            Assert.False(tech("225").Hidden)
+            Assert.Equal(5.0, tech("225").Value)
+            Assert.Equal("5.000000", CType(H.Item(225), TechParameterText).CustomTextBox1.Text)
+            H.Cmds.TechHandler.TechPage.OK()
+            Dim e = H.Exits.Single()
+            Assert.Equal(TechPageExitEventArgs.DlgExitCode.OK, e.ExitCode)
+            Assert.Same(tech, e.Technology)
+            Assert.Null(H.Tab("Contour 1"))
+            Assert.Equal(1, H.Op("19")("245").Value)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub MissingPageLayoutIsReportedWithItsFile()
-        Dim tech = CType(H.Doc.TechnologyUtility, ValvaFen.TechnologyUtility).CreateTechnology(espTechnologyType.espTechMillFace, espUnitType.espMetric)
-        Dim ex = Assert.Throws(Of FileNotFoundException)(Sub() H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1))
-        Assert.Contains("espTechMillFace_273.xml", ex.Message)
-        Assert.Null(H.Tab("espTechMillFace"))
+    Public Sub ToolPageAsADialogChangesTheToolOnOK()
+        Dim H As TechEditorHost = Nothing
+        H = New TechEditorHost(
+            Sub(f)
+                If Not TypeOf f Is frmTechPage Then Return
+                Dim diameter = CType(H.Item(103), TechParameterText).CustomTextBox1
+                diameter.Text = "12"
+                diameter.ValidateText()
+                CType(f, frmTechPage).TechPage.OK()
+            End Sub)
+        Using H
+            Dim tool = H.Tool("EM10")
+            H.Cmds.EditTechModal(H.App, Nothing, tool, 0, espTechEditType.espTechEdit, True, -1)
+            Assert.Equal(12.0, tool("103").Value)
+            ' No exit event in modal use; the dialog's bounds are kept for the next time.
+            Assert.Empty(H.Exits)
+            Assert.NotNull(Registry.CurrentUser.OpenSubKey("Software\D.P.Technology\esprit\ExtensionSettings\EspritTechEditor").GetValue("Width"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelClosesThePageWithTheCancelCode()
+        Using H As New TechEditorHost()
+            H.Cmds.EditTech(H.App, Nothing, H.Op("20"), espTechEditType.espTechEdit, True, 2)
+            Assert.NotNull(H.Tab("Drill holes"))
+            H.Cmds.TechHandler.TechPage.ExitDialog()
+            Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, H.Exits.Single().ExitCode)
+            Assert.Null(H.Tab("Drill holes"))
+        End Using
+    End Sub
+
+    Private Shared Sub TakeOver(ByVal Technology As Object, ByVal TechEditType As espTechEditType, ByRef Override As Boolean, ByRef ResultCode As Integer)
+        Override = True
+        ResultCode = 2
+    End Sub
+
+    <Fact>
+    Public Sub CustomEditorOfTheHostTakesOverWithoutAPage()
+        Using H As New TechEditorHost()
+            AddHandler CType(H.Doc.TechnologyUtility, ValvaFen.TechnologyUtilityClass).OnEdit, AddressOf TakeOver
+            H.Cmds.EditTech(H.App, Nothing, H.Op("19"), espTechEditType.espTechEdit, True, 1)
+            Dim e = H.Exits.Single()
+            Assert.True(e.UsedCustomEditor)
+            Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, e.ExitCode)
+            Assert.Null(H.Tab("Contour 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingTechnologyOrPageLayoutIsReported()
+        Using H As New TechEditorHost()
+            H.Cmds.EditTech(H.App, Nothing, Nothing, espTechEditType.espTechEdit, True, 1)
+            Assert.Equal({"Technology Editor|Technology is null"}, H.Shown)
+            Dim tech = CType(H.Doc.TechnologyUtility, ValvaFen.TechnologyUtility).CreateTechnology(espTechnologyType.espTechMillFace, espUnitType.espMetric)
+            Dim ex = Assert.Throws(Of FileNotFoundException)(Sub() H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1))
+            Assert.Contains("espTechMillFace_273.xml", ex.Message)
+            Assert.Empty(H.Exits)
+        End Using
     End Sub
 
 #End Region
