@@ -6,23 +6,26 @@ Imports BRIVORIO.NCEdit
 Imports Xunit
 
 ' 046: the NC code editor, started the way its start runs it and driven through its menu and
-' toolbar commands, its dialogs answered the way a user would.
+' toolbar commands, its dialogs answered the way a user would. Each test starts the editor afresh,
+' without saved settings or layouts, and ends it with all its windows and its thread.
 <Collection("Registry")>
 Public Class NCEditTests
-    Implements IDisposable, IClassFixture(Of NCEditRun)
+    Implements IDisposable
 
     Private Const Program As String = "%" & vbCrLf & "O1000" & vbCrLf & "N10 G90 G54" & vbCrLf & "N20 G00 X10. Y20." & vbCrLf & "N30 M30" & vbCrLf & "%"
     Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "ncedit-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
-        NCEditApp.Start()
+        NCEditApp.Start(clean:=True)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        NCEditApp.Start()
-        NCEditApp.Ui(Sub() NCEditApp.Main.Documents.CloseAll(), DialogResult.No)
-        Directory.Delete(Folder, True)
+        Try
+            NCEditApp.Stop()
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
     End Sub
 
     Private Function NcFile(ByVal name As String, Optional ByVal text As String = Program) As String
@@ -183,7 +186,7 @@ Public Class NCEditTests
         Assert.Equal(Program, File.ReadAllText(a & ".Bak"))
 
         Dim target As String = Directory.CreateDirectory(Path.Combine(Folder, "out")).FullName
-        NCEditApp.Main.Invoke(Sub() Globals.Settings.DefaultSendToFolder = target)
+        NCEditApp.Ui(Sub() Globals.Settings.DefaultSendToFolder = target)
         NCEditApp.Click("SendAllToFolder")
         Assert.True(File.Exists(Path.Combine(target, "a.nc")))
         Assert.True(File.Exists(Path.Combine(target, "b.nc")))
@@ -565,7 +568,6 @@ Public Class NCEditTests
         NCEditApp.Click("Exit")
         Assert.True(File.Exists(Utilities.GetCommandDefaultsFile()))
         Assert.True(File.Exists(Utilities.GetTreeDefaultsFile()))
-        NCEditApp.Start()
     End Sub
 
     <Fact>
@@ -588,21 +590,18 @@ Public Class NCEditTests
     End Sub
 End Class
 
-''' <summary>The editor runs while the tests of this class run, and is closed after the last.</summary>
-Public Class NCEditRun
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        NCEditApp.Stop()
-    End Sub
-End Class
-
 ''' <summary>
-''' The NC editor as its start runs it: StartUp.Main on a UI thread of its own, started once and
-''' again after an Exit. Ui runs an action on that thread while answering its message boxes.
+''' The NC editor as its start runs it: StartUp.Main on a UI thread of its own, started with no files
+''' named on its command line. Every wait on that thread has a time limit, so a test whose window is
+''' never answered fails instead of hanging; Stop ends the editor's windows, dialogs and thread.
 ''' </summary>
 Friend Module NCEditApp
+    Private Const LimitSeconds As Integer = 90
     Private m_Thread As Thread
+    ' A window of the UI thread that is no form: it carries the calls to that thread even while the
+    ' thread's forms are closed or disposed, up to the end of the thread.
+    Private m_Marshal As Control
+    Private ReadOnly m_Faults As New List(Of String)
 
     Friend ReadOnly Property Main As frmMain
         Get
@@ -610,34 +609,121 @@ Friend Module NCEditApp
         End Get
     End Property
 
-    ''' <summary>Starts the editor unless it runs; the boxes about the runner's own arguments are answered.</summary>
-    Sub Start()
-        If m_Thread IsNot Nothing AndAlso m_Thread.IsAlive Then
-            If Main IsNot Nothing AndAlso Not Main.IsDisposed AndAlso Main.Visible Then Return
-            m_Thread.Join(10000)
+    ''' <summary>
+    ''' Starts the editor, after any earlier one has ended; clean leaves out the settings and window
+    ''' layouts that an earlier run saved. Returns once the editor runs its own message loop.
+    ''' </summary>
+    Sub Start(Optional ByVal clean As Boolean = False)
+        [Stop]()
+        If clean Then
+            Registry.CurrentUser.DeleteSubKeyTree("Software\CallaNia\esprit\" & Application.ProductName, False)
+            File.Delete(Utilities.GetCommandDefaultsFile())
+            File.Delete(Utilities.GetTreeDefaultsFile())
         End If
         Globals.MainForm = Nothing
-        Dim startDialogs As Dialogs = Nothing
+        m_Marshal = Nothing
+        m_Faults.Clear()
         m_Thread = New Thread(Sub()
-                                  startDialogs = New Dialogs(DialogResult.OK)
-                                  StartUp.Main()
+                                  Dim marshal As New Control()
+                                  Try
+                                      If marshal.Handle = IntPtr.Zero Then Return
+                                      ' The command line names no files, as when the user starts the editor.
+                                      Dim app As Object = GetType(frmMain).Assembly.GetType("BRIVORIO.NCEdit.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing, Nothing)
+                                      GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New System.Collections.ObjectModel.ReadOnlyCollection(Of String)(New List(Of String)), Nothing)
+                                      m_Marshal = marshal
+                                      StartUp.Main()
+                                  Catch ex As Exception
+                                      Fault(ex)
+                                  Finally
+                                      DisposeWindows()
+                                      marshal.Dispose()
+                                  End Try
                               End Sub)
         m_Thread.SetApartmentState(ApartmentState.STA)
         m_Thread.IsBackground = True
+        AddHandler Application.ThreadException, AddressOf Fault
         m_Thread.Start()
-        Dim timer As PropertyInfo = GetType(frmMain).GetProperty("m_GuiTimer", BindingFlags.NonPublic Or BindingFlags.Instance)
-        WaitUntil(Function() Main IsNot Nothing AndAlso Main.IsHandleCreated AndAlso timer.GetValue(Main, Nothing) IsNot Nothing)
-        Main.Invoke(Sub()
-                        startDialogs.Dispose()
-                        Main.Documents.CloseAll()
-                    End Sub)
+        Try
+            ' Calls from here would run inside the editor's first showing of its window (Load, Shown)
+            ' until its own message loop runs; the tests begin after that.
+            Dim running As Boolean = False, asked As Boolean = False
+            WaitUntil(Function()
+                          If Not m_Thread.IsAlive Then Throw New InvalidOperationException("The editor ended while starting: " & String.Join(vbLf, m_Faults))
+                          If m_Marshal IsNot Nothing AndAlso Not asked Then
+                              asked = True
+                              m_Marshal.BeginInvoke(New MethodInvoker(Sub()
+                                                                          running = Main IsNot Nothing AndAlso Application.MessageLoop
+                                                                          asked = False
+                                                                      End Sub))
+                          End If
+                          Return running
+                      End Function)
+            Ui(Sub() Assert.True(Main.Documents.CloseAll(), "The editor's first document did not close."))
+        Catch
+            [Stop]()
+            Throw
+        End Try
     End Sub
 
-    ''' <summary>Ends the editor's message loop and its thread.</summary>
+    ''' <summary>
+    ''' Ends the editor: every window of its thread is disposed, modal dialogs included, and its message
+    ''' loops are ended (a dialog's loop takes the first quit, so it is asked again until the thread
+    ''' ends). Fails when the thread does not end or the editor raised an unhandled exception.
+    ''' </summary>
     Sub [Stop]()
-        If m_Thread Is Nothing OrElse Not m_Thread.IsAlive Then Return
-        Main.Invoke(Sub() Application.ExitThread())
-        m_Thread.Join(10000)
+        If m_Thread Is Nothing Then Return
+        Dim marshal As Control = m_Marshal
+        For round As Integer = 1 To 10
+            If m_Thread.Join(If(round = 1, 100, 3000)) Then Exit For
+            Try
+                marshal.BeginInvoke(New MethodInvoker(Sub()
+                                                          DisposeWindows()
+                                                          Quit(marshal)
+                                                      End Sub))
+            Catch ex As Exception
+                ' The thread ends while its marshalling window goes.
+            End Try
+        Next
+        Dim ended As Boolean = Not m_Thread.IsAlive
+        RemoveHandler Application.ThreadException, AddressOf Fault
+        m_Thread = Nothing
+        m_Marshal = Nothing
+        Globals.MainForm = Nothing
+        If Not ended Then Throw New TimeoutException("The editor's thread did not end.")
+        If m_Faults.Count > 0 Then Throw New InvalidOperationException("The editor raised: " & String.Join(vbLf, m_Faults))
+    End Sub
+
+    ''' <summary>Disposes the windows of the calling (UI) thread, dialogs included.</summary>
+    Private Sub DisposeWindows()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.IsHandleCreated AndAlso Not w.InvokeRequired).ToList()
+            Try
+                f.Dispose()
+            Catch ex As Exception
+                Fault(ex)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Ends the innermost message loop of the UI thread, through a window of that thread that is still
+    ''' there. Application.ExitThread does not serve: once the main window is gone, Mono posts that quit
+    ''' to the thread that first used WinForms (or to no window, and it is lost).
+    ''' </summary>
+    Private Sub Quit(ByVal marshal As Control)
+        Dim forms As Assembly = GetType(Control).Assembly
+        Dim msg As Type = forms.GetType("System.Windows.Forms.Msg")
+        Dim post As MethodInfo = forms.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, New Type() {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        post.Invoke(Nothing, New Object() {marshal.Handle, [Enum].ToObject(msg, &H12), IntPtr.Zero, IntPtr.Zero})
+    End Sub
+
+    Private Sub Fault(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
+        Fault(e.Exception)
+    End Sub
+
+    Private Sub Fault(ByVal ex As Exception)
+        SyncLock m_Faults
+            m_Faults.Add(ex.ToString())
+        End SyncLock
     End Sub
 
     Sub WaitUntil(ByVal condition As Func(Of Boolean))
@@ -648,48 +734,77 @@ Friend Module NCEditApp
         End While
     End Sub
 
+    ''' <summary>
+    ''' Runs the action on the UI thread and waits for it at most LimitSeconds; its exception is thrown
+    ''' here. Called on the UI thread, it runs at once.
+    ''' </summary>
+    Sub OnUi(ByVal action As Action)
+        If m_Marshal Is Nothing OrElse Not m_Marshal.InvokeRequired Then
+            action()
+            Return
+        End If
+        If Not m_Thread.IsAlive Then Throw New InvalidOperationException("The editor has ended: " & String.Join(vbLf, m_Faults))
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEvent(False)
+        m_Marshal.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        action()
+                                                    Catch ex As Exception
+                                                        failure = ex
+                                                    Finally
+                                                        done.Set()
+                                                    End Try
+                                                End Sub))
+        If Not done.WaitOne(TimeSpan.FromSeconds(LimitSeconds)) Then
+            Dim open As String = String.Join(", ", Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).Select(Function(f) f.GetType().Name & " """ & f.Text & """"))
+            Throw New TimeoutException("The editor did not answer within " & LimitSeconds & " s; open windows: " & open)
+        End If
+        If failure IsNot Nothing Then System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        If m_Faults.Count > 0 Then Throw New InvalidOperationException("The editor raised: " & String.Join(vbLf, m_Faults))
+    End Sub
+
     ''' <summary>Runs the action on the UI thread; returns the message boxes shown meanwhile.</summary>
     Function Ui(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal onWindow As Action(Of Form) = Nothing) As List(Of String)
         Dim shown As List(Of String) = Nothing
-        Main.Invoke(Sub()
-                        Using d As New Dialogs(answer, onWindow)
-                            shown = d.Shown
-                            action()
-                            If onWindow IsNot Nothing Then
-                                ' A window that stays open (not modal) is answered once it shows; the test's answer closes it.
-                                Dim until As Date = Date.Now.AddSeconds(20)
-                                Do
-                                    Application.DoEvents()
-                                    Thread.Sleep(20)
-                                Loop While Date.Now < until AndAlso Application.OpenForms.Cast(Of Form)().Any(
-                                    Function(f) f.Visible AndAlso Not (TypeOf f Is frmMain OrElse TypeOf f Is frmDocument))
-                            End If
-                        End Using
-                    End Sub)
+        OnUi(Sub()
+                 Using d As New Dialogs(answer, onWindow)
+                     shown = d.Shown
+                     action()
+                     If onWindow IsNot Nothing Then
+                         ' A window that stays open (not modal) is answered once it shows; the test's answer closes it.
+                         Dim until As Date = Date.Now.AddSeconds(20)
+                         Do
+                             Application.DoEvents()
+                             Thread.Sleep(20)
+                         Loop While Date.Now < until AndAlso Application.OpenForms.Cast(Of Form)().Any(
+                             Function(f) Not f.InvokeRequired AndAlso f.Visible AndAlso Not (TypeOf f Is frmMain OrElse TypeOf f Is frmDocument))
+                     End If
+                 End Using
+             End Sub)
         Return shown
     End Function
 
     ''' <summary>Clicks a menu or toolbar command as the user would, after the menus caught up with the document.</summary>
     Sub Click(ByVal key As String)
         Dim perform As MethodInfo = Main.UltraToolbarsManager1.GetType().GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Main.Invoke(Sub()
-                        Main.UpdateUI()
-                        perform.Invoke(Main.UltraToolbarsManager1, New Object() {key})
-                    End Sub)
+        OnUi(Sub()
+                 Main.UpdateUI()
+                 perform.Invoke(Main.UltraToolbarsManager1, New Object() {key})
+             End Sub)
     End Sub
 
     ''' <summary>Opens a popup menu as the user would (its contents are set up for the document), then closes it.</summary>
     Sub OpenMenu(ByVal key As String)
         Dim close As MethodInfo = Main.UltraToolbarsManager1.GetType().GetMethod("ClosePopups", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Main.Invoke(Sub()
-                        Main.UltraToolbarsManager1.ShowPopup(key)
-                        close.Invoke(Main.UltraToolbarsManager1, Nothing)
-                    End Sub)
+        OnUi(Sub()
+                 Main.UltraToolbarsManager1.ShowPopup(key)
+                 close.Invoke(Main.UltraToolbarsManager1, Nothing)
+             End Sub)
     End Sub
 
     Function ClipboardText() As String
         Dim t As String = Nothing
-        Main.Invoke(Sub() t = Clipboard.GetText())
+        OnUi(Sub() t = Clipboard.GetText())
         Return t
     End Function
 
