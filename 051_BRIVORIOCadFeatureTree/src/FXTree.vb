@@ -965,6 +965,33 @@ Partial Public Class FXTree
         m_EventSinks.Clear()
     End Sub
     Private WithEvents cd As Esprit.CadFiles
+
+    ''' <summary>
+    ''' Follows the changes of a CadFiles collection that the tree shows; each collection once.
+    ''' </summary>
+    Friend Sub AddCadFilesHandler(ByVal CFs As Esprit.CadFiles)
+        If m_EventSinks Is Nothing Then
+            m_EventSinks = New Hashtable
+        End If
+        If m_EventSinks.ContainsKey(CFs) Then
+            Exit Sub
+        End If
+        AddHandler CFs.BeforeRemove, AddressOf CadFiles_BeforeRemove
+        AddHandler CFs.AfterRemove, AddressOf CadFiles_AfterRemove
+        AddHandler CFs.BeforeUpdate, AddressOf CadFiles_BeforeUpdate
+        AddHandler CFs.AfterUpdate, AddressOf CadFiles_AfterUpdate
+        AddHandler CFs.OnModify, AddressOf CadFiles_OnModify
+        m_EventSinks.Add(CFs, CFs)
+    End Sub
+
+    Friend Sub RemoveCadFilesHandler(ByVal CFs As Esprit.CadFiles)
+        RemoveHandler CFs.BeforeRemove, AddressOf CadFiles_BeforeRemove
+        RemoveHandler CFs.AfterRemove, AddressOf CadFiles_AfterRemove
+        RemoveHandler CFs.BeforeUpdate, AddressOf CadFiles_BeforeUpdate
+        RemoveHandler CFs.AfterUpdate, AddressOf CadFiles_AfterUpdate
+        RemoveHandler CFs.OnModify, AddressOf CadFiles_OnModify
+        m_EventSinks.Remove(CFs)
+    End Sub
     Private Sub CadFiles_AfterRemove()
         RefreshCadFiles()
     End Sub

@@ -103,7 +103,9 @@ Friend Class FrmOptions
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
-        Me.Dispose()
+        ' Ends the dialog; disposing the window inside its own modal loop takes the host's main
+        ' window down under Mono.
+        Me.Close()
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click

@@ -27,6 +27,24 @@ Partial Public Class Settings
     End Sub
 
     ''' <summary>
+    ''' The defaults: white background, blue selection with white text, no parent folder nodes,
+    ''' no automatic update (every minute when it is switched on), file status read on refresh only.
+    ''' </summary>
+    Public Sub Reset()
+        BackgroundColor = Color.White
+        BackgroundColor2 = Color.White
+        SelectionBackColor = Color.FromArgb(49, 106, 197)
+        SelectionForeColor = Color.White
+        OptionsLocation = Point.Empty
+        ShowAllParentNodes = False
+        AutoUpdateSeconds = 0
+        AutoUpdateMinutes = 1
+        AutoUpdateHours = 0
+        AutoUpdate = False
+        CheckFileStatusOnOpen = False
+    End Sub
+
+    ''' <summary>
     ''' Load and Save must use the same current-user key. Changing one path without the other would
     ''' stop saved settings from being read back.
     ''' </summary>

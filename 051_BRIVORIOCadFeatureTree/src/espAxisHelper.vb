@@ -88,7 +88,7 @@ Public Class espAxisHelper
             Next
         End If
 
-        If oProps Is Nothing = False Then Runtime.InteropServices.Marshal.ReleaseComObject(oProps)
+        If oProps Is Nothing = False Then If Runtime.InteropServices.Marshal.IsComObject(oProps) Then Runtime.InteropServices.Marshal.ReleaseComObject(oProps)
     End Sub
 
     Friend Sub CreateAxis()
@@ -108,16 +108,16 @@ Public Class espAxisHelper
             Commands.AddInApp.espApplication.Document.Lines.Add(oPt2, Vector.X, _
                                                         Vector.Y, Vector.Z)
             Commands.AddInApp.espApplication.Document.Refresh()
-            Runtime.InteropServices.Marshal.ReleaseComObject(oPt2)
-            Runtime.InteropServices.Marshal.ReleaseComObject(Me.Vector)
+            If Runtime.InteropServices.Marshal.IsComObject(oPt2) Then Runtime.InteropServices.Marshal.ReleaseComObject(oPt2)
+            If Runtime.InteropServices.Marshal.IsComObject(Me.Vector) Then Runtime.InteropServices.Marshal.ReleaseComObject(Me.Vector)
 
         Else
             Dim oLine As Esprit.Segment = Commands.AddInApp.espApplication.Document.Segments.Add(oPt2, oPt1)
 
             Commands.AddInApp.espApplication.Document.Refresh()
-            Runtime.InteropServices.Marshal.ReleaseComObject(oLine)
-            Runtime.InteropServices.Marshal.ReleaseComObject(oPt2)
-            Runtime.InteropServices.Marshal.ReleaseComObject(oPt1)
+            If Runtime.InteropServices.Marshal.IsComObject(oLine) Then Runtime.InteropServices.Marshal.ReleaseComObject(oLine)
+            If Runtime.InteropServices.Marshal.IsComObject(oPt2) Then Runtime.InteropServices.Marshal.ReleaseComObject(oPt2)
+            If Runtime.InteropServices.Marshal.IsComObject(oPt1) Then Runtime.InteropServices.Marshal.ReleaseComObject(oPt1)
         End If
     End Sub
 
@@ -201,9 +201,9 @@ Public Class espAxisHelper
     Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         ' Releases the two point objects once; later calls do nothing.
         If Not Me.disposedValue Then
-            If m_StartPoint IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(m_StartPoint)
+            If m_StartPoint IsNot Nothing Then If Runtime.InteropServices.Marshal.IsComObject(m_StartPoint) Then Runtime.InteropServices.Marshal.ReleaseComObject(m_StartPoint)
 
-            If m_EndPoint IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(m_EndPoint)
+            If m_EndPoint IsNot Nothing Then If Runtime.InteropServices.Marshal.IsComObject(m_EndPoint) Then Runtime.InteropServices.Marshal.ReleaseComObject(m_EndPoint)
         End If
         Me.disposedValue = True
     End Sub

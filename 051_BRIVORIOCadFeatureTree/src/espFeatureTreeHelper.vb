@@ -93,7 +93,7 @@ Public Class espPlaneHelper : Implements IDisposable
         ' Releases only the collection; the item objects read in the loop are not released
         ' here.
         If Not oPropColl Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPropColl)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPropColl) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPropColl)
         End If
     End Sub
 
@@ -134,8 +134,8 @@ Public Class espPlaneHelper : Implements IDisposable
                 .IsView = False
                 .IsWork = True
             End With
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPerpendicular)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPerpendicular) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPerpendicular)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPlane) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
         Else
             Dim oPerpendicular As New EspritGeometry.ComVector
             oPerpendicular.SetXyz((SW_NormalVector.Y * SW_XVector.Z - SW_NormalVector.Z * SW_XVector.Y), (SW_NormalVector.Z * SW_XVector.X - SW_NormalVector.X * SW_XVector.Z), (SW_NormalVector.X * SW_XVector.Y - SW_NormalVector.Y * SW_XVector.X))
@@ -157,8 +157,8 @@ Public Class espPlaneHelper : Implements IDisposable
                 .IsView = False
                 .IsWork = True
             End With
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPerpendicular)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPerpendicular) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPerpendicular)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPlane) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
         End If
         Commands.AddInApp.espApplication.Document.Refresh()
     End Function
@@ -172,7 +172,7 @@ Public Class espPlaneHelper : Implements IDisposable
             If LCase(oPlane.Name) = LCase(Name) Then
                 Return True
             End If
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPlane) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPlane)
         Next
         Return False
     End Function
@@ -275,9 +275,9 @@ Public Class espPlaneHelper : Implements IDisposable
         ' Releases each cached COM object once; disposedValue prevents a second release on
         ' repeated calls.
         If Not Me.disposedValue Then
-            If Not m_NormalVector Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_NormalVector)
-            If Not m_OriginPoint Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_OriginPoint)
-            If Not m_XVector Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_XVector)
+            If Not m_NormalVector Is Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(m_NormalVector) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_NormalVector)
+            If Not m_OriginPoint Is Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(m_OriginPoint) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_OriginPoint)
+            If Not m_XVector Is Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(m_XVector) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_XVector)
         End If
         Me.disposedValue = True
     End Sub
@@ -320,14 +320,14 @@ Public Class espPointHelper : Implements IDisposable
         End If
 
         If Not oPropColl Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oPropColl)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oPropColl) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPropColl)
         End If
     End Sub
 
     Friend Sub CreatePoint()
         Dim oPoint As Esprit.Point = Commands.AddInApp.espApplication.Document.Points.Add(SW_OriginPoint.X, SW_OriginPoint.Y, SW_OriginPoint.Z)
         Commands.AddInApp.espApplication.Document.Refresh()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oPoint)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oPoint) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPoint)
     End Sub
     ''' <summary>
     ''' Same parsing as espPlaneHelper.SetPointData: the first three numbers that parse inside

@@ -98,7 +98,7 @@ Public Class espWorkCoordinateHelper
         End If
 
         If lCustomProperties IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(lCustomProperties)
+            If System.Runtime.InteropServices.Marshal.IsComObject(lCustomProperties) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(lCustomProperties)
         End If
     End Sub
 
@@ -118,6 +118,31 @@ Public Class espWorkCoordinateHelper
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Adds a work coordinate of the feature's name: its origin and U, V and W axes as read from
+    ''' the feature.
+    ''' </summary>
+    Public Sub CreateWorkCoordinate()
+        Dim lPlane As New Esprit.ESPPLANE
+        With lPlane
+            .X = SW_OriginPoint.X
+            .Y = SW_OriginPoint.Y
+            .Z = SW_OriginPoint.Z
+            .Ux = SW_UVector.X
+            .Uy = SW_UVector.Y
+            .Uz = SW_UVector.Z
+            .Vx = SW_VVector.X
+            .Vy = SW_VVector.Y
+            .Vz = SW_VVector.Z
+            .Wx = SW_WVector.X
+            .Wy = SW_WVector.Y
+            .Wz = SW_WVector.Z
+        End With
+        Dim lWorkcoordinate As Esprit.WorkCoordinate = Commands.AddInApp.espApplication.Document.WorkCoordinates.Add(Name)
+        lWorkcoordinate.set_WorkPlane(lPlane)
+        Commands.AddInApp.espApplication.Document.Refresh()
+    End Sub
+
     Public Sub test()
 
     End Sub
@@ -130,7 +155,7 @@ Public Class espWorkCoordinateHelper
             If LCase(lworkcoordinate.Name) = LCase(Name) Then
                 Return True
             End If
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(lworkcoordinate)
+            If System.Runtime.InteropServices.Marshal.IsComObject(lworkcoordinate) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(lworkcoordinate)
         Next
         Return False
     End Function
@@ -217,20 +242,20 @@ Public Class espWorkCoordinateHelper
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If m_UVector IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_UVector)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_UVector) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_UVector)
             End If
             If m_OriginPoint IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_OriginPoint)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_OriginPoint) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_OriginPoint)
             End If
 
 
             If m_VVector IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_VVector)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_VVector) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_VVector)
             End If
 
 
             If m_WVector IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_WVector)
+                If System.Runtime.InteropServices.Marshal.IsComObject(m_WVector) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(m_WVector)
             End If
 
 

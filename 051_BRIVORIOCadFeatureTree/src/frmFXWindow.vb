@@ -36,7 +36,11 @@ Public Class frmFXWindow
         ' Makes the form a child of the tab container window, so it draws inside the project
         ' manager pane and not as a top-level window. This needs the handle that PMTabs.Add was
         ' given.
-        SetParent(Me.Handle.ToInt32, Me.m_espProjectManager.PMTabs.HWND)
+        Try
+            SetParent(Me.Handle.ToInt32, Me.m_espProjectManager.PMTabs.HWND)
+        Catch ex As EntryPointNotFoundException
+            ' Without user32 (Mono) the host puts the window on its tab itself.
+        End Try
 
         Try
 
