@@ -24,6 +24,9 @@ Friend Class CustomParameterCombo
     Private m_tech As ValvaFen.Technology
     Private m_ToolTipText As String
     Private m_CLCode As Integer
+    ' False while the ComboBox base is constructed: Mono's ComboBox sets the DropDown style in its
+    ' own constructor, before this control sets DropDownList.
+    Private m_Constructed As Boolean
 
 #End Region
 
@@ -38,6 +41,7 @@ Friend Class CustomParameterCombo
 
     Public Sub New()
         MyBase.New()
+        m_Constructed = True
         Me.DropDownStyle = ComboBoxStyle.DropDownList
     End Sub
 
@@ -46,7 +50,12 @@ Friend Class CustomParameterCombo
 #Region " Private Methods Close the combobox dropdown"
 
     Private Sub CloseDropDown()
-        SendMessage(Me.Handle, CB_SHOWDROPDOWN, 0, 0)
+        Try
+            SendMessage(Me.Handle, CB_SHOWDROPDOWN, 0, 0)
+        Catch ex As EntryPointNotFoundException
+            ' Without user32 (Mono) the list is closed through the control.
+            Me.DroppedDown = False
+        End Try
     End Sub
 
 #End Region
@@ -175,7 +184,7 @@ Public Property CLCode() As Integer
     ''' changed, and then this throws.
     ''' </summary>
     Protected Overrides Sub OnDropDownStyleChanged(ByVal e As System.EventArgs)
-        If Me.DropDownStyle = ComboBoxStyle.DropDown Then
+        If m_Constructed AndAlso Me.DropDownStyle = ComboBoxStyle.DropDown Then
             Throw New System.Exception("DropDown is not a valid value for this custom control!")
         End If
         MyBase.OnDropDownStyleChanged(e)
@@ -293,6 +302,8 @@ Public Property CLCode() As Integer
                     RemoveHandler ctl.Click, AddressOf Button_Click
                 End If
             Next
+            ' Closed first: Mono enables the owner window again only when a modal form closes.
+            m_Form.Close()
             m_Form.Dispose()
             m_Form = Nothing
             ' Also hides the combo's own list in case it is open.

@@ -54,6 +54,7 @@ namespace CamHost
             edit.DropDownItems.Add("&Rebuild operations", null, (s, e) => Run(() => app.HostDocument.HostOperations.RebuildAllDirty()));
             edit.DropDownItems.Add("Re&fresh", null, (s, e) => Run(() => app.HostDocument.Refresh(Type.Missing, Type.Missing)));
             edit.DropDownItems.Add("&Delete grouped objects", null, (s, e) => Run(() => app.HostDocument.HostGroup.DeleteAll()));
+            edit.DropDownItems.Add("&Simulate operations", null, (s, e) => Run(() => app.HostDocument.HostSimulation.Play()));
             addInMenu.DropDownOpening += (s, e) => FillAddInMenu();
             menu.Items.AddRange(new ToolStripItem[] { file, edit, addInMenu });
             Controls.Add(main);
@@ -69,6 +70,7 @@ namespace CamHost
             app.AfterNewDocumentOpen += DocumentChanged;
             list.SelectedIndexChanged += (s, e) => SelectInDocument();
             list.MouseClick += (s, e) => Pick(list.GetItemAt(e.X, e.Y)?.Tag);
+            list.MouseDoubleClick += (s, e) => { if (list.GetItemAt(e.X, e.Y)?.Tag is ValvaFen.ITechnology tool) Run(() => ToolPage.Edit(app, tool)); };
             KeyPreview = true;
             KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape) Run(AbortPick); };
             Watch(app.HostDocument);

@@ -534,7 +534,7 @@ namespace ValvaFen
         object Feature { get; set; }
         object CustomProperties { get; }
         bool ProcessExpressionOnEdit { get; set; }
-        void AddClCode([In] int ClCode, [In] espTechnologyCodeType CodeType, [In] string Name);
+        Parameter AddClCode([In] int ClCode, [In] espTechnologyCodeType CodeType, [In] string Name);
     }
 }
 

@@ -89,7 +89,8 @@ namespace ValvaFen
             switch ((int)type)
             {
                 case 1:
-                    return v is string si ? (object)int.Parse(si, ci) : System.Convert.ToInt32(v, ci);
+                    // As the host's conversion of text to a whole number: "1.0000" is 1.
+                    return v is string si ? (object)System.Convert.ToInt32(double.Parse(si, NumberStyles.Float, ci)) : System.Convert.ToInt32(v, ci);
                 case 2:
                     return v is string sd ? (object)double.Parse(sd, ci) : System.Convert.ToDouble(v, ci);
                 case 3:
@@ -215,11 +216,12 @@ namespace ValvaFen
             return Find(ClCode) != null;
         }
 
-        public void AddClCode(int ClCode, espTechnologyCodeType CodeType, string Name)
+        // Adds the parameter unless the technology has it; answers the parameter of that code.
+        public Parameter AddClCode(int ClCode, espTechnologyCodeType CodeType, string Name)
         {
-            if (HasClCode(ClCode))
-                return;
-            List.Add(new ParameterClass(ClCode, CodeType, Name) { Technology = this, UserAdded = true });
+            if (!HasClCode(ClCode))
+                List.Add(new ParameterClass(ClCode, CodeType, Name) { Technology = this, UserAdded = true });
+            return Find(ClCode);
         }
 
         public void RemoveClCode(object ClCode)

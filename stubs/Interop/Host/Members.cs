@@ -340,7 +340,6 @@ namespace CamHost
         public object OrientationPoint { get; set; }
         public object OrientationU { get; set; }
         public object OrientationV { get; set; }
-        public void DefineSTL(string filename) => throw new NotSupportedException("ISimuToolHolder.DefineSTL is not done by the CAM host stand-in.");
     }
 
     public partial class HostSimulation

@@ -158,6 +158,8 @@ namespace CamHost
             BeforeRebuild?.Invoke(op);
             bool handled = false;
             Rebuild?.Invoke(op, ref handled);
+            if (!handled)
+                op.MakeToolPath();
             AfterRebuild?.Invoke(op);
             bool partial = false;
             OnToolPathChanged?.Invoke(op, ref partial);

@@ -146,10 +146,12 @@ namespace CamHost
 
         public void PlayMultiple(object Ops)
         {
+            StartMachineSimulation();
             OnBegin?.Invoke();
             foreach (var op in Ops as System.Collections.IEnumerable ?? new object[0])
             {
                 OnOperationStart?.Invoke(op);
+                SimulateToolOf(op);
                 OnSimulateOperation?.Invoke(op);
                 OnOperationEnd?.Invoke(op);
             }
