@@ -413,7 +413,7 @@ Public Class OperationTabTests
 
         Click(Ops.ContextMenuStripCells, Ops.CellsMenuItemRebuildAllDirty)
         Assert.DoesNotContain(Doc.HostOperations.ToArray(), Function(o) o.NeedsRebuild)
-        Assert.Equal("Complete", Cell(Row("Face top"), "StockAutomation"))
+        Assert.All(DocumentOrder(), Sub(name) Assert.Equal("Complete", Cell(Row(name), "StockAutomation")))
     End Sub
 
     <Fact>

@@ -1226,6 +1226,12 @@ namespace Infragistics.Win.UltraWinGrid
                         }
                     }
                 }
+                // A right click on a selected row keeps the selection (for its context menu).
+                if (e.Button == MouseButtons.Right && hit.RowIndex >= 0 && Item(hit.RowIndex) != null && g.selected.Rows.Contains(Item(hit.RowIndex).Row))
+                {
+                    if (!Focused) Focus();
+                    return;
+                }
                 base.OnMouseDown(e);
             }
 
