@@ -407,9 +407,10 @@ namespace ValvaFen
             return new CamHost.HostPicture(64, 64, false);
         }
 
+        // A value set through the API is no user's edit (the host's own page is not rebuilt).
         internal void RaiseModify(int clCode)
         {
-            OnModify?.Invoke(clCode, true, 0);
+            OnModify?.Invoke(clCode, false, 0);
         }
 
         // Raises the technology's events, as the host does from its technology page.

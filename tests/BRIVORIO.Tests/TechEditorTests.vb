@@ -29,6 +29,8 @@ Friend Class TechEditorHost
         KnowledgeBase.Ensure()
         Registry.CurrentUser.DeleteSubKeyTree("Software\D.P.Technology\esprit\ExtensionSettings\EspritTechEditor", False)
         Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        ' What the host's installer writes: its language (English).
+        Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
         Directory.CreateDirectory(UserFolder)
         Registry.CurrentUser.CreateSubKey("SOFTWARE\D.P.Technology\esprit\esprit").SetValue("TechnologyFolder", UserFolder)
         m_Dialogs = New Dialogs(Answer, OnWindow)
@@ -181,6 +183,60 @@ Public Class TechEditorTests
             Dim ex = Assert.Throws(Of FileNotFoundException)(Sub() H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1))
             Assert.Contains("espTechMillFace_273.xml", ex.Message)
             Assert.Empty(H.Exits)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "J023.2 Embed technology page"
+
+    <Fact>
+    Public Sub PageForAnotherWindowHoldsTheLayoutItemsAndTheWarmUpLeavesNothingBehind()
+        Using H As New TechEditorHost()
+            ' As 012 and 018 embed it: their handler on the technology, the page put on their form.
+            Dim handler As New DefaultTechHandler(H.Op("20"), True)
+            Dim page = H.Cmds.GetTechPage(H.App, handler)
+            Using f As New Form()
+                f.Controls.Add(page)
+                f.Show()
+                Assert.Same(handler, H.Cmds.TechHandler)
+                Assert.Equal({"Strategy", "General"}, page.TabControl.Tabs.Cast(Of Infragistics.Win.UltraWinTabControl.UltraTab)().Select(Function(t) t.Key).ToArray())
+                Assert.Equal("DR6", CType(H.Item(498), TechParameterToolControl).ComboBoxTools.Text)
+                Assert.Equal("1000", CType(H.Item(194), TechParameterText).CustomTextBox1.Text)
+            End Using
+            ' The warm-up builds a pocketing page without an application and drops it.
+            Dim warmUp As New Commands()
+            warmUp.LoadAssemblies()
+            Assert.Null(Commands.AddInApp)
+            Assert.Null(warmUp.TechHandler)
+        End Using
+    End Sub
+
+#End Region
+
+#Region "J023.3 Apply technology defaults for a caller"
+
+    <Fact>
+    Public Sub DefaultsAndRulesAreAppliedToTheCallersTechnology()
+        Using H As New TechEditorHost()
+            Dim tech = CType(CType(H.Op("19"), ValvaFen.ITechnology).Duplicate(), ValvaFen.Technology)
+            tech.Name = "New contour"
+            tech("613").Value = ""
+            tech("245").Value = 1
+            tech("225").Value = 0.0
+            H.Cmds.SetDefaultTechnology(H.App, tech, espTechEditType.espTechEdit)
+            ' An operation without a name takes the technology's.
+            Assert.Equal("New contour", tech("613").Value)
+            ' 025's defaults show the offset of the compensation; its rule sets it from the tool.
+            H.Cmds.UTechnoDoDefaults(H.App, tech)
+            Assert.False(tech("225").Hidden)
+            Assert.Equal(0.0, tech("225").Value)
+            H.Cmds.UtechnoDoModify(H.App, tech, 245)
+            Assert.Equal(5.0, tech("225").Value)
+            tech("245").Value = 0
+            H.Cmds.UtechnoDoModify(H.App, tech, 245)
+            Assert.True(tech("225").Hidden)
+            Assert.Empty(H.Shown)
         End Using
     End Sub
 
