@@ -71,7 +71,7 @@ Module ZigZag
 
     'the Feed-Segments are searched in the Toolpath and the positions are saved
     '-------------------------------------------------------------
-    Public Sub SearchFeedSegments(ByVal Toolpath As Esprit.ToolPath, ByVal FeedSegments() As FeedSegPosition, ByVal CountOfFeedSeg As Integer)
+    Public Sub SearchFeedSegments(ByVal Toolpath As Esprit.ToolPath, ByVal FeedSegments() As FeedSegPosition, ByRef CountOfFeedSeg As Integer)
         ' NoF is True while the loop is inside a run of feed segments.
         Dim NoF As Boolean = False
         CountOfFeedSeg = 1
@@ -108,7 +108,7 @@ Module ZigZag
 
     'Reform the Toolpath
     '-------------------
-    Public Sub ZIGZAG(ByVal Toolpath As Esprit.ToolPath, ByVal FeedSegments() As FeedSegPosition, ByVal CountOfFeedSeg As Integer, ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByVal CountOfToolPathItems As Integer)
+    Public Sub ZIGZAG(ByVal Toolpath As Esprit.ToolPath, ByVal FeedSegments() As FeedSegPosition, ByVal CountOfFeedSeg As Integer, ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByRef CountOfToolPathItems As Integer)
         If CountOfFeedSeg = 0 Then
             Exit Sub
         End If
@@ -195,7 +195,7 @@ Module ZigZag
     ''' Only data, Type and ElementData are set, so every other property of the item passed in
     ''' is kept.
     ''' </summary>
-    Public Sub CreateTPIForFeedSegment(ByVal SP As EspritGeometry.ComPoint, ByVal EP As EspritGeometry.ComPoint, ByVal ResultingTPI As Esprit.ToolPathItem)
+    Public Sub CreateTPIForFeedSegment(ByVal SP As EspritGeometry.ComPoint, ByVal EP As EspritGeometry.ComPoint, ByRef ResultingTPI As Esprit.ToolPathItem)
         ' Create a new ComSegment
         '------------------------
         Dim Seg As EspritGeometry.ComSegment
@@ -243,7 +243,7 @@ Module ZigZag
         TPI.data = Seg
         SetEle15(Seg, TPI)
     End Sub
-    Sub ReversePass(ByVal Toolpath As Esprit.ToolPath, ByVal StartIndex As Integer, ByVal EndIndex As Integer, ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByVal CountOfToolPathItems As Integer)
+    Sub ReversePass(ByVal Toolpath As Esprit.ToolPath, ByVal StartIndex As Integer, ByVal EndIndex As Integer, ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByRef CountOfToolPathItems As Integer)
 
         ' A pass with a single item is not written by this routine at all.
         If StartIndex = EndIndex Then
@@ -259,7 +259,7 @@ Module ZigZag
             CountOfToolPathItems = CountOfToolPathItems + 1
         Next
     End Sub
-    Sub SetEndPoint(ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByVal CountOfToolPathItems As Integer)
+    Sub SetEndPoint(ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByRef CountOfToolPathItems As Integer)
         ' this procedure will set the last point of the Feed-Segments to the endpoint of final Toolpathitems
         '---------------------------------------------------------------------------------------------------
         Dim TPI As Esprit.ToolPathItem

@@ -75,9 +75,15 @@ namespace CamHost
 
         public int Count => Items.Count;
 
+        // A copy of the item (its geometry and element data too): editing it does not change the
+        // path.
         public ToolPathItem ItemCopy(int Index)
         {
-            return Items[Index - 1];
+            var item = Items[Index - 1];
+            if (item.data is EspritGeometry.ComGeometry g)
+                item.data = g.Clone();
+            item.ElementData = (double[])item.ElementData?.Clone();
+            return item;
         }
 
         public void Add(ref ToolPathItem pToolPathItem)
