@@ -62,7 +62,7 @@ namespace Infragistics.Win.UltraWinGrid
                 float x = area.Left;
                 foreach (var c in cols) { xs.Add(x); x += Math.Max(20, c.Width) * k; }
                 for (int i = 0; i < cols.Count; i++)
-                    g.DrawString(cols[i].Header.Caption, bold, Brushes.Black, new RectangleF(xs[i], y, Math.Max(20, cols[i].Width) * k, lineH));
+                    DrawCell(g, cols[i].Header.Caption, bold, xs[i], y, Math.Max(20, cols[i].Width) * k);
                 y += lineH;
                 g.DrawLine(Pens.Black, area.Left, y - 2, area.Right, y - 2);
                 while (next < rows.Count && y + lineH <= area.Bottom - lineH)
@@ -74,7 +74,7 @@ namespace Infragistics.Win.UltraWinGrid
                         {
                             var col = r.Band == band ? cols[i] : r.Band.Columns.Find(cols[i].Key);
                             if (col == null) continue;
-                            g.DrawString(r.Cells[col].Text, font, Brushes.Black, new RectangleF(xs[i], y, Math.Max(20, cols[i].Width) * k, lineH));
+                            DrawCell(g, r.Cells[col].Text, font, xs[i], y, Math.Max(20, cols[i].Width) * k);
                         }
                     y += lineH;
                 }
@@ -82,6 +82,16 @@ namespace Infragistics.Win.UltraWinGrid
                 g.DrawString(footer.Replace("<#>", page.ToString()), font, Brushes.Black, area.Left, area.Bottom - lineH + 2);
             }
             e.HasMorePages = next < rows.Count;
+        }
+
+        // Mono's printing drops text laid out in a rectangle or clipped: a cell's text is cut to the
+        // cell's width and drawn at a point.
+        private static void DrawCell(Graphics g, string text, Font font, float x, float y, float width)
+        {
+            text = text ?? "";
+            while (text.Length > 0 && g.MeasureString(text, font).Width > width)
+                text = text.Substring(0, text.Length - 1);
+            g.DrawString(text, font, Brushes.Black, x, y);
         }
     }
 }
