@@ -58,6 +58,10 @@ Public Class AutoSaveTests
         Assert.Equal(Part, Saver.FileName)
         Assert.Equal(Folder, Saver.SaveFolder)
         Assert.Equal(Path.Combine(Folder, "part.esp_bak1"), Saver.GetSaveFilename().Replace("\", "/"))
+        ' Backups by time: the timer runs every 10 minutes.
+        Dim timer = CType(GetType(BRIVORIO.AutoSave.AutoSave).GetField("m_Timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Saver), System.Windows.Forms.Timer)
+        Assert.True(timer.Enabled)
+        Assert.Equal(10 * 60 * 1000, timer.Interval)
         ' Backing up on load is asked for, but the host refuses the option to save copies.
         Assert.Empty(Directory.GetFiles(Folder, "*.esp_bak*"))
     End Sub
