@@ -1118,6 +1118,16 @@ namespace Infragistics.Win.UltraWinGrid
                 g.OnViewSelectionChanged();
             }
 
+            // Mono binds the view again when a parent changes and moves its current cell: that is
+            // no selection of the user's.
+            protected override void OnBindingContextChanged(EventArgs e)
+            {
+                bool was = g.programmatic;
+                g.programmatic = true;
+                try { base.OnBindingContextChanged(e); }
+                finally { g.programmatic = was; }
+            }
+
             protected override void OnScroll(ScrollEventArgs e) { base.OnScroll(e); g.elementsDirty = true; }
             protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); g.elementsDirty = true; }
 
