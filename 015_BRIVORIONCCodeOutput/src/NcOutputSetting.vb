@@ -117,7 +117,7 @@ Class Settings
                         If Not String.IsNullOrEmpty(data(0)) AndAlso data(0).Trim.StartsWith("[") Then
                             ' Trim removes spaces and brackets only at the two ends, so names
                             ' inside keep their spaces. Posts are then split on ";".
-                            px = data(0).Trim(" []")
+                            px = data(0).Trim(" []".ToCharArray())
                             pa = px.Split(New Char() {Convert.ToChar(";")}, StringSplitOptions.RemoveEmptyEntries)
                             If data.Length > 0 Then
                                 For Each i As String In pa
