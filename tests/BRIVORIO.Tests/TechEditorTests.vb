@@ -242,4 +242,48 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.4 Pick operation tools"
+
+    <Fact>
+    Public Sub ToolPickedFromTheToolTreeIsSetOnTheOperation()
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("20")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            Dim combo = CType(H.Item(498), TechParameterToolControl).ComboBoxTools
+            ' The mill tools only: the turning tool does not suit a drilling operation.
+            Assert.Equal({"DR6", "EM10"}, combo.Items.Cast(Of ParameterToolItem)().Select(Function(i) i.ToolId).OrderBy(Function(t) t).ToArray())
+            Assert.Equal("DR6", combo.Text)
+            Dim popup = EditorHost.Member(Of ParameterToolToolStripHost)(combo, "m_PopupControlHost")
+            popup.RefreshTools(combo.Text)
+            Dim tree = CType(popup.Control, ParameterToolViewer).UltraTree1
+            Dim em10 = tree.Nodes.Cast(Of Infragistics.Win.UltraWinTree.UltraTreeNode)().Single(Function(n) n.Text = "EM10")
+            em10.Selected = True
+            Assert.Equal("EM10", tech("498").Value)
+            Assert.Equal("EM10", combo.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseToolsNeedTheBrowserAndItsLicence()
+        Using H As New TechEditorHost()
+            Const BrowserKey As String = "SOFTWARE\CallaNia\BRIVORIO\ExternalDBBrowser\ToolBrowser"
+            Registry.LocalMachine.DeleteSubKeyTree(BrowserKey, False)
+            H.Cmds.EditTech(H.App, Nothing, H.Op("20"), espTechEditType.espTechEdit, True, 2)
+            Dim control = CType(H.Item(498), TechParameterToolControl)
+            Assert.True(control.ButtonGetData.Visible)
+            ' No browser installed: the default one of the program folder is missing.
+            control.OnDigitizeButtonPressed()
+            Assert.Equal("Technology Editor|Missing external tool browser dll" & vbNewLine & vbNewLine & AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/prog\BRIVORIO.CYBERIOToolBrowser.dll", H.Shown.Single())
+            ' A browser named in the registry: the host's licence option 35 refuses it.
+            Registry.LocalMachine.CreateSubKey(BrowserKey).SetValue("Path", GetType(BRIVORIO.ExternalDBBrowser.iExternalBrowser).Assembly.Location)
+            control.OnDigitizeButtonPressed()
+            Assert.Equal("Technology Editor|This function is not licensed.", H.Shown(1))
+            Assert.Equal("DR6", H.Op("20")("498").Value)
+            Assert.Equal(2, H.Doc.Tools.Count - 1)
+            Registry.LocalMachine.DeleteSubKeyTree(BrowserKey, False)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
