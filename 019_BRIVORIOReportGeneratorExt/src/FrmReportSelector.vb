@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Esprit = ESPRIT
 
 Friend Class FrmReportSelector
     Inherits System.Windows.Forms.Form
@@ -57,12 +56,12 @@ Friend Class FrmReportSelector
         Dim FolderInfo As DirectoryInfo = Nothing
         'find the data path and search for directories
 
-        Dim sPath As String = IxriRia.EspritInfo.GetAppDataPath(IxriRia.EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
+        Dim sPath As String = EspritInfo.GetAppDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
         If System.IO.Directory.Exists(sPath) Then
             FolderInfo = New DirectoryInfo(sPath)
         End If
 
-        sPath = IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
+        sPath = EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
         If System.IO.Directory.Exists(sPath) Then
             Me.RootFolder = New DirectoryInfo(sPath)
         End If

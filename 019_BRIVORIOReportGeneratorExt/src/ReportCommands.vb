@@ -90,7 +90,7 @@ Public Class Commands
     ''' without it the user only gets a message.
     ''' </summary>
     Public Sub ShowReportGenerator(ByVal App As Object)
-        If CType(App, Esprit.Application).OptionIsValid(Esprit.EspritConstants.esProductLicense.esPM_ReportGenerator) Then
+        If CType(App, Esprit.Application).OptionIsValid(EspritConstants.esProductLicense.esPM_ReportGenerator) Then
             Dim Main As FrmReportSelector = New FrmReportSelector(CType(App, Esprit.Application))
             ' ShowDialog blocks until the window closes. A modal form is not disposed on close, so
             ' the Dispose call that follows is needed.

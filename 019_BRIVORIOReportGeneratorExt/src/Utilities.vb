@@ -482,11 +482,11 @@ Imports Esprit
     End Function
 
     Friend Shared Function GetDefaultTemplatePath() As String
-        Return IxriRia.EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
+        Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportTemplatesFolder)
     End Function
 
     Friend Shared Function GetDefaultReportsPath() As String
-        Return IxriRia.EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportsFolder)
+        Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.ReportsFolder)
     End Function
 
     Friend Shared Sub ShowError(ByVal Message As String)
