@@ -377,7 +377,7 @@ Partial Friend Class FrmImport
         ' Get User start row
         vWork = CInt(NumericUpDownStartRow.Value) - 1   ' *** make zero based
         ' Abort if going to underflow
-        If Pts.tblPoints.Rows.Count < vWork Then
+        If Pts.tblPoints.Rows.Count <= vWork Then
             MessageBox.Show(My.Resources.IDS_5, My.Resources.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If

@@ -82,8 +82,10 @@ namespace CamHost
         public Array AddElements(ref object Geos)
         {
             var list = new List<IGraphicObject>();
+            // Empty places of the array are passed over.
             foreach (var g in (IEnumerable)Geos)
-                list.Add(Add(g));
+                if (g != null)
+                    list.Add(Add(g));
             return list.ToArray();
         }
 

@@ -30,8 +30,8 @@ namespace CamHost
         public bool UseDefaultAttributes { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationGroupItems { get; set; } = new HostConfigurationAttributes(0x000080FF);
         public global::Esprit.ConfigurationAttributes ConfigurationOperations { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationPoints { get; set; }
-        public global::Esprit.ConfigurationAttributes ConfigurationFeaturePtops { get; set; }
+        public global::Esprit.ConfigurationAttributes ConfigurationPoints { get; set; } = new HostConfigurationAttributes(0x00FFFFFF);
+        public global::Esprit.ConfigurationAttributes ConfigurationFeaturePtops { get; set; } = new HostConfigurationAttributes(0x0000FFFF);
         public global::Esprit.ConfigurationAttributes ConfigurationCheckSurfaces { get; set; } = new HostConfigurationAttributes(0x000000FF);
         public global::Esprit.ConfigurationAttributes ConfigurationPartSurfaces { get; set; } = new HostConfigurationAttributes(0x0000C000);
         public global::Esprit.ConfigurationAttributes ConfigurationStockSurfaces { get; set; } = new HostConfigurationAttributes(0x00FF0000);
