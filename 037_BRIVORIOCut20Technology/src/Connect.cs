@@ -1,11 +1,10 @@
-using Extensibility;
+using AddInDesignerObjects;
 using Microsoft.VisualBasic;
 using System;
 using System.Resources;
 using System.Runtime.InteropServices;
 using System.Security.Cryptography;
 using System.Windows.Forms;
-using ESPRIT;
 using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.Win32;
