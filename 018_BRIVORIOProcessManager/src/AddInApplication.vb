@@ -1,6 +1,5 @@
 Imports BRIVORIO.Controls
 Imports System.Windows.Forms
-Imports Esprit = ESPRIT
 Imports BRIVORIO.CYBERIORuleProcessor
 
 ''' <summary>

@@ -1,4 +1,3 @@
-Imports Esprit = ESPRIT
 Public Class Commands : Implements iCommands
     ''' <summary>
     ''' Shared: one AddInApplication serves every Commands instance, and each Show call replaces

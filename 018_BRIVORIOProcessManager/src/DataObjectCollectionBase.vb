@@ -9,7 +9,7 @@ Imports System.ComponentModel
 ''' business object collections.
 ''' </summary>
 ''' -----------------------------------------------------------------------------
-Public MustInherit Class DataObjectCollectionBase : Inherits CollectionBase : Implements IComponent, ITypedList, IBindingList, ICloneable
+Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionBase : Implements IComponent, ITypedList, IBindingList, ICloneable
 
     ''' <summary>
     ''' ObjectType supplies the properties used for binding columns, Find and Sort, so it must

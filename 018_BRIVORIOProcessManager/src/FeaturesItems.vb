@@ -132,17 +132,17 @@ Partial Public Class FeaturesItems
         Dim bol As Boolean = True
 
         'Make sure we have rights to the database before proceeding!
-        bol = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Insert, True)
+        bol = SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Insert, True)
         ' Create, read and update rights must all pass. Any failed check exits before anything is
         ' saved.
         If Not bol Then
             Exit Sub
         End If
-        bol = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Update, True)
+        bol = SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update, True)
         If Not bol Then
             Exit Sub
         End If
-        bol = SecurityUtilities.CheckPermission(SecurityUtilities.DBApplication.ProcessKBManager, SecurityUtilities.DBOperation.Update, True)
+        bol = SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update, True)
         If Not bol Then
             Exit Sub
         End If

@@ -83,7 +83,7 @@ namespace Esprit
         object LicenseRequest { get; }
     }
 
-    public interface IDualDocument
+    public partial interface IDualDocument
     {
         Application Application { get; }
         string Name { get; }

@@ -6,7 +6,6 @@ Imports System.IO
 Imports System.Threading
 Imports System.ComponentModel
 Imports Microsoft.Win32
-Imports Esprit = ESPRIT
 
 Namespace IxriRia
     ''' <summary>
@@ -339,12 +338,12 @@ Namespace IxriRia
             Dim RegKey As RegistryKey = Nothing
             LanguageOption = 0
             Try
-                RegKey = Registry.CurrentUser.OpenSubKey("Software\CallaNia\esprit\Config")
+                RegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\CallaNia\esprit\Config")
             Catch ex As Exception
             End Try
             If RegKey Is Nothing Then
                 Try
-                    RegKey = Registry.CurrentUser.OpenSubKey("Software\Wow6432Node\CallaNia\esprit\Config")
+                    RegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Wow6432Node\CallaNia\esprit\Config")
                 Catch ex As Exception
                 End Try
             End If
@@ -370,12 +369,12 @@ Namespace IxriRia
             Dim RegKey As RegistryKey = Nothing
             LanguageId = 1033
             Try
-                RegKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\CallaNia\ESPRIT\Setup")
+                RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\CallaNia\ESPRIT\Setup")
             Catch ex As Exception
             End Try
             If RegKey Is Nothing Then
                 Try
-                    RegKey = Registry.LocalMachine.OpenSubKey("Software\Wow6432Node\CallaNia\ESPRIT\Setup")
+                    RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Wow6432Node\CallaNia\ESPRIT\Setup")
                 Catch ex As Exception
                 End Try
             End If
