@@ -8,7 +8,7 @@ Friend Class CustomComboDefaultGroupItem
     Inherits CustomComboItemBase
 
 #Region "Constructor"
-    Public Sub New(ByRef dg As Collections.DefaultTechnology.DefaultTechGroup, ByVal IsInDocument As Boolean)
+    Public Sub New(ByRef dg As Collections.DefaultTechnology.DefaultTechGroup, Optional ByVal IsInDocument As Boolean = False)
         Name = dg.Name
         DefaultTechGroup = dg
         Dim oCYBERIOColors As New KBMDAL.CYBERIOSettings.Colors

@@ -8,7 +8,7 @@ Friend Class CustomComboMaterialClassItem
     Inherits CustomComboItemBase
 
 #Region "Constructor"
-    Public Sub New(ByRef mc As Collections.SpeedsFeeds.MaterialClass, ByVal IsInDocument As Boolean)
+    Public Sub New(ByRef mc As Collections.SpeedsFeeds.MaterialClass, Optional ByVal IsInDocument As Boolean = False)
         Name = mc.Name
         MaterialClass = mc
         Dim oCYBERIOColors As New KBMDAL.CYBERIOSettings.Colors

@@ -8,7 +8,7 @@ Friend Class CustomComboMaterialConditionItem
     Inherits CustomComboItemBase
 
 #Region "Constructor"
-    Public Sub New(ByRef mc As Collections.SpeedsFeeds.MaterialCondition, ByVal IsInDocument As Boolean)
+    Public Sub New(ByRef mc As Collections.SpeedsFeeds.MaterialCondition, Optional ByVal IsInDocument As Boolean = False)
         Name = mc.Name
         MaterialCondition = mc
         Dim oCYBERIOColors As New KBMDAL.CYBERIOSettings.Colors

@@ -8,7 +8,7 @@ Friend Class CustomComboPartTypeItem
     Inherits CustomComboItemBase
 
 #Region "Constructor"
-    Public Sub New(ByRef pt As Collections.PartsFeaturesProcesses.PartType, ByVal IsInDocument As Boolean)
+    Public Sub New(ByRef pt As Collections.PartsFeaturesProcesses.PartType, Optional ByVal IsInDocument As Boolean = False)
         Name = pt.Name
         PartType = pt
         Dim oCYBERIOColors As New KBMDAL.CYBERIOSettings.Colors

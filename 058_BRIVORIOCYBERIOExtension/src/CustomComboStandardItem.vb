@@ -8,7 +8,7 @@ Friend Class CustomComboStandardItem
     Inherits CustomComboItemBase
 
 #Region "Constructor"
-    Public Sub New(ByRef std As Collections.SpeedsFeeds.Standard, ByVal IsInDocument As Boolean)
+    Public Sub New(ByRef std As Collections.SpeedsFeeds.Standard, Optional ByVal IsInDocument As Boolean = False)
         Name = std.Name
         Standard = std
         Dim oCYBERIOColors As New KBMDAL.CYBERIOSettings.Colors

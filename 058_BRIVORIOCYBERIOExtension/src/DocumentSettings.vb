@@ -318,7 +318,7 @@ Public Class DocumentSettings
                     Dim uid As Guid = New Guid(CStr(materialClassId.Value))
                     ' The class is marked as coming from the document rather than from the
                     ' database collections.
-                    materialClass = New KBMDAL.Collections.SpeedsFeeds.MaterialClass(uid, CStr(Name.Value), KBMDAL.Collections.SpeedsFeeds.MaterialClass.SourceType.Document, Guid.Empty)
+                    materialClass = New KBMDAL.Collections.SpeedsFeeds.MaterialClass(uid, CStr(Name.Value), KBMDAL.Collections.SpeedsFeeds.MaterialClass.SourceType.Esprit, Guid.Empty)
                 End If
             End If
             If materialClassId IsNot Nothing Then materialClassId = Nothing

@@ -168,7 +168,7 @@ Partial Class FeatureManager
         If Not FeaTypePropListItem Is Nothing Then
             ' The saved value must parse as a GUID. Otherwise an exception leaves this method
             ' before the list is rebuilt.
-            FeatureTypeId = New Guid(FeaTypePropListItem.Value)
+            FeatureTypeId = New Guid(CStr(FeaTypePropListItem.Value))
             ' Values are normalised to the form written below, lowercase and without braces,
             ' because GetListItem matches with a case-sensitive Equals. A stored "{ABC-…}"
             ' becomes "abc-…".
@@ -248,7 +248,7 @@ Partial Class FeatureManager
         ' shift.
         For Index As Integer = FeaTypeProp.List.Count To 1 Step -1
             ' Every remaining list value must parse as a GUID, or New Guid throws.
-            Dim FType As FeatureType = FTypes.Find(New Guid(FeaTypeProp.List.Item(Index).Value))
+            Dim FType As FeatureType = FTypes.Find(New Guid(CStr(FeaTypeProp.List.Item(Index).Value)))
             If FType Is Nothing Then FeaTypeProp.List.Remove(Index)
         Next
     End Sub

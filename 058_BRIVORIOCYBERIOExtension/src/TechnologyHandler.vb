@@ -6,7 +6,6 @@ Imports BRIVORIO.KBMDAL.Collections.DefaultTechnology
 Imports BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses
 Imports BRIVORIO.KBMDAL.Collections.SpeedsFeeds
 Imports BRIVORIO.KBMDAL.Database
-Imports BRIVORIO.Brasalio
 Imports BRIVORIO.KBMDAL.CYBERIOSettings
 Imports BRIVORIO.KBMDAL.TechnologyUtilities
 Imports BRIVORIO.CYBERIORuleProcessor
@@ -1834,7 +1833,7 @@ Partial Public Class TechnologyHandler
             Case espUnitType.espMetric
                 Return DataBaseConstants.espUnit.espMetric
             Case espUnitType.espInches
-                Return DataBaseConstants.espUnit.espInches
+                Return DataBaseConstants.espUnit.espInch
         End Select
     End Function
 

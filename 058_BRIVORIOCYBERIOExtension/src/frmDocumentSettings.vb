@@ -474,7 +474,7 @@ Friend Class frmDocumentSettings
     ''' control.
     ''' </summary>
     Private Sub frmDocumentSettings_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then
+        If e.KeyCode = System.Windows.Forms.Keys.Escape Then
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
         End If

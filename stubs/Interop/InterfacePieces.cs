@@ -548,7 +548,8 @@ namespace EspritProperties
         espPropertyType Type { get; }
         bool Visible { get; set; }
         CustomPropertyList List { get; set; }
-        CustomProperties Parent { get; }
+        // The properties (or, for an object's properties, the object) that hold it.
+        object Parent { get; }
     }
 
     public partial interface ICustomProperties

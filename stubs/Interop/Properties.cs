@@ -24,6 +24,7 @@ namespace EspritProperties
 
     public interface CustomProperty : ICustomProperty { }
     public interface CustomProperties : ICustomProperties { }
+    [ComImport, Guid("2B0E8C71-4D3A-4A5F-9E1B-7C6D5A4B3F02"), CoClass(typeof(CustomPropertyListClass))]
     public interface CustomPropertyList : ICustomPropertyList { }
 
     // One choice of a list property: its value, caption and colours.

@@ -26,7 +26,7 @@ namespace EspritProperties
         public espPropertyType Type { get; }
         public bool Visible { get; set; }
         public CustomPropertyList List { get; set; }
-        public CustomProperties Parent { get; internal set; }
+        public object Parent { get; internal set; }
 
         public CustomProperty Copy()
         {

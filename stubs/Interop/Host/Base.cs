@@ -60,7 +60,7 @@ namespace CamHost
             get
             {
                 if (customProperties == null)
-                    customProperties = new EspritProperties.CustomPropertiesClass();
+                    customProperties = new EspritProperties.CustomPropertiesClass { Owner = this };
                 return customProperties;
             }
         }
