@@ -32,6 +32,10 @@ Friend Class ImportExportEventArgs
         m_Time = DateTime.Now.ToLongTimeString()
     End Sub
 
+    Public Sub New(ByVal Message As String)
+        Me.New(Message, ImportExport.MessageOutputStyle.Information)
+    End Sub
+
     Public Sub New(ByVal Message As String, ByVal MessageType As ImportExport.MessageOutputStyle)
         ' No exception, so the log entry for this message has no exception line.
         Me.New(Message, MessageType, Nothing)

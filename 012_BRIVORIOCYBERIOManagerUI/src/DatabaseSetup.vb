@@ -338,7 +338,7 @@ Friend Class DatabaseSetup
 
         Try
 
-            Dim _SmoServer As String = IxriRia.CYBERIODefaults.CurrentServer
+            Dim _SmoServer As String = KBMDAL.IxriRia.CYBERIODefaults.CurrentServer
 
             Dim bUseIntegratedSecurity As Boolean = False
             '-- First check if we can break in based on KBMSS
@@ -355,14 +355,14 @@ Friend Class DatabaseSetup
             If bUseIntegratedSecurity = False Then
 
                 m_Connection.LoginSecure = False
-                m_Connection.Login = IxriRia.CYBERIODefaults.ServerUsername
+                m_Connection.Login = KBMDAL.IxriRia.CYBERIODefaults.ServerUsername
 
                 ' An empty configured username falls back to sa.
                 If m_Connection.Login = "" Then
                     m_Connection.Login = "sa"
                 End If
 
-                Dim _Passwords As String() = {IxriRia.CYBERIODefaults.ServerPassword, "YOUR_SA_PASSWORD_1", "YOUR_SA_PASSWORD_2", "YOUR_SA_PASSWORD_3"}
+                Dim _Passwords As String() = {KBMDAL.IxriRia.CYBERIODefaults.ServerPassword, "YOUR_SA_PASSWORD_1", "YOUR_SA_PASSWORD_2", "YOUR_SA_PASSWORD_3"}
 
                 Dim _Password As String
                 Dim _Instance As String

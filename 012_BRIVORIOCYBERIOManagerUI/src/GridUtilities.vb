@@ -306,11 +306,12 @@ Friend Class GridUtilities
 
         Dim vl As Infragistics.Win.ValueList
         vl = Grid.DisplayLayout.ValueLists.Add("VLespFeatureType")
-        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.eFEATURE_TYPE_POCKET, My.Resources.String239)
-        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.eFEATURE_TYPE_SLOT, My.Resources.String240)
-        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.eFEATURE_TYPE_BORE, My.Resources.String241)
-        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.eFEATURE_TYPE_DRILLING_CENTER, My.Resources.String242)
-        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.eFEATURE_TYPE_DRILLING_SURFACE, My.Resources.String243)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espChainFeature, My.Resources.String239)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espPtopFeature, My.Resources.String240)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espFeatureSet, My.Resources.String241)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espDraftConicFeature, My.Resources.String242)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espRuledFeature, My.Resources.String243)
+        vl.ValueListItems.Add(DatabaseConstants.espFeatureType.espFreeFormFeature, My.Resources.FreeFormFeature)
         gridColumn = Grid.DisplayLayout.Bands(Band).Columns(ColumnKey)
         gridColumn.ValueList = vl
         gridColumn.Style = Infragistics.Win.UltraWinGrid.ColumnStyle.DropDownValidate

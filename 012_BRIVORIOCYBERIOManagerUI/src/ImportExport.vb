@@ -463,7 +463,7 @@ Class ImportExport
             .ProcessSpeedFeedData = ProcessSpeedFeedData
             .ProcessConstantsData = ProcessConstants
         End With
-        m_Import.Import(FileName, True)
+        m_Import.ImportData(FileName, True)
 
         ' This runs after every import, including one that reported errors, because nothing here
         ' checks HasErrors first.

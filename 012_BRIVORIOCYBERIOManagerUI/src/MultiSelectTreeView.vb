@@ -4,6 +4,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses
+Imports Keys = System.Windows.Forms.Keys
 
 ''' <summary>
 ''' Represents a Windows tree view control.

@@ -24,7 +24,7 @@ Partial Friend Class PartsFeatures
     Public Sub Paste()
         ' Without write permission on the parts, features and processes data the paste does
         ' nothing and gives no message.
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.PartFeatureKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.PartFeatureKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         Dim customClpObj As CustomClipboardObject = CopyPasteHelper.GetCustomClipBoardObject()
         ' An empty clipboard, or one holding no custom object, also ends the paste before
         ' processing starts.
@@ -159,7 +159,7 @@ Partial Friend Class PartsFeatures
 
         Dim processSettings As New Settings
         Dim nMaxProcesses As Integer = processSettings.ProcessManager.MaxProcesses
-        Dim bShowAllVariations As Boolean = processSettings.ProcessManager.ProcessListReturnStyle = ProcessManager.ProcessReturnStyle.AllProcesses
+        Dim bShowAllVariations As Boolean = processSettings.ProcessManager.ProcessListReturnStyle = ProcessManager.ProcessReturnStyle.Ranked
 
         ' General rules are copied only between two different feature types. Copying them onto the
         ' same type would add them to that type again.
@@ -291,7 +291,7 @@ Partial Friend Class PartsFeatures
     Public Event OnEndProcessing As OnEndProcessingEventHandler
 #End Region
 
-    Private WithEvents m_ImportExport As ImportExport
+    Private WithEvents m_ImportExport As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ImportExport
     Private WithEvents m_ImportTimer As Timer
 
     Friend Sub InitializeSettings(ByRef CYBERIOSettings As CYBERIOPartFeaturesProcessesManager)
@@ -355,7 +355,7 @@ Partial Friend Class PartsFeatures
         ' The timer ticks every 200 ms from this point on, even before m_ImportExport is created
         ' on the next line.
         m_ImportTimer.Start()
-        m_ImportExport = New ImportExport
+        m_ImportExport = New BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ImportExport
         m_ImportExport.Asynchronous = True
 
         ' The selection stays visible when the tree loses focus. Paste reads its target from the

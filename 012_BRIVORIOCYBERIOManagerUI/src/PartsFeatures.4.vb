@@ -349,7 +349,7 @@ Partial Class PartsFeatures
 
                     End If
                     oValue.BeginEdit()
-                    oValue.State = DataObjectBase.ObjectState.NewState
+                    oValue.State = DataObjectBase.ObjectState.Added
                     oValue.EndEdit()
 
                 End If

@@ -1,6 +1,7 @@
 Imports BRIVORIO.KBMDAL.Collections
 Imports BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses
 Imports System.Text
+Imports Keys = System.Windows.Forms.Keys
 
 
 Partial Friend Class PartsFeatures

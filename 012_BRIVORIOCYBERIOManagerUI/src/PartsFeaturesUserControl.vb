@@ -54,7 +54,7 @@ Partial Friend Class PartsFeatures
         ' as they were.
         With FT
             Select Case FT.espFeatureType
-                Case DataBaseConstants.espFeatureType.Freeformfeature
+                Case DataBaseConstants.espFeatureType.espFreeFormFeature
                     If .IsShared() Then
                         xNode.SelectedImageKey = "freeformfeatureshared"
                         ' Setting the image equal to the selected image keeps the icon the same
@@ -65,7 +65,7 @@ Partial Friend Class PartsFeatures
                         xNode.ImageKey = xNode.SelectedImageKey
                     End If
 
-                Case DataBaseConstants.espFeatureType.FeatureChain
+                Case DataBaseConstants.espFeatureType.espChainFeature
                     If .IsShared() Then
                         xNode.SelectedImageKey = "featurechainshared"
                         xNode.ImageKey = xNode.SelectedImageKey
@@ -74,7 +74,7 @@ Partial Friend Class PartsFeatures
                         xNode.ImageKey = xNode.SelectedImageKey
                     End If
 
-                Case DataBaseConstants.espFeatureType.Part
+                Case DataBaseConstants.espFeatureType.espPtopFeature
                     If .IsShared() Then
                         xNode.SelectedImageKey = "featureptopshared"
                         xNode.ImageKey = xNode.SelectedImageKey
@@ -83,7 +83,7 @@ Partial Friend Class PartsFeatures
                         xNode.ImageKey = xNode.SelectedImageKey
                     End If
 
-                Case DataBaseConstants.espFeatureType.FeatureSet
+                Case DataBaseConstants.espFeatureType.espFeatureSet
                     If .IsShared() Then
                         xNode.SelectedImageKey = "featuresetshared"
                         xNode.ImageKey = xNode.SelectedImageKey
@@ -92,7 +92,7 @@ Partial Friend Class PartsFeatures
                         xNode.ImageKey = xNode.SelectedImageKey
                     End If
 
-                Case DataBaseConstants.espFeatureType.RuledFeature
+                Case DataBaseConstants.espFeatureType.espRuledFeature
                     If .IsShared() Then
                         xNode.SelectedImageKey = "featureruledshared"
                         xNode.ImageKey = xNode.SelectedImageKey
@@ -101,7 +101,7 @@ Partial Friend Class PartsFeatures
                         xNode.ImageKey = xNode.SelectedImageKey
                     End If
 
-                Case DataBaseConstants.espFeatureType.Draftfeature
+                Case DataBaseConstants.espFeatureType.espDraftConicFeature
                     If .IsShared() Then
                         xNode.SelectedImageKey = "featuredraftshared"
                         xNode.ImageKey = xNode.SelectedImageKey

@@ -4,6 +4,7 @@ Imports BRIVORIO.KBMDAL
 Imports BRIVORIO.CYBERIOManagerUI.IxriRia
 Imports BRIVORIO.KBMDAL.CYBERIOSettings
 Imports BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses
+Imports Keys = System.Windows.Forms.Keys
 
 
 ''' <summary>
@@ -116,7 +117,7 @@ Friend Class ProcessesBox
     Private Sub InitilizeProcessesTree()
         Dim oSDK As KBMDAL.CYBERIOSettings.Settings = New KBMDAL.CYBERIOSettings.Settings
         ' The exact-match flag and MaxProcesses come from the stored process manager settings.
-        Dim bShowOnlyExactMatch = oSDK.ProcessManager.ProcessListReturnStyle = KBMDAL.CYBERIOSettings.ProcessManager.ProcessReturnStyle.ExactMatch
+        Dim bShowOnlyExactMatch = oSDK.ProcessManager.ProcessListReturnStyle = KBMDAL.CYBERIOSettings.ProcessManager.ProcessReturnStyle.Ranked
         If m_Processes Is Nothing Then
             m_Processes = New Processes
         End If
@@ -356,7 +357,7 @@ Friend Class ProcessesBox
         oValues.FillByKey(m_CurrentKey.Id)
 
         Dim oSDK As KBMDAL.CYBERIOSettings.Settings = New KBMDAL.CYBERIOSettings.Settings
-        Dim bShowOnlyExactMatch = oSDK.ProcessManager.ProcessListReturnStyle = KBMDAL.CYBERIOSettings.ProcessManager.ProcessReturnStyle.ExactMatch
+        Dim bShowOnlyExactMatch = oSDK.ProcessManager.ProcessListReturnStyle = KBMDAL.CYBERIOSettings.ProcessManager.ProcessReturnStyle.Ranked
 
         For Each Value As Value In oValues
             Dim oValueIds As New List(Of Guid)
@@ -396,7 +397,7 @@ Friend Class ProcessesBox
     ''' </summary>
     Private Sub Processes_Paste(ByVal CurrentProcesses As Processes, ByVal bAsLink As Boolean, ByVal bRefreshTree As Boolean)
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         If Not CopyPasteHelper.CanPasteCustom(CustomClipboardObject.ObjectType.Process) Then Exit Sub
 
@@ -623,7 +624,7 @@ Friend Class ProcessesBox
     End Function
 
     Sub Processes_DeleteSelected(ByVal bRemoveLinkOnly As Boolean)
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
         Dim oProcesses As List(Of Process) = Processes_GetSelected()
         If oProcesses Is Nothing Then Exit Sub
 
@@ -660,7 +661,7 @@ Friend Class ProcessesBox
 
 
     Public Sub Processes_AddNew()
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim oUnit = m_DefaultUnit
         Dim oFeatureTypes As New FeatureTypes
@@ -729,7 +730,7 @@ Friend Class ProcessesBox
     End Sub
 
     Private Sub ProcessSteps_ImportPRC(ByVal Filename As String)
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim CurrentRoot As Process = Processes_GetCurrentRoot()
         If CurrentRoot Is Nothing Then Exit Sub
@@ -777,7 +778,7 @@ Friend Class ProcessesBox
     End Sub
 
     Private Sub ProcessSteps_PastePRC()
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         ' Every .prc file on the clipboard is imported into the same current process.
         Dim oCol As StringCollection = CopyPasteHelper.GetPRCFilesFromClipboard
         If oCol Is Nothing Then Exit Sub
@@ -877,7 +878,7 @@ Friend Class ProcessesBox
 
     Public Sub ProcessSteps_DeleteSelected()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
         Dim ProcessSteps As List(Of ProcessStep) = ProcessSteps_GetSelected()
         If ProcessSteps Is Nothing Then Exit Sub
 
@@ -972,7 +973,7 @@ Friend Class ProcessesBox
     ''' </summary>
     Private Sub ProcessSteps_AddTech(ByVal techtype As Integer, ByVal bSilent As Boolean)
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim CurrentRoot As Process = Processes_GetCurrentRoot()
         If CurrentRoot Is Nothing Then Exit Sub
@@ -1019,7 +1020,7 @@ Friend Class ProcessesBox
 
     Private Sub ProcessSteps_Edit()
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         If Not ProcessSteps_IsSingleSelected() Then Exit Sub
         m_CurrentProcessStep = ProcessSteps_GetSelected.Item(0)
@@ -1169,7 +1170,7 @@ Friend Class ProcessesBox
 
     Private Sub ProcessSteps_Move(ByVal MoveUp As Boolean)
 
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         ' Only a single selected step moves. Process nodes have no stored order here.
         If Not MultiSelectTreeView1.SelectedNodes.Count = 1 Then Exit Sub
         Dim oNode As TreeNode = MultiSelectTreeView1.SelectedNodes(0)
@@ -1246,7 +1247,7 @@ Friend Class ProcessesBox
     ''' The edit is started on the first selected node and finished in AfterLabelEdit.
     ''' </summary>
     Private Sub RenameNode()
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
         MultiSelectTreeView1.LabelEdit = True
         If MultiSelectTreeView1.SelectedNodes.Count > 0 Then MultiSelectTreeView1.SelectedNodes(0).BeginEdit() : m_binrename = True
     End Sub
@@ -1381,7 +1382,7 @@ Friend Class ProcessesBox
 
 #Region "Process Relationship Routine"
     Private Sub Processes_EditRelationsShips()
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         ' The tree is rebuilt only when the dialog returns OK.
         Dim oDlg As New frmEditFeatureCaseProcessMembers(m_Processes, SelectedFeatureTypeUnit)
@@ -1439,7 +1440,7 @@ Friend Class ProcessesBox
     ''' are not shared are only detached.
     ''' </summary>
     Private Sub ToolStripMenuItemEditProcessRelationshipToFeatureCaseRemoveShare_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItemEditProcessRelationshipToFeatureCaseRemoveShare.Click
-        If Not Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.ProcessKBManager, Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update) Then Exit Sub
 
         Dim myProcesses As List(Of Process) = Processes_GetSelected()
         If myProcesses IsNot Nothing Then

@@ -83,8 +83,8 @@ Friend Class Utilities
   ''' </summary>
   Public Shared ReadOnly Property UserDataPath() As String
     Get
-      Dim UserCompanyPath As String = IxriRia.EspritSetupInfo.UserCompanyNameFolder
-      Dim UserAppPath As String = IxriRia.EspritSetupInfo.UserApplicationNameFolder
+      Dim UserCompanyPath As String = EspritSetupInfo.UserCompanyNameFolder
+      Dim UserAppPath As String = EspritSetupInfo.UserApplicationNameFolder
       Return Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + UserCompanyPath + "\" + UserAppPath + "\Data"
     End Get
   End Property
@@ -92,14 +92,14 @@ Friend Class Utilities
 
   Public Shared ReadOnly Property UserPath() As String
     Get
-      Dim UserCompanyPath As String = IxriRia.EspritSetupInfo.UserCompanyNameFolder
-      Dim UserAppPath As String = IxriRia.EspritSetupInfo.UserApplicationNameFolder
+      Dim UserCompanyPath As String = EspritSetupInfo.UserCompanyNameFolder
+      Dim UserAppPath As String = EspritSetupInfo.UserApplicationNameFolder
       Return Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + UserCompanyPath + "\" + UserAppPath
     End Get
   End Property
   Friend Shared ReadOnly Property DatabaseUpdateScriptFile() As String
     Get
-      Return IxriRia.EspritInfo.CYBERIOUpdateFolder + "\Scripts\Upgrade.sql"
+      Return EspritInfo.CYBERIOUpdateFolder + "\Scripts\Upgrade.sql"
     End Get
   End Property
   ''' <summary>
@@ -118,12 +118,12 @@ Friend Class Utilities
 
   Friend Shared ReadOnly Property DatabaseUserBackupFolder() As String
     Get
-      Return IxriRia.EspritInfo.GetUserDataPath(IxriRia.EspritInfo.ESPRITDataPaths.CYBERIOUserBackup) + "\CYBERIO.cyberio_bak"
+      Return EspritInfo.GetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIOUserBackup) + "\CYBERIO.cyberio_bak"
     End Get
   End Property
   Friend Shared ReadOnly Property DatabaseUpdateDataFile() As String
     Get
-      Return IxriRia.EspritInfo.CYBERIOUpdateFolder + "\Data\CYBERIO.cyberio_bak"
+      Return EspritInfo.CYBERIOUpdateFolder + "\Data\CYBERIO.cyberio_bak"
     End Get
   End Property
 

@@ -216,17 +216,17 @@ Friend Class frmAddToolsToGroup
 
                 Select Case frmToolExists.Response
                     Case frmToolExists.Result.No
-                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.NoDBOperation
+                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.AddNew
 
                     Case frmToolExists.Result.NoToAll
-                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.NoDBOperation
+                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.AddNew
                         bolShowFrmToolExists = False
 
                     Case frmToolExists.Result.Yes
-                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Update
+                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.LinkToGroup
 
                     Case frmToolExists.Result.YesToAll
-                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Update
+                        toolInfo.DatabaseOperation = Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.LinkToGroup
                         bolShowFrmToolExists = False
 
                     Case frmToolExists.Result.Cancel

@@ -1,4 +1,5 @@
 Imports BRIVORIO.CYBERIOManagerUI.IxriRia
+Imports BRIVORIO.KBMDAL.IxriRia
 Imports BRIVORIO.KBMDAL.Database
 
 Public Class FRMConnection

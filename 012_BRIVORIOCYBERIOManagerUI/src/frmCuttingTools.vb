@@ -804,11 +804,11 @@ Friend Class frmCuttingTools
         EndProcessing()
     End Sub
 
-    Private Sub m_Tools_AfterExportPRC(ByVal Sender As Object, ByVal e As EventArgs) Handles m_Tools.AfterExportPRC
+    Private Sub m_Tools_AfterExportPRC(ByVal Sender As Object) Handles m_Tools.AfterExportPRC
         EndProcessing()
     End Sub
 
-    Private Sub m_Tools_BeforeExportPRC(ByVal Sender As Object, ByVal e As EventArgs) Handles m_Tools.BeforeExportPRC
+    Private Sub m_Tools_BeforeExportPRC(ByVal Sender As Object) Handles m_Tools.BeforeExportPRC
         BeginProcessing()
     End Sub
 
@@ -832,14 +832,14 @@ Friend Class frmCuttingTools
                 End If
                 Select Case Frm.Response
                     Case frmToolExists.Result.No
-                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Skip
+                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.AddNew
                     Case frmToolExists.Result.NoToAll
-                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Skip
+                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.AddNew
                         bAsk = False
                     Case frmToolExists.Result.Yes
-                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Update
+                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.LinkToGroup
                     Case frmToolExists.Result.YesToAll
-                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.Update
+                        ToolInfo.DatabaseOperation = KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs.DBOperation.LinkToGroup
                         bAsk = False
                     Case frmToolExists.Result.Cancel
                         e.Cancel = True
@@ -1724,7 +1724,7 @@ Friend Class frmCuttingTools
         SaveChanges()
     End Sub
 
-    Private Sub m_Tools_BeforeImportCSV(ByVal Sender As Object, ByVal e As EventArgs) Handles m_Tools.BeforeImportCSV
+    Private Sub m_Tools_BeforeImportCSV(ByVal Sender As Object) Handles m_Tools.BeforeImportCSV
         BeginProcessing()
     End Sub
 

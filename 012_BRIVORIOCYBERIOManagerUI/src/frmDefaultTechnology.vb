@@ -32,7 +32,7 @@ Friend Class frmDefaultTechnology
 
     Private WithEvents m_GUITimer As System.Windows.Forms.Timer
 
-    Private WithEvents m_DefaultTechImportExport As ImportExport
+    Private WithEvents m_DefaultTechImportExport As BRIVORIO.KBMDAL.Collections.DefaultTechnology.ImportExport
     Private m_IsProcessing As Boolean
     Private m_ExportFileName As String
     Private m_ImportFilename As String
@@ -94,7 +94,7 @@ Friend Class frmDefaultTechnology
         m_CYBERIOSettings = New CYBERIOSettings.CYBERIODefaultsManager
 
 
-        m_DefaultTechImportExport = New ImportExport()
+        m_DefaultTechImportExport = New BRIVORIO.KBMDAL.Collections.DefaultTechnology.ImportExport()
         ' Import and export complete through the Before and After events handled below, which
         ' begin and end the processing state.
         m_DefaultTechImportExport.Asynchronous = True

@@ -131,7 +131,7 @@ NextRow:
                         oProc.BeginEdit()
                         ' The new membership is marked Created before the single SaveChanges
                         ' below.
-                        oProc.State = DataObjectBase.ObjectState.Created
+                        oProc.State = DataObjectBase.ObjectState.Added
                         oProc.FeatureCaseExactMatch = True
                         oProc.EndEdit()
                     End If

@@ -159,7 +159,7 @@ NextRow:
                         Me.CurrentKeys.Add(oKey)
                         oKey.BeginEdit()
                         ' The added key is marked Created before the single SaveChanges below.
-                        oKey.State = DataObjectBase.ObjectState.Created
+                        oKey.State = DataObjectBase.ObjectState.Added
                         oKey.EndEdit()
                     End If
                 Else

@@ -174,7 +174,7 @@ NextRow:
                         If ft Is Nothing Then
                             fts.Add(CurrentFeatureType)
                             CurrentFeatureType.BeginEdit()
-                            CurrentFeatureType.State = DataObjectBase.ObjectState.Created
+                            CurrentFeatureType.State = DataObjectBase.ObjectState.Added
                             CurrentFeatureType.EndEdit()
                             ' Saved per row. No save follows the loop.
                             fts.SaveChanges()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Friend Class frmEditPartMatGroupRelations
+Partial Friend Class frmEditPartMatGroupRelations
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.

@@ -1,6 +1,5 @@
 #Region "imports"
 Imports BRIVORIO.KBMDAL
-Imports BRIVORIO.KBMDAL.Utilities
 Imports BRIVORIO.KBMDAL.ImportExport
 #End Region
 
@@ -181,15 +180,15 @@ Partial Friend Class frmImportExport
     End Sub
 
     ' ! Import/Export event notifications.
-    Private Sub m_ImportExport_OnBeginOperation(ByVal Sender As Object, ByVal e As BRIVORIO.KBMDAL.ImportExportEventArgs) Handles m_ImportExport.OnBeginOperation
+    Private Sub m_ImportExport_OnBeginOperation(ByVal Sender As Object, ByVal e As ImportExportEventArgs) Handles m_ImportExport.OnBeginOperation
         WriteOutputMessage(e)
     End Sub
 
-    Private Sub m_ImportExport_OnEndOperation(ByVal Sender As Object, ByVal e As BRIVORIO.KBMDAL.ImportExportEventArgs) Handles m_ImportExport.OnEndOperation
+    Private Sub m_ImportExport_OnEndOperation(ByVal Sender As Object, ByVal e As ImportExportEventArgs) Handles m_ImportExport.OnEndOperation
         WriteOutputMessage(e)
     End Sub
 
-    Private Sub m_ImportExport_OutputMessage(ByVal Sender As Object, ByVal e As BRIVORIO.KBMDAL.ImportExportEventArgs) Handles m_ImportExport.OutputMessage
+    Private Sub m_ImportExport_OutputMessage(ByVal Sender As Object, ByVal e As ImportExportEventArgs) Handles m_ImportExport.OutputMessage
         WriteOutputMessage(e)
     End Sub
 

@@ -64,7 +64,7 @@ Friend Class frmMain
         ' compact mode. Any other mode leaves the label as designed.
         Select Case Database.DataConnection.ConnectionMode
             Case Database.DataConnection.SQLMode.SQLServer
-                ToolStripStatusLabel2.Text = My.Resources.String499 & " " & IxriRia.CYBERIODefaults.CurrentServer & "\" & IxriRia.CYBERIODefaults.CurrentDataBase
+                ToolStripStatusLabel2.Text = My.Resources.String499 & " " & KBMDAL.IxriRia.CYBERIODefaults.CurrentServer & "\" & KBMDAL.IxriRia.CYBERIODefaults.CurrentDataBase
             Case Database.DataConnection.SQLMode.SQLCompactEdition
                 ToolStripStatusLabel2.Text = My.Resources.String500 & " " & Database.DataConnection.SQLCEFile
         End Select

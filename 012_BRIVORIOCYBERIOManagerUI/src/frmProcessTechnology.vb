@@ -496,20 +496,20 @@ Friend Class frmProcessTechnology
                     ' and enum get no image.
                     Dim strImage As String = "unknown"
                     Select Case oCodeModule.ModuleType
-                        Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType._espmClass
+                        Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType.ClassModuleType
                             strImage = "class"
-                        Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType._espmEnum
+                        Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeModuleType.EnumModuleType
                             strImage = "enum"
                     End Select
                     Dim asubMenuitem As ToolStripMenuItem = CType(aMenuitem.DropDownItems.Add(oCodeModule.Name, Me.ImageListRules.Images.Item(strImage)), System.Windows.Forms.ToolStripMenuItem)
                     For Each oCodeItem As BRIVORIO.CYBERIORuleProcessor.Rules.CodeItem In oCodeModule.CodeItems
                         Dim strImage1 As String = "unknown"
                         Select Case oCodeItem.CodeItemType
-                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType._espiEnumItem
+                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType.EnumItemCodeitem
                                 strImage = "enumitem"
-                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType._espiMethod
+                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType.MethodCodeItem
                                 strImage = "method"
-                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType._espiProperty
+                            Case BRIVORIO.CYBERIORuleProcessor.Rules.Constants.CodeItemType.PropertyCodeItem
                                 strImage = "property"
                         End Select
                         Dim asubsubMenuitem As ToolStripMenuItem = CType(asubMenuitem.DropDownItems.Add(oCodeItem.Name, Me.ImageListRules.Images.Item(strImage), AddressOf Me.CodeItemMenuItem_Click), System.Windows.Forms.ToolStripMenuItem)

@@ -39,7 +39,7 @@ Friend Class frmSettingsManager
 
         Me.Invoke(New MethodInvoker(AddressOf ResetSettings))
 
-        LabelDatabase.Text = IxriRia.CYBERIODefaults.CurrentServer & "\" & IxriRia.CYBERIODefaults.CurrentDataBase
+        LabelDatabase.Text = KBMDAL.IxriRia.CYBERIODefaults.CurrentServer & "\" & KBMDAL.IxriRia.CYBERIODefaults.CurrentDataBase
 
     End Sub
 

@@ -348,7 +348,7 @@ Friend Class frmSpeedFeedDatagraph
   End Sub
 
   Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-    UltraChart3.Scale(New System.Drawing.SizeF(0.5, 0.5))
+    CType(UltraChart3, Control).Scale(New System.Drawing.SizeF(0.5, 0.5))
   End Sub
 
   Private Sub ComboBoxPlottype_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxPlottype.SelectedIndexChanged

@@ -239,27 +239,27 @@ Partial Friend Class frmSpeedsFeeds
             ' diameter captions as they already are.
             Select Case m_CurrentCalcStyle.Id
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleNone
+                Case UIManager.SpeedFeedCalculationStyle.None
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningRoughGrooving, BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningRoughTurning
+                Case UIManager.SpeedFeedCalculationStyle.Turning
                     .Item("CutDepthInch").Header.Caption = My.Resources.String336
                     .Item("CutDepthMetric").Header.Caption = My.Resources.String337
                     .Item("ToolDiameterInch").Header.Caption = My.Resources.String338
                     .Item("ToolDiameterMetric").Header.Caption = My.Resources.String339
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningFinishGrooving, BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningFinishTurning
+                Case UIManager.SpeedFeedCalculationStyle.TurningGroovingCutoff, UIManager.SpeedFeedCalculationStyle.Boring
                     .Item("CutDepthInch").Header.Caption = My.Resources.String340
                     .Item("CutDepthMetric").Header.Caption = My.Resources.String341
                     .Item("ToolDiameterInch").Header.Caption = My.Resources.String342
                     .Item("ToolDiameterMetric").Header.Caption = My.Resources.String343
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningDrilling, BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningCenterdrilling
+                Case UIManager.SpeedFeedCalculationStyle.Drilling, UIManager.SpeedFeedCalculationStyle.TapDieThreading
                     .Item("CutDepthInch").Header.Caption = My.Resources.String344
                     .Item("CutDepthMetric").Header.Caption = My.Resources.String345
                     .Item("ToolDiameterInch").Header.Caption = My.Resources.String346
                     .Item("ToolDiameterMetric").Header.Caption = My.Resources.String347
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleTurningThreading
+                Case UIManager.SpeedFeedCalculationStyle.TurningThreading, UIManager.SpeedFeedCalculationStyle.ThreadMilling
                     ' Threading uses the same diameter captions as the finish turning styles, but
                     ' its own depth captions.
                     .Item("ToolDiameterInch").Header.Caption = My.Resources.String342
@@ -267,7 +267,7 @@ Partial Friend Class frmSpeedsFeeds
                     .Item("CutDepthInch").Header.Caption = My.Resources.String350
                     .Item("CutDepthMetric").Header.Caption = My.Resources.String351
 
-                Case BRIVORIO.KBMDAL.DAL.Classes.OperationBase.CalculationStyles.CalcStyleMillingRoughEndmilling
+                Case UIManager.SpeedFeedCalculationStyle.Milling
                     .Item("CutDepthInch").Header.Caption = My.Resources.String340
                     .Item("CutDepthMetric").Header.Caption = My.Resources.String341
                     .Item("ToolDiameterInch").Header.Caption = My.Resources.String346

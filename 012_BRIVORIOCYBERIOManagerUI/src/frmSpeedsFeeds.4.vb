@@ -293,7 +293,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Sub Standards_Copy()
         m_IsExport = False
-        m_ExportFileName = GetTempPath_FileName("SpeedFeedData", "xml", False)
+        m_ExportFileName = Utilities.GetTempPath_FileName("SpeedFeedData", "xml", False)
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing
         ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Copy_Thread))
@@ -467,7 +467,7 @@ Partial Friend Class frmSpeedsFeeds
     End Sub
 
     Private Sub MaterialClasses_Copy(ByVal SelectedOnly As Boolean)
-        m_ExportFileName = GetTempPath_FileName("SpeedFeedData", "xml", False)
+        m_ExportFileName = Utilities.GetTempPath_FileName("SpeedFeedData", "xml", False)
         m_ExportSelectedOnly = SelectedOnly
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing

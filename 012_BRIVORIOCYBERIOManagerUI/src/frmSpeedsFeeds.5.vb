@@ -127,7 +127,7 @@ Partial Friend Class frmSpeedsFeeds
         ' The record gets a fresh Guid and a default name from resources. It is added to the
         ' collection only if the dialog is confirmed, so a cancel leaves m_MaterialClasses
         ' untouched.
-        Dim NewMaterialClass As New Collections.SpeedsFeeds.MaterialClass(Guid.NewGuid, My.Resources.String455, Collections.SpeedsFeeds.MaterialClass.SourceType.CYBERIO, StandardRecord.Id)
+        Dim NewMaterialClass As New Collections.SpeedsFeeds.MaterialClass(Guid.NewGuid, My.Resources.String455, Collections.SpeedsFeeds.MaterialClass.SourceType.Esprit, StandardRecord.Id)
         If User_Interface.AddMaterialClass(NewMaterialClass, Me) = True Then
             m_MaterialClasses.Add(NewMaterialClass)
             SaveChanges()

@@ -545,7 +545,6 @@ Partial Friend Class frmSpeedsFeeds
         End If
     End Sub
 
-    Private Property Unit As UIManager.InputUnit
 
 
     ''' <summary>

@@ -369,17 +369,17 @@ Partial Class frmSpeedsFeeds
     Private Sub InchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InchToolStripMenuItem.Click
         ' The setting is assigned before SetUnit_CalcStyle runs, in the same order for all
         ' three units.
-        m_CYBERIOSettings.Unit = KBMDAL.Settings.CYBERIOUnit.Inch
+        m_CYBERIOSettings.Unit = UIManager.InputUnit.Inch
         SetUnit_CalcStyle()
     End Sub
 
     Private Sub MetricToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MetricToolStripMenuItem.Click
-        m_CYBERIOSettings.Unit = KBMDAL.Settings.CYBERIOUnit.Metric
+        m_CYBERIOSettings.Unit = UIManager.InputUnit.Metric
         SetUnit_CalcStyle()
     End Sub
 
     Private Sub NeutralToolStripMenuItem_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles NeutralToolStripMenuItem.Click
-        m_CYBERIOSettings.Unit = KBMDAL.Settings.CYBERIOUnit.Neutral
+        m_CYBERIOSettings.Unit = UIManager.InputUnit.Neutral
         SetUnit_CalcStyle()
     End Sub
 #End Region
@@ -445,7 +445,7 @@ Partial Class frmSpeedsFeeds
 
 
     Private Sub NeutralToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        m_CYBERIOSettings.Unit = KBMDAL.Settings.CYBERIOUnit.Neutral
+        m_CYBERIOSettings.Unit = UIManager.InputUnit.Neutral
         SetUnit_CalcStyle()
     End Sub
 
