@@ -39,6 +39,9 @@ namespace ValvaFen
         public bool HasUnit { get; set; }
         public bool UserAdded { get; set; }
         public int Flag { get; set; }
+        // Where the host's page places the parameter (group and subgroup names of its layout).
+        public string Group { get; set; } = "";
+        public string SubGroup { get; set; } = "";
         // A parameter nobody coloured shows as the host's page shows it: black on white.
         public int Background { get => background; set => Set(ref background, value, 4); }
         public int Foreground { get => foreground; set => Set(ref foreground, value, 8); }
@@ -288,6 +291,8 @@ namespace ValvaFen
                     Background = p.Background,
                     Foreground = p.Foreground,
                     Modified = p.Modified,
+                    Group = p.Group,
+                    SubGroup = p.SubGroup,
                 };
                 c.SetQuietly(p.Value);
                 c.ComboStrings.AddRange(p.ComboStrings);

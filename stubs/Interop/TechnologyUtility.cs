@@ -4,7 +4,7 @@
 // page's events. The files are XML of this stand-in's own:
 //   <Technologies><Technology Type= Unit= Name= Caption= PostCode= Category= Id=>
 //     <Parameter ClCode= Name= Caption= CodeType= Source= Expression= Hidden= Locked=
-//                InternalLocked= LockValue= Value= /> ...
+//                InternalLocked= LockValue= Group= SubGroup= Value= /> ...
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -227,6 +227,8 @@ namespace ValvaFen
                         new XAttribute("Locked", p.Locked),
                         new XAttribute("InternalLocked", p.InternalLocked),
                         new XAttribute("LockValue", p.LockValue),
+                        new XAttribute("Group", p.Group ?? ""),
+                        new XAttribute("SubGroup", p.SubGroup ?? ""),
                         p.Value == null ? null : new XAttribute("Value", Convert.ToString(p.Value, Inv))));
                 root.Add(e);
             }
@@ -258,6 +260,8 @@ namespace ValvaFen
                         Locked = (bool?)pe.Attribute("Locked") ?? false,
                         InternalLocked = (bool?)pe.Attribute("InternalLocked") ?? false,
                         LockValue = (bool?)pe.Attribute("LockValue") ?? false,
+                        Group = (string)pe.Attribute("Group") ?? "",
+                        SubGroup = (string)pe.Attribute("SubGroup") ?? "",
                     };
                     var v = pe.Attribute("Value");
                     if (v != null)

@@ -32,6 +32,8 @@ namespace ValvaFen
         int Flag { get; set; }
         int Background { get; set; }
         int Foreground { get; set; }
+        string Group { get; }
+        string SubGroup { get; }
     }
 
     // The parameters of a technology as a collection, by CL code or position.
