@@ -52,6 +52,8 @@ Public Class AppImages
         Dim TechUtil As ValvaFen.TechnologyUtility = New ValvaFen.TechnologyUtilityClass
         'get the pic form the utility
         Dim pciDisp As stdole.IPictureDisp = TechUtil.Icon(TechType, False, 16)
+        ' A picture without a 32-bit handle (a 64-bit host) gets a blank image.
+        If pciDisp.Handle = 0 Then Return New Bitmap(16, 16)
         'get the icon from the handle
         Dim icn As Icon = Icon.FromHandle(New IntPtr(pciDisp.Handle))
         'release the utility

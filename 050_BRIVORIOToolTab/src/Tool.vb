@@ -233,6 +233,12 @@ Public Class Tool : Inherits BindableObjectBase
     End Property
     Dim m_Technology As Technology
 
+    Private ReadOnly Property espApplication() As Esprit.Application
+        Get
+            Return AddInApp.espApplication
+        End Get
+    End Property
+
     ''' <summary>
     ''' ToolID Stored in %MAGIC_DATA
     ''' </summary>

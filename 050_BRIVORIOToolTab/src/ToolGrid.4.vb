@@ -35,9 +35,9 @@ Partial Public Class ToolGrid
             Exit Sub
         End If
         'Drag and drop within the grid
-        Dim dropPoint As Point = Point.Empty
+        Dim dropPoint As System.Drawing.Point = System.Drawing.Point.Empty
         Dim dropUIElement As Infragistics.Win.UIElement
-        dropPoint = UltraGrid1.PointToClient(New Point(e.X, e.Y))
+        dropPoint = UltraGrid1.PointToClient(New System.Drawing.Point(e.X, e.Y))
         dropUIElement = DirectCast(sender, UltraGrid).DisplayLayout.UIElement.ElementFromPoint(dropPoint)
 
         'This device will prevent any dragging around on the column head.
@@ -184,7 +184,7 @@ Partial Public Class ToolGrid
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
-            Dim point As New Point(e.X, e.Y)
+            Dim point As New System.Drawing.Point(e.X, e.Y)
 
             Dim UiElemet As Infragistics.Win.UIElement
             UiElemet = DirectCast(sender, UltraGrid).DisplayLayout.UIElement.ElementFromPoint(point)
@@ -239,7 +239,7 @@ Partial Public Class ToolGrid
         Me.SuspendSort = True
 
         If e.Button = MouseButtons.Right Then
-            Dim point As New Point(e.X, e.Y)
+            Dim point As New System.Drawing.Point(e.X, e.Y)
             Dim active As Infragistics.Win.UltraWinGrid.UltraGridRow
             Dim UiElemet As Infragistics.Win.UIElement
             UiElemet = DirectCast(sender, UltraGrid).DisplayLayout.UIElement.ElementFromPoint(point)
@@ -519,7 +519,7 @@ Partial Public Class ToolGrid
         ' without binding that column.
         If Grid.DisplayLayout.ValueLists.Exists("VLesptoolType") Then Exit Sub
 
-        Dim ValueList As ValueList = Grid.DisplayLayout.ValueLists.Add("VLesptoolType")
+        Dim ValueList As Infragistics.Win.ValueList = Grid.DisplayLayout.ValueLists.Add("VLesptoolType")
         ValueList.ValueListItems.Add(264, My.Resources.TechName264)
         ValueList.ValueListItems.Add(162, My.Resources.TechName162)
         ValueList.ValueListItems.Add(163, My.Resources.TechName163)

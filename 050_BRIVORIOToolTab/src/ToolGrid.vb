@@ -15,7 +15,6 @@ Imports ESPRIT.Tools
 Imports ESPRIT.Utils
 Imports ESPRIT.Commands
 Imports ESPRIT.Machines
-Imports ESPRIT.Stations
 Imports ESPRIT.Properties
 
 

@@ -1,4 +1,3 @@
-Imports Esprit = ESPRIT
 Imports System.Text
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
@@ -475,7 +474,7 @@ Partial Public Class Tools
     Public Sub UpdateToolsInDB(ByRef Tools As List(Of Tool))
         Dim authorised As Boolean = True
         authorised = SecurityUtilities.CheckPermission( _
-                        KBMDAL.Database.SecurityUtilities.DBApplication.Tooling, KBMDAL.Database.SecurityUtilities.DBOperation.Write, True)
+                        KBMDAL.Database.SecurityUtilities.DBApplication.CuttingToolKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update, True)
 
         If Not authorised Then Exit Sub
 
@@ -838,15 +837,15 @@ Partial Public Class Tools
 
         Dim allowed As Boolean = True
         allowed = SecurityUtilities.CheckPermission( _
-                        KBMDAL.Database.SecurityUtilities.DBApplication.Tooling, KBMDAL.Database.SecurityUtilities.DBOperation.Write, True)
+                        KBMDAL.Database.SecurityUtilities.DBApplication.CuttingToolKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update, True)
         If Not allowed Then Exit Sub
 
         allowed = SecurityUtilities.CheckPermission( _
-                        KBMDAL.Database.SecurityUtilities.DBApplication.Tooling, KBMDAL.Database.SecurityUtilities.DBOperation.Create, True)
+                        KBMDAL.Database.SecurityUtilities.DBApplication.CuttingToolKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Insert, True)
         If Not allowed Then Exit Sub
 
         allowed = SecurityUtilities.CheckPermission( _
-                       KBMDAL.Database.SecurityUtilities.DBApplication.Tooling, KBMDAL.Database.SecurityUtilities.DBOperation.Read, True)
+                       KBMDAL.Database.SecurityUtilities.DBApplication.CuttingToolKBManager, KBMDAL.Database.SecurityUtilities.DBOperation.Update, True)
         If Not allowed Then Exit Sub
 
 

@@ -1,4 +1,3 @@
-Imports Esprit = ESPRIT
 Imports System.Windows.Forms
 Imports EspritConstants
 Imports EspritTools

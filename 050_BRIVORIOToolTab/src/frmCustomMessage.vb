@@ -43,6 +43,7 @@ Friend Class frmCustomMessage
         Dim TechUtility As ValvaFen.TechnologyUtility = New ValvaFen.TechnologyUtility
         ' Gets the 32-pixel icon for the given technology type.
         Picture = TechUtility.Icon(CType(ToolType, EspritConstants.espTechnologyType), False, 32)
+        If Picture.Handle = 0 Then Return New Bitmap(32, 32)
         ToolIcon = System.Drawing.Icon.FromHandle(CType(Picture.Handle, IntPtr))
         TechUtility = Nothing
         Return ToolIcon.ToBitmap()

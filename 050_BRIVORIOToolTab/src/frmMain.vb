@@ -1,4 +1,3 @@
-Imports Esprit = ESPRIT
 Imports System.Windows.Forms
 Imports System.Runtime.InteropServices
 Imports MFDManage = BRIVORIO.CYBERIOManagerUI
@@ -120,7 +119,11 @@ Public Class frmMain
         ' Reading Me.Handle creates the form's window, which the host then uses as the tab page.
         m_espProjectManagerTab = CType(m_espProjectManager.PMTabs, Esprit.PMTabs).Add(Me.Handle.ToInt32, My.Resources.Tools, m_TabIcon.Handle.ToInt32, "40*Krunchy")
         ' Moves the form into the tab container window so it is drawn inside the project manager.
-        SetParent(Me.Handle.ToInt32, CType(m_espProjectManager.PMTabs, Esprit.PMTabs).HWND)
+        Try
+            SetParent(Me.Handle.ToInt32, CType(m_espProjectManager.PMTabs, Esprit.PMTabs).HWND)
+        Catch ex As EntryPointNotFoundException
+            ' Without user32 (Mono) the host puts the window on its tab itself.
+        End Try
         Try
             ' A failure to activate the tab is ignored, so Initialize still runs.
             CType(m_espProjectManager.PMTabs, Esprit.PMTabs).ActiveTab = CType(m_espProjectManager.PMTabs, Esprit.PMTabs).Item(1)

@@ -58,7 +58,10 @@ namespace Infragistics.Win.UltraWinGrid
         {
             get
             {
-                if (IsGroupByRow || Grid == null) return null;
+                if (Grid == null) return null;
+                // A group-by row's one child band holds the rows of its group (the tool tab walks
+                // the rows of its turret groups so).
+                if (IsGroupByRow) return new ChildBandsCollection(new UltraGridChildBand(this, Band, ((UltraGridGroupByRow)this).Rows));
                 if (childBands == null)
                 {
                     var child = Grid.ChildBandsOf(Band);
@@ -262,6 +265,7 @@ namespace Infragistics.Win.UltraWinGrid
         private RowsCollection rows;
         private readonly UltraGridRow parentRow;
         internal UltraGridChildBand(UltraGridRow parentRow, UltraGridBand band) { this.parentRow = parentRow; Band = band; }
+        internal UltraGridChildBand(UltraGridRow parentRow, UltraGridBand band, RowsCollection rows) : this(parentRow, band) { this.rows = rows; }
         public UltraGridBand Band { get; private set; }
         public UltraGridRow ParentRow { get { return parentRow; } }
         public string Key { get { return Band.Key; } }
@@ -286,6 +290,7 @@ namespace Infragistics.Win.UltraWinGrid
     public class ChildBandsCollection : IEnumerable
     {
         private readonly List<UltraGridChildBand> list = new List<UltraGridChildBand>();
+        internal ChildBandsCollection(UltraGridChildBand band) { list.Add(band); }
         internal ChildBandsCollection(UltraGridRow row, List<UltraGridBand> bands)
         {
             foreach (var b in bands) list.Add(new UltraGridChildBand(row, b));
