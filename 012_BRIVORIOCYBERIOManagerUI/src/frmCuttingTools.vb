@@ -638,7 +638,7 @@ Friend Class frmCuttingTools
         Application.DoEvents()
     End Sub
 
-    Private Sub CustomUltraGridTools_ResetColumns(ByVal Sender As Object, ByVal e As EventArgs)
+    Private Sub CustomUltraGridTools_ResetColumns(ByVal Sender As Object, ByVal e As EventArgs) Handles CustomUltraGridTools.ResetColumns
         ResetToolGridColumns()
     End Sub
 

@@ -205,7 +205,7 @@ Friend Class frmProcessTechnology
     ''' Each selected object whose Equals matches the renamed node's Tag takes the new label and is
     ''' saved through its parent collection.
     ''' </summary>
-    Private Sub PartsFeatures1_NodeLabelChanged(ByVal Sender As Object, ByVal e As System.EventArgs)
+    Private Sub PartsFeatures1_NodeLabelChanged(ByVal Sender As Object, ByVal e As System.EventArgs) Handles PartsFeatures1.NodeLabelChanged
         Dim aNode As System.Windows.Forms.TreeNode = CType(Sender, System.Windows.Forms.TreeNode)
         For Each o As Object In Me.SelectedObjects
             If o.Equals(aNode.Tag) Then
