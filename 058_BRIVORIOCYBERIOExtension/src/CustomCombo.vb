@@ -9,13 +9,18 @@ Friend Class CustomCombo
     ''' box.
     ''' </summary>
     Public Sub New()
+        m_Constructed = True
         MyBase.DrawMode = Windows.Forms.DrawMode.OwnerDrawFixed
         MyBase.DropDownStyle = ComboBoxStyle.DropDownList
     End Sub
 
+    ' False while the ComboBox base is constructed: Mono's ComboBox sets the DropDown style in its
+    ' own constructor, before this control sets DropDownList.
+    Private m_Constructed As Boolean
+
     Protected Overrides Sub OnDropDownStyleChanged(ByVal e As EventArgs)
         ' Only DropDown is rejected, so Simple is still accepted.
-        If MyBase.DropDownStyle = ComboBoxStyle.DropDown Then
+        If m_Constructed AndAlso MyBase.DropDownStyle = ComboBoxStyle.DropDown Then
             Throw New Exception("DropDown is not a valid value for this custom control!")
         End If
         MyBase.OnDropDownStyleChanged(e)

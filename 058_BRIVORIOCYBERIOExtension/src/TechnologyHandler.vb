@@ -1581,9 +1581,13 @@ Partial Public Class TechnologyHandler
     End Sub
 
 
+    ''' <summary>
+    ''' True for the technology of an operation (not of a tool), the technologies whose editing the
+    ''' handlers below follow; False for a tool and for no technology.
+    ''' </summary>
     Private Function TechIsTool(ByRef Tech As Technology) As Boolean
         If Tech Is Nothing Then Return False
-        Return m_TechUtils.IsTool(Tech.TechnologyType)
+        Return Not m_TechUtils.IsTool(Tech.TechnologyType)
     End Function
 
     Private Sub ShowKBProperties()
@@ -2392,7 +2396,7 @@ Partial Public Class TechnologyHandler
 
 
     ''' <summary>
-    ''' Handlers run for tool technologies, or for any technology under the process manager.
+    ''' Handlers run for operation technologies, or for any technology under the process manager.
     ''' </summary>
     Private Function CanProcess(ByRef tech As Technology) As Boolean
 

@@ -129,7 +129,8 @@ namespace CamHost
                 new XAttribute("Name", p.Name), new XAttribute("Caption", p.Caption ?? ""), new XAttribute("Type", p.Type),
                 new XAttribute("Visible", p.Visible),
                 p.Value == null ? null : new XAttribute("ValueType", Convert.GetTypeCode(p.Value)),
-                p.Value == null ? null : new XAttribute("Value", Text(p.Value)))));
+                p.Value == null ? null : new XAttribute("Value", Text(p.Value)),
+                Properties(p as CustomPropertiesClass))));
         }
 
         // Numbers written so that they read back the same.
@@ -247,6 +248,7 @@ namespace CamHost
                         value = Convert.ChangeType(value, (TypeCode)Enum.Parse(typeof(TypeCode), (string)p.Attribute("ValueType")), Inv);
                     var c = list.Add((string)p.Attribute("Name"), (string)p.Attribute("Caption"), (EspritConstants.espPropertyType)Enum.Parse(typeof(EspritConstants.espPropertyType), (string)p.Attribute("Type"), true), value);
                     c.Visible = (bool?)p.Attribute("Visible") ?? true;
+                    Properties(p.Element("CustomProperties"), c);
                 }
             }
 
@@ -282,6 +284,7 @@ namespace CamHost
                     case "Surface": return new HostSurface(d);
                     case "Curve": return new HostCurve(d);
                     case "WorkCoordinate": return new HostWorkCoordinate(d, (string)e.Attribute("Name"));
+                    case "MachiningFeature": return new HostMachiningFeature(d, (EspritConstants.espGraphicObjectType)Enum.Parse(typeof(EspritConstants.espGraphicObjectType), (string)e.Attribute("Type") ?? "espManufacturingFeature"));
                     case "Operation":
                         var t = e.Element("Technology");
                         return new HostOperation(d, d.HostOperations, t == null ? null : TechnologyUtilityClass.FromElement(t), null);
@@ -430,6 +433,7 @@ namespace CamHost
                 case HostSurface s: d.HostSurfaces.AddItem(s); break;
                 case HostCurve c: d.HostCurves.AddItem(c); break;
                 case HostWorkCoordinate w: d.HostWorkCoordinates.AddItem(w); break;
+                case HostMachiningFeature m: d.AddMachiningFeature(m); break;
                 case HostOperation o:
                     if (o.Technology is ITechnology t)
                         t.Feature = o.Feature;

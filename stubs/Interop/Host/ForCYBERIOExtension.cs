@@ -60,3 +60,27 @@ namespace ValvaFen
         }
     }
 }
+
+namespace CamHost
+{
+    // A machining feature that the host recognizes on the part (manufacturing feature, pocket,
+    // drilling, face milling, ...): a graphic object of that type with its name.
+    public class HostMachiningFeature : HostGraphicObject
+    {
+        public HostMachiningFeature(HostDocument document, espGraphicObjectType type) : base(document, type, "MachiningFeature")
+        {
+        }
+
+        public string Name { get; set; } = "";
+    }
+
+    public partial class HostDocument
+    {
+        // The feature joins the document, whose graphics collection reports it created.
+        public HostMachiningFeature AddMachiningFeature(HostMachiningFeature feature)
+        {
+            HostGraphicsCollection.AddObject(feature);
+            return feature;
+        }
+    }
+}
