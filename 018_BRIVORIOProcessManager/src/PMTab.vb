@@ -69,7 +69,11 @@ Friend Class PMTab
             End Try
 
             'reparent our PM MDI-Window to the HWND made available by the IPMTab interface
-            SetParent(m_PMWindow.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+            Try
+                SetParent(m_PMWindow.Handle.ToInt32, m_espProjectManager.PMTabs.HWND)
+            Catch ex As EntryPointNotFoundException
+                ' Without user32 (Mono) the host puts the window on its tab itself.
+            End Try
             ' The tab is activated only if it was created above.
             Try
                 If Not m_espProjectManagerTab Is Nothing Then

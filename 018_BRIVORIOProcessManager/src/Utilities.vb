@@ -405,8 +405,8 @@ Partial Friend Class Utilities
 
 
     ''' <summary>
-    ''' Returns the reserved knowledge-base property of the feature, or Nothing when the lookup
-    ''' fails.
+    ''' Returns the reserved knowledge-base property of the feature, made when the feature has
+    ''' none.
     ''' </summary>
     Public Shared Function GetKnowledgeBaseProperty(ByRef Feature As Esprit.GraphicObject) As EspritProperties.CustomProperty
         Dim EspCP As EspritProperties.CustomProperties = Feature.CustomProperties
@@ -418,6 +418,11 @@ Partial Friend Class Utilities
         Catch ex As Exception
 
         End Try
+        ' A feature that never had one gets it, as the knowledge-base extension (058) does.
+        If retval Is Nothing Then
+            retval = EspCP.AddByEnumeration(Utilities.CYBERIO_Properties)
+            retval.Caption = My.Resources.KnowledgeBase
+        End If
 
         Return retval
     End Function

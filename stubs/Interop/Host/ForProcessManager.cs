@@ -37,3 +37,12 @@ namespace CamHost
         public uint ActiveColor { get; set; }
     }
 }
+
+namespace EspritProperties
+{
+    // A property holds properties of its own: the knowledge base's property of a feature holds
+    // the feature type and the key values under it.
+    public partial class CustomPropertyClass : CustomPropertiesClass, CustomProperties
+    {
+    }
+}

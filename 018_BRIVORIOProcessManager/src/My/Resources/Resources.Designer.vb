@@ -240,6 +240,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property KnowledgeBase() As String
+            Get
+                Return ResourceManager.GetString("KnowledgeBase", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property Name() As String
             Get
                 Return ResourceManager.GetString("Name", resourceCulture)
