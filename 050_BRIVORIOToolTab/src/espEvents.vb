@@ -65,8 +65,6 @@ Partial Friend Class espEvents
         Dim Tech As ValvaFen.Technology = Tool
         ' The new Tool gets the grid's own collection as its owner.
         AddInApp.ToolTab.ToolGrid.Tools.Add(New Tool(Tech, CType(AddInApp.ToolTab.ToolGrid.Tools, BindableObjectCollectionBase)))
-        ' The new tool's station loses its empty-station row.
-        AddInApp.ToolTab.ToolGrid.Tools.RefreshTurretsStations()
     End Sub
 
     Friend Property DisableToolOnDeleteEvent() As Boolean

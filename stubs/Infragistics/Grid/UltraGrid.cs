@@ -35,7 +35,7 @@ namespace Infragistics.Win.UltraWinGrid
         private List<DisplayItem> display = new List<DisplayItem>();
         private Dictionary<UltraGridRow, int> displayIndex = new Dictionary<UltraGridRow, int>();
         private int updateLevel, initLevel, suspendSync;
-        private bool rowsDirty, columnsDirty, listDirty, syncPosted, inSync, changingSelection;
+        private bool rowsDirty, columnsDirty, listDirty, listChangedInSync, syncPosted, inSync, changingSelection;
         private UltraGridUIElement rootElement;
         private bool elementsDirty = true;
 
@@ -594,6 +594,9 @@ namespace Infragistics.Win.UltraWinGrid
             }
             listDirty = true;
             rowsDirty = true;
+            // A list changed by a handler while the rows are read (InitializeRow) is read again
+            // once they are.
+            if (inSync) listChangedInSync = true;
             if (InvokeRequired) BeginInvoke((Action)(() => RequestSync(false))); else RequestSync(false);
         }
 
@@ -709,6 +712,12 @@ namespace Infragistics.Win.UltraWinGrid
             finally { inSync = false; }
             elementsDirty = true;
             view.Invalidate();
+            if (listChangedInSync)
+            {
+                listChangedInSync = false;
+                listDirty = rowsDirty = true;
+                FlushSync();
+            }
         }
 
         private void OnAnyAppearanceChanged(object sender, EventArgs e)
