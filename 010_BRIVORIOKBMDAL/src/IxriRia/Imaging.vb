@@ -90,7 +90,11 @@ Namespace IxriRia
             ' TRY 0 (worst image) to 100 (best image)
             myEncoderParameter = New EncoderParameter(Encoder.Quality, CLng(Compression))
             myEncoderParameters.Param(0) = myEncoderParameter
-            origImg.Save(outputfile, mimeTypeIndex, myEncoderParameters)
+            ' Written through a file stream: the graphics library is handed no path, which Mono would
+            ' not map as it maps a file's (backslashes).
+            Using file As IO.Stream = IO.File.Create(outputfile)
+                origImg.Save(file, mimeTypeIndex, myEncoderParameters)
+            End Using
 
 
             myEncoderParameter.Dispose()

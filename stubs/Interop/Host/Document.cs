@@ -181,6 +181,8 @@ namespace CamHost
 
         public void SaveCopyAs(string FileName)
         {
+            if (SavePicture(FileName))
+                return;
             Saving?.Invoke(this, FileName);
         }
 

@@ -26,7 +26,7 @@ namespace CamHost
 
     public partial class HostConfiguration
     {
-        public global::Esprit.BmpFile BmpFile { get; set; }
+        public global::Esprit.BmpFile BmpFile { get; set; } = new HostBmpFile();
         public bool UseDefaultAttributes { get; set; }
         public global::Esprit.ConfigurationAttributes ConfigurationGroupItems { get; set; } = new HostConfigurationAttributes(0x000080FF);
         public global::Esprit.ConfigurationAttributes ConfigurationOperations { get; set; }

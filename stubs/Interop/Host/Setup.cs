@@ -132,15 +132,16 @@ namespace CamHost
             CustomSimulationObject = Simulation;
         }
 
-        // The renderer is not rebuilt: one blank picture per operation, named prefix and number.
+        // The renderer is not rebuilt: one blank picture of the part after each operation, named
+        // prefix, "AfterOp" and the operation's key (the name the report generator's templates
+        // ask for). Written through a file stream, so that the folder's path is mapped as a file's.
         public void GenerateImages(string FileDirectory, string FilePrefix, espImageFormatType Format, int Width, int Height)
         {
-            int i = 0;
             foreach (var op in document.HostOperations.ToArray())
             {
-                i++;
                 using (var b = new System.Drawing.Bitmap(Math.Max(1, Width), Math.Max(1, Height)))
-                    b.Save(System.IO.Path.Combine(FileDirectory, FilePrefix + i + ".bmp"), System.Drawing.Imaging.ImageFormat.Bmp);
+                using (var file = System.IO.File.Create(FileDirectory + "/" + FilePrefix + "AfterOp" + op.Key + ".bmp"))
+                    b.Save(file, System.Drawing.Imaging.ImageFormat.Bmp);
             }
         }
 
