@@ -124,6 +124,27 @@ Public Class ToolTabTests
                                         End Function
     End Sub
 
+
+    ''' <summary>A right click on a column's header, then a click on an item of the header's menu.</summary>
+    Private Function ClickHeader(ByVal key As String, ByVal item As ToolStripMenuItem, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal onWindow As Action(Of Form) = Nothing) As List(Of String)
+        Dim column As UltraGridColumn = Grid.UltraGrid1.DisplayLayout.Bands(0).Columns(key)
+        Application.DoEvents()
+        Dim r As Rectangle = Grid.UltraGrid1.DisplayLayout.UIElement.GetDescendant(GetType(HeaderUIElement), column).Rect
+        Using d As New Dialogs(answer, If(onWindow Is Nothing, Nothing, Sub(f) If Not TypeOf f Is frmMain Then onWindow(f)))
+            GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid.UltraGrid1, {New MouseEventArgs(MouseButtons.Right, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+            GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid.ContextMenuHeader, {New ToolStripItemClickedEventArgs(item)})
+            item.PerformClick()
+            Grid.ContextMenuHeader.Close()
+            Return d.Shown
+        End Using
+    End Function
+
+    Private Function TempFile(ByVal name As String) As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), "p08-" & name)
+        IO.File.Delete(file)
+        Return file
+    End Function
+
     <Fact>
     Public Sub ShowListsTheToolsByTurretAndStationAndTheHostCommandRefreshesThem()
         Assert.Equal({"1 - Upper turret: S1:OD55 S2:GR3 S3:DR10 S4:", "2 - Lower turret: S1:TH60 S2:EM8 S3:"}, Shown())
@@ -189,6 +210,160 @@ Public Class ToolTabTests
         Assert.Equal({1, 4}, {CInt(Value("EM8 (1)", 856)), CInt(Value("EM8 (1)", 857))})
         Assert.Equal("1 - Upper turret: S1:OD55 S2:GR3 S3: S4:EM8 (1)", Shown()(0))
         Assert.Equal("2 - Lower turret: S1:TH60 S2:EM8 S3:DR10", Shown()(1))
+    End Sub
+
+    <Fact>
+    Public Sub CopyAndPasteAddsACopyUnderANewId()
+        SelectTools("DR10")
+        Click(Grid.mnuCopyTool)
+        Assert.Equal(".etl", Path.GetExtension(Clipboard.GetFileDropList()(0)))
+        ' The pasted tool exists: the dialog offers to copy it under a free ID.
+        Click(Grid.mnuPaste, onWindow:=Sub(f) Press(f, "Copy as"))
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8", "DR10(1)"}, DocToolIds())
+        Assert.Equal({1, 3}, {CInt(Value("DR10(1)", 856)), CInt(Value("DR10(1)", 857))})
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndOpenAToolFile()
+        Dim etl As String = TempFile("tools.etl")
+        SelectTools("TH60", "EM8")
+        Click(Grid.mnuFileSave, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, etl))
+        Assert.True(File.Exists(etl))
+        SelectTools("TH60", "EM8")
+        Click(Grid.mnuDelete)
+        Assert.Equal({"OD55", "GR3", "DR10"}, DocToolIds())
+        Click(Grid.mnuFileOpen, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, etl))
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8"}, DocToolIds())
+        Assert.Equal("2 - Lower turret: S1:TH60 S2:EM8 S3:", Shown()(1))
+    End Sub
+
+    <Fact>
+    Public Sub RenumberNumbersTheToolsInGridOrder()
+        Click(Grid.mnuRenumber, onWindow:=Sub(f)
+                                              Dim r As frmRenumber = CType(f, frmRenumber)
+                                              r.NumericUpDownStart.Value = 10
+                                              r.NumericUpDownIncrement.Value = 5
+                                              r.ButtonOK.PerformClick()
+                                          End Sub)
+        Assert.Equal({10, 15, 20, 25, 30}, DocToolIds().Select(Function(t) CInt(Value(t, 101))).ToArray())
+        Assert.Equal({10, 15, 20, 25, 30}, DocToolIds().Select(Function(t) CInt(Value(t, 121))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SortPutsTheDocumentsToolsInTheGridsOrderAndKeepsTheSortState()
+        Doc.HostTools.Reorder(New Object() {"EM8", "TH60", "DR10", "GR3", "OD55"})
+        ClickHeader("ToolNumber", Grid.MenuItemSortAscending)
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8"}, DocToolIds())
+        Assert.Equal("ToolNumber|ASCENDING", File.ReadAllText(Grid.SettingsFile).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheRowsAsCommaOrTabSeparatedText()
+        Dim csv As String = TempFile("grid.csv")
+        ClickHeader("ToolID", Grid.MenuItemExportGrid, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, csv))
+        Dim lines As String() = File.ReadAllLines(csv)
+        Assert.Equal(8, lines.Length)
+        Assert.Contains("""Tool ID""", lines(0).Split(","c))
+        Assert.Contains(lines, Function(l) l.Contains("""DR10""") AndAlso l.Contains("""Drill 10"""))
+        Dim txt As String = TempFile("grid.txt")
+        ClickHeader("ToolID", Grid.MenuItemExportGrid, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, txt))
+        Assert.Contains("""Tool ID""", File.ReadAllLines(txt)(0).Split(CChar(vbTab)))
+    End Sub
+
+    <Fact>
+    Public Sub PrintSendsTheGridToThePrinter()
+        Dim pages As Integer = 0
+        AddHandler Grid.UltraGrid1.InitializePrint, Sub(s, e) AddHandler e.PrintDocument.PrintPage, Sub(d, p) pages += 1
+        Click(Grid.mnuPrint, onWindow:=Sub(f) Press(f, "OK"))
+        Assert.Equal(1, pages)
+    End Sub
+
+    <Fact>
+    Public Sub ColumnsZoomAndColoursAreCustomizedAndKept()
+        ClickHeader("Comment", Grid.MenuItemRemoveThisColumn)
+        Assert.True(Grid.UltraGrid1.DisplayLayout.Bands(0).Columns("Comment").Hidden)
+        Assert.Contains("Comment|", Commands.AddInApp.Settings.ColumnSettingsLathe)
+        ClickHeader("ToolID", Grid.MenuItemZoom200)
+        Assert.Equal(200, Commands.AddInApp.Settings.Zoom)
+        Click(Grid.mnuOptions, onWindow:=Sub(f)
+                                             CType(f, FrmOptions).CheckBoxGridLines.Checked = False
+                                             Press(f, "OK")
+                                         End Sub)
+        Tab.Dispose()
+        Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(SettingsKey)
+        Assert.False(CBool(key.GetValue("ShowGridLines")))
+        Assert.Equal("200", CStr(key.GetValue("Zoom")))
+    End Sub
+
+    <Fact>
+    Public Sub SimulateAndNCCodeTakeTheOperationsOfTheSelectedTools()
+        Dim simulated As New List(Of String)
+        AddHandler Doc.HostSimulation.OnSimulateOperation, Sub(op) simulated.Add(CType(op, Esprit.Operation).Name)
+        SelectTools("GR3")
+        Click(Grid.mnuSimulate)
+        Assert.Equal({"Groove"}, simulated)
+        Assert.True(Grid.ToolStrip1.Items.Cast(Of ToolStripItem)().All(Function(i) i.Enabled))
+        Dim nc As String = Path.Combine(CType(App, Esprit.IDualApplication).TempDir, Doc.Name & ".nc")
+        File.Delete(nc)
+        SelectTools("OD55")
+        Click(Grid.mnuNCCode)
+        Dim code As String = File.ReadAllText(nc)
+        Assert.Contains("Turn outside", code)
+        Assert.DoesNotContain("Groove", code)
+    End Sub
+
+    <Fact>
+    Public Sub SuppressHideAndGroupTheOperationsOfTheSelectedTools()
+        Dim groove As Esprit.Operation = Doc.HostOperations.ToArray().Single(Function(o) o.Name = "Groove")
+        Dim turn As Esprit.Operation = Doc.HostOperations.ToArray().Single(Function(o) o.Name = "Turn outside")
+        SelectTools("GR3")
+        Click(Grid.mnuSuppressOps)
+        Click(Grid.mnuHideOps)
+        Assert.True(groove.Suppress)
+        Assert.False(groove.Visible)
+        Assert.False(turn.Suppress)
+        SelectTools("GR3", "OD55")
+        Click(Grid.mnuGroupOps)
+        ' A suppressed operation is not grouped.
+        Assert.True(turn.Grouped)
+        Assert.False(groove.Grouped)
+        SelectTools("GR3")
+        Click(Grid.mnuUnSuppressOps)
+        Click(Grid.mnuShowOps)
+        Assert.False(groove.Suppress)
+        Assert.True(groove.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub CleanUpKBToolsShowsHiddenToolsInUseAndRemovesTheUnused()
+        For Each id As String In {"OD55", "EM8"}
+            CType(DocTool(id).CustomProperties, EspritProperties.CustomProperties).AddByEnumeration(EspritProperties.espReservedCustomPropertyType.espListHiddenTechnology)
+        Next
+        Click(Grid.mnuRefresh)
+        Assert.Equal({"1 - Upper turret: S1: S2:GR3 S3:DR10 S4:", "2 - Lower turret: S1:TH60 S2: S3:"}, Shown())
+        App.HostAddIn.Run(App.HostAddIn.Commands.Single(Function(c) c.Value = "CleanUpKBTools").Key)
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60"}, DocToolIds())
+        Assert.Contains("S1:OD55", Shown()(0))
+    End Sub
+
+    <Fact>
+    Public Sub TheGridFollowsTheDocumentsTools()
+        Dim tech As ValvaFen.Technology = CType(DocTool("DR10").Duplicate(), ValvaFen.Technology)
+        tech("498").Value = "DR12"
+        tech("857").Value = 4
+        Doc.HostTools.Add(tech)
+        Assert.Equal("1 - Upper turret: S1:OD55 S2:GR3 S3:DR10 S4:DR12", Shown()(0))
+        DocTool("DR12")("7").Value = "Drill 12"
+        Doc.HostTools.RaiseModify("DR12", 7, DocTool("DR12"))
+        Assert.Equal("Drill 12", CStr(Row("DR12").Cells("Comment").Value))
+        Doc.HostTools.Remove("DR12")
+        Assert.Equal("1 - Upper turret: S1:OD55 S2:GR3 S3:DR10 S4:", Shown()(0))
+        ' While the host simulates, the tab's toolbar is off.
+        Dim enabled As Boolean = True
+        AddHandler Doc.HostSimulation.OnSimulateOperation, Sub(op) enabled = Grid.ToolStrip1.Items(0).Enabled
+        Doc.HostSimulation.PlayMultiple(Doc.HostOperations.ToArray())
+        Assert.False(enabled)
+        Assert.True(Grid.ToolStrip1.Items(0).Enabled)
     End Sub
 
 End Class
