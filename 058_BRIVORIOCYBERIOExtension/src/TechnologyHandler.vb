@@ -1238,8 +1238,8 @@ Partial Public Class TechnologyHandler
     End Sub
 
     ''' <summary>
-    ''' Reset restores the parameter from the edit-start snapshot and re-evaluates its expression.
-    ''' Reset-to-system re-evaluates as well, but ignores a result of "empty" or one equal to the
+    ''' Reset restores the parameter from the edit-start snapshot and re-evaluates its expression (an
+    ''' empty result, that of no expression, leaves the restored value). Reset-to-system re-evaluates as well, but ignores a result of "empty" or one equal to the
     ''' current value. It converts the result by parameter type, and a failed conversion leaves the
     ''' value as it is. The save commands do not touch UTechno.
     ''' </summary>
@@ -1252,7 +1252,7 @@ Partial Public Class TechnologyHandler
                 Dim oOpFeature As Object
                 oOpFeature = GetTechnologyFeature(m_Technology)
                 Dim oValue = Connect.AddInApp.ExpressionEvaluator.ProcessExpression(m_Technology, m_Technology.Item(CStr(ClCode)), oOpFeature, True)
-                If Not oValue Is Nothing Then
+                If Not oValue Is Nothing AndAlso CStr(oValue) <> "" Then
                     m_Technology.Item(CStr(ClCode)).Value = oValue
                 End If
                 bSetUtechno = True

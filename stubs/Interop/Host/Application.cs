@@ -84,9 +84,13 @@ namespace CamHost
             return document;
         }
 
+        // A command by its ID, or an add-in's command by the name it was registered under (an unknown
+        // name runs nothing).
         public void RunCommand(object Command)
         {
-            int id = Convert.ToInt32(Command);
+            int id = Command is string name && !int.TryParse(name, out _) ? HostAddIn.CommandIdOf(name) : Convert.ToInt32(Command);
+            if (id == 0)
+                return;
             bool cancel = false;
             BeforeCommandRun?.Invoke(id, 0, ref cancel);
             if (cancel)

@@ -84,3 +84,49 @@ namespace CamHost
         }
     }
 }
+
+namespace ValvaFen
+{
+    public partial class ParameterClass
+    {
+        // Set by the knowledge base when the value comes from one of its stored technologies.
+        public bool FromFile { get; set; }
+    }
+
+    public partial class TechnologyClass
+    {
+        // Raises the technology page's events for an expression typed into a parameter and for the
+        // tool a tool parameter names, as the host does; answers whether an add-in took the
+        // expression (and whether it refused it), and the tool it gave.
+        public bool RaiseExpression(int ClCode, espTechEditType EditMode, bool FromPropertiesDialog, string NewExpression, out bool Cancel)
+        {
+            bool handled = false;
+            Cancel = false;
+            var p = Find(ClCode);
+            OnExpression?.Invoke(ClCode, EditMode, FromPropertiesDialog, p?.Value, p?.Expression ?? "", NewExpression, ref handled, ref Cancel);
+            return handled;
+        }
+
+        public ITechnology RaiseGetTool(int ClCode)
+        {
+            ITechnology tool = null;
+            OnGetTool?.Invoke(ClCode, ref tool);
+            return tool;
+        }
+    }
+}
+
+namespace CamHost
+{
+    public partial class HostAddIn
+    {
+        // The ID of the add-in command registered under that name (case ignored), 0 when none is.
+        public int CommandIdOf(string Name)
+        {
+            foreach (var c in commands)
+                if (string.Equals(c.Value.Item3, Name, StringComparison.OrdinalIgnoreCase))
+                    return c.Key;
+            return 0;
+        }
+    }
+}

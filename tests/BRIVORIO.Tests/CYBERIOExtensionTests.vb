@@ -1,0 +1,327 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports BRIVORIO.CYBERIOExtension
+Imports EspritInfo = BRIVORIO.RunOnceSetup.IxriRia.EspritInfo
+Imports CamHost
+Imports EspritConstants
+Imports Microsoft.Win32
+Imports Xunit
+
+' 058: the knowledge-base extension as the host runs it (the Commands the host calls with its
+' application, and the document's events) on stubs/Host/Samples/cyberio.xml, with the knowledge
+' base of the SQL Server stand-in holding the sample's rows (stubs/Host/Samples/cyberio.sql).
+<Collection("Registry")>
+Public Class CYBERIOExtensionTests
+    Implements IDisposable
+
+    Private Const RebuildKey As String = "Software\D.P.Technology\esprit\Knowledgebase\Rebuild"
+    Private Const PartTypeId As String = "{5a0c6d1e-0001-4c58-9b1a-0000000000a1}"
+    Private Const ClosedPocket As String = "5a0c6d1e-0002-4c58-9b1a-0000000000b1"
+    Private Const OpenPocket As String = "5a0c6d1e-0002-4c58-9b1a-0000000000b2"
+    Private Const DefaultsGroupId As String = "{5a0c6d1e-0009-4c58-9b1a-000000000121}"
+    Private Shared ReadOnly Samples As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples"))
+
+    Private ReadOnly Install As String = SetupFixture.NewInstall()
+    Private ReadOnly App As New HostApplication()
+    Private ReadOnly Cmds As New Commands()
+
+    Public Sub New()
+        KnowledgeBase.Ensure()
+        For Each statement As String In File.ReadAllLines(Path.Combine(Samples, "cyberio.sql"))
+            If statement.Trim() <> "" AndAlso Not statement.StartsWith("--") Then KnowledgeBase.Query(statement)
+        Next
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.CYBERIORulesFolder, Path.Combine(Install, "user", "Rules"))
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.KBMVBModulesFolder, Path.Combine(Install, "user", "VBModules"))
+        Registry.CurrentUser.DeleteSubKeyTree(RebuildKey, False)
+        DocumentFile.Attach(App)
+        App.Open(Path.Combine(Samples, "cyberio.xml"), Type.Missing)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Cmds.Dispose()
+        Registry.CurrentUser.DeleteSubKeyTree(RebuildKey, False)
+        SetupFixture.Clean(Install)
+    End Sub
+
+    Private ReadOnly Property Doc As HostDocument
+        Get
+            Return App.HostDocument
+        End Get
+    End Property
+
+    Private Function DocValue(ByVal name As String) As Object
+        Return Doc.HostCustomProperties.ValueByNameDefault(name, Nothing)
+    End Function
+
+    ''' <summary>The document's part type and default group, as the settings dialog keeps them.</summary>
+    Private Sub SetDocumentSettings()
+        Doc.HostCustomProperties.Add("CYBERIO_PartId", "CYBERIO_PartId", espPropertyType.espString, PartTypeId)
+        Doc.HostCustomProperties.Add("CYBERIO_PartName", "CYBERIO_PartName", espPropertyType.espString, "Housings")
+        Doc.HostCustomProperties.Add("CYBERIO_TechDefaultId", "CYBERIO_TechDefaultId", espPropertyType.espString, DefaultsGroupId)
+        Doc.HostCustomProperties.Add("CYBERIO_TechDefaultName", "CYBERIO_TechDefaultName", espPropertyType.espString, "Metric defaults")
+    End Sub
+
+    Private Shared Sub Pick(ByVal combo As ComboBox, ByVal text As String)
+        For i As Integer = 0 To combo.Items.Count - 1
+            If combo.Items(i).ToString() = text Then
+                combo.SelectedIndex = i
+                Return
+            End If
+        Next
+        Throw New InvalidOperationException(text & " is not in the list.")
+    End Sub
+
+    ''' <summary>
+    ''' Answers the settings dialog once it shows: what the user does, then OK, or Cancel if that
+    ''' fails, so the dialog always closes.
+    ''' </summary>
+    Private Function SettingsDialog(ByVal user As Action(Of frmDocumentSettings), ByVal answer As DialogResult) As Dialogs
+        Return New Dialogs(DialogResult.OK, Sub(f)
+                                                Dim form = TryCast(f, frmDocumentSettings)
+                                                If form Is Nothing Then Return
+                                                Try
+                                                    user(form)
+                                                    form.DialogResult = answer
+                                                Catch
+                                                    form.DialogResult = DialogResult.Cancel
+                                                    Throw
+                                                End Try
+                                            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub DocumentSettingsChosenInTheDialogAreKeptInTheDocument()
+        Using SettingsDialog(Sub(f)
+                                 Pick(f.CustomComboPartTypes, "Housings")
+                                 Pick(f.CustomComboDefaultGroup, "Metric defaults")
+                                 Pick(f.CustomComboStandards, "Shop standard")
+                                 Pick(f.CustomComboMaterialClasses, "Steel")
+                                 Pick(f.CustomComboMaterialConditions, "Annealed")
+                                 f.NumericUpDownZFeedrateFactor.Value = 80
+                             End Sub, DialogResult.OK)
+            Cmds.CYBERIODocumentSetUp(App)
+        End Using
+        Assert.Equal(PartTypeId, DocValue("CYBERIO_PartId"))
+        Assert.Equal("Housings", DocValue("CYBERIO_PartName"))
+        Assert.Equal("Metric defaults", DocValue("CYBERIO_TechDefaultName"))
+        Assert.Equal("Shop standard", DocValue("CYBERIO_StandardName"))
+        Assert.Equal("Steel", DocValue("CYBERIO_PartMaterialClassName"))
+        Assert.Equal("Annealed", DocValue("CYBERIO_PartMaterialConditionName"))
+        Assert.Equal("80", DocValue("CYBERIO_ZFeedRateFactor"))
+        Assert.Equal(80, New KBMDAL.CYBERIOSettings.SpeedFeeds().ZFeedRateFactor)
+    End Sub
+
+    <Fact>
+    Public Sub CancelKeepsTheSettingsButNoneClearsThem()
+        SetDocumentSettings()
+        Using SettingsDialog(Sub(f) Pick(f.CustomComboPartTypes, "None"), DialogResult.Cancel)
+            Cmds.CYBERIODocumentSetUp(App)
+        End Using
+        Assert.Equal("Housings", DocValue("CYBERIO_PartName"))
+        Using SettingsDialog(Sub(f)
+                                 Assert.Equal("Housings", f.CustomComboPartTypes.Text)
+                                 Pick(f.CustomComboPartTypes, "None")
+                             End Sub, DialogResult.OK)
+            Cmds.CYBERIODocumentSetUp(App)
+        End Using
+        Assert.Null(DocValue("CYBERIO_PartName"))
+        Assert.Null(DocValue("CYBERIO_PartId"))
+        Assert.Equal("Metric defaults", DocValue("CYBERIO_TechDefaultName"))
+    End Sub
+
+    <Fact>
+    Public Sub AStoredSettingTheKnowledgeBaseLacksIsShownAndKept()
+        Doc.HostCustomProperties.Add("CYBERIO_PartId", "CYBERIO_PartId", espPropertyType.espString, "{" & Guid.NewGuid().ToString() & "}")
+        Doc.HostCustomProperties.Add("CYBERIO_PartName", "CYBERIO_PartName", espPropertyType.espString, "Retired type")
+        Using SettingsDialog(Sub(f) Assert.Equal("Retired type", f.CustomComboPartTypes.Text), DialogResult.OK)
+            Cmds.CYBERIODocumentSetUp(App)
+        End Using
+        Assert.Equal("Retired type", DocValue("CYBERIO_PartName"))
+    End Sub
+
+    Private Function FeatureType(ByVal feature As Object) As EspritProperties.CustomProperty
+        Dim kb As EspritProperties.CustomPropertiesClass = CType(CType(feature.CustomProperties, EspritProperties.CustomProperties).ItemByEnumeration(CType(58, EspritProperties.espReservedCustomPropertyType)), EspritProperties.CustomPropertiesClass)
+        Return kb.ItemByEnumeration(CType(59, EspritProperties.espReservedCustomPropertyType))
+    End Function
+
+    <Fact>
+    Public Sub NewFeatureGetsTheFeatureTypeOfItsRuleAndTheKeysOfThatType()
+        SetDocumentSettings()
+        Connect.Start(App)
+        Dim deep = Doc.AddMachiningFeature(New HostMachiningFeature(Doc, espGraphicObjectType.espPocketGO) With {.Name = "Deep slot"})
+        Dim shallow = Doc.AddMachiningFeature(New HostMachiningFeature(Doc, espGraphicObjectType.espPocketGO) With {.Name = "Shallow face"})
+        Dim deepType = FeatureType(deep)
+        Assert.Equal(ClosedPocket, deepType.Value)
+        Assert.Equal(2, deepType.List.Count)
+        Assert.Equal(OpenPocket, FeatureType(shallow).Value)
+        ' The closed pocket's key, with its values whose rules the feature meets: Round.
+        Dim key As EspritProperties.CustomProperty = CType(deepType.Parent, EspritProperties.CustomPropertiesClass)("CYBERIO_Key{5a0c6d1e-0003-4c58-9b1a-0000000000c1}")
+        Assert.Equal(3, key.List.Count)
+        Assert.Equal("5a0c6d1e-0004-4c58-9b1a-0000000000d2", key.Value)
+        Assert.Equal("Any", key.List(1).Caption)
+        Assert.Equal(1, CType(deepType.Parent, EspritProperties.CustomPropertiesClass).Count - 1)
+        ' A drilling feature of a type the part type has no feature type for gets an empty list.
+        Dim holes = Doc.AddMachiningFeature(New HostMachiningFeature(Doc, espGraphicObjectType.espDrillGO) With {.Name = "Deep holes"})
+        Assert.Equal(0, FeatureType(holes).List.Count)
+        ' Objects that are no machining features are left alone.
+        Dim point = Doc.Points.Add(1, 2, 0)
+        Assert.Equal(0, CType(point.CustomProperties, EspritProperties.CustomProperties).Count)
+    End Sub
+
+    <Fact>
+    Public Sub RebuildTypesTheDocumentsFeaturesAndRebuildsItsOperations()
+        SetDocumentSettings()
+        Using key = Registry.CurrentUser.CreateSubKey(RebuildKey)
+            key.SetValue("RebuildFeaturesFromCYBERIO", "True")
+            key.SetValue("RebuildOperations", "True")
+            key.SetValue("RefreshLinkedTools", "True")
+        End Using
+        Dim rebuilt As New List(Of String)
+        AddHandler Doc.Operations.AfterRebuild, Sub(op) rebuilt.Add(CType(op, Esprit.Operation).Name)
+        ' The tool tab's clean-up command, as the tool tab add-in registers it.
+        Dim cleanUps As Integer
+        Dim cookie As Integer = App.AddIn.GetCookie()
+        App.AddIn.AddCommand(cookie, 1, "CMD_ToolTab_CleanUpKBTools")
+        AddHandler App.HostAddIn.OnCommand, Sub(c, id) If c = cookie Then cleanUps += 1
+        Dim deep = Doc.GraphicsCollection("1")
+        Doc.HostGraphicsCollection.AddItem(New HostMachiningFeature(Doc, espGraphicObjectType.espManufacturingFeature) With {.Name = "Deep recess"})
+        Cmds.Rebuild(App)
+        Assert.Equal({"Drill holes"}, rebuilt.ToArray())
+        Assert.True(cleanUps >= 1)
+        Dim recess = Doc.HostGraphicsCollection(Doc.HostGraphicsCollection.Count)
+        Assert.NotNull(FeatureType(recess))
+        ' Only manufacturing and stock features are typed on a rebuild; a pocket feature waits for
+        ' its creation.
+        Assert.Equal(0, CType(deep.CustomProperties, EspritProperties.CustomProperties).Count)
+    End Sub
+
+    <Fact>
+    Public Sub RebuildOptionsAreSavedOnOkOnly()
+        Using New Dialogs(DialogResult.OK, Sub(f)
+                                               Dim grid = f.Controls.OfType(Of PropertyGrid)().FirstOrDefault()
+                                               If grid IsNot Nothing Then CType(grid.SelectedObject, KBMDAL.CYBERIOSettings.Rebuild).ProcessSelectedOnly = True
+                                               f.DialogResult = DialogResult.Cancel
+                                           End Sub)
+            Cmds.RebuildOptions(App)
+        End Using
+        Assert.False(New KBMDAL.CYBERIOSettings.Rebuild().ProcessSelectedOnly)
+        Using New Dialogs(DialogResult.OK, Sub(f)
+                                               Dim grid = f.Controls.OfType(Of PropertyGrid)().FirstOrDefault()
+                                               If grid IsNot Nothing Then CType(grid.SelectedObject, KBMDAL.CYBERIOSettings.Rebuild).ProcessSelectedOnly = True
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+            Cmds.RebuildOptions(App)
+        End Using
+        Assert.True(New KBMDAL.CYBERIOSettings.Rebuild().ProcessSelectedOnly)
+    End Sub
+
+    Private Function NewDrilling() As ValvaFen.TechnologyClass
+        Return CType(Doc.TechnologyUtility.CreateTechnology(espTechnologyType.espTechMillDrill, espUnitType.espMetric), ValvaFen.TechnologyClass)
+    End Function
+
+    <Fact>
+    Public Sub NewOperationTakesTheDefaultStepOfTheDocumentsGroup()
+        SetDocumentSettings()
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        tech.Name = "Drill 2"
+        Doc.TechnologyUtility.FireTechnologyDefaults(tech)
+        Assert.Equal(7.5, CDbl(tech("600").Value))
+        Assert.Equal(espTechItemSourceType.espTechItemSourceCYBERIODefaults, tech("600").Source)
+        Assert.Equal("Drill 2", tech("613").Value)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutADocumentGroupOrForAToolNoKnowledgeBaseDefaultIsTaken()
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        Doc.TechnologyUtility.FireTechnologyDefaults(tech)
+        Assert.Equal(10.0, CDbl(tech("600").Value))
+        SetDocumentSettings()
+        ' The add-in takes over the operations' technologies only: a new tool is left to the host.
+        Dim tool = CType(Doc.TechnologyUtility.CreateTechnology(espTechnologyType.espToolMillDrill, espUnitType.espMetric), ValvaFen.TechnologyClass)
+        Doc.TechnologyUtility.FireTechnologyDefaults(tool)
+        Assert.Same(tech, Doc.TechnologyUtility.CurrentEditTechnology)
+    End Sub
+
+    ''' <summary>The operation being edited, as the host hands it to the page (OnEdit).</summary>
+    Private Function EditedDrilling() As ValvaFen.TechnologyClass
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        tech("498").Value = "DR6"
+        Doc.TechnologyUtility.FireOnEdit(tech, espTechEditType.espTechEdit, False, 0)
+        Doc.TechnologyUtility.RaiseInitializeComplete(tech)
+        Return tech
+    End Function
+
+    <Fact>
+    Public Sub ExpressionTypedWithEqualsIsEvaluatedAndALiteralIsTakenAsItIs()
+        Dim tech = EditedDrilling()
+        tech.ProcessExpressionOnEdit = True
+        Dim cancel As Boolean
+        Assert.True(tech.RaiseExpression(600, espTechEditType.espTechEdit, False, "=3*4", cancel))
+        Assert.Equal(12.0, CDbl(tech("600").Value))
+        Assert.Equal("3*4", tech("600").Expression)
+        Assert.True(tech.RaiseExpression(600, espTechEditType.espTechEdit, False, "5", cancel))
+        Assert.Equal(5.0, CDbl(tech("600").Value))
+        Assert.Equal("", tech("600").Expression)
+        Assert.Equal(espTechItemSourceType.espTechItemSourceOperator, tech("600").Source)
+    End Sub
+
+    <Fact>
+    Public Sub ExpressionLongerThan250CharactersIsRefused()
+        Dim tech = EditedDrilling()
+        tech.ProcessExpressionOnEdit = True
+        Dim cancel As Boolean
+        Using answers As New Dialogs(DialogResult.OK)
+            tech.RaiseExpression(600, espTechEditType.espTechEdit, False, "=" & New String("1"c, 251), cancel)
+            Assert.Single(answers.Shown)
+        End Using
+        Assert.True(cancel)
+        Assert.NotEqual(0.0, CDbl(tech("600").Value))
+    End Sub
+
+    <Fact>
+    Public Sub ToolOfAToolParameterIsTheDocumentsToolOfThatId()
+        Dim tech = EditedDrilling()
+        Dim tool = tech.RaiseGetTool(498)
+        Assert.NotNull(tool)
+        Assert.Equal("Drill 6", CType(tool, ValvaFen.Technology).Name)
+        tech("498").Value = "NONE"
+        Assert.Null(tech.RaiseGetTool(498))
+    End Sub
+
+    <Fact>
+    Public Sub ItemResetGoesBackToTheValueTheEditStartedWith()
+        Dim tech = EditedDrilling()
+        Dim started As Double = CDbl(tech("600").Value)
+        tech("600").Value = 99.0
+        tech.RaiseCYBERIOItemCommand(cyberioItemMenuCommand.cyberioItemReset, 600)
+        Assert.Equal(started, CDbl(tech("600").Value))
+    End Sub
+
+    <Fact>
+    Public Sub RebuildWithRulesReevaluatesTheOperationsExpressions()
+        Using key = Registry.CurrentUser.CreateSubKey(RebuildKey)
+            key.SetValue("ProcessRulesOnOpRebuild", "True")
+        End Using
+        Connect.Start(App)
+        Dim op As Esprit.Operation = Doc.Operations("4")
+        Dim depth As ValvaFen.Parameter = op.Technology("600")
+        depth.Expression = "2*3"
+        op.Rebuild()
+        Assert.Equal(6.0, CDbl(depth.Value))
+    End Sub
+
+    <Fact>
+    Public Sub ProcessManagerStepGetsTheKnowledgeBaseDefaultsOnItsFeature()
+        SetDocumentSettings()
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        Dim feature As Esprit.GraphicObject = Doc.GraphicsCollection("3")
+        Connect.AddInApp.TechnologyHandler.SetTechnology(tech, feature, True)
+        Assert.Same(feature, tech.Feature)
+        Assert.Equal(7.5, CDbl(tech("600").Value))
+        Assert.True(Connect.AddInApp.InProcessManager)
+    End Sub
+End Class
