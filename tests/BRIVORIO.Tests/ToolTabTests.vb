@@ -185,6 +185,38 @@ Public Class ToolTabTests
         Assert.Equal("Finishing 55", CStr(Row("OD55").Cells("Comment").Value))
     End Sub
 
+    ''' <summary>Rename from the cells' menu: the name typed into the opened cell.</summary>
+    Private Function RenameTo(ByVal name As String) As List(Of String)
+        Click(Grid.mnuRename)
+        Dim view As DataGridView = Grid.UltraGrid1.Controls.OfType(Of DataGridView)().Single()
+        Assert.True(view.IsCurrentCellInEditMode)
+        view.EditingControl.Text = name
+        Using d As New Dialogs(DialogResult.OK)
+            Grid.UltraGrid1.PerformAction(UltraGridAction.ExitEditMode)
+            Return d.Shown
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RenameRefusesAnIdInUseAndStationTurretAndSetupOpenTheHostsPages()
+        SelectTools("DR10")
+        RenameTo("DR12")
+        Assert.Equal({"OD55", "GR3", "DR12", "TH60", "EM8"}, DocToolIds())
+        SelectTools("GR3")
+        Assert.Contains(RenameTo("OD55"), Function(m) m.Contains("already exists"))
+        Assert.Equal({"OD55", "GR3", "DR12", "TH60", "EM8"}, DocToolIds())
+
+        Dim pages As New List(Of String)
+        OnEdit(Sub(what, item) pages.Add(what & If(TypeOf item Is Esprit.Station, " " & CType(item, Esprit.Station).Name, If(TypeOf item Is Esprit.Turret, " " & CType(item, Esprit.Turret).Name, ""))))
+        SelectTools("EM8")
+        Click(Grid.mnuEditStation)
+        ' The setup changed: the tab read the tools again, so the tool is selected again.
+        SelectTools("EM8")
+        Click(Grid.mnuEditTurret)
+        Click(Grid.mnueditmachinesetup)
+        Assert.Equal({"Station S2", "Turret Lower turret", "MachineSetup"}, pages)
+    End Sub
+
     <Fact>
     Public Sub DeleteKeepsToolsInUseAndDeleteUnusedRemovesTheRest()
         SelectTools("OD55", "DR10")

@@ -134,8 +134,20 @@ namespace CamHost
 
         public espFileOpenRetVal OpenFile(out string FileName, object MergeOption, object FileType) => throw new NotSupportedException("IGUI.OpenFile is not done by the CAM host stand-in.");
         public espGuiReturnVal EditWorkCoordinate(WorkCoordinate WorkCoordinate) => throw new NotSupportedException("IGUI.EditWorkCoordinate is not done by the CAM host stand-in.");
-        public void EditStation(int turretIndex, int stationIndex) => throw new NotSupportedException("IGUI.EditStation is not done by the CAM host stand-in.");
-        public void EditTurret(int turretIndex) => throw new NotSupportedException("IGUI.EditTurret is not done by the CAM host stand-in.");
+
+        // A lathe turret's or station's page (the tool tab, 050); OK reports the setup changed.
+        public void EditStation(int turretIndex, int stationIndex)
+        {
+            var turret = document.HostLatheMachineSetup.HostTurrets.Get(turretIndex) as HostTurret;
+            if (turret != null && Edit("Station", turret.HostStations.Get(stationIndex)) == 0)
+                document.HostLatheMachineSetup.RaiseModify();
+        }
+
+        public void EditTurret(int turretIndex)
+        {
+            if (Edit("Turret", document.HostLatheMachineSetup.HostTurrets.Get(turretIndex)) == 0)
+                document.HostLatheMachineSetup.RaiseModify();
+        }
         public void NCCodeSettings() => throw new NotSupportedException("IGUI.NCCodeSettings is not done by the CAM host stand-in.");
 
         public event _IGUIEvents_BeforeWorkCoordinateEditEventHandler BeforeWorkCoordinateEdit;
