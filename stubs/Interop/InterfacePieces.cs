@@ -550,6 +550,8 @@ namespace EspritProperties
         CustomPropertyList List { get; set; }
         // The properties (or, for an object's properties, the object) that hold it.
         object Parent { get; }
+        // Raised when its value is set to another value.
+        event CustomPropertyEvents_OnValueChangedEventHandler OnValueChanged;
     }
 
     public partial interface ICustomProperties

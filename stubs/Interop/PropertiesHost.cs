@@ -22,7 +22,19 @@ namespace EspritProperties
 
         public string Name { get; }
         public string Caption { get; set; }
-        public object Value { get; set; }
+        public object Value
+        {
+            get => value;
+            set
+            {
+                bool changed = !Equals(this.value, value);
+                this.value = value;
+                if (changed)
+                    OnValueChanged?.Invoke(this);
+            }
+        }
+        private object value;
+        public event CustomPropertyEvents_OnValueChangedEventHandler OnValueChanged;
         public espPropertyType Type { get; }
         public bool Visible { get; set; }
         public CustomPropertyList List { get; set; }

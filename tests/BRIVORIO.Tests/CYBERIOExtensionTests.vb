@@ -169,6 +169,20 @@ Public Class CYBERIOExtensionTests
     End Sub
 
     <Fact>
+    Public Sub ChoosingAnotherFeatureTypeGivesTheFeatureTheKeysOfThatType()
+        SetDocumentSettings()
+        Connect.Start(App)
+        Dim deep = Doc.AddMachiningFeature(New HostMachiningFeature(Doc, espGraphicObjectType.espPocketGO) With {.Name = "Deep slot"})
+        Dim deepType = FeatureType(deep)
+        Dim kb = CType(deepType.Parent, EspritProperties.CustomPropertiesClass)
+        deepType.Value = OpenPocket
+        Assert.Equal(1, kb.Count)
+        deepType.Value = ClosedPocket
+        Assert.Equal(2, kb.Count)
+        Assert.Equal("5a0c6d1e-0004-4c58-9b1a-0000000000d2", kb(2).Value)
+    End Sub
+
+    <Fact>
     Public Sub RebuildTypesTheDocumentsFeaturesAndRebuildsItsOperations()
         SetDocumentSettings()
         Using key = Registry.CurrentUser.CreateSubKey(RebuildKey)

@@ -8,6 +8,8 @@ using EspritConstants;
 
 namespace EspritProperties
 {
+    public delegate void CustomPropertyEvents_OnValueChangedEventHandler(CustomProperty pProperty);
+
     public partial class CustomPropertyClass : CustomPropertiesClass
     {
     }
@@ -30,6 +32,7 @@ namespace EspritProperties
         bool ICustomProperty.Visible { get => visible; set => visible = value; }
         CustomPropertyList ICustomProperty.List { get => list; set => list = value; }
         object ICustomProperty.Parent => Owner;
+        event CustomPropertyEvents_OnValueChangedEventHandler ICustomProperty.OnValueChanged { add { } remove { } }
 
         CustomProperty ICustomProperty.Copy()
         {
