@@ -198,12 +198,10 @@ Public Class CYBERIOExtensionTests
         App.AddIn.AddCommand(cookie, 1, "CMD_ToolTab_CleanUpKBTools")
         AddHandler App.HostAddIn.OnCommand, Sub(c, id) If c = cookie Then cleanUps += 1
         Dim deep = Doc.GraphicsCollection("1")
-        Doc.HostGraphicsCollection.AddItem(New HostMachiningFeature(Doc, espGraphicObjectType.espManufacturingFeature) With {.Name = "Deep recess"})
         Cmds.Rebuild(App)
         Assert.Equal({"Drill holes"}, rebuilt.ToArray())
         Assert.True(cleanUps >= 1)
-        Dim recess = Doc.HostGraphicsCollection(Doc.HostGraphicsCollection.Count)
-        Assert.NotNull(FeatureType(recess))
+        Assert.Equal("5a0c6d1e-0002-4c58-9b1a-0000000000b3", FeatureType(Doc.GraphicsCollection("5")).Value)
         ' Only manufacturing and stock features are typed on a rebuild; a pocket feature waits for
         ' its creation.
         Assert.Equal(0, CType(deep.CustomProperties, EspritProperties.CustomProperties).Count)

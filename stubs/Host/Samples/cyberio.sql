@@ -1,16 +1,18 @@
 -- Knowledge-base rows for the sample document cyberio.xml (058, the knowledge-base extension): a part
--- type with two pocket feature types told apart by their recognition rules, a key of the closed
+-- type with two pocket feature types told apart by their recognition rules and a recess type, a key of the closed
 -- pocket with two values, a speed/feed standard with a material class and condition, and a metric
 -- default-technology group with a drilling step (depth 7.5). Run on database CYBERIO after 012's
 -- schema script; each row is written afresh.
 DELETE FROM tblPartType WHERE fldpkNameIdentifierID_tblPartType = '{5a0c6d1e-0001-4c58-9b1a-0000000000a1}'
 INSERT INTO tblPartType (fldpkNameIdentifierID_tblPartType, fldName_tblPartType, fldDescription_tblPartType) VALUES ('{5a0c6d1e-0001-4c58-9b1a-0000000000a1}', 'Housings', 'Milled housings')
-DELETE FROM tblFeatureType WHERE fldpkNameIdentifierID_tblFeatureType IN ('{5a0c6d1e-0002-4c58-9b1a-0000000000b1}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b2}')
+DELETE FROM tblFeatureType WHERE fldpkNameIdentifierID_tblFeatureType IN ('{5a0c6d1e-0002-4c58-9b1a-0000000000b1}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b2}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b3}')
 INSERT INTO tblFeatureType (fldpkNameIdentifierID_tblFeatureType, fldfkESPFeatureTypeID_tblFeatureType, fldfkUnitID_tblFeatureType, fldName_tblFeatureType, fldDescription_tblFeatureType, fldRecognitionRules_tblFeatureType) VALUES ('{5a0c6d1e-0002-4c58-9b1a-0000000000b1}', 29, 71, 'Closed pocket', '', 'Feature.Name Like "Deep*"')
 INSERT INTO tblFeatureType (fldpkNameIdentifierID_tblFeatureType, fldfkESPFeatureTypeID_tblFeatureType, fldfkUnitID_tblFeatureType, fldName_tblFeatureType, fldDescription_tblFeatureType, fldRecognitionRules_tblFeatureType) VALUES ('{5a0c6d1e-0002-4c58-9b1a-0000000000b2}', 29, 71, 'Open pocket', '', 'Feature.Name Like "Shallow*"')
+INSERT INTO tblFeatureType (fldpkNameIdentifierID_tblFeatureType, fldfkESPFeatureTypeID_tblFeatureType, fldfkUnitID_tblFeatureType, fldName_tblFeatureType, fldDescription_tblFeatureType, fldRecognitionRules_tblFeatureType) VALUES ('{5a0c6d1e-0002-4c58-9b1a-0000000000b3}', 26, 71, 'Recess', '', 'Feature.Name Like "*recess"')
 DELETE FROM tblFeatureTypeIndex WHERE fldpkPartTypeID_tblFeatureTypeIndex = '{5a0c6d1e-0001-4c58-9b1a-0000000000a1}'
 INSERT INTO tblFeatureTypeIndex (fldpkPartTypeID_tblFeatureTypeIndex, fldpkFeatureTypeID_tblFeatureTypeIndex) VALUES ('{5a0c6d1e-0001-4c58-9b1a-0000000000a1}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b1}')
 INSERT INTO tblFeatureTypeIndex (fldpkPartTypeID_tblFeatureTypeIndex, fldpkFeatureTypeID_tblFeatureTypeIndex) VALUES ('{5a0c6d1e-0001-4c58-9b1a-0000000000a1}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b2}')
+INSERT INTO tblFeatureTypeIndex (fldpkPartTypeID_tblFeatureTypeIndex, fldpkFeatureTypeID_tblFeatureTypeIndex) VALUES ('{5a0c6d1e-0001-4c58-9b1a-0000000000a1}', '{5a0c6d1e-0002-4c58-9b1a-0000000000b3}')
 DELETE FROM tblKey WHERE fldpkNameIdentifierID_tblKey = '{5a0c6d1e-0003-4c58-9b1a-0000000000c1}'
 INSERT INTO tblKey (fldpkNameIdentifierID_tblKey, fldName_tblKey, fldCaption_tblKey, fldDescription_tblKey) VALUES ('{5a0c6d1e-0003-4c58-9b1a-0000000000c1}', 'Corner', 'Corner', '')
 DELETE FROM tblKeyIndex WHERE fldpkKeyID_tblKeyIndex = '{5a0c6d1e-0003-4c58-9b1a-0000000000c1}'
