@@ -73,6 +73,8 @@ namespace CamHost
         private static XElement Object(HostGraphicObject g, HostDocument d)
         {
             var e = Props(new XElement(g.TypeName), g, d, Properties(g.CustomProperties as CustomPropertiesClass));
+            if (g is HostMachiningFeature)
+                e.SetAttributeValue("Type", g.GraphicObjectType);
             if (g is HostWorkCoordinate w)
                 e.Add(Props(new XElement("Plane"), w.HostPlane, d));
             if (g is HostOperation op && op.Technology is TechnologyClass t)
