@@ -142,10 +142,12 @@ namespace EspritUtils
 {
     public partial class UtilityClass : Utility
     {
-        // The host's install folder: the folder the program runs from.
+        // The host's install folder: the folder the program runs from, ending in a separator (its
+        // callers append the subfolder's name).
         public string GetInstallPath()
         {
-            return AppDomain.CurrentDomain.BaseDirectory;
+            var folder = AppDomain.CurrentDomain.BaseDirectory;
+            return folder.EndsWith(System.IO.Path.DirectorySeparatorChar.ToString(), StringComparison.Ordinal) ? folder : folder + System.IO.Path.DirectorySeparatorChar;
         }
 
         private static readonly int[] Lcids = { 1033, 1036, 1040, 1034, 1031, 1041, 1028, 2052, 1055, 1042, 1045, 1029, 1053, 1046, 1049 };

@@ -35,10 +35,11 @@ Namespace Global.System.Data.OleDb
             Dim delimiter As Char = FieldDelimiter()
             Dim lines As List(Of String) = File.ReadAllLines(fileName, Encoding.Default).Where(Function(l) l.Trim() <> "").ToList()
             If lines.Count = 0 Then Throw New OleDbException(String.Format("The text file '{0}' has no header line.", fileName), OleDbException.E_FAIL, Nothing)
-            ' Jet writes "." in a column name as "#" and names a column without a header F1, F2, ...
+            ' Jet writes "." in a column name as "#", brackets as parentheses ("[v_103]" reads as
+            ' "(v_103)"), and names a column without a header F1, F2, ...
             Dim columns As New List(Of String)
             For Each header As String In Fields(lines(0), delimiter)
-                Dim name As String = If(header, "").Trim().Replace("."c, "#"c)
+                Dim name As String = If(header, "").Trim().Replace("."c, "#"c).Replace("["c, "("c).Replace("]"c, ")"c)
                 If name = "" OrElse columns.Contains(name, StringComparer.OrdinalIgnoreCase) Then name = "F" & (columns.Count + 1).ToString()
                 columns.Add(name)
             Next
