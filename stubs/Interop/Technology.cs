@@ -62,15 +62,20 @@ namespace ValvaFen
         }
         internal List<string> ComboStrings { get; } = new List<string>();
 
-        // Setting a value converts it to the parameter's type, marks it modified and raises the
-        // parameter's and its technology's OnModify, then the parameter's OnUpdate.
+        // Setting a value converts it to the parameter's type and marks it modified; where the
+        // value changed, it raises the parameter's and its technology's OnModify, then the
+        // parameter's OnUpdate.
         public object Value
         {
             get => value;
             set
             {
-                this.value = Convert(value, TechnologyCodeType);
+                var v = Convert(value, TechnologyCodeType);
+                var changed = !Equals(this.value, v);
+                this.value = v;
                 Modified = true;
+                if (!changed)
+                    return;
                 OnModify?.Invoke();
                 Technology?.RaiseModify(ClCode);
                 OnUpdate?.Invoke(32);
@@ -302,10 +307,14 @@ namespace ValvaFen
                 d.RaiseModify(0);
         }
 
+        // A copy carries the custom properties too (such as a tool's knowledge-base id).
         public ITechnology Duplicate()
         {
             var t = new TechnologyClass(TechnologyType, Unit);
             CopyTo(t, false);
+            var properties = (EspritProperties.CustomPropertiesClass)t.CustomProperties;
+            foreach (EspritProperties.CustomProperty p in (EspritProperties.CustomPropertiesClass)CustomProperties)
+                properties.Add(p.Name, p.Caption, p.Type, p.Value);
             return t;
         }
 

@@ -286,4 +286,28 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.5 Digitize geometry into parameters"
+
+    <Fact>
+    Public Sub TotalDepthIsDigitizedFromAPointBelowTheHoles()
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("20")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            Dim depth = CType(H.Item(176), ParameterRealDigitize)
+            depth.OnDigitizeButtonPressed()
+            Dim picks = CType(H.Doc.ActiveSelectionSet, HostSelectionSet)
+            ' A segment is no point: the host refuses it and the depth stays.
+            Assert.False(picks.Digitize(H.Doc.Segments("3")))
+            Assert.Equal(10.0, tech("176").Value)
+            ' The bottom point lies 15 below the holes' first point along the plane's normal.
+            Assert.True(picks.Digitize(H.Doc.Points("10")))
+            Application.DoEvents()
+            Assert.Equal(15.0, tech("176").Value)
+            Assert.Equal("15.000000", depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text)
+            Assert.Empty(H.Shown)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
