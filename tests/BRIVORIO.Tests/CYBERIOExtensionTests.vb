@@ -303,6 +303,64 @@ Public Class CYBERIOExtensionTests
         Assert.Null(tech.RaiseGetTool(498))
     End Sub
 
+    ''' <summary>The host's own items of a parameter's menu.</summary>
+    Private Shared Function HostItemMenu() As HostMenu
+        Dim menu As New HostMenu
+        For Each caption As String In {"Reset", "Reset to system default", "Save as default step", "Save as process step"}
+            menu.Add(EspritMenus.espMenuItemType.espMenuItemTypeCommand, caption, 0, Nothing)
+        Next
+        Return menu
+    End Function
+
+    Private ReadOnly Property Utility As ValvaFen.TechnologyUtilityClass
+        Get
+            Return CType(Doc.TechnologyUtility, ValvaFen.TechnologyUtilityClass)
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub ParametersMenuTurnsItsValueIntoAnExpressionAndKeepsTheUnlicensedSavesDisabled()
+        SetDocumentSettings()
+        Dim tech = EditedDrilling()
+        Dim menu = HostItemMenu()
+        Utility.RaiseItemMenu(menu, 600)
+        Assert.Equal("Value to expression", menu(5).Caption)
+        Assert.False(menu(3).Enabled)
+        Assert.False(menu(4).Enabled)
+        App.HostAddIn.Run(menu(5).CommandID)
+        Assert.Equal("10", tech("600").Expression)
+        Assert.Equal("", tech("498").Expression)
+    End Sub
+
+    <Fact>
+    Public Sub ToolListOfAToolParameterHoldsTheDocumentsToolsAfterThePlaceholder()
+        EditedDrilling()
+        Dim tools As Array = Utility.RaiseGetTools(Nothing, 498, New String() {"DR6", "EM99"})
+        Assert.Equal({"--??????--", "DR6"}, CType(tools, String()))
+    End Sub
+
+    <Fact>
+    Public Sub TypesOfCutAndCutterMaterialsAreThoseOfTheDocumentsStandard()
+        EditedDrilling()
+        Dim hosts As Array = New String() {"host's"}
+        Assert.Same(hosts, Utility.RaiseGetTypeOfCuts(Nothing, hosts))
+        Doc.HostCustomProperties.Add("CYBERIO_StandardId", "CYBERIO_StandardId", espPropertyType.espString, "{5a0c6d1e-0005-4c58-9b1a-0000000000e1}")
+        Doc.HostCustomProperties.Add("CYBERIO_StandardName", "CYBERIO_StandardName", espPropertyType.espString, "Shop standard")
+        Assert.Equal({"Drilling"}, CType(Utility.RaiseGetTypeOfCuts(Nothing, hosts), ENUMPAIR()).Select(Function(p) p.Name).ToArray())
+        Assert.Equal({"HSS"}, CType(Utility.RaiseGetMaterials(Nothing, hosts), ENUMPAIR()).Select(Function(p) p.Name).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub OperationClosedWithOkIsKeptAsTheUsersLastTechnology()
+        EspritInfo.SetUserDataPath(EspritInfo.ESPRITDataPaths.TechnologyLastUserSettingsFolder, Path.Combine(Install, "user", "Last"))
+        Dim tech = EditedDrilling()
+        Dim processor As New KBMDAL.TechnologyUtilities.TechnologyProcessor
+        tech.RaiseShutdown(0)
+        Assert.Equal("", processor.GetTechnologyLastUserSettingsFile(173))
+        tech.RaiseShutdown(1)
+        Assert.NotEqual("", processor.GetTechnologyLastUserSettingsFile(173))
+    End Sub
+
     <Fact>
     Public Sub ItemResetGoesBackToTheValueTheEditStartedWith()
         Dim tech = EditedDrilling()

@@ -1,6 +1,6 @@
 -- Knowledge-base rows for the sample document cyberio.xml (058, the knowledge-base extension): a part
 -- type with two pocket feature types told apart by their recognition rules and a recess type, a key of the closed
--- pocket with two values, a speed/feed standard with a material class and condition, and a metric
+-- pocket with two values, a speed/feed standard with a material class and condition, a type of cut and a cutter material, and a metric
 -- default-technology group with a drilling step (depth 7.5). Run on database CYBERIO after 012's
 -- schema script; each row is written afresh.
 DELETE FROM tblPartType WHERE fldpkNameIdentifierID_tblPartType = '{5a0c6d1e-0001-4c58-9b1a-0000000000a1}'
@@ -28,6 +28,10 @@ DELETE FROM tblPartMaterialCondition WHERE fldpkNameIdentifierID_tblPartMaterial
 INSERT INTO tblPartMaterialCondition (fldpkNameIdentifierID_tblPartMaterialCondition, fldStandard_tblPartMaterialCondition, fldName_tblPartMaterialCondition) VALUES ('{5a0c6d1e-0007-4c58-9b1a-000000000101}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 'Annealed')
 DELETE FROM tblPartMaterialGroup WHERE fldpkID_tblPartMaterialGroup = '{5a0c6d1e-0008-4c58-9b1a-000000000111}'
 INSERT INTO tblPartMaterialGroup (fldpkID_tblPartMaterialGroup, fldfkPartMaterialClassID_tblPartMaterialGroup, fldfkPartMaterialConditionID_tblPartMaterialGroup, fldStandard_tblPartMaterialGroup) VALUES ('{5a0c6d1e-0008-4c58-9b1a-000000000111}', '{5a0c6d1e-0006-4c58-9b1a-0000000000f1}', '{5a0c6d1e-0007-4c58-9b1a-000000000101}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}')
+DELETE FROM tblOperation WHERE fldStandard_tblOperation = '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}'
+INSERT INTO tblOperation (fldpkNameIdentifierID_tblOperation, fldStandard_tblOperation, fldName_tblOperation) VALUES ('{5a0c6d1e-000b-4c58-9b1a-000000000141}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 'Drilling')
+DELETE FROM tblCutterMaterial WHERE fldStandard_tblCutterMaterial = '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}'
+INSERT INTO tblCutterMaterial (fldpkNameIdentifierID_tblCutterMaterial, fldStandard_tblCutterMaterial, fldName_tblCutterMaterial) VALUES ('{5a0c6d1e-000c-4c58-9b1a-000000000151}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 'HSS')
 DELETE FROM tblDefaultTech WHERE fldpkNameIdentifierID_tblDefaultTech = '{5a0c6d1e-0009-4c58-9b1a-000000000121}'
 INSERT INTO tblDefaultTech (fldpkNameIdentifierID_tblDefaultTech, fldfkUnitID_tblDefaultTech, fldName_tblDefaultTech, fldfkDescription_tblDefaultTech) VALUES ('{5a0c6d1e-0009-4c58-9b1a-000000000121}', 71, 'Metric defaults', '')
 DELETE FROM tblDefaultTechStep WHERE fldPKNameIdentifierId_tblDefaultTechStep = '{5a0c6d1e-000a-4c58-9b1a-000000000131}'

@@ -133,3 +133,39 @@ namespace CamHost
         }
     }
 }
+
+namespace ValvaFen
+{
+    public partial class TechnologyUtilityClass
+    {
+        // Raises the technology page's requests, as the host does while a technology is edited:
+        // the tools offered for a tool parameter, the types of cut and the cutter materials (each
+        // answers the list after the add-ins), and the menu of a parameter (ClCode) or of the page
+        // (-1) before it opens.
+        public Array RaiseGetTools(object Page, int ClCode, Array Tools)
+        {
+            OnGetTools?.Invoke(Page, ClCode, ref Tools);
+            return Tools;
+        }
+
+        public Array RaiseGetTypeOfCuts(object Page, Array TypeOfCuts)
+        {
+            OnGetTypeOfCuts?.Invoke(Page, ref TypeOfCuts);
+            return TypeOfCuts;
+        }
+
+        public Array RaiseGetMaterials(object Page, Array Materials)
+        {
+            OnGetMaterials?.Invoke(Page, ref Materials);
+            return Materials;
+        }
+
+        public void RaiseItemMenu(EspritMenus.Menu Menu, int ClCode)
+        {
+            if (ClCode < 0)
+                OnPageMenu?.Invoke(Menu);
+            else
+                OnItemMenu?.Invoke(Menu, ClCode);
+        }
+    }
+}
