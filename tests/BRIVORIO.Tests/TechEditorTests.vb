@@ -310,4 +310,36 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.6 Edit parameter expressions"
+
+    <Fact>
+    Public Sub ExpressionOfThePropertiesDialogIsStoredAndEvaluatedWithinItsLimit()
+        Dim expression As String = "2*7.5"
+        Dim H As TechEditorHost = Nothing
+        H = New TechEditorHost(
+            Sub(f)
+                Dim properties = TryCast(f, ParameterProperties)
+                If properties Is Nothing Then Return
+                properties.TextBoxExpression.Text = expression
+                properties.DialogResult = DialogResult.OK
+            End Sub)
+        Using H
+            Dim tech = H.Op("20")
+            tech.ProcessExpressionOnEdit = True
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            Dim depth = CType(H.Item(176), ParameterRealDigitize)
+            depth.MenuEditProperties()
+            Assert.Equal("2*7.5", tech("176").Expression)
+            Assert.Equal(15.0, tech("176").Value)
+            Assert.Equal("15.000000", depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text)
+            ' Past 250 characters the expression is refused and the value stays.
+            expression = "1" & String.Concat(Enumerable.Repeat("+1", 125))
+            depth.MenuEditProperties()
+            Assert.EndsWith("|The expression is longer than 250 characters.", H.Shown.Single())
+            Assert.Equal(15.0, tech("176").Value)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
