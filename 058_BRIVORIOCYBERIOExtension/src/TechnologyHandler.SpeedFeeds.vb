@@ -92,9 +92,13 @@ Partial Public Class TechnologyHandler
     ''' </summary>
     Private Function ToolLength(ByRef Tool As Technology, ByVal ClCode As Integer, Optional ByVal DefaultValue As Double = 0) As Double
         If Not Tool.HasClCode(ClCode) Then Return DefaultValue
-        Dim nToolUnit As Integer = Connect.AddInApp.espApplication.Document.SystemUnit
-        If Tool.HasClCode(CL_TOOL_UNIT_813) Then nToolUnit = CInt(Tool.Item(CStr(CL_TOOL_UNIT_813)).Value)
-        Return CoverttoSysUnit(CDbl(Tool.Item(CStr(ClCode)).Value), nToolUnit, Connect.AddInApp.espApplication.Document.SystemUnit)
+        Dim nDocUnit As espUnitType = Connect.AddInApp.espApplication.Document.SystemUnit
+        Dim nToolUnit As espUnitType = nDocUnit
+        If Tool.HasClCode(CL_TOOL_UNIT_813) Then nToolUnit = CType(CInt(Tool.Item(CStr(CL_TOOL_UNIT_813)).Value), espUnitType)
+        Dim dValue As Double = CDbl(Tool.Item(CStr(ClCode)).Value)
+        If nToolUnit = nDocUnit Then Return dValue
+        If nToolUnit = espUnitType.espMetric Then Return dValue / 25.4
+        Return dValue * 25.4
     End Function
 
     ''' <summary>

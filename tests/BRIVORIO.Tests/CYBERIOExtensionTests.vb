@@ -362,6 +362,68 @@ Public Class CYBERIOExtensionTests
     End Sub
 
     <Fact>
+    Public Sub ExpressionBuilderGivesTheEditedExpressionAndCancelKeepsTheOldOne()
+        EditedDrilling()
+        Using New Dialogs(DialogResult.OK, Sub(f)
+                                               CType(f, CYBERIORuleProcessor.frmExpressionEditor).Expression = "Tool1(""103"").Value / 2"
+                                               f.DialogResult = DialogResult.OK
+                                           End Sub)
+            Assert.Equal("Tool1(""103"").Value / 2", Utility.RaiseExpressionBuilder(600, "12"))
+        End Using
+        Using New Dialogs(DialogResult.OK, Sub(f) f.DialogResult = DialogResult.Cancel)
+            Assert.Equal("12", Utility.RaiseExpressionBuilder(600, "12"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExpressionDebugShowsTheResultAndRefusesAnEmptyExpression()
+        EditedDrilling()
+        Dim shown As New List(Of String)
+        Using answers As New Dialogs(DialogResult.OK, Sub(f)
+                                                          shown.Add(f.GetType().Name)
+                                                          f.DialogResult = DialogResult.OK
+                                                      End Sub)
+            Utility.RaiseExpressionDebug(600, "3*4")
+            Utility.RaiseExpressionDebug(600, "")
+            Assert.Equal({"frmExpressionDebug"}, shown.ToArray())
+            Assert.Single(answers.Shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KnowledgeBasePropertiesInDebugModeShowTheSpeedFeedInputsOfTheTool()
+        Using key = Registry.CurrentUser.CreateSubKey("Software\D.P.Technology\esprit\Knowledgebase\DataBase")
+            key.SetValue("DebugMode", 1)
+        End Using
+        Try
+            Dim tech = EditedDrilling()
+            Dim menu = HostItemMenu()
+            Utility.RaiseItemMenu(menu, -1)
+            Assert.Equal("Knowledge base properties", menu(6).Caption)
+            Using answers As New Dialogs(DialogResult.OK)
+                App.HostAddIn.Run(menu(6).CommandID)
+                Dim text As String = Assert.Single(answers.Shown)
+                Assert.Contains("Tool Id: DR6", text)
+                Assert.Contains("Diameter: 6", text)
+                Assert.Contains("Flutes: 2", text)
+                Assert.Contains("Part Type: Not Set", text)
+            End Using
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree("Software\D.P.Technology\esprit\Knowledgebase\DataBase", False)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PageResetGoesBackToTheValuesTheEditStartedWith()
+        Dim tech = EditedDrilling()
+        tech("600").Value = 99.0
+        tech("7").Value = "changed"
+        tech.RaiseCYBERIOPageCommand(cyberioPageMenuCommand.cyberioResetOnCutOff)
+        Assert.Equal(10.0, CDbl(tech("600").Value))
+        Assert.Equal("", tech("7").Value)
+    End Sub
+
+    <Fact>
     Public Sub ItemResetGoesBackToTheValueTheEditStartedWith()
         Dim tech = EditedDrilling()
         Dim started As Double = CDbl(tech("600").Value)

@@ -160,6 +160,20 @@ namespace ValvaFen
             return Materials;
         }
 
+        // The expression builder and debugger buttons of a parameter: answers the expression after
+        // the add-ins.
+        public string RaiseExpressionBuilder(int ClCode, string Expr)
+        {
+            OnExpressionBuilder?.Invoke(ClCode, ref Expr);
+            return Expr;
+        }
+
+        public string RaiseExpressionDebug(int ClCode, string Expr)
+        {
+            OnExpressionDebug?.Invoke(ClCode, ref Expr);
+            return Expr;
+        }
+
         public void RaiseItemMenu(EspritMenus.Menu Menu, int ClCode)
         {
             if (ClCode < 0)
