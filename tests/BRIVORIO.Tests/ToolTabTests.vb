@@ -35,6 +35,10 @@ Public Class ToolTabTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Tab.Dispose()
+        If m_Defaults IsNot Nothing Then
+            ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_PreviousDefaults
+            Directory.Delete(m_Defaults, True)
+        End If
     End Sub
 
     Private Shared Function Sample(ByVal name As String) As String
@@ -376,6 +380,136 @@ Public Class ToolTabTests
         App.HostAddIn.Run(App.HostAddIn.Commands.Single(Function(c) c.Value = "CleanUpKBTools").Key)
         Assert.Equal({"OD55", "GR3", "DR10", "TH60"}, DocToolIds())
         Assert.Contains("S1:OD55", Shown()(0))
+    End Sub
+
+    ''' <summary>
+    ''' A mill tool in a new group of the knowledge base with its tool ID, comment, turret and
+    ''' station, written through 010's cutting-tool DataSet; its knowledge-base id. The host makes
+    ''' its technology from the defaults of a mill tool that the test writes (with the general
+    ''' parameters the tab reads).
+    ''' </summary>
+    Private Function SeedMillTool(ByVal toolId As String, ByVal comment As String, ByVal station As Integer) As Guid
+        Dim type As EspritConstants.espTechnologyType = CType(KBMDALTests.MillToolType, EspritConstants.espTechnologyType)
+        If m_Defaults Is Nothing Then
+            m_Defaults = Path.Combine(Path.GetTempPath(), "p08-defaults-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(m_Defaults)
+            Dim utility As New ValvaFen.TechnologyUtility()
+            For Each unit As String In {"inch", "metric"}
+                Dim tool As ValvaFen.TechnologyClass = CType(utility.CreateTechnology(type, EspritConstants.espUnitType.espMetric), ValvaFen.TechnologyClass)
+                For Each code As Integer In {7, 498}
+                    tool.AddClCode(code, EspritConstants.espTechnologyCodeType.espString, "P" & code)
+                Next
+                For Each code As Integer In {101, 121, 856, 857}
+                    tool.AddClCode(code, EspritConstants.espTechnologyCodeType.espInteger, "P" & code)
+                Next
+                utility.SaveProcess(New Object() {tool}, Path.Combine(m_Defaults, type.ToString() & "_" & unit & ".prc"))
+            Next
+            m_PreviousDefaults = ValvaFen.TechnologyUtilityClass.DefaultsFolder
+            ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_Defaults
+        End If
+        KBMDALTests.EnsureCuttingCycle(type, "Mill tool", 102)
+        Dim ds As New BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools()
+        ds.FillAll(True)
+        Dim row As BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools.tblCuttingToolRow = ds.tblCuttingTool.AddtblCuttingToolRow(Guid.NewGuid(), ds.tblESPCuttingCycle.FindById(type))
+        For Each p As KeyValuePair(Of Integer, String) In {New KeyValuePair(Of Integer, String)(110, CStr(CInt(EspritConstants.espToolType.espTTypeMill))), New KeyValuePair(Of Integer, String)(498, toolId),
+                                                             New KeyValuePair(Of Integer, String)(7, comment), New KeyValuePair(Of Integer, String)(856, "1"), New KeyValuePair(Of Integer, String)(857, CStr(station))}
+            ds.tblCuttingToolParameter.AddtblCuttingToolParameterRow(p.Value, p.Key, row)
+        Next
+        Dim group As BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools.tblCuttingToolGroupRow = ds.tblCuttingToolGroup.AddtblCuttingToolGroupRow(Guid.NewGuid(), "", "Tools " & toolId)
+        Dim member As BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools.tblCuttingToolGroupIndexRow = ds.tblCuttingToolGroupIndex.NewtblCuttingToolGroupIndexRow()
+        member.ToolGroupId = group.Id
+        member.ToolId = row.Id
+        ds.tblCuttingToolGroupIndex.AddtblCuttingToolGroupIndexRow(member)
+        ds.UpdateAll(True, False)
+        Return row.Id
+    End Function
+
+    Private m_Defaults, m_PreviousDefaults As String
+
+    Private Shared Function KBTool(ByVal id As Guid) As BRIVORIO.KBMDAL.Collections.CuttingTools.CuttingTool
+        Dim tools As New BRIVORIO.KBMDAL.Collections.CuttingTools.CuttingTools()
+        tools.Fill(id)
+        Return If(tools.Count = 0, Nothing, tools(0))
+    End Function
+
+    ''' <summary>A parameter's value as the knowledge base holds it.</summary>
+    Private Shared Function KBValue(ByVal id As Guid, ByVal clCode As Integer) As String
+        Dim rows As DataTable = KnowledgeBase.Query("SELECT fldValue_tblCuttingToolParameter FROM tblCuttingToolParameter WHERE fldfkCuttingToolId_tblCuttingToolParameter = @Id AND fldCLFileCode_tblCuttingToolParameter = @Code",
+                                                    New SqlClient.SqlParameter("@Id", id), New SqlClient.SqlParameter("@Code", clCode))
+        Return If(rows.Rows.Count = 0, Nothing, CStr(rows.Rows(0)(0)))
+    End Function
+
+    Private Function DocToolDatabaseId(ByVal toolId As String) As Guid
+        Return BRIVORIO.KBMDAL.TechnologyUtilities.Tooling.GetToolDatabaseId(DocTool(toolId))
+    End Function
+
+    <Fact>
+    Public Sub ToolsChosenInTheCuttingToolManagerAreAddedWithTheirKnowledgeBaseId()
+        Dim id As Guid = SeedMillTool("KB-EM6", "End mill 6 from the knowledge base", 4)
+        ' The host refuses the cutting-tool interface option: the knowledge-base commands are off.
+        Assert.False(Grid.ToolStripButtonKnowledgebase.Enabled)
+        Click(Grid.mnuRefresh)
+        Assert.False(Grid.mnuKnowledgbase.Enabled)
+        Try
+            Click(Grid.mnuCYBERIOCuttingToolManager)
+            Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) f.GetType().Name = "frmCuttingTools")
+            ' The manager's "add to document" button hands its selected tools on.
+            Dim manager As Object = GetType(Tools).GetProperty("m_KBToolSelector", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Grid.Tools)
+            manager.GetType().GetMethod("m_frmCuttingTools_OnAddToolsToEsprit_ButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(manager, {New List(Of BRIVORIO.KBMDAL.Collections.CuttingTools.CuttingTool) From {KBTool(id)}})
+        Finally
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.GetType().Name = "frmCuttingTools").ToList()
+                f.Dispose()
+            Next
+        End Try
+        Assert.Equal("End mill 6 from the knowledge base", CStr(Value("KB-EM6", 7)))
+        Assert.Equal(id, DocToolDatabaseId("KB-EM6"))
+        Assert.Equal("1 - Upper turret: S1:OD55 S2:GR3 S3:DR10 S4:KB-EM6", Shown()(0))
+        Assert.True(CType(Row("KB-EM6").ListObject, Tool).ValidDatabaseTool)
+    End Sub
+
+    <Fact>
+    Public Sub LinkedToolsAreReadBackFromTheKnowledgeBase()
+        Dim id As Guid = SeedMillTool("EM8", "End mill 8 as the knowledge base has it", 2)
+        BRIVORIO.KBMDAL.TechnologyUtilities.Tooling.SetToolDatabaseId(id, DocTool("EM8"))
+        Click(Grid.mnuRefresh)
+        Assert.True(CType(Row("EM8").ListObject, Tool).ValidDatabaseTool)
+        SelectTools("EM8")
+        Click(Grid.mnuRefreshSelectedToolsFromCYBERIO)
+        Assert.Equal("End mill 8 as the knowledge base has it", CStr(Value("EM8", 7)))
+        ' The tool stays where the document has it.
+        Assert.Equal({2, 2}, {CInt(Value("EM8", 856)), CInt(Value("EM8", 857))})
+    End Sub
+
+    <Fact>
+    Public Sub SavingUpdatingAndDeletingInTheKnowledgeBaseStayBehindItsLicence()
+        SeedMillTool("KB-GROUP", "", 1)
+        KBMDALTests.EnsureCuttingCycle(EspritConstants.espTechnologyType.espToolLatheTopNotch, "Top notch threading tool", 103)
+        SelectTools("TH60")
+        Click(Grid.mnuSaveToCYBERIO, onWindow:=Sub(f) If f.GetType().Name = "frmAddToolsToGroup" Then Press(f, "OK"))
+        Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblCuttingToolParameter WHERE fldCLFileCode_tblCuttingToolParameter = 498 AND fldValue_tblCuttingToolParameter = 'TH60'").Rows.Count)
+
+        Dim id As Guid = SeedMillTool("EM8", "End mill 8", 2)
+        BRIVORIO.KBMDAL.TechnologyUtilities.Tooling.SetToolDatabaseId(id, DocTool("EM8"))
+        Click(Grid.mnuRefresh)
+        DocTool("EM8")("7").Value = "End mill 8, carbide"
+        SelectTools("EM8")
+        Assert.Contains("not licensed", Assert.ThrowsAny(Of Exception)(Sub() Click(Grid.mnuUpdateToolInDatabase)).Message)
+        Assert.Equal("End mill 8", KBValue(id, 7))
+        SelectTools("EM8")
+        Assert.NotEmpty(Click(Grid.mnuDeleteFromCYBERIO, DialogResult.Yes))
+        Assert.Equal("EM8", KBValue(id, 498))
+        Assert.Equal(id, DocToolDatabaseId("EM8"))
+    End Sub
+
+    <Fact>
+    Public Sub RemovingTheLinkKeepsTheKnowledgeBaseTool()
+        Dim id As Guid = SeedMillTool("KB-LINK", "", 1)
+        BRIVORIO.KBMDAL.TechnologyUtilities.Tooling.SetToolDatabaseId(id, DocTool("EM8"))
+        Click(Grid.mnuRefresh)
+        SelectTools("EM8")
+        Click(Grid.mnuRemoveCYBERIOAssociation)
+        Assert.Equal(Guid.Empty, DocToolDatabaseId("EM8"))
+        Assert.Equal("KB-LINK", KBValue(id, 498))
     End Sub
 
     <Fact>
