@@ -123,6 +123,25 @@ Public Class ProcessManagerTests
         Return Window.ProcessTree1.Nodes.Cast(Of TreeNode)().First(Function(n) CType(n.Tag, ProcessItem).Name = name)
     End Function
 
+
+    ''' <summary>The technology editor (023) that the process tree opens a step's page with.</summary>
+    Private ReadOnly Property TechEditor As BRIVORIO.TechEditor.Commands
+        Get
+            Return CType(GetType(ProcessTree).GetField("m_TechEditor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Window.ProcessTree1), BRIVORIO.TechEditor.Commands)
+        End Get
+    End Property
+
+    Private Sub SelectNodes(ByVal ParamArray nodes() As TreeNode)
+        Window.ProcessTree1.SelectedNodes.Clear()
+        For Each n As TreeNode In nodes
+            Window.ProcessTree1.SelectedNodes.Add(n)
+        Next
+    End Sub
+
+    Private Function PickSet() As Esprit.SelectionSet
+        Return Doc.SelectionSets("ProcessManager")
+    End Function
+
     <Fact>
     Public Sub ShowPutsTheWindowOnATabAndExitTellsTheHost()
         ShowProcessManager()
@@ -165,6 +184,174 @@ Public Class ProcessManagerTests
         Assert.Equal({13, 13, 14}, ops.Select(Function(o) CInt(CType(o.Feature, Esprit.GraphicObject).Key)).ToArray())
         Assert.Equal({"4", "5", "12"}, ops.Select(Function(o) CStr(o.Technology.ParameterByClCode(600).Value)).ToArray())
         Assert.Equal("DR6", CStr(ops(2).Technology.ParameterByClCode(498).Value))
+    End Sub
+
+    <Fact>
+    Public Sub RemovedFeaturesLeaveThePickSetAndPicksAndRefreshBringThemBack()
+        ShowProcessManager()
+        ActivateFeature("Pocket")
+        Window.Fea_ToolStrip_Delete.PerformClick()
+        Assert.Equal({"Outside contour", "Holes"}, GridNames())
+        Assert.False(CType(PickSet(), CamHost.HostSelectionSet).Contains(Doc.FeatureChains("15")))
+        ' The process manager's set is the document's active one: what the user picks is listed.
+        Assert.Same(PickSet(), Doc.ActiveSelectionSet)
+        PickSet().Add(Doc.FeatureChains("15"), Nothing)
+        Assert.Equal({"Outside contour", "Holes", "Pocket"}, GridNames())
+        PickSet().Remove(Doc.FeaturePtops("14"))
+        Assert.Equal({"Outside contour", "Pocket"}, GridNames())
+        ' Refresh lists the group again.
+        Window.Fea_ToolStrip_RefreshAll.PerformClick()
+        Assert.Equal({"Outside contour", "Holes", "Pocket"}, GridNames())
+    End Sub
+
+    <Fact>
+    Public Sub NewFeatureTypeNamesTheFeatureAndAKnownTypesSaveIsRefusedWithoutTheLicence()
+        ShowProcessManager()
+        ActivateFeature("Pocket")
+        Using answers As New Dialogs(DialogResult.OK, Sub(f)
+                                                          Dim d = TryCast(f, frmEditFeatureType)
+                                                          If d Is Nothing Then Return
+                                                          d.TextBoxName.Text = "Round pocket"
+                                                          d.TextBoxExpression.Text = "True"
+                                                          d.ButtonOK.PerformClick()
+                                                      End Sub)
+            Window.Fea_ToolStrip_NewFeaType.PerformClick()
+        End Using
+        Dim pocket As FeatureItem = Window.Features(2)
+        Assert.Equal("Round pocket", pocket.FeatureTypeName)
+        ' A type the knowledge base does not hold yet is kept unsaved.
+        Assert.True(pocket.Dirty)
+        Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblFeatureType WHERE fldName_tblFeatureType = 'Round pocket'").Rows.Count)
+        ' A known type is saved over its row, which the licence refuses: the stored name stays.
+        Dim contour As FeatureItem = Window.Features(0)
+        contour.CYBERIOFeatureType.Name = "Renamed contour"
+        contour.Dirty = True
+        Using answers As New Dialogs(DialogResult.OK)
+            Assert.ThrowsAny(Of Exception)(Function() contour.SaveFeatureTypeToCYBERIO())
+        End Using
+        Assert.Equal("Outside contour", CStr(KnowledgeBase.Query("SELECT fldName_tblFeatureType FROM tblFeatureType WHERE fldpkNameIdentifierID_tblFeatureType = '5a1c0d3e-0000-4000-8000-000000000011'").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub NewProcessFromItsDialogIsTheFeaturesChosenProcess()
+        ShowProcessManager()
+        ActivateFeature("Pocket")
+        Using answers As New Dialogs(DialogResult.OK, Sub(f)
+                                                          Dim d = TryCast(f, frmAddEditProcessItem)
+                                                          If d Is Nothing Then Return
+                                                          d.TextBoxName.Text = "Circle pocket"
+                                                          d.ButtonOK.PerformClick()
+                                                      End Sub)
+            Window.Proc_ToolStrip_NewProcess.PerformClick()
+        End Using
+        Assert.Equal({"Circle pocket"}, TreeLines())
+        Assert.Equal("Circle pocket", Window.Features(2).Process)
+        ' Cancel makes none.
+        Using answers As New Dialogs(DialogResult.OK, Sub(f)
+                                                          Dim d = TryCast(f, frmAddEditProcessItem)
+                                                          If d IsNot Nothing Then d.ButtonCancel.PerformClick()
+                                                      End Sub)
+            Window.Proc_ToolStrip_NewProcess.PerformClick()
+        End Using
+        Assert.Equal({"Circle pocket"}, TreeLines())
+    End Sub
+
+    <Fact>
+    Public Sub AddStepMenusStayBehindTheOptionsAndANewStepComesFromItsPage()
+        ShowProcessManager()
+        ' The host refuses every option: no technology is offered.
+        Assert.All(Window.Proc_ToolStrip_ProcSteps.DropDownItems.Cast(Of ToolStripItem)(), Sub(i) Assert.Empty(CType(i, ToolStripMenuItem).DropDownItems))
+        ' A technology as a menu item would give it: its page opens, OK adds the step.
+        ActivateFeature("Pocket")
+        Using answers As New Dialogs(DialogResult.OK)
+            Window.ProcessTree1.AddNewTechnology(173)
+            TechEditor.TechHandler.TechPage.OK()
+            Assert.Empty(answers.Shown)
+        End Using
+        Assert.Equal(1, Window.Features(2).ProcessItems.Count)
+        Assert.Equal(173, CInt(Window.Features(2).ProcessItems(0).ProcessStepItems.Single().Technology.TechnologyType))
+    End Sub
+
+    <Fact>
+    Public Sub EditStepKeepsThePagesValuesOnOKAndRestoresThemOnCancel()
+        ShowProcessManager()
+        ActivateFeature("Holes")
+        Dim drill As TreeNode = ProcessNode("Drill holes").Nodes(0)
+        Dim stepItem As ProcessStepItem = CType(drill.Tag, ProcessStepItem)
+        SelectNodes(drill)
+        Window.Proc_ToolStrip_Edit.PerformClick()
+        stepItem.Technology.ParameterByClCode(600).Value = 20.0
+        TechEditor.TechHandler.TechPage.ExitDialog()
+        Assert.Equal("12", CStr(stepItem.Technology.ParameterByClCode(600).Value))
+        Window.Proc_ToolStrip_Edit.PerformClick()
+        TechEditor.TechHandler.EditTechnology.ParameterByClCode(600).Value = 15.0
+        TechEditor.TechHandler.TechPage.OK()
+        stepItem = CType(ProcessNode("Drill holes").Nodes(0).Tag, ProcessStepItem)
+        Assert.Equal(15.0, CDbl(stepItem.Technology.ParameterByClCode(600).Value))
+        Assert.True(stepItem.Dirty)
+    End Sub
+
+    <Fact>
+    Public Sub StepsAreSavedToAProcessFileAndOpenedAsANewProcess()
+        ShowProcessManager()
+        ActivateFeature("Outside contour")
+        Dim rough As TreeNode = ProcessNode("Rough and finish contour")
+        SelectNodes(rough.Nodes(0), rough.Nodes(1))
+        Dim file As String = Path.Combine(Path.GetTempPath(), "pm-test-" & Guid.NewGuid().ToString("N") & ".prc")
+        Try
+            Window.ProcessTree1.Save(file)
+            Assert.True(IO.File.Exists(file))
+            SelectNodes()
+            Window.ProcessTree1.Open(file, "From file")
+            Assert.Equal({"  espTechMillContour1", "  espTechMillContour1"}, TreeLines().SkipWhile(Function(l) l <> "From file").Skip(1).Take(2).ToArray())
+            Assert.Equal("4", CStr(CType(ProcessNode("From file").Nodes(0).Tag, ProcessStepItem).Technology.ParameterByClCode(600).Value))
+            ' The folders are kept for the next dialogs.
+            Assert.Equal(Path.GetDirectoryName(file), Commands.AddInApp.Settings.OpenProcessFolder)
+            Assert.Equal(Path.GetDirectoryName(file), Commands.AddInApp.Settings.SaveProcessFolder)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StepsMoveAndAreDeletedAfterTheQuestion()
+        ShowProcessManager()
+        ActivateFeature("Outside contour")
+        Dim rough As TreeNode = ProcessNode("Rough and finish contour")
+        SelectNodes(rough.Nodes(1))
+        Window.ProcessTree1.MoveUp()
+        Assert.Equal({"Finish contour", "Rough contour"}, CType(rough.Tag, ProcessItem).ProcessStepItems.Select(Function(i) i.Name).ToArray())
+        SelectNodes(ProcessNode("Rough and finish contour").Nodes(0))
+        ' No: nothing goes. Yes, then No for the knowledge base: only from the tree.
+        Using answers As New Dialogs(DialogResult.No)
+            Window.Proc_ToolStrip_Delete.PerformClick()
+            Assert.Single(answers.Shown)
+        End Using
+        Assert.Equal(2, ProcessNode("Rough and finish contour").Nodes.Count)
+        Using answers As New Dialogs(DialogResult.Yes)
+            Window.Proc_ToolStrip_Delete.PerformClick()
+        End Using
+        Assert.Equal({"Rough contour"}, CType(ProcessNode("Rough and finish contour").Tag, ProcessItem).ProcessStepItems.Select(Function(i) i.Name).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SavingProcessesToTheKnowledgeBaseIsRefusedWithoutRights()
+        ShowProcessManager()
+        ActivateFeature("Outside contour")
+        SelectNodes(ProcessNode("Contour in one pass"))
+        Using answers As New Dialogs(DialogResult.OK, Sub(f)
+                                                          Dim d = TryCast(f, frmAddEditProcessItem)
+                                                          If d Is Nothing Then Return
+                                                          d.TextBoxName.Text = "Contour renamed"
+                                                          d.ButtonOK.PerformClick()
+                                                      End Sub)
+            Window.Proc_ToolStrip_Edit.PerformClick()
+            Window.Proc_ToolStrip_SaveCYBERIOChanges.PerformClick()
+        End Using
+        ' With the knowledge base's security switched off nobody holds the right to update a
+        ' process: it stays as edited and unsaved.
+        Assert.True(CType(ProcessNode("Contour renamed").Tag, ProcessItem).Dirty)
+        Assert.Equal("Contour in one pass", CStr(KnowledgeBase.Query("SELECT fldName_tblProcess FROM tblProcess WHERE fldpkNameIdentifierID_tblProcess = '5a1c0d3e-0000-4000-8000-000000000032'").Rows(0)(0)))
     End Sub
 
 End Class

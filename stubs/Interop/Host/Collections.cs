@@ -404,6 +404,9 @@ namespace CamHost
                 removed = many.Cast<object>().Where(Items.Remove).ToArray();
             else
             {
+                // An object that is not in the set is left as it is.
+                if (vIndex is IGraphicObject && !Items.Contains(vIndex))
+                    return;
                 removed = new[] { Get(vIndex) };
                 base.Remove(vIndex);
             }
