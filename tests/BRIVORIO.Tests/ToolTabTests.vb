@@ -260,6 +260,17 @@ Public Class ToolTabTests
     End Sub
 
     <Fact>
+    Public Sub PastingAnExistingToolReplacesItWhenSoAnswered()
+        SelectTools("DR10")
+        Click(Grid.mnuCopyTool)
+        DocTool("DR10")("7").Value = "Drill 10 worn"
+        Click(Grid.mnuPaste, onWindow:=Sub(f) Press(f, "Replace tool"))
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8"}, DocToolIds())
+        Assert.Equal("Drill 10", CStr(Value("DR10", 7)))
+        Assert.Equal("Drill 10", CStr(Row("DR10").Cells("Comment").Value))
+    End Sub
+
+    <Fact>
     Public Sub SaveAndOpenAToolFile()
         Dim etl As String = TempFile("tools.etl")
         SelectTools("TH60", "EM8")
