@@ -101,13 +101,30 @@ Public Class ToolTabTests
 
     ''' <summary>Opens the cells' menu over the grid and clicks the item, as the user does.</summary>
     Private Function Click(ByVal item As ToolStripItem, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal onWindow As Action(Of Form) = Nothing) As List(Of String)
-        Using d As New Dialogs(answer, If(onWindow Is Nothing, Nothing, Sub(f) If Not TypeOf f Is frmMain Then onWindow(f)))
+        Using d As New Dialogs(answer, Answered(onWindow))
             Grid.ContextMenu.Show(Grid.UltraGrid1, New Point(20, 20))
             Application.DoEvents()
             item.PerformClick()
             Grid.ContextMenu.Close()
             Return d.Shown
         End Using
+    End Function
+
+    ''' <summary>
+    ''' The test's answer to a window the command opens (the tab's own window aside); a window still
+    ''' open ten seconds later is closed, so a test that fails to answer it cannot hang.
+    ''' </summary>
+    Private Shared Function Answered(ByVal onWindow As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   If TypeOf f Is frmMain Then Return
+                   Dim limit As New System.Windows.Forms.Timer With {.Interval = 10000}
+                   AddHandler limit.Tick, Sub()
+                                              limit.Dispose()
+                                              If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                          End Sub
+                   limit.Start()
+                   If onWindow IsNot Nothing Then onWindow(f)
+               End Sub
     End Function
 
     Private Shared Sub Press(ByVal f As Control, ByVal text As String)
@@ -134,7 +151,7 @@ Public Class ToolTabTests
         Dim column As UltraGridColumn = Grid.UltraGrid1.DisplayLayout.Bands(0).Columns(key)
         Application.DoEvents()
         Dim r As Rectangle = Grid.UltraGrid1.DisplayLayout.UIElement.GetDescendant(GetType(HeaderUIElement), column).Rect
-        Using d As New Dialogs(answer, If(onWindow Is Nothing, Nothing, Sub(f) If Not TypeOf f Is frmMain Then onWindow(f)))
+        Using d As New Dialogs(answer, Answered(onWindow))
             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid.UltraGrid1, {New MouseEventArgs(MouseButtons.Right, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
             GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid.ContextMenuHeader, {New ToolStripItemClickedEventArgs(item)})
             item.PerformClick()
