@@ -244,6 +244,36 @@ Public Class CYBERIOExtensionTests
     End Sub
 
     <Fact>
+    Public Sub NewOperationTakesItsSpeedsAndFeedsFromTheKnowledgeBaseWithTheDocumentsZFactor()
+        For Each setting As String() In {({"StandardId", "{5a0c6d1e-0005-4c58-9b1a-0000000000e1}"}), ({"StandardName", "Shop standard"}),
+                                         ({"PartMaterialClassId", "{5a0c6d1e-0006-4c58-9b1a-0000000000f1}"}), ({"PartMaterialClassName", "Steel"}),
+                                         ({"PartMaterialConditionId", "{5a0c6d1e-0007-4c58-9b1a-000000000101}"}), ({"PartMaterialConditionName", "Annealed"}),
+                                         ({"ZFeedRateFactor", "40"})}
+            Doc.HostCustomProperties.Add("CYBERIO_" & setting(0), "CYBERIO_" & setting(0), espPropertyType.espString, setting(1))
+        Next
+        Doc.Tools("DR6").AddClCode(420, espTechnologyCodeType.espString, "ToolMaterial").Value = "{5a0c6d1e-000c-4c58-9b1a-000000000151}"
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        tech("498").Value = "DR6"
+        tech.AddClCode(432, espTechnologyCodeType.espString, "TypeOfCut").Value = "{5a0c6d1e-000b-4c58-9b1a-000000000141}"
+        tech.AddClCode(1762, espTechnologyCodeType.espBoolean, "usefeedspeedkb").Value = True
+        For Each code As Integer In {194, 418, 191, 416, 192}
+            tech.AddClCode(code, espTechnologyCodeType.espReal, "SpeedFeed" & code)
+        Next
+        Doc.TechnologyUtility.FireTechnologyDefaults(tech)
+        Assert.Equal(100.0, CDbl(tech("418").Value), 3)
+        Assert.Equal(5305.0, CDbl(tech("194").Value), 0)
+        Assert.Equal(CDbl(tech("191").Value) * 0.4, CDbl(tech("192").Value), 6)
+        ' A drilling gets the feed per revolution there: two flutes of 0.1.
+        Assert.Equal(0.2, CDbl(tech("416").Value), 6)
+        Assert.Equal(espTechItemSourceType.espTechItemSourceMachineCYBERIODefault, tech("191").Source)
+        ' A speed the user types turns the knowledge base's calculation of its group off.
+        tech("194").Source = espTechItemSourceType.espTechItemSourceOperator
+        Doc.TechnologyUtility.FireTechnologyDefaults(tech)
+        Assert.False(CBool(tech("1762").Value))
+    End Sub
+
+    <Fact>
     Public Sub WithoutADocumentGroupOrForAToolNoKnowledgeBaseDefaultIsTaken()
         Connect.Start(App)
         Dim tech = NewDrilling()

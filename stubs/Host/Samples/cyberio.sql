@@ -1,6 +1,6 @@
 -- Knowledge-base rows for the sample document cyberio.xml (058, the knowledge-base extension): a part
 -- type with two pocket feature types told apart by their recognition rules and a recess type, a key of the closed
--- pocket with two values, a speed/feed standard with a material class and condition, a type of cut and a cutter material, and a metric
+-- pocket with two values, a speed/feed standard with a material class and condition, a type of cut, a cutter material and their drilling speed and feed (6 mm: 100 m/min, 0.1 mm a revolution), and a metric
 -- default-technology group with a drilling step (depth 7.5). Run on database CYBERIO after 012's
 -- schema script; each row is written afresh.
 DELETE FROM tblPartType WHERE fldpkNameIdentifierID_tblPartType = '{5a0c6d1e-0001-4c58-9b1a-0000000000a1}'
@@ -32,6 +32,8 @@ DELETE FROM tblOperation WHERE fldStandard_tblOperation = '{5a0c6d1e-0005-4c58-9
 INSERT INTO tblOperation (fldpkNameIdentifierID_tblOperation, fldStandard_tblOperation, fldName_tblOperation) VALUES ('{5a0c6d1e-000b-4c58-9b1a-000000000141}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 'Drilling')
 DELETE FROM tblCutterMaterial WHERE fldStandard_tblCutterMaterial = '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}'
 INSERT INTO tblCutterMaterial (fldpkNameIdentifierID_tblCutterMaterial, fldStandard_tblCutterMaterial, fldName_tblCutterMaterial) VALUES ('{5a0c6d1e-000c-4c58-9b1a-000000000151}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 'HSS')
+DELETE FROM tblSpeedFeedData WHERE fldpkID_tblSpeedFeedData = '{5a0c6d1e-000d-4c58-9b1a-000000000161}'
+INSERT INTO tblSpeedFeedData (fldpkID_tblSpeedFeedData, fldfkPartMaterialGroupID_tblSpeedFeedData, fldfkOperationID_tblSpeedFeedData, fldfkCutterMaterialID_tblSpeedFeedData, fldStandard_tblSpeedFeedData, fldCutDepthInch_tblSpeedFeedData, fldCutDepthMetric_tblSpeedFeedData, fldCutDepthRadialInch_tblSpeedFeedData, fldCutDepthRadialMetric_tblSpeedFeedData, fldSpeed_tblSpeedFeedData, fldFeed_tblSpeedFeedData, fldSpeedMetric_tblSpeedFeedData, fldFeedMetric_tblSpeedFeedData, fld_UnitPower, fld_Note) VALUES ('{5a0c6d1e-000d-4c58-9b1a-000000000161}', '{5a0c6d1e-0008-4c58-9b1a-000000000111}', '{5a0c6d1e-000b-4c58-9b1a-000000000141}', '{5a0c6d1e-000c-4c58-9b1a-000000000151}', '{5a0c6d1e-0005-4c58-9b1a-0000000000e1}', 0.25, 6, 0, 0, 300, 0.004, 100, 0.1, 0, '')
 DELETE FROM tblDefaultTech WHERE fldpkNameIdentifierID_tblDefaultTech = '{5a0c6d1e-0009-4c58-9b1a-000000000121}'
 INSERT INTO tblDefaultTech (fldpkNameIdentifierID_tblDefaultTech, fldfkUnitID_tblDefaultTech, fldName_tblDefaultTech, fldfkDescription_tblDefaultTech) VALUES ('{5a0c6d1e-0009-4c58-9b1a-000000000121}', 71, 'Metric defaults', '')
 DELETE FROM tblDefaultTechStep WHERE fldPKNameIdentifierId_tblDefaultTechStep = '{5a0c6d1e-000a-4c58-9b1a-000000000131}'
