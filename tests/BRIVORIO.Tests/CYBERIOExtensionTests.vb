@@ -454,6 +454,43 @@ Public Class CYBERIOExtensionTests
     End Sub
 
     <Fact>
+    Public Sub ANewDocumentIsFollowedAndTheClosedOneLeft()
+        SetDocumentSettings()
+        Connect.Start(App)
+        Dim closed As HostDocument = Doc
+        App.[New](Type.Missing)
+        Dim left = closed.AddMachiningFeature(New HostMachiningFeature(closed, espGraphicObjectType.espPocketGO) With {.Name = "Deep slot"})
+        Assert.Equal(0, CType(left.CustomProperties, EspritProperties.CustomProperties).Count)
+        Dim followed = Doc.AddMachiningFeature(New HostMachiningFeature(Doc, espGraphicObjectType.espPocketGO) With {.Name = "Deep slot"})
+        ' The new document has no part type yet: the feature gets its (empty) feature-type list.
+        Assert.Equal(0, FeatureType(followed).List.Count)
+    End Sub
+
+    <Fact>
+    Public Sub NewOperationHasItsExpressionsAppliedByTheOperationRules()
+        Connect.Start(App)
+        Dim tech = NewDrilling()
+        tech("600").Expression = "4+4"
+        Doc.Operations.Add(tech, Doc.GraphicsCollection("3"), Type.Missing)
+        Assert.Equal(8.0, CDbl(tech("600").Value))
+    End Sub
+
+    <Fact>
+    Public Sub KnowledgeBaseToolPickerCancelledLeavesTheDocumentsTools()
+        Dim tech = EditedDrilling()
+        Dim shown As New List(Of String)
+        Using New Dialogs(DialogResult.OK, Sub(f)
+                                               shown.Add(f.GetType().Name)
+                                               f.DialogResult = DialogResult.Cancel
+                                           End Sub)
+            tech.RaiseSetTool(498)
+        End Using
+        Assert.Equal({"frmSelectCuttingTools"}, shown.ToArray())
+        Assert.Equal(1, Doc.Tools.Count)
+        Assert.Equal("DR6", tech("498").Value)
+    End Sub
+
+    <Fact>
     Public Sub ItemResetGoesBackToTheValueTheEditStartedWith()
         Dim tech = EditedDrilling()
         Dim started As Double = CDbl(tech("600").Value)
