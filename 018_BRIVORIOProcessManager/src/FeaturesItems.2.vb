@@ -30,9 +30,6 @@ Partial Public Class FeaturesItems
             m_SS.DigitizeMask = GetDigitizemask()
         End If
         m_SS.RemoveAll()
-        For Each fI As FeatureItem In Me
-            fI.Dispose()
-        Next
         List.Clear()
 
         Dim features As New List(Of Object)

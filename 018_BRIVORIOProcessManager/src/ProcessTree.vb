@@ -983,6 +983,7 @@ Friend Class ProcessTree
             For Each psi As ProcessStepItem In TemplateProcess.ProcessStepItems
                 psi.CYBERIOProcessStep.ProcessId = PG
                 psi.CYBERIOProcessStep.SetTechnology(psi.CYBERIOProcessStep.GetTechnology())
+                psi.Parent = PI
                 PI.ProcessStepItems.Add(psi)
             Next
             PI.Parent = fi.ProcessItems

@@ -7,7 +7,7 @@ Partial Friend Class frmPMWindow
 
     ''' <summary>
     ''' Ends what the window started when it closes: the refresh timers stop, the feature list
-    ''' stops following the document and lets its features go.
+    ''' stops following the document.
     ''' </summary>
     Private Sub CleanUpObjects()
         If m_GUITimer IsNot Nothing Then
@@ -21,9 +21,6 @@ Partial Friend Class frmPMWindow
         If m_Features IsNot Nothing Then
             m_Features.UnhookEvents()
             CustomGridFeatures.DataSource = Nothing
-            For Each fI As FeatureItem In m_Features
-                fI.Dispose()
-            Next
             m_Features = Nothing
         End If
     End Sub

@@ -354,4 +354,64 @@ Public Class ProcessManagerTests
         Assert.Equal("Contour in one pass", CStr(KnowledgeBase.Query("SELECT fldName_tblProcess FROM tblProcess WHERE fldpkNameIdentifierID_tblProcess = '5a1c0d3e-0000-4000-8000-000000000032'").Rows(0)(0)))
     End Sub
 
+    <Fact>
+    Public Sub ShownAsAFloatingWindowWhenTheSettingSaysSo()
+        Registry.CurrentUser.CreateSubKey(SettingsKey).SetValue("ShowInTab", 0)
+        ShowProcessManager()
+        Assert.Equal(0, App.HostProjectManager.HostPMTabs.Count)
+        Assert.True(Window.TopMost)
+        Assert.Equal("Process Manager", Window.Text)
+        Assert.Equal({"Outside contour", "Holes", "Pocket"}, GridNames())
+    End Sub
+
+    <Fact>
+    Public Sub ApplyToAllPutsTheProcessOnEveryFeatureOfTheSameKind()
+        ShowProcessManager()
+        ActivateFeature("Outside contour")
+        SelectNodes(ProcessNode("Contour in one pass"))
+        Window.Proc_ToolStrip_ApplyToAll.PerformClick()
+        ' The pocket is a chain too; the holes are not.
+        Assert.Equal({"Contour in one pass", "", "Contour in one pass"}, Window.Features.Cast(Of FeatureItem)().Select(Function(f) f.Process).ToArray())
+        Dim before As Integer = Doc.Operations.Count
+        Window.ToolStripButtonApply.PerformButtonClick()
+        Assert.Equal({13, 15}, Doc.Operations.Cast(Of Esprit.Operation)().Skip(before).Select(Function(o) CInt(CType(o.Feature, Esprit.GraphicObject).Key)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ACopiedProcessIsPastedWithItsStepsUnderAFreeName()
+        ShowProcessManager()
+        ActivateFeature("Outside contour")
+        SelectNodes(ProcessNode("Rough and finish contour"))
+        Window.ToolStripMenuItemCopy.PerformClick()
+        Window.ToolStripMenuItemPaste.PerformClick()
+        Assert.Equal({"Rough and finish contour(1)", "  espTechMillContour1", "  espTechMillContour1"}, TreeLines().SkipWhile(Function(l) l <> "Rough and finish contour(1)").Take(3).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub WithTheRightsToSaveTheKnowledgeBasesLicenceRefusesTheSteps()
+        ShowProcessManager()
+        Dim user As String = BRIVORIO.KBMDAL.Database.SecurityUtilities.GetUsername()
+        Dim ds As New BRIVORIO.KBMDAL.DataSets.Security.dsSecurity()
+        ds.FillAll(True)
+        For Each row As BRIVORIO.KBMDAL.DataSets.Security.dsSecurity.tblDatabaseUsersRow In ds.tblDatabaseUsers.Select("UserName = '" & user & "'")
+            row.Delete()
+        Next
+        ds.tblDatabaseUsers.AddtblDatabaseUsersRow(user, ds.tblDatabaseRights.FindById(BRIVORIO.KBMDAL.Database.SecurityUtilities.UserPermission.All), ds.tblApplication.FindById(BRIVORIO.KBMDAL.Database.SecurityUtilities.DBApplication.ProcessKBManager))
+        ds.UpdateAll(True, False)
+        BRIVORIO.KBMDAL.Database.SecurityUtilities.SetSecurityStatus(True)
+        Try
+            ActivateFeature("Holes")
+            Dim drill As TreeNode = ProcessNode("Drill holes").Nodes(0)
+            CType(drill.Tag, ProcessStepItem).Dirty = True
+            SelectNodes(drill)
+            Using answers As New Dialogs(DialogResult.OK)
+                Window.Proc_ToolStrip_SaveCYBERIOChanges.PerformClick()
+                Assert.NotEmpty(answers.Shown)
+            End Using
+            Assert.True(CType(drill.Tag, ProcessStepItem).Dirty)
+        Finally
+            BRIVORIO.KBMDAL.Database.SecurityUtilities.SetSecurityStatus(False)
+        End Try
+    End Sub
+
 End Class
