@@ -491,6 +491,21 @@ Public Class CYBERIOExtensionTests
     End Sub
 
     <Fact>
+    Public Sub SavingAsDefaultStepNeedsADocumentGroupAndStaysBehindTheLicence()
+        Dim tech = EditedDrilling()
+        Dim steps As Integer = KnowledgeBase.Query("SELECT * FROM tblDefaultTechStep").Rows.Count
+        Using answers As New Dialogs(DialogResult.OK)
+            tech.RaiseCYBERIOPageCommand(cyberioPageMenuCommand.cyberioSaveAsCYBERIODefault)
+            Assert.Single(answers.Shown)
+        End Using
+        SetDocumentSettings()
+        Using New Dialogs(DialogResult.OK)
+            Assert.ThrowsAny(Of Exception)(Sub() tech.RaiseCYBERIOPageCommand(cyberioPageMenuCommand.cyberioSaveAsCYBERIODefault))
+        End Using
+        Assert.Equal(steps, KnowledgeBase.Query("SELECT * FROM tblDefaultTechStep").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub ItemResetGoesBackToTheValueTheEditStartedWith()
         Dim tech = EditedDrilling()
         Dim started As Double = CDbl(tech("600").Value)
