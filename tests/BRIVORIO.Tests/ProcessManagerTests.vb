@@ -414,4 +414,24 @@ Public Class ProcessManagerTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheProcessDialogCountsWhatTheRuleMayStillTakeAndWritesOnlyOnOK()
+        Dim process As New ProcessItem(New BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.Process(Guid.NewGuid(), "Pocket", "", 71, "True", Guid.Empty, New List(Of Guid)))
+        Using dialog As New frmAddEditProcessItem(process, True)
+            dialog.Show()
+            Assert.Equal("Edit Process", dialog.Text)
+            Assert.StartsWith("246 ", dialog.LabelMaxChars.Text)
+            dialog.TextBoxExpression.Text = New String("x"c, 260)
+            Assert.StartsWith("-10 ", dialog.LabelMaxChars.Text)
+            Assert.Equal(Color.LightCoral, dialog.LabelMaxChars.BackColor)
+            dialog.TextBoxName.Text = "Round pocket"
+            dialog.ButtonReset.PerformClick()
+            Assert.Equal("Pocket", dialog.TextBoxName.Text)
+            dialog.TextBoxName.Text = "Round pocket"
+            dialog.TextBoxDescription.Text = "Two passes"
+            dialog.ButtonOK.PerformClick()
+        End Using
+        Assert.Equal({"Round pocket", "Two passes", "True"}, {process.Name, process.CYBERIOProcess.Description, process.CYBERIOProcess.RecognitionRule})
+    End Sub
+
 End Class
