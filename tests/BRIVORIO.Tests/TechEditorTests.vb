@@ -342,4 +342,36 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.7 Save or reset against defaults"
+
+    <Fact>
+    Public Sub ItemResetsToItsOpeningValueAndTheKnowledgeBaseDefaultWhileSavingNeedsTheLicence()
+        Using H As New TechEditorHost()
+            KnowledgeBase.Query(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.sql")))
+            ' The document's knowledge-base default group, as 012's document settings set it.
+            BRIVORIO.Controls.CustomPropUtilities.cyberioTechDefaultId(H.Doc) = New Guid("7e1c0a4d-0001-4d2a-8c3e-000000000001")
+            Dim tech = H.Op("20")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            Dim depth = CType(H.Item(176), ParameterRealDigitize)
+            depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text = "22"
+            Assert.Equal(22.0, tech("176").Value)
+            depth.MenuReset()
+            Assert.Equal(10.0, tech("176").Value)
+            ' The system default is the document's default step of the knowledge base.
+            depth.MenuSystemDefault()
+            Assert.Equal(12.0, tech("176").Value)
+            depth.MenuSetExpToValue()
+            Assert.Equal("12", tech("176").Expression)
+            ' Saving into the knowledge base needs the host's administrator option, which it refuses.
+            Dim page = H.Cmds.TechHandler.TechPage
+            depth.MenuOpening(page)
+            Assert.True(page.ToolStripMenuItemReset.Enabled)
+            Assert.False(page.ToolStripMenuItemSaveItemAsDefault.Enabled)
+            Assert.False(page.ToolStripMenuItemSaveItemAsStep.Enabled)
+            Assert.Empty(H.Shown)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
