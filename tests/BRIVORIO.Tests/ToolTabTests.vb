@@ -377,7 +377,7 @@ Public Class ToolTabTests
     End Sub
 
     <Fact>
-    Public Sub SuppressHideAndGroupTheOperationsOfTheSelectedTools()
+    Public Sub SuppressHideGroupAndRebuildTheOperationsOfTheSelectedTools()
         Dim groove As Esprit.Operation = Doc.HostOperations.ToArray().Single(Function(o) o.Name = "Groove")
         Dim turn As Esprit.Operation = Doc.HostOperations.ToArray().Single(Function(o) o.Name = "Turn outside")
         SelectTools("GR3")
@@ -388,9 +388,15 @@ Public Class ToolTabTests
         Assert.False(turn.Suppress)
         SelectTools("GR3", "OD55")
         Click(Grid.mnuGroupOps)
-        ' A suppressed operation is not grouped.
+        ' A suppressed operation is not grouped, nor rebuilt.
         Assert.True(turn.Grouped)
         Assert.False(groove.Grouped)
+        CType(turn, CamHost.HostOperation).NeedsRebuild = True
+        CType(groove, CamHost.HostOperation).NeedsRebuild = True
+        SelectTools("GR3", "OD55")
+        Click(Grid.mnuRebuildOps)
+        Assert.False(CType(turn, CamHost.HostOperation).NeedsRebuild)
+        Assert.True(CType(groove, CamHost.HostOperation).NeedsRebuild)
         SelectTools("GR3")
         Click(Grid.mnuUnSuppressOps)
         Click(Grid.mnuShowOps)
