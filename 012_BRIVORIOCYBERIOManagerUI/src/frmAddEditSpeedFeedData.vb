@@ -30,12 +30,12 @@ Friend Class frmAddEditSpeedFeedData
     End Sub
 
     ''' <summary>
-    ''' On OK the box that still has the focus is validated, so that its binding writes the value
-    ''' back to the row before the caller ends the edit.
+    ''' On OK every box is validated, so that each binding writes its value back to the row before
+    ''' the caller ends the edit (a box that still has the focus has not been validated yet).
     ''' </summary>
     Private Sub frmAddEditSpeedFeedData_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
-            Me.Validate()
+            Me.ValidateChildren()
         End If
     End Sub
 

@@ -197,4 +197,210 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
+#Region "J012.13 speed and feed data"
+
+    Private Shared Function DataOf(ByVal s As Seeded) As SpeedFeedDatas
+        Dim data As New SpeedFeedDatas()
+        data.FillByMaterialGroup_Operation_ToolMaterial_Standard(s.Group, s.Operation, s.Cutter, s.Standard)
+        Return data
+    End Function
+
+    <Fact>
+    Public Sub SpeedFeedDataIsAddedThroughTheDataDialog()
+        Dim s As Seeded = Seed()
+        Dim metricOpen As Boolean, inchOpen As Boolean
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmSpeedsFeeds", Sub(f)
+                                                  Dim w As frmSpeedsFeeds = CType(f, frmSpeedsFeeds)
+                                                  SelectById(w.ComboBoxStandards, s.Standard)
+                                                  SelectById(w.ComboBoxPartMaterialClass, s.Steel)
+                                                  w.MenuItemSpeedFeedAddnew.PerformClick()
+                                                  w.Close()
+                                              End Sub)
+            driver.OnWindow("frmAddEditSpeedFeedData", Sub(f)
+                                                           Dim d As frmAddEditSpeedFeedData = CType(f, frmAddEditSpeedFeedData)
+                                                           inchOpen = d.TextBoxSpeed_Inch.Enabled
+                                                           metricOpen = d.TextBoxSpeed_Metric.Enabled
+                                                           d.TextBoxToolDiameter_Inch.Text = "0.75"
+                                                           d.TextBoxCutDepth_Inch.Text = "0.15"
+                                                           d.TextBoxSpeed_Inch.Text = "380"
+                                                           d.TextBoxFeed_Inch.Text = "0.005"
+                                                           d.TextBoxNote.Text = "added " & m_Suffix
+                                                           d.ButtonOK.PerformClick()
+                                                       End Sub)
+            Call New UIManager().ShowSpeedsFeedsManager()
+            driver.Check()
+        End Using
+        ' The speeds and feeds window edits in inch until its unit is changed.
+        Assert.True(inchOpen)
+        Assert.False(metricOpen)
+        Dim added As SpeedFeedData = DataOf(s).Cast(Of SpeedFeedData)().Single(Function(d) d.Note = "added " & m_Suffix)
+        Assert.Equal(0.75, added.ToolDiameterInch)
+        Assert.Equal(0.15, added.CutDepthInch)
+        Assert.Equal(380, added.Speed)
+        Assert.Equal(0.005, added.Feed)
+    End Sub
+
+    ''' <summary>
+    ''' Cancel rolls the row's bound values back and drops the note typed; OK keeps both. With the
+    ''' neutral unit both the inch and the metric boxes can be typed in.
+    ''' </summary>
+    <Fact>
+    Public Sub DataDialogCancelRollsBackAndOkKeepsTheValues()
+        Dim row As New SpeedFeedData(Guid.NewGuid(), Guid.NewGuid(), Guid.NewGuid(), Guid.NewGuid(), 0.1, 2.5, 0.5, 12, 400, 0.004, 0, "note", Guid.NewGuid(), 120, 0.1)
+        Dim ui As New SpeedsFeedsUI()
+        Dim edited As Boolean
+        Dim bothOpen As Boolean
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmAddEditSpeedFeedData", Sub(f)
+                                                           Dim d As frmAddEditSpeedFeedData = CType(f, frmAddEditSpeedFeedData)
+                                                           bothOpen = d.TextBoxSpeed_Inch.Enabled AndAlso d.TextBoxSpeed_Metric.Enabled
+                                                           d.TextBoxSpeed_Metric.Text = "150"
+                                                           d.ValidateChildren()
+                                                           d.TextBoxNote.Text = "changed"
+                                                           d.ButtonCancel.PerformClick()
+                                                       End Sub)
+            edited = ui.EditSpeedFeedData(UIManager.SpeedFeedCalculationStyle.Milling, UIManager.InputUnit.Neutral, row)
+            driver.Check()
+        End Using
+        Assert.True(bothOpen)
+        Assert.False(edited)
+        Assert.Equal(120, row.SpeedMetric)
+        Assert.Equal("note", row.Note)
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmAddEditSpeedFeedData", Sub(f)
+                                                           Dim d As frmAddEditSpeedFeedData = CType(f, frmAddEditSpeedFeedData)
+                                                           d.TextBoxSpeed_Metric.Text = "150"
+                                                           d.TextBoxNote.Text = "checked"
+
+                                                           d.ButtonOK.PerformClick()
+                                                       End Sub)
+            edited = ui.EditSpeedFeedData(UIManager.SpeedFeedCalculationStyle.Milling, UIManager.InputUnit.Metric, row)
+            driver.Check()
+        End Using
+        Assert.True(edited)
+        Assert.Equal(150, row.SpeedMetric)
+        Assert.Equal("checked", row.Note)
+    End Sub
+
+#End Region
+
+#Region "J012.14 graph"
+
+    <Fact>
+    Public Sub GraphPlotsTheFeedOverTheCutDepth()
+        Dim s As Seeded = Seed()
+        Dim points As New Dictionary(Of String, Double)
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmSpeedFeedDatagraph", Sub(f)
+                                                         Dim g As frmSpeedFeedDatagraph = CType(f, frmSpeedFeedDatagraph)
+                                                         Dim chart As Infragistics.Win.UltraWinChart.UltraChart = CType(GetType(frmSpeedFeedDatagraph).GetProperty("UltraChart3", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(g), Infragistics.Win.UltraWinChart.UltraChart)
+                                                         Dim table As DataTable = CType(chart.DataSource, DataTable)
+                                                         For Each column As DataColumn In table.Columns
+                                                             If column.ColumnName.StartsWith("(") Then points(column.ColumnName) = CDbl(table.Rows(0)(column))
+                                                         Next
+                                                         g.Close()
+                                                     End Sub)
+            Call New SpeedsFeedsUI().ShowGraph(UIManager.SpeedFeedCalculationStyle.Milling, DataOf(s), UIManager.InputUnit.Inch)
+            driver.Check()
+        End Using
+        ' One point per row, in the order of the cut depth: 0.1 inch feeds 0.004, 0.2 inch 0.006.
+        Assert.Equal(New String() {"(1)0.100000", "(2)0.200000"}, points.Keys.ToArray())
+        Assert.Equal(New Double() {0.004, 0.006}, points.Values.ToArray())
+    End Sub
+
+#End Region
+
+#Region "J012.15 calculator"
+
+    Private Shared Sub EnterCutting(ByVal w As frmCalculator, ByVal diameter As String, ByVal depth As String, ByVal flutes As String)
+        w.TextBoxDiameter.Text = diameter
+        w.TextBoxDepthOfCut.Text = depth
+        w.TextBoxFlutes.Text = flutes
+        w.CheckBoxMaxRPM.Checked = False
+    End Sub
+
+    Private Shared Function Number(ByVal box As TextBox) As Double
+        Return Double.Parse(box.Text, Globalization.CultureInfo.CurrentCulture)
+    End Function
+
+    ''' <summary>
+    ''' For a 0.5 inch four-flute mill 0.1 deep the KB row gives 400 SFM and 0.004 per tooth:
+    ''' RPM = 400 * 12 / (0.5 pi) = 3056, per revolution 4 * 0.004 = 0.016, per minute
+    ''' 0.016 * 3056 = 48.896, removal 48.896 * 0.1 * 0.1 = 0.48896. Adding the results writes a row.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculatorComputesFromTheKnowledgeBaseAndAddsTheResults()
+        Dim s As Seeded = Seed()
+        Dim results As New Dictionary(Of String, Double)
+        Dim std As New Standard(s.Standard, "")
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmCalculator", Sub(f)
+                                                 Dim w As frmCalculator = CType(f, frmCalculator)
+                                                 EnterCutting(w, "0.5", "0.1", "4")
+                                                 w.ButtonCalculate.PerformClick()
+                                                 results("speed") = Number(w.TextBoxSpeed)
+                                                 results("rpm") = Number(w.TextBoxRPM)
+                                                 results("tooth") = Number(w.TextBoxFeedIPT)
+                                                 results("rev") = Number(w.TextBoxFeedPR)
+                                                 results("minute") = Number(w.TextBoxFeedIPM)
+                                                 results("removal") = Number(w.TextBoxMRR)
+                                                 w.ButtonAddresults.PerformClick()
+                                                 w.ButtonExit.PerformClick()
+                                             End Sub)
+            Call New SpeedsFeedsUI().ShowCalculator(UIManager.SpeedFeedCalculationStyle.Milling, UIManager.InputUnit.Inch,
+                                                     std, New MaterialClass(s.Steel, "", MaterialClass.SourceType.User, s.Standard),
+                                                     New MaterialCondition(s.Annealed, "", s.Standard), New Operation(s.Operation, "", s.Standard),
+                                                     New CutterMaterial(s.Cutter, "", s.Standard))
+            driver.Check()
+        End Using
+        Assert.Equal(400, results("speed"))
+        Assert.Equal(3056, results("rpm"))
+        Assert.Equal(0.004, results("tooth"), 6)
+        Assert.Equal(0.016, results("rev"), 6)
+        Assert.Equal(48.896, results("minute"), 6)
+        Assert.Equal(0.48896, results("removal"), 6)
+        Assert.Equal(3, DataOf(s).Count)
+    End Sub
+
+    ''' <summary>
+    ''' A speed typed over the result gives the RPM and the feed per minute anew (300 SFM on 0.5
+    ''' inch: 2292 RPM, 0.016 * 2292 = 36.672); a diameter that is no number is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculatorRecomputesFromATypedSpeedAndRefusesANonNumber()
+        Dim s As Seeded = Seed()
+        Dim rpm, minute As Double
+        Dim refused As Boolean
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmCalculator", Sub(f)
+                                                 Dim w As frmCalculator = CType(f, frmCalculator)
+                                                 EnterCutting(w, "0.5", "0.1", "4")
+                                                 w.ButtonCalculate.PerformClick()
+                                                 w.TextBoxSpeed.Text = "300"
+                                                 Dim validate As Reflection.MethodInfo = GetType(frmCalculator).GetMethod("TextBoxSpeed_Validating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                 validate.Invoke(w, New Object() {w.TextBoxSpeed, New ComponentModel.CancelEventArgs()})
+                                                 rpm = Number(w.TextBoxRPM)
+                                                 minute = Number(w.TextBoxFeedIPM)
+                                                 w.TextBoxDiameter.Text = "half an inch"
+                                                 Dim e As New ComponentModel.CancelEventArgs()
+                                                 GetType(frmCalculator).GetMethod("TextBoxDiameter_Validating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, New Object() {w.TextBoxDiameter, e})
+                                                 refused = e.Cancel
+                                                 w.TextBoxDiameter.Text = "0.5"
+                                                 w.ButtonExit.PerformClick()
+                                             End Sub)
+            Call New SpeedsFeedsUI().ShowCalculator(UIManager.SpeedFeedCalculationStyle.Milling, UIManager.InputUnit.Inch,
+                                                     New Standard(s.Standard, ""), New MaterialClass(s.Steel, "", MaterialClass.SourceType.User, s.Standard),
+                                                     New MaterialCondition(s.Annealed, "", s.Standard), New Operation(s.Operation, "", s.Standard),
+                                                     New CutterMaterial(s.Cutter, "", s.Standard))
+            driver.Check()
+            Assert.True(refused)
+            Assert.Single(driver.Messages, Function(m) m.StartsWith(BRIVORIO.CYBERIOManagerUI.My.Resources.Resources.String363))
+        End Using
+        Assert.Equal(2292, rpm)
+        Assert.Equal(36.672, minute, 6)
+    End Sub
+
+#End Region
+
 End Class
