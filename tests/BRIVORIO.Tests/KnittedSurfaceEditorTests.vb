@@ -113,4 +113,19 @@ Public Class KnittedSurfaceEditorTests
         Assert.Equal("knitted (mid-surface) from 2 faces, 0 vertices", Surfaces().Single().Origin)
         Assert.Equal(4, Surfaces().Single().Inputs.Count)
     End Sub
+
+#Region "Closed surface"
+    <Fact>
+    Public Sub ClosedSurfaceTakesTwoOfTheGroupsVertices()
+        For Each o In {Corners.Entities(0), Corners.Entities(1), Corners.Entities(2)}
+            Host.Doc.HostGroup.Add(o, Nothing)
+        Next
+        Cmds.CreateKnittedSurfaceClosedSurface(Host.App)
+        Assert.Equal(New Object() {Corners.Entities(0), Corners.Entities(1)}, Editor.MultiItemDigitizeControlVertices.Objects)
+        Host.Pick(Patch.Entities(0), Patch.Entities(1))
+        Press("ToolStripButton1")
+        Assert.Equal("knitted (closed) from 2 faces, 2 vertices", Surfaces().Single().Origin)
+        Assert.False(Cmds.InAddEdit(Host.App))
+    End Sub
+#End Region
 End Class

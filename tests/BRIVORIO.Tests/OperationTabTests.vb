@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports BRIVORIO.OperationTab
 Imports Infragistics.Win.UltraWinGrid
@@ -518,5 +518,33 @@ Public Class OperationTabTests
         WaitFor(Function() CStr(Cell(Row("Drill holes"), "ToolComment")) = "Carbide")
         Assert.Equal("Carbide", Cell(Row("Drill holes"), "ToolComment"))
     End Sub
+
+#Region "Edit parent operation"
+    <Fact>
+    Public Sub ATurningOperationsParentIsEditedOnTheHostsPage()
+        Dim pages As New List(Of String)
+        AddHandler Doc.HostGUI.Editing, Function(what, item)
+                                            pages.Add(what)
+                                            CType(item, ValvaFen.ITechnology)(7).Value = "parent"
+                                            Return True
+                                        End Function
+        Doc.MachiningType = EspritConstants.espMachiningType.espTurning
+        SelectRows("Face top")
+        Ops.ContextMenuStripCells.Show(Ops.Grid, New Point(20, 20))
+        ' Turning documents offer the parent's page, once the operation has a parent.
+        Assert.True(Ops.CellsMenuItemEditParentOperation.Available)
+        Assert.False(Ops.CellsMenuItemEditParentOperation.Enabled)
+        Ops.ContextMenuStripCells.Close()
+
+        CType(Operation("Finish contour"), CamHost.HostOperation).Parent = Operation("Rough contour")
+        SelectRows("Finish contour")
+        Ops.ContextMenuStripCells.Show(Ops.Grid, New Point(20, 20))
+        Assert.True(Ops.CellsMenuItemEditParentOperation.Enabled)
+        Ops.ContextMenuStripCells.Close()
+        Click(Ops.ContextMenuStripCells, Ops.CellsMenuItemEditParentOperation)
+        Assert.Equal({"Technology"}, pages)
+        Assert.Equal({"parent", ""}, {CStr(Cell(Row("Rough contour"), "Comment")), CStr(Cell(Row("Finish contour"), "Comment"))})
+    End Sub
+#End Region
 
 End Class
