@@ -305,9 +305,12 @@ Public Class ProcessManagerTests
             Window.ProcessTree1.Open(file, "From file")
             Assert.Equal({"  espTechMillContour1", "  espTechMillContour1"}, TreeLines().SkipWhile(Function(l) l <> "From file").Skip(1).Take(2).ToArray())
             Assert.Equal("4", CStr(CType(ProcessNode("From file").Nodes(0).Tag, ProcessStepItem).Technology.ParameterByClCode(600).Value))
-            ' The folders are kept for the next dialogs.
-            Assert.Equal(Path.GetDirectoryName(file), Commands.AddInApp.Settings.OpenProcessFolder)
-            Assert.Equal(Path.GetDirectoryName(file), Commands.AddInApp.Settings.SaveProcessFolder)
+            ' The folders are kept for the next dialogs, in the registry once the window closes.
+            Cmds.Dispose()
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(SettingsKey)
+                Assert.Equal(Path.GetDirectoryName(file), CStr(key.GetValue("OpenProcessFolder")))
+                Assert.Equal(Path.GetDirectoryName(file), CStr(key.GetValue("SaveProcessFolder")))
+            End Using
         Finally
             IO.File.Delete(file)
         End Try
