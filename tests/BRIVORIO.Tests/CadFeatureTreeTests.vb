@@ -208,4 +208,28 @@ Public Class CadFeatureTreeTests
             Assert.Equal(0, CInt(key.GetValue("AutoUpdate")))
         End Using
     End Sub
+
+#Region "Auto update"
+    <Fact>
+    Public Sub TheUpdateTimerReadsTheFilesStatusWhichOpeningLeftUnread()
+        Assert.Same(Commands.AddInApp.TreeImages("SE_File"), Node("pin").Image)
+        Using New Dialogs(DialogResult.OK, Sub(w)
+                                               Dim f = CType(w, FrmOptions)
+                                               f.CheckBoxAutoUpdate.Checked = True
+                                               f.NumericUpDownMinutes.Value = 0
+                                               f.NumericUpDownSeconds.Value = 1
+                                               f.ButtonOK.PerformClick()
+                                           End Sub)
+            Tree.SetOptions()
+        End Using
+        Dim missing As Image = Commands.AddInApp.TreeImages("FileStatusMissing")
+        Dim limit As Date = Date.Now.AddSeconds(5)
+        While Node("pin").Image IsNot missing AndAlso Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.Same(missing, Node("pin").Image)
+    End Sub
+#End Region
+
 End Class
