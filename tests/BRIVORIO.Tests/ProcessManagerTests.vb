@@ -176,6 +176,8 @@ Public Class ProcessManagerTests
         ActivateFeature("Holes")
         ProcessNode("Drill holes").Checked = True
         Assert.Equal({"Rough and finish contour", "Drill holes", ""}, Window.Features.Cast(Of FeatureItem)().Select(Function(f) f.Process).ToArray())
+        Application.DoEvents()
+        Assert.Equal({"Rough and finish contour", "Drill holes", ""}, Window.CustomGridFeatures.Rows.Cast(Of UltraGridRow)().Select(Function(r) CStr(r.Cells("Process").Text)).ToArray())
         Dim before As Integer = Doc.Operations.Count
         Window.ToolStripButtonApply.PerformButtonClick()
         Dim ops = Doc.Operations.Cast(Of Esprit.Operation)().Skip(before).ToArray()
