@@ -547,4 +547,25 @@ Public Class OperationTabTests
     End Sub
 #End Region
 
+#Region "Column chooser"
+    <Fact>
+    Public Sub TheColumnChooserOffersTheShownColumnsAndHidesAnUncheckedOne()
+        Dim offered As New List(Of String)
+        RightClickHeader("Name")
+        Click(Ops.ContextMenuHeader, Ops.MenuItemColumnChooser, onWindow:=
+              Sub(f)
+                  Dim list As CheckedListBox = CType(f, FrmFieldChooser).CheckedListBox1
+                  offered.AddRange(list.Items.Cast(Of FrmFieldChooser.ColumnItem)().Select(Function(i) i.Column.Key))
+                  list.SetItemChecked(offered.IndexOf("Layer"), False)
+                  f.Close()
+              End Sub)
+        ' The grid's own columns are not offered; a milling document's tool columns are.
+        Assert.Contains("ToolId", offered)
+        Assert.DoesNotContain("Key", offered)
+        Assert.DoesNotContain("IsTool", offered)
+        Assert.True(Ops.Grid.DisplayLayout.Bands(0).Columns("Layer").Hidden)
+        Assert.Matches("(^|,)Layer\|\d+\|-1\|", CStr(SavedSetting("ColumnSettingsMilling")))
+    End Sub
+#End Region
+
 End Class
