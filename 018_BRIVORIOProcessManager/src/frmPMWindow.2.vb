@@ -6,6 +6,15 @@ Partial Friend Class frmPMWindow
     Private m_Features As FeaturesItems
 
     ''' <summary>
+    ''' The document whose machining mode the technology menus follow.
+    ''' </summary>
+    Private WithEvents m_doc As Esprit.Document
+
+    Private Sub frmPMWindow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        m_doc = AddInApp.espApplication.Document
+    End Sub
+
+    ''' <summary>
     ''' Ends what the window started when it closes: the refresh timers stop, the feature list
     ''' stops following the document.
     ''' </summary>
@@ -18,6 +27,7 @@ Partial Friend Class frmPMWindow
             m_Initializetimer.Stop()
             m_Initializetimer = Nothing
         End If
+        m_doc = Nothing
         If m_Features IsNot Nothing Then
             m_Features.UnhookEvents()
             CustomGridFeatures.DataSource = Nothing

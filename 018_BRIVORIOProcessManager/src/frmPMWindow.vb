@@ -141,7 +141,7 @@ Partial Friend Class frmPMWindow
     ''' <summary>
     ''' The technology lists depend on the machining mode, so they are rebuilt.
     ''' </summary>
-    Private Sub m_doc_OnMachineModeChange(ByVal MachineMode As EspritConstants.espMachiningMode)
+    Private Sub m_doc_OnMachineModeChange(ByVal MachineMode As EspritConstants.espMachiningMode) Handles m_doc.OnMachineModeChange
         InitializeTechMenu()
     End Sub
 

@@ -261,8 +261,10 @@ Public Class ProcessManagerTests
     <Fact>
     Public Sub AddStepMenusStayBehindTheOptionsAndANewStepComesFromItsPage()
         ShowProcessManager()
-        ' The host refuses every option: no technology is offered.
+        ' The host refuses every option: no technology is offered, in any machining mode.
         Assert.All(Window.Proc_ToolStrip_ProcSteps.DropDownItems.Cast(Of ToolStripItem)(), Sub(i) Assert.Empty(CType(i, ToolStripMenuItem).DropDownItems))
+        Doc.MachiningMode = EspritConstants.espMachiningMode.espMachiningModeTurning
+        Assert.All(Window.Proc_ToolStrip_ProcSteps.DropDownItems.Cast(Of ToolStripItem)(), Sub(i) Assert.False(i.Available))
         ' A technology as a menu item would give it: its page opens, OK adds the step.
         ActivateFeature("Pocket")
         Using answers As New Dialogs(DialogResult.OK)
