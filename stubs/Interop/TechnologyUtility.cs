@@ -230,6 +230,13 @@ namespace ValvaFen
                         new XAttribute("Group", p.Group ?? ""),
                         new XAttribute("SubGroup", p.SubGroup ?? ""),
                         p.Value == null ? null : new XAttribute("Value", Convert.ToString(p.Value, Inv))));
+                // The technology's custom properties go with it (a knowledge-base tool keeps its id so).
+                foreach (EspritProperties.CustomProperty c in (EspritProperties.CustomPropertiesClass)t.CustomProperties)
+                    e.Add(new XElement("CustomProperty",
+                        new XAttribute("Name", c.Name),
+                        new XAttribute("Caption", c.Caption ?? ""),
+                        new XAttribute("Type", (int)c.Type),
+                        new XAttribute("Value", Convert.ToString(c.Value, Inv) ?? "")));
                 root.Add(e);
             }
             return new XDocument(root);
@@ -268,6 +275,8 @@ namespace ValvaFen
                         p.SetQuietly(v.Value);
                     t.List.Add(p);
                 }
+                foreach (var ce in e.Elements("CustomProperty"))
+                    ((EspritProperties.CustomPropertiesClass)t.CustomProperties).Add((string)ce.Attribute("Name"), (string)ce.Attribute("Caption"), (espPropertyType)(int)ce.Attribute("Type"), (string)ce.Attribute("Value"));
                 t.ToolStyle = new TechnologyUtilityClass().ToolTypeFromTechnologyType(t.TechnologyType);
                 list.Add(t);
             }

@@ -282,6 +282,44 @@ Public Class CYBERIOManagerToolsTests
         Assert.Equal(New String() {"T-LIB-" & m_Suffix}, inGroup.Cast(Of CuttingTool)().Select(Function(t) t.ToolID).ToArray())
     End Sub
 
+    ''' <summary>Reads a tool library file into a group through the window, answering the tool-exists prompt.</summary>
+    Private Shared Function ReadLibrary(ByVal file As String, ByVal group As Guid, ByVal answer As String, ByVal asked As List(Of String)) As List(Of CuttingTool)
+        Dim returned As List(Of CuttingTool) = Nothing
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmAddToolsToGroup", Sub(f)
+                                                      Dim w As frmAddToolsToGroup = CType(f, frmAddToolsToGroup)
+                                                      SelectGroup(w.ComboBoxToolGroups, group)
+                                                      Assert.ThrowsAny(Of Exception)(Sub() w.ButtonOk.PerformClick())
+                                                  End Sub)
+            driver.OnWindow("frmToolExists", Sub(f)
+                                                 asked.Add(answer)
+                                                 f.Controls.OfType(Of Button)().First(Function(b) b.Name = answer).PerformClick()
+                                             End Sub)
+            Call New UIManager().ShowAddToolsToGroup(file, returned)
+            driver.Check()
+        End Using
+        Return returned
+    End Function
+
+    <Fact>
+    Public Sub ToolAlreadyInTheKnowledgeBaseIsAskedAboutAndLinkedOrCopied()
+        Dim seeded As Guid() = KBMDALTests.SeedMillTool("T-TWICE-" & m_Suffix, 9, "Twice " & m_Suffix)
+        Dim other As Guid() = KBMDALTests.SeedMillTool("T-OTHER2-" & m_Suffix, 9, "Twice " & m_Suffix & " b")
+        Dim file As String = TempFile(".etl")
+        Dim tools As New CuttingTools()
+        tools.FillByGroupId(seeded(1))
+        tools.ExportPrc(New List(Of Guid) From {seeded(0)}, file)
+        Dim asked As New List(Of String)
+        ' Yes links the knowledge base's tool to the group under its own id; No reads it as a copy.
+        Assert.Equal(seeded(0), Assert.Single(ReadLibrary(file, other(1), "ButtonYes", asked)).Id)
+        Dim copy As CuttingTool = Assert.Single(ReadLibrary(file, other(1), "ButtonNo", asked))
+        Assert.NotEqual(seeded(0), copy.Id)
+        Assert.Equal("T-TWICE-" & m_Suffix, copy.ToolID)
+        ' Cancel stops the import: nothing is read.
+        Assert.Null(ReadLibrary(file, other(1), "ButtonCancel", asked))
+        Assert.Equal(3, asked.Count)
+    End Sub
+
     <Fact>
     Public Sub DeletingTheChosenGroupAsksFirstAndDeletesItsToolsOnlyWhenTold()
         Dim keep As Guid() = KBMDALTests.SeedMillTool("T-STAY-" & m_Suffix, 8, "Stay " & m_Suffix)
