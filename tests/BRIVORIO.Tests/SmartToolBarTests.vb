@@ -190,4 +190,27 @@ Public Class SmartToolBarTests
             Assert.Equal(1, CInt(key.GetValue("ToolBarVisible")))
         End Using
     End Sub
+
+#Region "Customize: remove and move"
+    <Fact>
+    Public Sub CustomizingRemovesAndMovesEntriesTheFirstUpToTheEnd()
+        Using New Dialogs(DialogResult.Yes, Sub(w)
+                                                Dim c = CType(w, CustomizeAddin)
+                                                c.AddinToolBar.SelectedIndex = c.AddinToolBar.Items.IndexOf("Geometry")
+                                                c.DeleteToolBar.PerformClick()
+                                                c.AddinToolBar.SelectedIndex = c.AddinToolBar.Items.IndexOf("Simulation")
+                                                For i = 1 To 3
+                                                    c.MoveUp.PerformClick()
+                                                Next
+                                                c.AddinToolBar.SelectedIndex = 0
+                                                c.MoveUp.PerformClick()
+                                                c.FakeExit.PerformClick()
+                                            End Sub)
+            App.RunCommand(Command("ToolBarAddin1"))
+        End Using
+        Assert.Equal({"Milling", "Turning", "Wire EDM", "Simulation", "SolidMill - Mill Tools", "Common"}, Buttons())
+        Assert.DoesNotContain("Name=Geometry", File.ReadAllText(IniFile))
+    End Sub
+#End Region
+
 End Class
