@@ -124,6 +124,41 @@ Public Class CYBERIOManagerToolsTests
         Assert.Equal(New String() {"Drills " & m_Suffix, "Mills " & m_Suffix}, GroupsOf(mills(0)).OrderBy(Function(n) n).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ViewsListAllToolsOrThoseInNoGroupAndALookupOfTheToolGoesToTheClipboard()
+        Dim grouped As Guid() = KBMDALTests.SeedMillTool("T-GROUPED-" & m_Suffix, 10, "Grouped " & m_Suffix)
+        Dim orphan As Guid() = KBMDALTests.SeedMillTool("T-ORPHAN-" & m_Suffix, 11, "Orphaned " & m_Suffix)
+        Dim orphanTools As New CuttingTools()
+        orphanTools.Fill(orphan(0))
+        CuttingToolUtilities.RemoveToolFromToolGroup(orphanTools(0), orphan(1))
+        Dim all As List(Of String) = Nothing
+        Dim loose As List(Of String) = Nothing
+        Dim lookups As New List(Of String)
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmCuttingTools", Sub(f)
+                                                    Dim w As frmCuttingTools = CType(f, frmCuttingTools)
+                                                    w.ShowAllToolsToolStripMenuItem.PerformClick()
+                                                    all = ToolIdsShown(w.CustomUltraGridTools.Grid)
+                                                    w.ShowAllToolsNotBelongingToAToolGroupToolStripMenuItem.PerformClick()
+                                                    loose = ToolIdsShown(w.CustomUltraGridTools.Grid)
+                                                    SelectRow(w.CustomUltraGridTools.Grid, "T-ORPHAN-" & m_Suffix)
+                                                    w.MenuItemStepsCreateGuidLookup.PerformClick()
+                                                    lookups.Add(Clipboard.GetText())
+                                                    w.MenuItemStepsCreateToolIdLookup.PerformClick()
+                                                    lookups.Add(Clipboard.GetText())
+                                                    w.ShowToolsByToolGroupsToolStripMenuItem.PerformClick()
+                                                    w.Close()
+                                                End Sub)
+            Call New UIManager().ShowCuttingToolManager()
+            driver.Check()
+        End Using
+        Assert.Contains("T-GROUPED-" & m_Suffix, all)
+        Assert.Contains("T-ORPHAN-" & m_Suffix, all)
+        Assert.Contains("T-ORPHAN-" & m_Suffix, loose)
+        Assert.DoesNotContain("T-GROUPED-" & m_Suffix, loose)
+        Assert.Equal(New String() {"GetToolByGuid(""{" & orphan(0).ToString() & "}"")", "GetToolById(""T-ORPHAN-" & m_Suffix & """)"}, lookups.ToArray())
+    End Sub
+
 #End Region
 
 #Region "J012.3 files"
