@@ -403,4 +403,74 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
+#Region "J012.7 and J012.8 default technology"
+
+    ''' <summary>A neutral default technology group with one contour step, written by DataSet.</summary>
+    Private Function SeedDefaultGroup() As Guid
+        KBMDALTests.EnsureCuttingCycle(CInt(EspritConstants.espTechnologyType.espTechMillContour4x), "Contour 4x", 6)
+        Dim ds As New DataSets.DefaultTechnology.dsDefaultTech()
+        ds.FillAll(True)
+        Dim group As DataSets.DefaultTechnology.dsDefaultTech.tblDefaultTechRow = ds.tblDefaultTech.AddtblDefaultTechRow(Guid.NewGuid(), ds.tblESPUnit.FindByID(CInt(Database.DataBaseConstants.SysUnit.Neutral)), "", "Defaults " & m_Suffix)
+        ds.tblDefaultTechStep.AddtblDefaultTechStepRow(Guid.NewGuid(), group, ds.tblESPCuttingCycle.FindById(CInt(EspritConstants.espTechnologyType.espTechMillContour4x)), "Finish contour")
+        ds.UpdateAll(True, False)
+        Return group.Id
+    End Function
+
+    ''' <summary>Lets the window's own threads and timers run until the condition holds (at most 10 s).</summary>
+    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim limit As DateTime = DateTime.Now.AddSeconds(10)
+        While Not condition() AndAlso DateTime.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' The window lists the neutral groups and the chosen group's steps and exports the group as
+    ''' XML; a new group is refused by the licence, as saving default technology needs it.
+    ''' </summary>
+    <Fact>
+    Public Sub DefaultTechnologyWindowListsAGroupsStepsExportsItAndRefusesANewGroup()
+        Dim id As Guid = SeedDefaultGroup()
+        Dim xml As String = Path.Combine(Path.GetTempPath(), "kbdefaults-" & m_Suffix & ".xml")
+        Dim groups As String() = Nothing
+        Dim steps As New List(Of String)
+        Try
+            Using driver As New WindowDriver(60)
+                driver.OnWindow("frmDefaultTechnology", Sub(f)
+                                                            Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
+                                                            WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
+                                                            groups = Names(w.ComboBoxDefaultGroups)
+                                                            SelectById(w.ComboBoxDefaultGroups, id)
+                                                            WaitFor(Function() w.CustomUltraGridDefaultSteps.Grid.Rows.Count > 0)
+                                                            For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In w.CustomUltraGridDefaultSteps.Grid.Rows
+                                                                steps.Add(CStr(row.Cells("Name").Value))
+                                                            Next
+                                                            w.MenuItemExport.PerformClick()
+                                                            WaitFor(Function() File.Exists(xml) AndAlso New FileInfo(xml).Length > 0)
+                                                            w.ButtonAddDefaultGroup.PerformClick()
+                                                            w.Close()
+                                                        End Sub)
+                driver.OnWindow("DialogForm", Sub(f) WindowDriver.AnswerFileDialog(f, xml))
+                driver.OnWindow("frmAddEditDefaultTech", Sub(f)
+                                                             Dim d As frmAddEditDefaultTech = CType(f, frmAddEditDefaultTech)
+                                                             d.TextBoxName.Text = "Refused " & m_Suffix
+                                                             d.ComboBoxUnit.SelectedIndex = 0
+                                                             d.OK_Button.PerformClick()
+                                                         End Sub)
+                Call New UIManager().ShowDefaultsManager()
+                driver.Check()
+            End Using
+            Assert.Contains("Defaults " & m_Suffix, groups)
+            Assert.Equal(New String() {"Finish contour"}, steps.ToArray())
+            Assert.Contains("Defaults " & m_Suffix, File.ReadAllText(xml))
+            Assert.Contains("Finish contour", File.ReadAllText(xml))
+            Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblDefaultTech WHERE fldName_tblDefaultTech = @n", New SqlClient.SqlParameter("@n", "Refused " & m_Suffix)).Rows.Count)
+        Finally
+            If File.Exists(xml) Then File.Delete(xml)
+        End Try
+    End Sub
+
+#End Region
+
 End Class
