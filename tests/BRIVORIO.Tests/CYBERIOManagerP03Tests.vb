@@ -473,4 +473,151 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
+#Region "J012.9 to J012.11 parts, features, processes and variables"
+
+    Private Class SeededPart
+        Public Part, Feature, Key, Shallow, Small As Guid
+    End Class
+
+    ''' <summary>
+    ''' A part type with one inch chain feature type, its key "Size" with the values Shallow and
+    ''' Small, and one feature case of both values with the process "Bore both", written by DataSet
+    ''' (saving through the licensed collections is refused).
+    ''' </summary>
+    Private Function SeedPart() As SeededPart
+        Dim p As New SeededPart
+        Dim ds As New DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses()
+        ds.FillAll(True)
+        Dim inch As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblESPUnitRow = CType(ds.tblESPUnit.Rows.Find(70), DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblESPUnitRow)
+        Dim part As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblPartTypeRow = ds.tblPartType.AddtblPartTypeRow(Guid.NewGuid(), "", "Housing " & m_Suffix)
+        Dim feature As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblFeatureTypeRow = ds.tblFeatureType.AddtblFeatureTypeRow(Guid.NewGuid(), ds.tblESPFeatureType.FindById(6), inch, "True", "", "Bore " & m_Suffix)
+        Dim link As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblFeatureTypeIndexRow = ds.tblFeatureTypeIndex.NewtblFeatureTypeIndexRow()
+        link.Id = part.Id
+        link.FeatureTypeId = feature.Id
+        ds.tblFeatureTypeIndex.AddtblFeatureTypeIndexRow(link)
+        Dim key As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblKeyRow = ds.tblKey.AddtblKeyRow(Guid.NewGuid(), "", "Size", "Size")
+        ds.tblKeyIndex.AddtblKeyIndexRow(feature, key, 1)
+        Dim values As New List(Of Guid)
+        For Each name As String In New String() {"Shallow", "Small"}
+            Dim value As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblValueRow = ds.tblValue.NewtblValueRow()
+            value.Id = Guid.NewGuid()
+            value.KeyId = key.Id
+            value.Name = name
+            value.Priority = values.Count + 1
+            value.RecognitionRules = "True"
+            ds.tblValue.AddtblValueRow(value)
+            values.Add(value.Id)
+        Next
+        Dim both As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblFeatureCaseRow = ds.tblFeatureCase.AddtblFeatureCaseRow(Guid.NewGuid(), feature)
+        For Each v As Guid In values
+            Dim index As DataSets.PartsFeaturesProcesses.dsPartsFeaturesProcesses.tblValueIndexRow = ds.tblValueIndex.NewtblValueIndexRow()
+            index.Id = v
+            index.FeatureCaseId = both.FeatureCaseId
+            ds.tblValueIndex.AddtblValueIndexRow(index)
+        Next
+        ds.tblProcessIndex.AddtblProcessIndexRow(ds.tblProcess.AddtblProcessRow(Guid.NewGuid(), "", "True", inch, "Bore both"), both)
+        ds.UpdateAll(True, False)
+        p.Part = part.Id
+        p.Feature = feature.Id
+        p.Key = key.Id
+        p.Shallow = values(0)
+        p.Small = values(1)
+        Return p
+    End Function
+
+    ''' <summary>Opens the window on the seeded part type with every unit and feature kind shown.</summary>
+    Private Shared Sub ShowPart(ByVal w As frmProcessTechnology, ByVal p As SeededPart)
+        w.ToolStripMenuItemUnitNeutral.PerformClick()
+        w.ToolStripMenuItemFeatureTypeAny.PerformClick()
+        w.ToolStripMenuItemShowByPartType.PerformClick()
+        w.PartsFeatures1.SetSelectedPartType(p.Part)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub PartTypeTreeListsItsFeatureTypesKeysAndValues()
+        Dim p As SeededPart = SeedPart()
+        Dim tree As New List(Of String)
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmProcessTechnology", Sub(f)
+                                                        Dim w As frmProcessTechnology = CType(f, frmProcessTechnology)
+                                                        ShowPart(w, p)
+                                                        For Each ft As TreeNode In w.PartsFeatures1.MultiSelectTreeView1.Nodes
+                                                            tree.Add(ft.Text)
+                                                            For Each k As TreeNode In ft.Nodes
+                                                                tree.Add(ft.Text & "/" & k.Text)
+                                                                For Each v As TreeNode In k.Nodes
+                                                                    tree.Add(ft.Text & "/" & k.Text & "/" & v.Text)
+                                                                Next
+                                                            Next
+                                                        Next
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowPartFeatureProcessesManager()
+            driver.Check()
+        End Using
+        Dim bore As String = "Bore " & m_Suffix
+        Assert.Equal(New String() {bore, bore & "/Size", bore & "/Size/Shallow", bore & "/Size/Small"}, tree.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ProcessesOfTheFeatureCaseOfTheChosenValuesAreListed()
+        Dim p As SeededPart = SeedPart()
+        Dim processes As New List(Of String)
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmProcessTechnology", Sub(f)
+                                                        Dim w As frmProcessTechnology = CType(f, frmProcessTechnology)
+                                                        ShowPart(w, p)
+                                                        w.PartsFeatures1.SetSelectedNodes(p.Feature, Guid.Empty, New Specialized.StringCollection() From {p.Shallow.ToString(), p.Small.ToString()})
+                                                        Application.DoEvents()
+                                                        For Each n As TreeNode In w.ProcessesBox1.MultiSelectTreeView1.Nodes
+                                                            processes.Add(n.Text)
+                                                        Next
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowPartFeatureProcessesManager()
+            driver.Check()
+        End Using
+        Assert.Equal(New String() {"Bore both"}, processes.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The variables grid shows a key's values as rows; a new variable named "name" is refused
+    ''' (the grid's own column) and the dialog stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub VariablesGridListsTheKeysValuesAndRefusesTheReservedName()
+        Dim p As SeededPart = SeedPart()
+        Dim rows As New List(Of String)
+        Dim stayed As Boolean
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmProcessTechnology", Sub(f)
+                                                        Dim w As frmProcessTechnology = CType(f, frmProcessTechnology)
+                                                        ShowPart(w, p)
+                                                        w.UltraExpandableGroupBoxVariables.Expanded = True
+                                                        w.PartsFeatures1.SetSelectedNodes(p.Feature, p.Key, Nothing)
+                                                        Application.DoEvents()
+                                                        For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In w.VariableEditBox1.UltraGrid1.Rows
+                                                            rows.Add(CStr(row.Cells("Name").Value))
+                                                        Next
+                                                        w.VariableEditBox1.ToolStripMenuItemAddNewVariable.PerformClick()
+                                                        w.Close()
+                                                    End Sub)
+            driver.OnWindow("frmAddEditVariable", Sub(f)
+                                                      Dim d As frmAddEditVariable = CType(f, frmAddEditVariable)
+                                                      d.TextBoxName.Text = "Name"
+                                                      d.ButtonOK.PerformClick()
+                                                      stayed = d.Visible
+                                                      d.ButtonCancel.PerformClick()
+                                                  End Sub)
+            Call New UIManager().ShowPartFeatureProcessesManager()
+            driver.Check()
+            Assert.Contains(BRIVORIO.CYBERIOManagerUI.My.Resources.Resources.String89, driver.Messages)
+        End Using
+        Assert.Equal(New String() {"Shallow", "Small"}, rows.OrderBy(Function(n) n).ToArray())
+        Assert.True(stayed)
+    End Sub
+
+#End Region
+
 End Class
