@@ -340,4 +340,31 @@ Public Class ControlsTests
         IO.File.Delete(file)
         Assert.Equal("", CustomPropUtilities.GetTechCustomFile(tech))
     End Sub
+
+#Region "Owner-drawn combo"
+    <Fact>
+    Public Sub OwnerDrawComboDrawsAnItemsIconBeforeItsName()
+        Dim combo As OwnerDrawCombo = Place(New OwnerDrawCombo())
+        Dim icon As New Bitmap(16, 16)
+        Using g = Graphics.FromImage(icon)
+            g.Clear(Color.Red)
+        End Using
+        combo.Items.Add(New OwnerDrawComboItem("Head 1", icon, 1, "H1"))
+        combo.Items.Add(New OwnerDrawComboItem("Head 2", "H2"))
+        combo.SelectedIndex = 0
+        Assert.Equal("H1", CType(combo.SelectedItem, OwnerDrawComboItem).Tag)
+
+        ' Each row as the list paints it: the icon at its left edge, else the name alone.
+        Dim rows As New Bitmap(200, 40)
+        Dim draw = GetType(OwnerDrawCombo).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Using g = Graphics.FromImage(rows)
+            g.Clear(Color.White)
+            For i = 0 To 1
+                draw.Invoke(combo, {New DrawItemEventArgs(g, combo.Font, New Rectangle(0, 20 * i, 200, 20), i, DrawItemState.None, Color.Black, Color.White)})
+            Next
+        End Using
+        Assert.Equal(Color.Red.ToArgb(), rows.GetPixel(8, 10).ToArgb())
+        Assert.NotEqual(Color.Red.ToArgb(), rows.GetPixel(8, 30).ToArgb())
+    End Sub
+#End Region
 End Class
