@@ -25,6 +25,17 @@ Public Class CYBERIOManagerToolsTests
     Public Sub New()
         KnowledgeBase.Ensure()
         m_Defaults = KBMDALTests.MillToolDefaults()
+        ' As the host's defaults, these give each parameter a value, which a copied tool is saved with.
+        Dim utility As New ValvaFen.TechnologyUtility()
+        For Each defaults As String In Directory.GetFiles(m_Defaults, "*.prc")
+            Dim technologies As Object() = CType(utility.OpenProcess(defaults), Object())
+            For Each technology As ValvaFen.Technology In technologies
+                technology("498").Value = ""
+                technology("101").Value = 1
+                technology("103").Value = 1.0
+            Next
+            utility.SaveProcess(technologies, defaults)
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -157,6 +168,42 @@ Public Class CYBERIOManagerToolsTests
         Assert.Contains("T-ORPHAN-" & m_Suffix, loose)
         Assert.DoesNotContain("T-GROUPED-" & m_Suffix, loose)
         Assert.Equal(New String() {"GetToolByGuid(""{" & orphan(0).ToString() & "}"")", "GetToolById(""T-ORPHAN-" & m_Suffix & """)"}, lookups.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub CopiedGroupsTakeNewNamesAndCopiesOfTheirToolsAndCopiedToolsArePastedIntoAnotherGroup()
+        Dim source As Guid() = KBMDALTests.SeedMillTool("T-COPY-" & m_Suffix, 7, "Copied " & m_Suffix)
+        Dim target As Guid() = KBMDALTests.SeedMillTool("T-TARGET-" & m_Suffix, 7, "Target " & m_Suffix)
+        Dim pasted As List(Of String) = Nothing
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmCuttingTools", Sub(f)
+                                                    Dim w As frmCuttingTools = CType(f, frmCuttingTools)
+                                                    SelectGroup(w.ComboBoxToolGroups, source(1))
+                                                    w.MenuItemGroupsCopy.PerformClick()
+                                                    SelectGroup(w.ComboBoxToolGroups, source(1))
+                                                    w.MenuItemGroupsCopy.PerformClick()
+                                                    SelectGroup(w.ComboBoxToolGroups, source(1))
+                                                    SelectRow(w.CustomUltraGridTools.Grid, "T-COPY-" & m_Suffix)
+                                                    w.MenuItemStepsCopy.PerformClick()
+                                                    SelectGroup(w.ComboBoxToolGroups, target(1))
+                                                    w.MenuItemStepsPaste.PerformClick()
+                                                    pasted = ToolIdsShown(w.CustomUltraGridTools.Grid)
+                                                    w.Close()
+                                                End Sub)
+            Call New UIManager().ShowCuttingToolManager()
+            driver.Check()
+        End Using
+        Dim groups As New CuttingToolGroups()
+        groups.Fill()
+        For Each name As String In New String() {"Copy of Copied " & m_Suffix, "Copy(1) of Copied " & m_Suffix}
+            Dim copy As CuttingToolGroup = groups.Cast(Of CuttingToolGroup)().Single(Function(g) g.Name = name)
+            Dim tools As New CuttingTools()
+            tools.FillByGroupId(copy.Id)
+            Dim tool As CuttingTool = Assert.Single(tools.Cast(Of CuttingTool)())
+            Assert.Equal("T-COPY-" & m_Suffix, tool.ToolID)
+            Assert.NotEqual(source(0), tool.Id)
+        Next
+        Assert.Equal(New String() {"T-COPY-" & m_Suffix, "T-TARGET-" & m_Suffix}, pasted.OrderBy(Function(t) t).ToArray())
     End Sub
 
 #End Region
