@@ -407,11 +407,11 @@ Public Class CYBERIOManagerP03Tests
 
     ''' <summary>A neutral default technology group with one contour step, written by DataSet.</summary>
     Private Function SeedDefaultGroup() As Guid
-        KBMDALTests.EnsureCuttingCycle(CInt(EspritConstants.espTechnologyType.espTechMillContour4x), "Contour 4x", 6)
+        KBMDALTests.EnsureCuttingCycle(CInt(EspritConstants.espTechnologyType.espTechMillContour1), "Contour", 6)
         Dim ds As New DataSets.DefaultTechnology.dsDefaultTech()
         ds.FillAll(True)
         Dim group As DataSets.DefaultTechnology.dsDefaultTech.tblDefaultTechRow = ds.tblDefaultTech.AddtblDefaultTechRow(Guid.NewGuid(), ds.tblESPUnit.FindByID(CInt(Database.DataBaseConstants.SysUnit.Neutral)), "", "Defaults " & m_Suffix)
-        ds.tblDefaultTechStep.AddtblDefaultTechStepRow(Guid.NewGuid(), group, ds.tblESPCuttingCycle.FindById(CInt(EspritConstants.espTechnologyType.espTechMillContour4x)), "Finish contour")
+        ds.tblDefaultTechStep.AddtblDefaultTechStepRow(Guid.NewGuid(), group, ds.tblESPCuttingCycle.FindById(CInt(EspritConstants.espTechnologyType.espTechMillContour1)), "Finish contour")
         ds.UpdateAll(True, False)
         Return group.Id
     End Function
@@ -469,6 +469,39 @@ Public Class CYBERIOManagerP03Tests
         Finally
             If File.Exists(xml) Then File.Delete(xml)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A step is edited on the technology editor's page embedded in the window; the group and
+    ''' step lists are locked while it is open.
+    ''' </summary>
+    <Fact>
+    Public Sub DefaultTechnologyStepIsEditedOnTheEmbeddedTechnologyPage()
+        Dim id As Guid = SeedDefaultGroup()
+        ' What the host's installer writes: its folder (the page layouts under Data) and language.
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
+        Dim shown As Boolean, locked As Boolean, pages As Integer
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmDefaultTechnology", Sub(f)
+                                                        Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
+                                                        WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
+                                                        SelectById(w.ComboBoxDefaultGroups, id)
+                                                        WaitFor(Function() w.CustomUltraGridDefaultSteps.Grid.Rows.Count > 0)
+                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows(0)
+                                                        w.MenuItemStepsEdit.PerformClick()
+                                                        Application.DoEvents()
+                                                        shown = w.PanelTechPage.Visible
+                                                        pages = w.PanelTechPage.Controls.OfType(Of BRIVORIO.TechEditor.TechControls.TechPage)().Count()
+                                                        locked = Not w.GroupBoxDefaultGroups.Enabled
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowDefaultsManager()
+            driver.Check()
+        End Using
+        Assert.True(shown)
+        Assert.Equal(1, pages)
+        Assert.True(locked)
     End Sub
 
 #End Region
