@@ -216,6 +216,7 @@ Public Class CYBERIOManagerToolsTests
         KBMDALTests.SeedMillTool("T-OTHER-" & m_Suffix, 5, "Other " & m_Suffix)
         Dim xml As String = TempFile(".xml")
         Dim tools As String = TempFile(".etl")
+        Dim table As String = TempFile(".csv")
         Dim asked As New List(Of String)
         Using driver As New WindowDriver()
             driver.Answer = DialogResult.No
@@ -223,6 +224,7 @@ Public Class CYBERIOManagerToolsTests
                                                     Dim w As frmCuttingTools = CType(f, frmCuttingTools)
                                                     SelectGroup(w.ComboBoxToolGroups, group(1))
                                                     SelectRow(w.CustomUltraGridTools.Grid, "T-XML-" & m_Suffix)
+                                                    w.MenuItemStepsSavePRC.PerformClick()
                                                     w.MenuItemStepsSavePRC.PerformClick()
                                                     w.MenuItemExport.PerformClick()
                                                     ' The diameter changes in the knowledge base; the file still holds 20.
@@ -232,15 +234,17 @@ Public Class CYBERIOManagerToolsTests
                                                 End Sub)
             driver.OnWindow("DialogForm", Sub(f)
                                               asked.Add(f.Text)
-                                              WindowDriver.AnswerFileDialog(f, If(asked.Count = 1, tools, xml))
+                                              WindowDriver.AnswerFileDialog(f, {tools, table, xml, xml}(asked.Count - 1))
                                           End Sub)
             Call New UIManager().ShowCuttingToolManager()
             driver.Check()
             Assert.Contains(driver.Messages, Function(m) m.Contains("Preserve original data"))
         End Using
-        Assert.Equal(3, asked.Count)
-        ' The selected tool went into the tool library file, the group with its tool into the XML file.
+        Assert.Equal(4, asked.Count)
+        ' The selected tool went into the tool library file and the table, the group with its tool
+        ' into the XML file.
         Assert.Contains("T-XML-" & m_Suffix, File.ReadAllText(tools))
+        Assert.Contains("T-XML-" & m_Suffix, File.ReadAllText(table))
         Dim text As String = File.ReadAllText(xml)
         Assert.Contains("Xml " & m_Suffix, text)
         Assert.DoesNotContain("Other " & m_Suffix, text)
