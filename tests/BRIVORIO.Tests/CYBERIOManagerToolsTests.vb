@@ -136,6 +136,37 @@ Public Class CYBERIOManagerToolsTests
     End Sub
 
     <Fact>
+    Public Sub ANewGroupNeedsANameAndItsSaveIsRefusedByTheLicence()
+        Dim existing As Guid() = KBMDALTests.SeedMillTool("T-NEWGROUP-" & m_Suffix, 5, "Existing " & m_Suffix)
+        Dim names As New List(Of String)
+        Using driver As New WindowDriver()
+            driver.Answer = DialogResult.OK
+            driver.OnWindow("frmCuttingTools", Sub(f)
+                                                    Dim w As frmCuttingTools = CType(f, frmCuttingTools)
+                                                    SelectGroup(w.ComboBoxToolGroups, existing(1))
+                                                    w.ButtonAddToolGroup.PerformClick()
+                                                    w.ButtonAddToolGroup.PerformClick()
+                                                    w.Close()
+                                                End Sub)
+            ' The first new group is left without a name, the second is named.
+            driver.OnWindow("frmAddEditCuttingToolGroup", Sub(f)
+                                                              Dim w As frmAddEditCuttingToolGroup = CType(f, frmAddEditCuttingToolGroup)
+                                                              w.TextBoxName.Text = If(names.Count = 0, "", "New " & m_Suffix)
+                                                              names.Add(w.TextBoxName.Text)
+                                                              w.OK_Button.PerformClick()
+                                                          End Sub)
+            Call New UIManager().ShowCuttingToolManager()
+            driver.Check()
+            Assert.Contains(BRIVORIO.CYBERIOManagerUI.My.Resources.String9, driver.Messages)
+            Assert.Contains(driver.Messages, Function(m) m.Contains(Globals.Strings("String60")))
+        End Using
+        Assert.Equal(2, names.Count)
+        Dim groups As New CuttingToolGroups()
+        groups.Fill()
+        Assert.DoesNotContain("New " & m_Suffix, groups.GetNames())
+    End Sub
+
+    <Fact>
     Public Sub ViewsListAllToolsOrThoseInNoGroupAndALookupOfTheToolGoesToTheClipboard()
         Dim grouped As Guid() = KBMDALTests.SeedMillTool("T-GROUPED-" & m_Suffix, 10, "Grouped " & m_Suffix)
         Dim orphan As Guid() = KBMDALTests.SeedMillTool("T-ORPHAN-" & m_Suffix, 11, "Orphaned " & m_Suffix)
