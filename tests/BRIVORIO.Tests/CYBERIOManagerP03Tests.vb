@@ -411,9 +411,13 @@ Public Class CYBERIOManagerP03Tests
         Dim ds As New DataSets.DefaultTechnology.dsDefaultTech()
         ds.FillAll(True)
         Dim group As DataSets.DefaultTechnology.dsDefaultTech.tblDefaultTechRow = ds.tblDefaultTech.AddtblDefaultTechRow(Guid.NewGuid(), ds.tblESPUnit.FindByID(CInt(Database.DataBaseConstants.SysUnit.Neutral)), "", "Defaults " & m_Suffix)
-        ds.tblDefaultTechStep.AddtblDefaultTechStepRow(Guid.NewGuid(), group, ds.tblESPCuttingCycle.FindById(CInt(EspritConstants.espTechnologyType.espTechMillContour1)), "Finish contour")
+        ds.tblDefaultTechStep.AddtblDefaultTechStepRow(Guid.NewGuid(), group, ds.tblESPCuttingCycle.FindById(CInt(EspritConstants.espTechnologyType.espTechMillContour1)), "Finish contour " & m_Suffix)
         ds.UpdateAll(True, False)
         Return group.Id
+    End Function
+
+    Private Shared Function StepNames(ByVal w As frmDefaultTechnology) As List(Of String)
+        Return w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Select(Function(r) CStr(r.Cells("Name").Value)).ToList()
     End Function
 
     ''' <summary>Lets the window's own threads and timers run until the condition holds (at most 10 s).</summary>
@@ -442,10 +446,8 @@ Public Class CYBERIOManagerP03Tests
                                                             WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
                                                             groups = Names(w.ComboBoxDefaultGroups)
                                                             SelectById(w.ComboBoxDefaultGroups, id)
-                                                            WaitFor(Function() w.CustomUltraGridDefaultSteps.Grid.Rows.Count > 0)
-                                                            For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In w.CustomUltraGridDefaultSteps.Grid.Rows
-                                                                steps.Add(CStr(row.Cells("Name").Value))
-                                                            Next
+                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
+                                                            steps.AddRange(StepNames(w))
                                                             w.MenuItemExport.PerformClick()
                                                             WaitFor(Function() File.Exists(xml) AndAlso New FileInfo(xml).Length > 0)
                                                             w.ButtonAddDefaultGroup.PerformClick()
@@ -462,9 +464,9 @@ Public Class CYBERIOManagerP03Tests
                 driver.Check()
             End Using
             Assert.Contains("Defaults " & m_Suffix, groups)
-            Assert.Equal(New String() {"Finish contour"}, steps.ToArray())
+            Assert.Equal(New String() {"Finish contour " & m_Suffix}, steps.ToArray())
             Assert.Contains("Defaults " & m_Suffix, File.ReadAllText(xml))
-            Assert.Contains("Finish contour", File.ReadAllText(xml))
+            Assert.Contains("Finish contour " & m_Suffix, File.ReadAllText(xml))
             Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblDefaultTech WHERE fldName_tblDefaultTech = @n", New SqlClient.SqlParameter("@n", "Refused " & m_Suffix)).Rows.Count)
         Finally
             If File.Exists(xml) Then File.Delete(xml)
@@ -487,8 +489,8 @@ Public Class CYBERIOManagerP03Tests
                                                         Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
                                                         WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
                                                         SelectById(w.ComboBoxDefaultGroups, id)
-                                                        WaitFor(Function() w.CustomUltraGridDefaultSteps.Grid.Rows.Count > 0)
-                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows(0)
+                                                        WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
+                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
                                                         w.MenuItemStepsEdit.PerformClick()
                                                         Application.DoEvents()
                                                         shown = w.PanelTechPage.Visible
