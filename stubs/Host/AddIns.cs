@@ -137,7 +137,7 @@ namespace CamHost
                 return null;
             }
             if (open < 0)
-                return Show(current.GetType().GetProperty(text).GetValue(current, null));
+                return Show(current.GetType().GetProperty(text) is PropertyInfo property ? property.GetValue(current, null) : current.GetType().GetField(text).GetValue(current));
             string name = text.Substring(0, open).Trim();
             if (!current.GetType().GetMethods().Any(m => m.Name == name))
                 throw new MissingMethodException(current.GetType().FullName, name);

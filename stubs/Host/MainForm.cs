@@ -98,6 +98,8 @@ namespace CamHost
                         addIns.Load(a.Value);
                     else if (a.Key == "--create")
                         app.HostOutputWindow.Text("Created " + a.Value + ": " + addIns.Create(a.Value).GetType().FullName);
+                    else if (a.Key == "--new")
+                        app.HostOutputWindow.Text("Made " + addIns.New(a.Value).GetType().FullName);
                     else
                     {
                         string result = addIns.CallText(a.Value);

@@ -11,7 +11,7 @@ namespace CamHost
 {
     internal static class Program
     {
-        private const string Usage = "mono Host.exe [--document FILE.xml] [--addin ASSEMBLY[:CLASS]]... [--create PROGID]... [--call \"Method(args)\"]...";
+        private const string Usage = "mono Host.exe [--document FILE.xml] [--addin ASSEMBLY[:CLASS]]... [--create PROGID]... [--new ASSEMBLY:CLASS(args)]... [--call \"Method(args)\"]...";
 
         [STAThread]
         private static int Main(string[] args)
@@ -21,7 +21,7 @@ namespace CamHost
             for (int i = 0; i < args.Length; i += 2)
             {
                 string option = args[i];
-                if (i + 1 >= args.Length || Array.IndexOf(new[] { "--document", "--addin", "--create", "--call" }, option) < 0)
+                if (i + 1 >= args.Length || Array.IndexOf(new[] { "--document", "--addin", "--create", "--new", "--call" }, option) < 0)
                 {
                     Console.Error.WriteLine("Usage: " + Usage);
                     return 2;
