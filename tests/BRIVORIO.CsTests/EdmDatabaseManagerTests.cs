@@ -151,4 +151,73 @@ namespace BRIVORIO.CsTests
             Assert.Equal("Back to document view >", BRIVORIO.Wpf.Properties.Resources.BackStage_DocInfo_BackToDocumentView);
         }
     }
+    #region 006: the stand-alone editor's service
+    // 007's Open command asks the editor's service for a machine file (a file dialog on the folder given).
+    public class EdmDatabaseEditorTests
+    {
+        // Answers the file dialog as a user does: types the name and clicks Open, or clicks Cancel (typed null).
+        // Whatever is still open after ten seconds is cancelled, so the test can't hang.
+        private static bool Pick(string folder, string typed, out string file, out string shown)
+        {
+            string seen = null;
+            DateTime start = DateTime.Now;
+            var timer = new System.Windows.Forms.Timer { Interval = 200 };
+            timer.Tick += (s, e) =>
+            {
+                foreach (var form in System.Windows.Forms.Application.OpenForms.Cast<System.Windows.Forms.Form>().ToList())
+                {
+                    var controls = All(form).ToList();
+                    seen = form.Text + "|" + string.Join("|", controls.OfType<System.Windows.Forms.ComboBox>().Select(c => c.Text));
+                    var name = controls.OfType<System.Windows.Forms.ComboBox>().FirstOrDefault(c => c.GetType() == typeof(System.Windows.Forms.ComboBox) && c.DropDownStyle == System.Windows.Forms.ComboBoxStyle.DropDown);
+                    if (typed != null && name != null && DateTime.Now - start < TimeSpan.FromSeconds(10))
+                    {
+                        name.Text = typed;
+                        controls.OfType<System.Windows.Forms.Button>().First(b => b.Text.Replace("&", "") == "Open").PerformClick();
+                    }
+                    else
+                        form.DialogResult = System.Windows.Forms.DialogResult.Cancel;
+                }
+            };
+            timer.Start();
+            try
+            {
+                return new BRIVORIO.EdmDatabaseEditor.EdmDatabaseService().GetMachineFile(folder, out file);
+            }
+            finally
+            {
+                timer.Dispose();
+                shown = seen;
+            }
+        }
+
+        private static System.Collections.Generic.IEnumerable<System.Windows.Forms.Control> All(System.Windows.Forms.Control parent)
+        {
+            foreach (System.Windows.Forms.Control c in parent.Controls)
+                foreach (var x in new[] { c }.Concat(All(c)))
+                    yield return x;
+        }
+
+        [Fact]
+        public void MachineFileIsChosenInTheFolderOfTheCurrentFile()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "EdmEd" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            try
+            {
+                File.WriteAllText(Path.Combine(folder, "FI240.xml"), "<Data />");
+                string file, shown;
+                Assert.True(Pick(folder, Path.Combine(folder, "FI240.xml"), out file, out shown));
+                Assert.Equal(Path.Combine(folder, "FI240.xml"), file);
+                Assert.Equal("Select machine file|Edm Machine Files (*.xml)|" + Path.GetFileName(folder), string.Join("|", shown.Split('|').Where(t => t != "" && !t.EndsWith("FI240.xml"))));
+                // Cancel hands back no file.
+                Assert.False(Pick(folder, null, out file, out shown));
+                Assert.Equal("", file);
+            }
+            finally
+            {
+                Directory.Delete(folder, true);
+            }
+        }
+    }
+    #endregion
 }
