@@ -75,9 +75,14 @@ Public Class CYBERIOManagerP03Tests
         Return s
     End Function
 
+    ''' <summary>
+    ''' Chooses an item of a bound list as a pick in the combo box does: through the list's
+    ''' CurrencyManager (Mono's combo box can show no selection while its manager has one).
+    ''' </summary>
     Private Shared Sub SelectById(ByVal combo As ComboBox, ByVal id As Guid)
-        For i As Integer = 0 To combo.Items.Count - 1
-            If CType(CallByName(combo.Items(i), "Id", CallType.Get), Guid) = id Then combo.SelectedIndex = i
+        Dim manager As CurrencyManager = CType(combo.BindingContext(combo.DataSource), CurrencyManager)
+        For i As Integer = 0 To manager.Count - 1
+            If CType(CallByName(manager.List(i), "Id", CallType.Get), Guid) = id Then manager.Position = i
         Next
         Application.DoEvents()
     End Sub
@@ -416,6 +421,14 @@ Public Class CYBERIOManagerP03Tests
         Return group.Id
     End Function
 
+    ''' <summary>
+    ''' The window takes a group choice only after its first group fill, which ends by going back
+    ''' to the group saved in the settings.
+    ''' </summary>
+    Private Shared Function GroupsFilled(ByVal w As frmDefaultTechnology) As Boolean
+        Return Not CBool(GetType(frmDefaultTechnology).GetField("m_Initializing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
+    End Function
+
     Private Shared Function StepNames(ByVal w As frmDefaultTechnology) As List(Of String)
         Return w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Select(Function(r) CStr(r.Cells("Name").Value)).ToList()
     End Function
@@ -431,19 +444,24 @@ Public Class CYBERIOManagerP03Tests
 
     ''' <summary>
     ''' The window lists the neutral groups and the chosen group's steps and exports the group as
-    ''' XML; a new group is refused by the licence, as saving default technology needs it.
+    ''' XML; a new group is refused by the licence, as saving default technology needs it; a step
+    ''' is edited on the technology editor's page embedded in the window, which locks the lists.
     ''' </summary>
     <Fact>
-    Public Sub DefaultTechnologyWindowListsAGroupsStepsExportsItAndRefusesANewGroup()
+    Public Sub DefaultTechnologyWindowListsExportsRefusesANewGroupAndEditsAStep()
         Dim id As Guid = SeedDefaultGroup()
         Dim xml As String = Path.Combine(Path.GetTempPath(), "kbdefaults-" & m_Suffix & ".xml")
         Dim groups As String() = Nothing
         Dim steps As New List(Of String)
+        Dim shown As Boolean, locked As Boolean, pages As Integer
+        ' What the host's installer writes: its folder (the page layouts under Data) and language.
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
         Try
             Using driver As New WindowDriver(60)
                 driver.OnWindow("frmDefaultTechnology", Sub(f)
                                                             Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
-                                                            WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
+                                                            WaitFor(Function() GroupsFilled(w))
                                                             groups = Names(w.ComboBoxDefaultGroups)
                                                             SelectById(w.ComboBoxDefaultGroups, id)
                                                             WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
@@ -451,6 +469,15 @@ Public Class CYBERIOManagerP03Tests
                                                             w.MenuItemExport.PerformClick()
                                                             WaitFor(Function() File.Exists(xml) AndAlso New FileInfo(xml).Length > 0)
                                                             w.ButtonAddDefaultGroup.PerformClick()
+                                                            ' The step is edited on the technology editor's page in the window.
+                                                            SelectById(w.ComboBoxDefaultGroups, id)
+                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
+                                                            w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
+                                                            w.MenuItemStepsEdit.PerformClick()
+                                                            Application.DoEvents()
+                                                            shown = w.PanelTechPage.Visible
+                                                            pages = w.PanelTechPage.Controls.OfType(Of BRIVORIO.TechEditor.TechControls.TechPage)().Count()
+                                                            locked = Not w.GroupBoxDefaultGroups.Enabled
                                                             w.Close()
                                                         End Sub)
                 driver.OnWindow("DialogForm", Sub(f) WindowDriver.AnswerFileDialog(f, xml))
@@ -467,43 +494,13 @@ Public Class CYBERIOManagerP03Tests
             Assert.Equal(New String() {"Finish contour " & m_Suffix}, steps.ToArray())
             Assert.Contains("Defaults " & m_Suffix, File.ReadAllText(xml))
             Assert.Contains("Finish contour " & m_Suffix, File.ReadAllText(xml))
+            Assert.True(shown)
+            Assert.Equal(1, pages)
+            Assert.True(locked)
             Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblDefaultTech WHERE fldName_tblDefaultTech = @n", New SqlClient.SqlParameter("@n", "Refused " & m_Suffix)).Rows.Count)
         Finally
             If File.Exists(xml) Then File.Delete(xml)
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' A step is edited on the technology editor's page embedded in the window; the group and
-    ''' step lists are locked while it is open.
-    ''' </summary>
-    <Fact>
-    Public Sub DefaultTechnologyStepIsEditedOnTheEmbeddedTechnologyPage()
-        Dim id As Guid = SeedDefaultGroup()
-        ' What the host's installer writes: its folder (the page layouts under Data) and language.
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
-        Dim shown As Boolean, locked As Boolean, pages As Integer
-        Using driver As New WindowDriver(60)
-            driver.OnWindow("frmDefaultTechnology", Sub(f)
-                                                        Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
-                                                        WaitFor(Function() w.ComboBoxDefaultGroups.Items.Count > 0)
-                                                        SelectById(w.ComboBoxDefaultGroups, id)
-                                                        WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
-                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
-                                                        w.MenuItemStepsEdit.PerformClick()
-                                                        Application.DoEvents()
-                                                        shown = w.PanelTechPage.Visible
-                                                        pages = w.PanelTechPage.Controls.OfType(Of BRIVORIO.TechEditor.TechControls.TechPage)().Count()
-                                                        locked = Not w.GroupBoxDefaultGroups.Enabled
-                                                        w.Close()
-                                                    End Sub)
-            Call New UIManager().ShowDefaultsManager()
-            driver.Check()
-        End Using
-        Assert.True(shown)
-        Assert.Equal(1, pages)
-        Assert.True(locked)
     End Sub
 
 #End Region
