@@ -315,6 +315,8 @@ Partial Public Class SettingsReader
         End If
         OnExpertSystemLaunch()
         DialogResult = DialogResult.OK
+        ' Started as a program (Application.Run) the window is not modal and DialogResult does not close it.
+        Close()
     End Sub
 
 #End Region

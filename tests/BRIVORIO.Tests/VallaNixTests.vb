@@ -219,6 +219,29 @@ Public Class VallaNixTests
         Assert.Equal("Update attempt failed", other.Select("MachineID = 'M3'")(0).RowError)
     End Sub
 
+#Region "Program start (J038.1)"
+    <Fact>
+    Public Sub ProgramShowsTheInchCutsOfTheDefaultDatabaseAndOkEndsIt()
+        Dim shown As String = Nothing
+        Dim closedByOk As Boolean
+        Using d As New Dialogs(DialogResult.OK, Steps(Sub(f)
+                                                     Dim reader As SettingsReader = CType(f, SettingsReader)
+                                                     Try
+                                                         shown = reader.cbUnit.Text & "|" & reader.cbDatabase.Text & "|" & String.Join(" ", CType(reader.DataGridViewCuts.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("EPAC").ToString()))
+                                                         reader.buttonOk.PerformClick()
+                                                         closedByOk = reader.IsDisposed OrElse Not reader.Visible
+                                                     Finally
+                                                         ' The program's window is not modal: whatever is left open is closed here, so the test ends.
+                                                         If Not reader.IsDisposed AndAlso reader.Visible Then reader.Close()
+                                                     End Try
+                                                 End Sub))
+            SelvotroDatabaseStartUp.Main()
+        End Using
+        Assert.Equal("Inch|Default database|105 107 109", shown)
+        Assert.True(closedByOk)
+    End Sub
+#End Region
+
 End Class
 
 ''' <summary>
