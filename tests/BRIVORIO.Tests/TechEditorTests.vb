@@ -374,4 +374,49 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.10 Open, save or print technology file"
+
+    <Fact>
+    Public Sub TechnologyFileIsSavedOpenedIntoThePageAndPrinted()
+        Dim file As String = Nothing
+        Dim printDialogs As New List(Of String)
+        Dim H As TechEditorHost = Nothing
+        H = New TechEditorHost(
+            Sub(f)
+                If TypeOf f Is frmTechPage Then Return
+                If f.Text = "Select a process file" Then
+                    NCEditApp.AnswerFileDialog(f, file)
+                Else
+                    ' The print dialog: no printer here, the user cancels.
+                    printDialogs.Add(f.Text)
+                    f.DialogResult = DialogResult.Cancel
+                End If
+            End Sub)
+        Using H
+            Dim tech = H.Op("20")
+            ' A caller's handler that takes every value of an opened file (a page of its own opens a
+            ' new technology, which takes none).
+            Dim handler As New DefaultTechHandler(tech, True) With {.TechEditType = espTechEditType.espTechEditAll}
+            H.Cmds.EditTech(H.App, handler, tech, espTechEditType.espTechEditAll, True, 2)
+            Dim page = H.Cmds.TechHandler.TechPage
+            file = Path.Combine(H.UserFolder, "drill.prc")
+            page.Save()
+            Assert.Contains("ClCode=""176""", System.IO.File.ReadAllText(file))
+            tech("176").Value = 30.0
+            page.Open()
+            Assert.Equal(10.0, CDbl(tech("176").Value))
+            ' A file without a technology is refused and the values stay.
+            file = Path.Combine(H.UserFolder, "notes.prc")
+            System.IO.File.WriteAllText(file, "<Technologies />")
+            tech("176").Value = 30.0
+            page.Open()
+            Assert.EndsWith("|The file does not hold a technology of this type.", H.Shown.Single())
+            Assert.Equal(30.0, CDbl(tech("176").Value))
+            page.Print()
+            Assert.Equal({"Print"}, printDialogs)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
