@@ -419,4 +419,41 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.11 Arrange page and keep its state"
+
+    <Fact>
+    Public Sub CollapsedBoxesAndTheActiveTabAreKeptForTheNextPageOfTheType()
+        Using H As New TechEditorHost()
+            ' The user's folder of page states, as the setup makes it.
+            Directory.CreateDirectory(Path.Combine(H.UserFolder, "LastUserSettings"))
+            Assert.Equal("espTechMillDrill_173.xml", Path.GetFileName(H.Cmds.GetXMLFileName(espTechnologyType.espTechMillDrill)))
+            Assert.True(H.Cmds.XMLFileExists(espTechnologyType.espTechMillDrill))
+            Assert.False(H.Cmds.XMLFileExists(espTechnologyType.espTechMillFace))
+            H.Cmds.EditTech(H.App, Nothing, H.Op("20"), espTechEditType.espTechEdit, True, 2)
+            Dim page = H.Cmds.TechHandler.TechPage
+            Dim box = page.AllControls().OfType(Of TechExpandableGroupBox)().Single()
+            Assert.True(box.Expanded)
+            page.CollapseAllToolStripMenuItem.PerformClick()
+            Assert.False(box.Expanded)
+            page.TabControl.SelectedTab = page.TabControl.Tabs("General")
+            page.ExitDialog()
+            Assert.True(File.Exists(Path.Combine(H.UserFolder, "LastUserSettings", "espTechMillDrill_173_UserState.xml")))
+            ' The next drilling page opens on the tab and with the box as the user left them.
+            H.Cmds.EditTech(H.App, Nothing, H.Op("20"), espTechEditType.espTechEdit, True, 2)
+            page = H.Cmds.TechHandler.TechPage
+            Assert.Equal("General", page.TabControl.ActiveTab.Key)
+            box = page.AllControls().OfType(Of TechExpandableGroupBox)().Single()
+            Assert.False(box.Expanded)
+            ' Expand all opens the boxes of the tab shown.
+            page.ExpandAllToolStripMenuItem.PerformClick()
+            Assert.False(box.Expanded)
+            page.TabControl.SelectedTab = page.TabControl.Tabs("Strategy")
+            page.ExpandAllToolStripMenuItem.PerformClick()
+            Assert.True(box.Expanded)
+            page.ExitDialog()
+        End Using
+    End Sub
+
+#End Region
+
 End Class
