@@ -301,6 +301,25 @@ Public Class MiteTorTests
         MiteTorFixture.Rethrow()
     End Sub
 
+#Region "Help (J022.1)"
+    <Fact>
+    Public Sub HelpOpensTheDordatraTopicOfTheSuitesHelpFileInTheHelpViewer()
+        Using viewer As New HelpViewer()
+            Using d As New Dialogs(DialogResult.OK, MiteTorFixture.OnReader(
+                Sub(r)
+                    r.buttonHelp.PerformClick()
+                    r.buttonCancel.PerformClick()
+                End Sub))
+                MiteTorFixture.Host().LoadExpertSystem(DordatraEnums.Unit.Metric)
+            End Using
+            MiteTorFixture.Rethrow()
+            Dim args As String = viewer.Arguments()
+            Assert.StartsWith(Path.GetDirectoryName(GetType(DordatraDBManager).Assembly.Location), args)
+            Assert.EndsWith("brivorio.chm::/brivorio/topic_EDM_Expert_System_Dordatra.html", args)
+        End Using
+    End Sub
+#End Region
+
 End Class
 
 ''' <summary>

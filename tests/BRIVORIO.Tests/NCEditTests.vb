@@ -570,6 +570,33 @@ Public Class NCEditTests
         Assert.True(File.Exists(Utilities.GetTreeDefaultsFile()))
     End Sub
 
+#Region "Toolbar list and customize (J046.22)"
+    <Fact>
+    Public Sub ToolbarsShownOrHiddenFromTheListOrTheCustomizeWindowStaySoAfterARestart()
+        Open(NcFile("a.nc"))
+        Dim bars As Infragistics.Win.UltraWinToolbars.ToolbarsCollection = NCEditApp.Main.UltraToolbarsManager1.Toolbars
+        NCEditApp.OpenMenu("Toolbars")
+        NCEditApp.Click("TBM-Advanced Edit")
+        Assert.False(bars("Advanced Edit").Visible)
+        Dim listed As String() = Nothing
+        NCEditApp.Ui(Sub() NCEditApp.Click("CustomizeMenusToolbars"), DialogResult.OK,
+            Sub(f)
+                Dim list As CheckedListBox = f.Controls.OfType(Of CheckedListBox)().FirstOrDefault()
+                If list Is Nothing Then Return
+                listed = list.CheckedItems.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()
+                list.SetItemChecked(list.Items.IndexOf(bars("Edit").Text), False)
+                list.SetItemChecked(list.Items.IndexOf(bars("Bookmarks").Text), True)
+                f.Close()
+            End Sub)
+        Assert.Equal({bars("File").Text, bars("Edit").Text}, listed)
+
+        NCEditApp.Click("Exit")
+        NCEditApp.Start()
+        bars = NCEditApp.Main.UltraToolbarsManager1.Toolbars
+        Assert.Equal({True, False, False, True}, {"File", "Advanced Edit", "Edit", "Bookmarks"}.Select(Function(k) bars(k).Visible))
+    End Sub
+#End Region
+
     <Fact>
     Public Sub HelpIsLookedUpInTheInstallFolder()
         Dim install As String = SetupFixture.NewInstall()

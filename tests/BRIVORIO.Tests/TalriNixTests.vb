@@ -453,6 +453,18 @@ Public Class TalriNixTests
         Assert.Equal({"2.0"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
     End Sub
 
+#Region "Help (J002.2)"
+    <Fact>
+    Public Sub HelpOpensTheDalvoViaTopicOfTheHostsHelpFileInTheHelpViewer()
+        Using viewer As New HelpViewer()
+            TalriNixSetup.WithMain(Sub(main) main.btnHelp.PerformClick())
+            Dim args As String = viewer.Arguments()
+            Assert.StartsWith(Path.GetDirectoryName(GetType(DalvoViaDBManager).Assembly.Location), args)
+            Assert.EndsWith("esprit.chm::/esprit/topic_EDM_Expert_System_DalvoVia.html", args)
+        End Using
+    End Sub
+#End Region
+
 End Class
 
 Friend Module TalriNixSetup
@@ -628,3 +640,39 @@ Friend Module TalriNixSetup
         main.FileSystemWatcherAV.Dispose()
     End Sub
 End Module
+
+''' <summary>
+''' The Windows help viewer (hh) that the parts' Help buttons start, as a script first on PATH that
+''' notes the arguments it was started with (Mono hands them on as a shell would: a Windows path loses its
+''' backslashes). Dispose puts PATH back.
+''' </summary>
+Friend NotInheritable Class HelpViewer
+    Implements IDisposable
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "hh-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_Path As String = Environment.GetEnvironmentVariable("PATH")
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Folder)
+        Dim script As String = Path.Combine(m_Folder, "hh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > ""$0.tmp"" && mv ""$0.tmp"" ""$0.args""" & vbLf)
+        Using chmod As Process = Process.Start("chmod", "+x """ & script & """")
+            chmod.WaitForExit(5000)
+        End Using
+        Environment.SetEnvironmentVariable("PATH", m_Folder & Path.PathSeparator & m_Path)
+    End Sub
+
+    ''' <summary>The arguments the viewer was started with, waited for at most ten seconds (Nothing if it never started).</summary>
+    Function Arguments() As String
+        Dim file As String = Path.Combine(m_Folder, "hh.args")
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        While Not IO.File.Exists(file) AndAlso watch.ElapsedMilliseconds < 10000
+            Thread.Sleep(50)
+        End While
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("PATH", m_Path)
+        Directory.Delete(m_Folder, True)
+    End Sub
+End Class
