@@ -11,6 +11,8 @@ Partial Public MustInherit Class BaseTechHandler
         m_EditTechnology = Tech
         m_IsEdit = IsEdit
         m_TechGUIInfo = GetTechGuiInfo(Tech)
+        ' The layouts' folder, where the help-file command starts its choice of layouts.
+        m_XMLTemplateFolder = Commands.XMLFolder()
         AddHandler Tech.OnModify, AddressOf m_EditTechnology_OnModify
         AddHandler Tech.OnExpression, AddressOf m_EditTechnology_OnExpression
         AddHandler Tech.OnGetTool, AddressOf m_EditTechnology_OnGetTool

@@ -456,4 +456,35 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.12 Open help or generate help files"
+
+    <Fact>
+    Public Sub HelpFilesOfALayoutAreWrittenNextToItAndMissingHelpShowsNothing()
+        Dim layout As String = Nothing
+        Dim H As TechEditorHost = Nothing
+        H = New TechEditorHost(
+            Sub(f)
+                If f.Text = "Open" OrElse f.Text.Contains("Technology XML") OrElse Not TypeOf f Is frmTechPage Then NCEditApp.AnswerFileDialog(f, layout)
+            End Sub)
+        Using H
+            ' A copy of the drilling layout in the user's folder (the generated files go next to it).
+            layout = Path.Combine(H.UserFolder, "espTechMillDrill_173.xml")
+            File.Copy(H.Cmds.GetXMLFileName(espTechnologyType.espTechMillDrill), layout)
+            H.Cmds.EditTech(H.App, Nothing, H.Op("20"), espTechEditType.espTechEdit, True, 2)
+            Dim page = H.Cmds.TechHandler.TechPage
+            ' The host's help file is not installed: the page shows nothing.
+            page.HelpToolStripButton.PerformClick()
+            Assert.Empty(H.Shown)
+            page.AutoGenerateHelpFilesToolStripMenuItem.PerformClick()
+            Assert.EndsWith("|Finished creating help files", H.Shown.Single())
+            Dim strategy = File.ReadAllText(Path.Combine(H.UserFolder, "HelpFiles", "tab_Strategy_espTechMillDrill_173.xml"))
+            Assert.Contains("<!DOCTYPE reference PUBLIC ""-//OASIS//DTD DITA Reference//EN""", strategy)
+            Assert.Contains("id=""FeedsandSpeeds""", strategy)
+            Assert.Contains("conref=""reference/ref_RPM.xml""", strategy)
+            Assert.True(File.Exists(Path.Combine(H.UserFolder, "HelpFiles", "tab_General_espTechMillDrill_173.xml")))
+        End Using
+    End Sub
+
+#End Region
+
 End Class
