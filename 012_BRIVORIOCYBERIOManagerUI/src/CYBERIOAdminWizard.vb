@@ -108,10 +108,10 @@ Friend Class ImportExportSilent
             .ProcessSpeedFeedData = ProcessSpeedFeedData
 
             .PreserveCuttingToolData = PreserveCuttingToolData
-            .ProcessDefaultProcessesData = PreserveDefaultProcessesData
-            .ProcessPartsFeaturesProcessesData = PreservePartsFeaturesProcessesData
-            .ProcessSecurityData = PreserveSecurityData
-            .ProcessSpeedFeedData = PreserveSpeedFeedData
+            .PreserveDefaultProcessesData = PreserveDefaultProcessesData
+            .PreservePartsFeaturesProcessesData = PreservePartsFeaturesProcessesData
+            .PreserveSecurityData = PreserveSecurityData
+            .PreserveSpeedFeedData = PreserveSpeedFeedData
 
             .ProcessConstants = ProcessConstants
 

@@ -96,12 +96,11 @@ Partial Class PartsFeatures
         Me.MultiSelectTreeView1.BeginUpdate()
         RaiseEvent OnBeginProcessing(Me, Nothing)
         Dim result As IAsyncResult = Nothing
-        result = Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Selection_Delete_Thread))
+        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Selection_Delete_Thread))
         ' EndInvoke blocks until Selection_Delete_Thread has finished, so OnEndProcessing and
         ' OnAfterDelete are raised only after every removal and save has run. BeginInvoke marshals
         ' the call to the thread that owns the control's handle, so despite its name the delete
         ' runs on the UI thread.
-        Me.EndInvoke(result)
         Me.MultiSelectTreeView1.EndUpdate()
 
         RaiseEvent OnEndProcessing(Me, Nothing)

@@ -1388,8 +1388,7 @@ Friend Class frmCuttingTools
             m_DeleteToolsOnGroupDelete = form.CheckBoxDeleteTools.Checked
             BeginProcessing()
             Dim ar As IAsyncResult = Nothing
-            ar = Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf ToolGroups_Delete))
-            Me.EndInvoke(ar)
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf ToolGroups_Delete))
         End If
         form.Dispose()
         EndProcessing()

@@ -124,8 +124,7 @@ Friend Class frmSecurityManager
         Dim Result As IAsyncResult = Nothing
         ' EndInvoke waits until SaveChanges has run, so EndProcessing only re-enables the screen
         ' after the save.
-        Result = Me.BeginInvoke(New MethodInvoker(AddressOf SaveChanges))
-        Me.EndInvoke(Result)
+        Me.Invoke(New MethodInvoker(AddressOf SaveChanges))
         EndProcessing()
     End Sub
     Private Sub frmSecurityManager_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -277,8 +276,7 @@ Friend Class frmSecurityManager
         End If
         BeginProcessing()
         Dim Result As IAsyncResult = Nothing
-        Result = Me.BeginInvoke(New MethodInvoker(AddressOf Security_Fill))
-        Me.EndInvoke(Result)
+        Me.Invoke(New MethodInvoker(AddressOf Security_Fill))
         EndProcessing()
     End Sub
     Private Sub Security_Fill()
@@ -373,8 +371,7 @@ Friend Class frmSecurityManager
             End If
             BeginProcessing()
             Dim Result As IAsyncResult = Nothing
-            Result = Me.BeginInvoke(New MethodInvoker(AddressOf DeleteSelected))
-            Me.EndInvoke(Result)
+            Me.Invoke(New MethodInvoker(AddressOf DeleteSelected))
             EndProcessing()
         End If
     End Sub

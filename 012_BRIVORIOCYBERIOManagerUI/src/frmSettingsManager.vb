@@ -33,9 +33,8 @@ Friend Class frmSettingsManager
 
         ' Initialize must finish before ResetSettings runs, because ResetSettings reads
         ' m_CYBERIOSettings and m_Coloritems, which Initialize creates.
-        Dim asynResult As IAsyncResult = Me.BeginInvoke(New MethodInvoker(AddressOf Initialize))
+        Me.Invoke(New MethodInvoker(AddressOf Initialize))
 
-        Me.EndInvoke(asynResult)
 
         Me.Invoke(New MethodInvoker(AddressOf ResetSettings))
 

@@ -548,9 +548,8 @@ Partial Friend Class frmSpeedsFeeds
 
             ' BeginInvoke queues RefreshData_Thread on this form's thread, and EndInvoke waits for
             ' it to finish, so EndProcessing runs only after the refresh is done.
-            ar = Me.BeginInvoke(New MethodInvoker(AddressOf RefreshData_Thread))
+            Me.Invoke(New MethodInvoker(AddressOf RefreshData_Thread))
 
-            Me.EndInvoke(ar)
 
             EndProcessing()
         End If

@@ -226,14 +226,12 @@ Partial Friend Class frmSpeedsFeeds
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing
         Try
-            ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Import_Thread))
+            Me.Invoke(New MethodInvoker(AddressOf Standards_Import_Thread))
         Catch ex As Exception
-            Me.EndInvoke(ar)
             EndProcessing()
         End Try
 
-        ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Import_Thread))
-        Me.EndInvoke(ar)
+        Me.Invoke(New MethodInvoker(AddressOf Standards_Import_Thread))
         EndProcessing()
     End Sub
 
@@ -296,8 +294,7 @@ Partial Friend Class frmSpeedsFeeds
         m_ExportFileName = Utilities.GetTempPath_FileName("SpeedFeedData", "xml", False)
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing
-        ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Copy_Thread))
-        Me.EndInvoke(ar)
+        Me.Invoke(New MethodInvoker(AddressOf Standards_Copy_Thread))
         EndProcessing()
     End Sub
 
@@ -314,8 +311,7 @@ Partial Friend Class frmSpeedsFeeds
                 m_ExportFileName = Filename
                 BeginProcessing()
                 Dim ar As IAsyncResult = Nothing
-                ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Copy_Thread))
-                Me.EndInvoke(ar)
+                Me.Invoke(New MethodInvoker(AddressOf Standards_Copy_Thread))
                 EndProcessing()
             Catch ex As Exception
                 EndProcessing()
@@ -403,8 +399,7 @@ Partial Friend Class frmSpeedsFeeds
     Private Sub Standards_Populate_Thread()
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing
-        ar = Me.BeginInvoke(New MethodInvoker(AddressOf Standards_Populate))
-        Me.EndInvoke(ar)
+        Me.Invoke(New MethodInvoker(AddressOf Standards_Populate))
         EndProcessing()
     End Sub
 
@@ -471,8 +466,7 @@ Partial Friend Class frmSpeedsFeeds
         m_ExportSelectedOnly = SelectedOnly
         BeginProcessing()
         Dim ar As IAsyncResult = Nothing
-        ar = Me.BeginInvoke(New MethodInvoker(AddressOf MaterialClasses_Copy_Thread))
-        Me.EndInvoke(ar)
+        Me.Invoke(New MethodInvoker(AddressOf MaterialClasses_Copy_Thread))
         EndProcessing()
     End Sub
 

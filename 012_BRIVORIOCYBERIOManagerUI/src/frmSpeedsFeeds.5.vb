@@ -510,8 +510,7 @@ Partial Friend Class frmSpeedsFeeds
         ' The delegate takes no arguments, so the file name and the selected-only flag are passed
         ' through the m_Export fields set above. EndInvoke waits until the export has run, so
         ' EndProcessing always follows it.
-        AI = BeginInvoke(New MethodInvoker(AddressOf MaterialConditions_Copy_Thread))
-        EndInvoke(AI)
+        Invoke(New MethodInvoker(AddressOf MaterialConditions_Copy_Thread))
 
         EndProcessing()
 

@@ -99,8 +99,7 @@ Partial Friend Class frmSpeedsFeeds
         BeginProcessing()
 
         Dim xAsync As IAsyncResult = Nothing
-        xAsync = Me.BeginInvoke(New MethodInvoker(AddressOf SpeedFeedData_Copy_Thread))
-        Me.EndInvoke(xAsync)
+        Me.Invoke(New MethodInvoker(AddressOf SpeedFeedData_Copy_Thread))
 
         EndProcessing()
     End Sub
@@ -215,8 +214,7 @@ Partial Friend Class frmSpeedsFeeds
         BeginProcessing()
 
         Dim xAsync As IAsyncResult = Nothing
-        xAsync = Me.BeginInvoke(New MethodInvoker(AddressOf SpeedFeedData_Paste_Thread))
-        Me.EndInvoke(xAsync)
+        Me.Invoke(New MethodInvoker(AddressOf SpeedFeedData_Paste_Thread))
 
         EndProcessing()
 

@@ -627,10 +627,9 @@ Partial Class frmSpeedsFeeds
         Dim iasyncres As IAsyncResult = Nothing
         ' MethodInvoker takes no arguments, so the file list reaches Paste_Thread through
         ' m_XMLImportFiles, which must be set before this call.
-        iasyncres = BeginInvoke(New MethodInvoker(AddressOf Paste_Thread))
+        Invoke(New MethodInvoker(AddressOf Paste_Thread))
         ' EndInvoke waits until Paste_Thread has run, so EndProcessing only follows a finished
         ' import.
-        EndInvoke(iasyncres)
         EndProcessing()
     End Sub
 
