@@ -288,6 +288,33 @@ Public Class CYBERIOManagerP03Tests
         Assert.Equal("checked", row.Note)
     End Sub
 
+    ''' <summary>
+    ''' The unit chosen in the status bar shows the grid's inch or metric columns; the setting is
+    ''' kept for the next opening.
+    ''' </summary>
+    <Fact>
+    Public Sub SpeedFeedGridShowsTheColumnsOfTheChosenUnit()
+        Dim s As Seeded = Seed()
+        Dim metric As New List(Of Boolean), inch As New List(Of Boolean)
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmSpeedsFeeds", Sub(f)
+                                                  Dim w As frmSpeedsFeeds = CType(f, frmSpeedsFeeds)
+                                                  SelectById(w.ComboBoxStandards, s.Standard)
+                                                  Dim columns As Infragistics.Win.UltraWinGrid.ColumnsCollection = w.CustomUltraGrid1.Grid.DisplayLayout.Bands(0).Columns
+                                                  w.MetricToolStripMenuItem.PerformClick()
+                                                  metric.AddRange(New Boolean() {columns("Speed").Hidden, columns("SpeedMetric").Hidden, columns("FeedMetric").Hidden})
+                                                  w.InchToolStripMenuItem.PerformClick()
+                                                  inch.AddRange(New Boolean() {columns("Speed").Hidden, columns("SpeedMetric").Hidden, columns("FeedMetric").Hidden})
+                                                  w.Close()
+                                              End Sub)
+            Call New UIManager().ShowSpeedsFeedsManager()
+            driver.Check()
+        End Using
+        Assert.Equal(New Boolean() {True, False, False}, metric.ToArray())
+        Assert.Equal(New Boolean() {False, True, True}, inch.ToArray())
+        Assert.Equal(UIManager.InputUnit.Inch, CType(New CYBERIOSettings.CYBERIOSpeedFeedManager().Unit, UIManager.InputUnit))
+    End Sub
+
 #End Region
 
 #Region "J012.14 graph"
