@@ -472,12 +472,15 @@ Public Class CYBERIOManagerP03Tests
     ''' <summary>
     ''' The window lists the neutral groups and the chosen group's steps and exports the group as
     ''' XML; a new group is refused by the licence, as saving default technology needs it; a step
-    ''' is edited on the technology editor's page embedded in the window, which locks the lists.
+    ''' is saved as a process file and edited on the technology editor's page embedded in the
+    ''' window, which locks the lists.
     ''' </summary>
     <Fact>
     Public Sub DefaultTechnologyWindowListsExportsRefusesANewGroupAndEditsAStep()
         Dim id As Guid = SeedDefaultGroup()
         Dim xml As String = Path.Combine(Path.GetTempPath(), "kbdefaults-" & m_Suffix & ".xml")
+        Dim prc As String = Path.Combine(Path.GetTempPath(), "kbdefaults-" & m_Suffix & ".prc")
+        Dim asked As New List(Of String)
         Dim groups As String() = Nothing
         Dim steps As New List(Of String)
         Dim shown As Boolean, locked As Boolean, pages As Integer
@@ -499,7 +502,12 @@ Public Class CYBERIOManagerP03Tests
                                                             ' The step is edited on the technology editor's page in the window.
                                                             SelectById(w.ComboBoxDefaultGroups, id)
                                                             WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
-                                                            w.CustomUltraGridDefaultSteps.Grid.ActiveRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
+                                                            Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
+                                                            w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
+                                                            stepRow.Selected = True
+                                                            ' The selected step is saved as a process file.
+                                                            w.MenuItemStepsSavePRC.PerformClick()
+                                                            WaitFor(Function() File.Exists(prc))
                                                             w.MenuItemStepsEdit.PerformClick()
                                                             Application.DoEvents()
                                                             shown = w.PanelTechPage.Visible
@@ -507,7 +515,10 @@ Public Class CYBERIOManagerP03Tests
                                                             locked = Not w.GroupBoxDefaultGroups.Enabled
                                                             w.Close()
                                                         End Sub)
-                driver.OnWindow("DialogForm", Sub(f) WindowDriver.AnswerFileDialog(f, xml))
+                driver.OnWindow("DialogForm", Sub(f)
+                                                  asked.Add(f.Text)
+                                                  WindowDriver.AnswerFileDialog(f, If(asked.Count = 1, xml, prc))
+                                              End Sub)
                 driver.OnWindow("frmAddEditDefaultTech", Sub(f)
                                                              Dim d As frmAddEditDefaultTech = CType(f, frmAddEditDefaultTech)
                                                              d.TextBoxName.Text = "Refused " & m_Suffix
@@ -521,12 +532,15 @@ Public Class CYBERIOManagerP03Tests
             Assert.Equal(New String() {"Finish contour " & m_Suffix}, steps.ToArray())
             Assert.Contains("Defaults " & m_Suffix, File.ReadAllText(xml))
             Assert.Contains("Finish contour " & m_Suffix, File.ReadAllText(xml))
+            Assert.Equal(2, asked.Count)
+            Assert.True(File.Exists(prc))
             Assert.True(shown)
             Assert.Equal(1, pages)
             Assert.True(locked)
             Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblDefaultTech WHERE fldName_tblDefaultTech = @n", New SqlClient.SqlParameter("@n", "Refused " & m_Suffix)).Rows.Count)
         Finally
             If File.Exists(xml) Then File.Delete(xml)
+            If File.Exists(prc) Then File.Delete(prc)
         End Try
     End Sub
 
