@@ -1,6 +1,6 @@
 // Stand-in for SQL Server: one client connection speaking TDS (MS-TDS): PRELOGIN without
 // encryption, LOGIN7 with a SQL login, SQL batches, RPC calls of sp_executesql with typed
-// parameters, attention; answers with LOGINACK/ENVCHANGE, COLMETADATA/ROW, DONE row counts and
+// parameters (and the security catalog's system procedures, Catalog.cs), attention; answers with LOGINACK/ENVCHANGE, COLMETADATA/ROW, DONE row counts and
 // ERROR tokens, which SqlClient turns into a SqlException.
 using System;
 using System.Collections.Generic;
@@ -269,7 +269,20 @@ namespace SqlServer
                 bool executeSql = procId == SpExecuteSql ||
                                   (proc != null && proc.TrimStart('[').StartsWith("sp_executesql", StringComparison.OrdinalIgnoreCase)) ||
                                   (proc != null && proc.EndsWith(".sp_executesql", StringComparison.OrdinalIgnoreCase));
-                if (!executeSql)
+                if (!executeSql && Catalog.IsProcedure(proc))
+                {
+                    try
+                    {
+                        lock (Store.Gate) Catalog.Procedure(store, database, proc, named);
+                        w.Byte(0x79); w.Int(0);   // RETURNSTATUS
+                    }
+                    catch (SqlError e)
+                    {
+                        Error(w, e.Number, e.Class, e.Message);
+                        ok = false;
+                    }
+                }
+                else if (!executeSql)
                 {
                     Error(w, 2812, 16, "Could not find stored procedure '" + (proc ?? "#" + procId) + "'.");
                     ok = false;
@@ -294,12 +307,13 @@ namespace SqlServer
         {
             try
             {
-                List<Statement> statements = Translator.Parse(sql);
+                // A batch about the security catalog runs as one statement of its own (null here).
+                List<Statement> statements = Catalog.Handles(sql) ? new List<Statement> { null } : Translator.Parse(sql);
                 lock (Store.Gate)
                 {
                     foreach (Statement st in statements)
                     {
-                        Outcome o = store.Run(st, conn, parameters);
+                        Outcome o = st == null ? Catalog.Run(store, database, sql, parameters) : store.Run(st, conn, parameters);
                         if (o.NewDatabase != null) ChangeDatabase(o.NewDatabase, w);
                         if (o.Result != null)
                         {
