@@ -200,6 +200,42 @@ Public Class CYBERIOManagerP03Tests
         Assert.Equal(Guid.Empty, utilities.GetPartMaterialGroupId(s.Steel, s.Annealed, s.Standard))
     End Sub
 
+    ''' <summary>
+    ''' The condition's class editor links the current condition to the classes checked.
+    ''' </summary>
+    <Fact>
+    Public Sub MaterialClassesOfAConditionAreLinkedAsMembers()
+        Dim s As Seeded = Seed()
+        Dim shown As String = Nothing
+        Dim members As New Dictionary(Of String, Boolean)
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmSpeedsFeeds", Sub(f)
+                                                  Dim w As frmSpeedsFeeds = CType(f, frmSpeedsFeeds)
+                                                  SelectById(w.ComboBoxStandards, s.Standard)
+                                                  SelectById(w.ComboBoxPartMaterialClass, s.Steel)
+                                                  SelectById(w.ComboBoxPartMaterialCondition, s.Annealed)
+                                                  w.MenuItemMaterialConditionsEditRelations.PerformClick()
+                                                  w.Close()
+                                              End Sub)
+            driver.OnWindow("frmEditPartmatClassRelations", Sub(f)
+                                                                Dim d As frmEditPartmatClassRelations = CType(f, frmEditPartmatClassRelations)
+                                                                shown = d.TextBoxmatCondition.Text
+                                                                For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In d.CustomUltraGrid1.Grid.Rows
+                                                                    Dim name As String = CType(row.ListObject, MaterialClass).Name
+                                                                    members(name) = CBool(row.Cells("Member").Value)
+                                                                    row.Cells("Member").Value = True
+                                                                Next
+                                                                d.OK_Button.PerformClick()
+                                                            End Sub)
+            Call New UIManager().ShowSpeedsFeedsManager()
+            driver.Check()
+        End Using
+        Assert.Equal("Annealed", shown)
+        Assert.True(members("Steel"))
+        Assert.False(members("Aluminium"))
+        Assert.NotEqual(Guid.Empty, New SpeedFeedUtilities().GetPartMaterialGroupId(s.Aluminium, s.Annealed, s.Standard))
+    End Sub
+
 #End Region
 
 #Region "J012.13 speed and feed data"
