@@ -167,6 +167,35 @@ Public Class CYBERIOManagerToolsTests
     End Sub
 
     <Fact>
+    Public Sub DeletingAGroupFromTheManagerAsksFirstAndDeletesItsTools()
+        Dim group As Guid() = KBMDALTests.SeedMillTool("T-WIPE-" & m_Suffix, 8, "Wipe " & m_Suffix)
+        KBMDALTests.SeedMillTool("T-KEPT-" & m_Suffix, 8, "Kept " & m_Suffix)
+        Dim asked As String = Nothing
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmCuttingTools", Sub(f)
+                                                    Dim w As frmCuttingTools = CType(f, frmCuttingTools)
+                                                    SelectGroup(w.ComboBoxToolGroups, group(1))
+                                                    ' The group buttons are enabled by the window's timer once a group is current.
+                                                    WindowDriver.WaitFor(Function() w.ButtonDeleteToolGroup.Enabled)
+                                                    w.ButtonDeleteToolGroup.PerformClick()
+                                                    w.Close()
+                                                End Sub)
+            driver.OnWindow("frmDeleteToolGroups", Sub(f)
+                                                       Dim w As frmDeleteToolGroups = CType(f, frmDeleteToolGroups)
+                                                       asked = w.LabelMessage.Text
+                                                       w.CheckBoxDeleteTools.Checked = True
+                                                       w.OK_Button.PerformClick()
+                                                   End Sub)
+            Call New UIManager().ShowCuttingToolManager()
+            driver.Check()
+        End Using
+        Assert.Contains("Wipe " & m_Suffix, asked)
+        Dim left As New CuttingTools()
+        left.Fill(group(0))
+        Assert.Empty(left)
+    End Sub
+
+    <Fact>
     Public Sub ViewsListAllToolsOrThoseInNoGroupAndALookupOfTheToolGoesToTheClipboard()
         Dim grouped As Guid() = KBMDALTests.SeedMillTool("T-GROUPED-" & m_Suffix, 10, "Grouped " & m_Suffix)
         Dim orphan As Guid() = KBMDALTests.SeedMillTool("T-ORPHAN-" & m_Suffix, 11, "Orphaned " & m_Suffix)
