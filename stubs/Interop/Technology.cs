@@ -193,6 +193,8 @@ namespace ValvaFen
             int code;
             if (clCode is IParameter p)
                 code = p.ClCode;
+            else if (clCode is Enum)
+                code = System.Convert.ToInt32(clCode, CultureInfo.InvariantCulture); // as COM passes an enum: its number
             else if (!int.TryParse(System.Convert.ToString(clCode, CultureInfo.InvariantCulture), NumberStyles.Integer, CultureInfo.InvariantCulture, out code))
                 return clCode is string name ? List.FirstOrDefault(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase)) : null;
             return List.FirstOrDefault(x => x.ClCode == code);

@@ -374,6 +374,37 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.8 Compute speeds and feeds"
+
+    <Fact>
+    Public Sub SpeedsAndFeedsOfTheKnowledgeBaseAreSetWhenThePageOpens()
+        Using H As New TechEditorHost()
+            KnowledgeBase.Query(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.sql")))
+            ' The contour's cut as the knowledge-base pages set it: speeds and feeds from the
+            ' knowledge base, the tool's diameter and flutes, its material, the type of cut, the
+            ' part's material standard and condition, metric calculation.
+            Dim tech = CType(H.Op("19"), ValvaFen.TechnologyClass)
+            tech.AddClCode(1762, espTechnologyCodeType.espBoolean, "usefeedspeedkb").Value = True
+            tech.AddClCode(218, espTechnologyCodeType.espReal, "ToolDiameter").Value = 10.0
+            tech.AddClCode(239, espTechnologyCodeType.espInteger, "Flutes").Value = 4
+            tech.AddClCode(191, espTechnologyCodeType.espString, "ToolMaterial").Value = "{7e1c0a4d-0007-4d2a-8c3e-000000000007}"
+            tech.AddClCode(192, espTechnologyCodeType.espString, "TypeOfCut").Value = "{7e1c0a4d-0006-4d2a-8c3e-000000000006}"
+            tech.AddClCode(194, espTechnologyCodeType.espString, "MaterialStandard").Value = "{7e1c0a4d-0003-4d2a-8c3e-000000000003}"
+            tech.AddClCode(221, espTechnologyCodeType.espString, "MaterialCondition").Value = "{7e1c0a4d-0004-4d2a-8c3e-000000000004}"
+            tech.AddClCode(493, espTechnologyCodeType.espInteger, "SpeedFeedUnit").Value = 1
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
+            ' 100 m/min on a 10 mm cutter: 3183 turns a minute; 0.05 mm a flute on 4 flutes: 636.6
+            ' mm a minute in the plane, half of it in Z (the settings' Z factor of 50 %, as the
+            ' document sets none). The codes of the inputs take the results.
+            Assert.Equal(3183.0, CDbl(tech("194").Value))
+            Assert.Equal(636.6, CDbl(tech("191").Value), 1)
+            Assert.Equal(318.3, CDbl(tech("192").Value), 1)
+            Assert.Empty(H.Shown)
+        End Using
+    End Sub
+
+#End Region
+
 #Region "J023.10 Open, save or print technology file"
 
     <Fact>

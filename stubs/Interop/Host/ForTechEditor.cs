@@ -3,7 +3,7 @@
 // their own (it names no licence server here, and the licence system refuses anyway), the
 // parameter flag that locks a parameter for good, the cutter compensations of a technology, the
 // configuration's custom-tab setting, the document's refresh without arguments and its view
-// window (whose handle the host program hands in).
+// window (whose handle the host program hands in), a parameter's value as its page shows it.
 using System;
 using EspritConstants;
 
@@ -32,6 +32,16 @@ namespace Esprit
     public partial class ApplicationClass
     {
         extern object IDualApplication.LicenseRequest { get; }
+    }
+}
+
+namespace ValvaFen
+{
+    public partial class ParameterClass
+    {
+        // The value as the technology page shows it; the stand-in shows lengths in the
+        // technology's own unit, so it is the value itself.
+        public object DisplayValue => Value;
     }
 }
 
