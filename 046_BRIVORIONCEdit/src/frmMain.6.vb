@@ -90,7 +90,9 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
-        ' Runs RestoreCommands once the form is first displayed.
+        ' Runs RestoreCommands once the form is first displayed. Mono also raises Shown for a window
+        ' that Load closed (files handed to WordPad); it has no handle left to invoke on.
+        If m_ForceClose Then Exit Sub
         Me.Invoke(New MethodInvoker(AddressOf RestoreCommands))
 
     End Sub

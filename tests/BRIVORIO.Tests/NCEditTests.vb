@@ -570,6 +570,35 @@ Public Class NCEditTests
         Assert.True(File.Exists(Utilities.GetTreeDefaultsFile()))
     End Sub
 
+#Region "Oversized file (J046.1)"
+    <Fact>
+    Public Sub AFileOverTenMegabytesOnTheCommandLineIsHandedToWordPadAndTheEditorCloses()
+        NCEditApp.Stop()
+        Dim files As String() = {NcFile("a.nc"), NcFile("big.nc", New String("N"c, 10 * 1024 * 1024 + 1))}
+        Dim shown As List(Of String) = Nothing
+        Dim failure As Exception = Nothing
+        Dim editor As New Thread(Sub()
+                                     Try
+                                         NCEditApp.SetCommandLine(files)
+                                         Using d As New Dialogs(DialogResult.OK)
+                                             shown = d.Shown
+                                             StartUp.Main()
+                                         End Using
+                                     Catch ex As Exception
+                                         failure = ex
+                                     End Try
+                                 End Sub)
+        editor.SetApartmentState(ApartmentState.STA)
+        editor.IsBackground = True
+        editor.Start()
+        Assert.True(editor.Join(TimeSpan.FromSeconds(60)), "The editor did not close.")
+        Assert.Null(failure)
+        Assert.Single(shown)
+        Assert.Contains("WordPad", shown(0))
+        Assert.Equal(0, Globals.MainForm.Documents.Count)
+    End Sub
+#End Region
+
 #Region "Toolbar list and customize (J046.22)"
     <Fact>
     Public Sub ToolbarsShownOrHiddenFromTheListOrTheCustomizeWindowStaySoAfterARestart()
@@ -655,8 +684,7 @@ Friend Module NCEditApp
                                   Try
                                       If marshal.Handle = IntPtr.Zero Then Return
                                       ' The command line names no files, as when the user starts the editor.
-                                      Dim app As Object = GetType(frmMain).Assembly.GetType("BRIVORIO.NCEdit.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing, Nothing)
-                                      GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New System.Collections.ObjectModel.ReadOnlyCollection(Of String)(New List(Of String)), Nothing)
+                                      SetCommandLine()
                                       m_Marshal = marshal
                                       StartUp.Main()
                                   Catch ex As Exception
@@ -690,6 +718,12 @@ Friend Module NCEditApp
             [Stop]()
             Throw
         End Try
+    End Sub
+
+    ''' <summary>The files the editor's command line names (My.Application's, as StartUp.Main reads them).</summary>
+    Sub SetCommandLine(ParamArray ByVal files As String())
+        Dim app As Object = GetType(frmMain).Assembly.GetType("BRIVORIO.NCEdit.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing, Nothing)
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New System.Collections.ObjectModel.ReadOnlyCollection(Of String)(files), Nothing)
     End Sub
 
     ''' <summary>
