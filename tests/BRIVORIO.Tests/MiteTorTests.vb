@@ -301,6 +301,34 @@ Public Class MiteTorTests
         MiteTorFixture.Rethrow()
     End Sub
 
+#Region "Lookup entry removed (J022.2)"
+    <Fact>
+    Public Sub WorkpieceRemovedFromTheCustomDatabaseLeavesItsList()
+        Dim listed As String = ""
+        Using d As New Dialogs(DialogResult.Yes, MiteTorFixture.OnReader(
+            Sub(r)
+                MiteTorFixture.Find(Of ComboBox)(r, "cbDatabases").SelectedIndex = 1
+                r.btnAddWorkpieceMaterial.PerformClick()
+                listed = String.Join(" ", MiteTorFixture.Texts(MiteTorFixture.Find(Of ComboBox)(r, "cbWorkpieceMaterial")))
+                r.buttonCancel.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim page As AddItem = CType(f, DataManager).aei
+                page.listBoxCurrentEntry.SelectedIndex = 0
+                page.UltraButtonRemove.PerformClick()
+                page.ButtonUpdate.PerformClick()
+                CType(f, DataManager).buttonOk.PerformClick()
+            End Sub))
+            MiteTorFixture.Host().LoadExpertSystem(DordatraEnums.Unit.Metric)
+        End Using
+        MiteTorFixture.Rethrow()
+
+        Assert.Equal("[----- blank -----]", listed)
+        ' The wire's only workpiece, Steel, is deleted from the user database.
+        Assert.Equal("0", MiteTorFixture.Query(UserData, "SELECT COUNT(*) FROM Workpiece WHERE WireId = 'w-fw1-oil-bs'"))
+    End Sub
+#End Region
+
 #Region "Help (J022.1)"
     <Fact>
     Public Sub HelpOpensTheDordatraTopicOfTheSuitesHelpFileInTheHelpViewer()
