@@ -159,7 +159,9 @@ namespace ValvaFen
         public int Category { get; set; }
         public string PostCode { get; set; } = "";
         public object Feature { get; set; }
-        public bool ProcessExpressionOnEdit { get; set; }
+        // The host evaluates a typed expression ("=2*7.5") on edit: no caller ever turns this on,
+        // and the add-ins' evaluation of typed expressions runs only while it is on.
+        public bool ProcessExpressionOnEdit { get; set; } = true;
         public object CustomProperties { get; } = new EspritProperties.CustomPropertiesClass();
         public Parameters Parameters => new ParametersClass(this);
         public int SimulationColor { get; set; }

@@ -340,6 +340,27 @@ Public Class TechEditorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ExpressionTypedIntoANumberFieldIsEvaluatedByTheHostsDefault()
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("20")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            Dim box = CType(H.Item(176), ParameterRealDigitize).SingleItemDigitizeControl1.ValidatedTextBox1
+            Dim leave = Sub(text As String)
+                            box.Text = text
+                            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New System.ComponentModel.CancelEventArgs()})
+                        End Sub
+            ' The user types an expression and leaves the field: the document's technology
+            ' evaluates it rather than storing its text in the number.
+            leave("=2*7.5")
+            Assert.Equal(15.0, tech("176").Value)
+            Assert.Equal("2*7.5", tech("176").Expression)
+            ' An expression of an unknown name does not evaluate: the value stays.
+            leave("=NoSuchName")
+            Assert.Equal(15.0, tech("176").Value)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "J023.7 Save or reset against defaults"
