@@ -97,8 +97,8 @@ Partial Class PartsFeatures
         RaiseEvent OnBeginProcessing(Me, Nothing)
         Dim result As IAsyncResult = Nothing
         Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Selection_Delete_Thread))
-        ' EndInvoke blocks until Selection_Delete_Thread has finished, so OnEndProcessing and
-        ' OnAfterDelete are raised only after every removal and save has run. BeginInvoke marshals
+        ' Invoke blocks until Selection_Delete_Thread has finished, so OnEndProcessing and
+        ' OnAfterDelete are raised only after every removal and save has run. Invoke marshals
         ' the call to the thread that owns the control's handle, so despite its name the delete
         ' runs on the UI thread.
         Me.MultiSelectTreeView1.EndUpdate()

@@ -1373,7 +1373,7 @@ Friend Class frmCuttingTools
     ''' <summary>
     ''' The group is chosen, and the delete-tools option is read, before the dialog is disposed. The
     ''' delete itself runs through the form's message queue after BeginProcessing has disabled the
-    ''' controls. EndInvoke waits for it to finish before EndProcessing re-enables them.
+    ''' controls. Invoke waits for it to finish before EndProcessing re-enables them.
     ''' </summary>
     Private Sub ToolGroups_Delete_Thread()
         Dim TG As Collections.CuttingTools.CuttingToolGroup = ToolGroups_GetCurrent()

@@ -122,7 +122,7 @@ Friend Class frmSecurityManager
         End If
         BeginProcessing()
         Dim Result As IAsyncResult = Nothing
-        ' EndInvoke waits until SaveChanges has run, so EndProcessing only re-enables the screen
+        ' Invoke waits until SaveChanges has run, so EndProcessing only re-enables the screen
         ' after the save.
         Me.Invoke(New MethodInvoker(AddressOf SaveChanges))
         EndProcessing()
@@ -376,7 +376,7 @@ Friend Class frmSecurityManager
         End If
     End Sub
     Private Sub DeleteSelected()
-        ' Checked again because this runs through BeginInvoke, separately from the caller's check.
+        ' Checked again because this runs through Invoke, separately from the caller's check.
         If Not CheckSecurity() Then
             Return
         End If

@@ -546,7 +546,7 @@ Partial Friend Class frmSpeedsFeeds
             'continue with processing
             Dim ar As System.IAsyncResult = Nothing
 
-            ' BeginInvoke queues RefreshData_Thread on this form's thread, and EndInvoke waits for
+            ' Invoke runs RefreshData_Thread on this form's thread and waits for
             ' it to finish, so EndProcessing runs only after the refresh is done.
             Me.Invoke(New MethodInvoker(AddressOf RefreshData_Thread))
 

@@ -508,7 +508,7 @@ Partial Friend Class frmSpeedsFeeds
         BeginProcessing()
         Dim AI As IAsyncResult = Nothing
         ' The delegate takes no arguments, so the file name and the selected-only flag are passed
-        ' through the m_Export fields set above. EndInvoke waits until the export has run, so
+        ' through the m_Export fields set above. Invoke waits until the export has run, so
         ' EndProcessing always follows it.
         Invoke(New MethodInvoker(AddressOf MaterialConditions_Copy_Thread))
 

@@ -90,7 +90,7 @@ Partial Friend Class frmSpeedsFeeds
 
     ''' <summary>
     ''' Copies the selected grid rows to the clipboard. The delegate runs on the thread that owns
-    ''' the form, and EndInvoke waits for it, so EndProcessing only runs after the clipboard has
+    ''' the form, and Invoke waits for it, so EndProcessing only runs after the clipboard has
     ''' been written.
     ''' </summary>
     Private Sub SpeedFeedData_Copy()

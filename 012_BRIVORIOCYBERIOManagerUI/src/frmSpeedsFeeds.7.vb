@@ -628,7 +628,7 @@ Partial Class frmSpeedsFeeds
         ' MethodInvoker takes no arguments, so the file list reaches Paste_Thread through
         ' m_XMLImportFiles, which must be set before this call.
         Invoke(New MethodInvoker(AddressOf Paste_Thread))
-        ' EndInvoke waits until Paste_Thread has run, so EndProcessing only follows a finished
+        ' Invoke waits until Paste_Thread has run, so EndProcessing only follows a finished
         ' import.
         EndProcessing()
     End Sub
