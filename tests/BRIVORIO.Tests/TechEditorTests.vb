@@ -426,6 +426,31 @@ Public Class TechEditorTests
 
 #End Region
 
+#Region "J023.9 Pick EDM cut data"
+
+    <Fact>
+    Public Sub CutSettingsOfTheHostsCuttingDatabaseFillTheWireOperationsGrid()
+        Using H As New TechEditorHost()
+            H.App.Open(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "wireedm.xml")), Type.Missing)
+            Dim tech = H.Op("8")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 8)
+            Dim grid = H.Cmds.TechHandler.TechUserControls.OfType(Of TechEDMCutSettingsGrid)().Single().CutSettingsGrid1
+            Assert.Equal(4, grid.DisplayLayout.Bands(0).Columns.Count - 1)
+            ' The digitize button of the cuts asks the document's cutting database: a wire
+            ' document's mode is not the EDM wizard's.
+            H.Item(5011).OnDigitizeButtonPressed()
+            Assert.Equal(2, tech("5011").Value)
+            Assert.Equal(12, tech("5125").Value)
+            Assert.Equal(6.0, CDbl(tech("5138").Value))
+            ' The grid shows the cuts of the table: power, feedrate, offset and register of each.
+            Dim first = grid.Rows(0).Cells
+            Assert.Equal({"12", "2.5", "0.185", "1"}, {1, 2, 3, 4}.Select(Function(c) Convert.ToString(first(c).Value, Globalization.CultureInfo.InvariantCulture)).ToArray())
+            Assert.Empty(H.Shown)
+        End Using
+    End Sub
+
+#End Region
+
 #Region "J023.10 Open, save or print technology file"
 
     <Fact>

@@ -47,7 +47,6 @@ namespace CamHost
         public global::Esprit.GUI GUI => HostGUI;
         public global::Esprit.IWindows Windows { get; set; }
         public global::Esprit.NCCode NCCode => HostNCCode;
-        public global::Esprit.TechnologyCuttingDatabase TechnologyCuttingDatabase { get; set; }
     }
 
     public partial class HostEDMMachineSetup
