@@ -595,6 +595,12 @@ Partial Friend Class frmSpeedsFeeds
         ComboBoxPartMaterialCondition.EndUpdate()
         ComboBoxToolMaterial.EndUpdate()
         ComboBoxOperationStyle.EndUpdate()
+        ' Mono's combo loses its selection when its bound list gets a second item, while the list
+        ' stays on its item: each combo shows its list's item again.
+        ComboBoxPartMaterialClass.SelectedIndex = m_CMMaterialClasses.Position
+        ComboBoxPartMaterialCondition.SelectedIndex = m_CMMaterialConditions.Position
+        ComboBoxToolMaterial.SelectedIndex = m_CMCutterMaterials.Position
+        ComboBoxOperationStyle.SelectedIndex = m_CMOperations.Position
 
         ' Cleared only after every list has been refilled.
         m_InStandardChange = False
@@ -643,6 +649,7 @@ Partial Friend Class frmSpeedsFeeds
             ComboBoxPartMaterialCondition.BeginUpdate()
             m_MaterialConditions.FillByClass_Standard(xClass.Id, xStandard.Id)
             ComboBoxPartMaterialCondition.EndUpdate()
+            ComboBoxPartMaterialCondition.SelectedIndex = m_CMMaterialConditions.Position
         End If
 
         SetButtonStates()

@@ -96,11 +96,12 @@ Public Class CYBERIOManagerP03Tests
     <Fact>
     Public Sub SpeedsFeedsWindowListsTheStandardsTablesAndAddsAStandard()
         Dim s As Seeded = Seed()
-        Dim classes As String() = Nothing, conditions As String() = Nothing, rows As Integer = -1
+        Dim classes As String() = Nothing, conditions As String() = Nothing, rows As Integer = -1, shown As String = Nothing
         Using driver As New WindowDriver()
             driver.OnWindow("frmSpeedsFeeds", Sub(f)
                                                   Dim w As frmSpeedsFeeds = CType(f, frmSpeedsFeeds)
                                                   SelectById(w.ComboBoxStandards, s.Standard)
+                                                  shown = w.ComboBoxPartMaterialClass.Text
                                                   SelectById(w.ComboBoxPartMaterialClass, s.Steel)
                                                   classes = Names(w.ComboBoxPartMaterialClass)
                                                   conditions = Names(w.ComboBoxPartMaterialCondition)
@@ -118,6 +119,8 @@ Public Class CYBERIOManagerP03Tests
         End Using
         Assert.Equal(New String() {"Aluminium", "Steel"}, classes.OrderBy(Function(n) n).ToArray())
         Assert.Equal(New String() {"Annealed"}, conditions)
+        ' The standard's classes refilled: the class combo shows the class its list is on.
+        Assert.Contains(shown, classes)
         Assert.Equal(2, rows)
         ' Read by SQL: filling all standards asks the licence system about the licensed cut data.
         Assert.Equal(1, KnowledgeBase.Query("SELECT * FROM tblPartMaterialStandard WHERE fldName_tblPartMaterialStandard = @n", New SqlClient.SqlParameter("@n", "DIN " & m_Suffix)).Rows.Count)
