@@ -30,9 +30,6 @@ Public Class CYBERIOManagerCoreTests
         For Each f As String In m_Files
             If File.Exists(f) Then File.Delete(f)
         Next
-        For Each d As String In m_Installs
-            If Directory.Exists(d) Then Directory.Delete(d, True)
-        Next
     End Sub
 
     Private Function TempFile(ByVal extension As String) As String
@@ -41,7 +38,7 @@ Public Class CYBERIOManagerCoreTests
         Return f
     End Function
 
-    Private Shared Sub RunProgram(ByVal ParamArray args() As String)
+    Friend Shared Sub RunProgram(ByVal ParamArray args() As String)
         BRIVORIO.CYBERIOManager.StartUp.main(args)
     End Sub
 
@@ -331,22 +328,50 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
+End Class
+
+''' <summary>
+''' The database setup (011's /dbsetupsilent, 012's setup window) on a knowledge base of its own:
+''' .ci/test runs each class in a process with its own SQL Server stand-in, and the setup makes the
+''' knowledge base's login and user anew and leaves the install registry pointing at its install.
+''' </summary>
+<Collection("Registry")>
+Public Class CYBERIOManagerSetupTests
+    Implements IDisposable
+
+    Public Sub New()
+        KnowledgeBase.Ensure()
+        ' The setup language, as the host's installer writes it.
+        Using setup As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup")
+            If setup.GetValue("LanguageID") Is Nothing Then setup.SetValue("LanguageID", 1033)
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each d As String In m_Installs
+            If Directory.Exists(d) Then Directory.Delete(d, True)
+        Next
+    End Sub
+
 #Region "J011.4 and J012.19 database setup"
 
     ''' <summary>
     ''' An install folder as the installer leaves it: the host's program (with a file version) under
-    ''' prog, the knowledge base's files from bin/CYBERIOData (named as the code joins the names), and the SQL Server stand-in registered
+    ''' prog, the knowledge base's files from bin/CYBERIOData, and the SQL Server stand-in registered
     ''' as the instance KBMSS.
     ''' </summary>
     Private Function NewInstall(ByVal withDataFile As Boolean) As String
         Dim install As String = Path.Combine(Path.GetTempPath(), "kbinstall-" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(install)
-        File.Copy(GetType(UIManager).Assembly.Location, Path.Combine(install, "prog\esprit.exe"))
+        Directory.CreateDirectory(Path.Combine(install, "prog"))
+        File.Copy(GetType(UIManager).Assembly.Location, Path.Combine(install, "prog", "esprit.exe"))
         Dim source As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CYBERIOData")
         For Each f As String In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
             If Not withDataFile AndAlso f.EndsWith(".cyberio_bak") Then Continue For
-            ' Named as the code joins the names (with backslashes), for a test process without MONO_IOMAP.
-            File.Copy(f, Path.Combine(install, "CYBERIOData\" & f.Substring(source.Length + 1).Replace("/", "\")))
+            ' The code joins the names with backslashes, which MONO_IOMAP (set by .ci/test) maps.
+            Dim target As String = Path.Combine(install, "CYBERIOData", f.Substring(source.Length + 1))
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.Copy(f, target)
         Next
         m_Installs.Add(install)
         Dim port As String = KnowledgeBase.Server.Split(","c)(1)
@@ -368,7 +393,7 @@ Public Class CYBERIOManagerCoreTests
         ' Windows always sets TEMP; Mono's test runs may not.
         If String.IsNullOrEmpty(Environment.GetEnvironmentVariable("TEMP")) Then Environment.SetEnvironmentVariable("TEMP", Path.GetTempPath())
         Using driver As New WindowDriver()
-            RunProgram("/dbsetupsilent")
+            CYBERIOManagerCoreTests.RunProgram("/dbsetupsilent")
             driver.Check()
             Assert.Empty(driver.Messages)
         End Using
@@ -383,7 +408,7 @@ Public Class CYBERIOManagerCoreTests
     <Fact>
     Public Sub SilentSetupSwitchBringsTheKnowledgeBaseUpToTheInstalledBuild()
         Dim install As String = NewInstall(True)
-        Dim version As Integer = FileVersionInfo.GetVersionInfo(Path.Combine(install, "prog\esprit.exe")).FileMajorPart
+        Dim version As Integer = FileVersionInfo.GetVersionInfo(Path.Combine(install, "prog", "esprit.exe")).FileMajorPart
         KnowledgeBase.Query("UPDATE tblDatabaseProperties SET fldVersion_tblDatabaseProperties = @v", New SqlClient.SqlParameter("@v", version + 1))
         Dim text As String = SilentSetup()
         Assert.Contains(R.String564, text)
