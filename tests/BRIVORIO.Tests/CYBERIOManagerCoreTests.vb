@@ -124,7 +124,7 @@ Public Class CYBERIOManagerCoreTests
                                            main.MenuItemTileVertical.PerformClick()
                                            children.AddRange(main.MdiChildren.Select(Function(c) c.GetType().Name))
                                            main.MenuItemCloseAllWindows.PerformClick()
-                                           WindowDriver.WaitFor(Function() main.MdiChildren.Length = 0)
+                                           WaitFor(Function() main.MdiChildren.Length = 0, 5000)
                                            main.Close()
                                        End Sub)
             Using ui As New UIManager()
@@ -167,7 +167,7 @@ Public Class CYBERIOManagerCoreTests
                                                           ' Adding a user before logging in is refused.
                                                           sm.MenuItemAddUser.PerformClick()
                                                           sm.ButtonApplyLogIn.PerformClick()
-                                                          WindowDriver.WaitFor(Function() sm.CheckBoxSecurityEnabled.Enabled)
+                                                          WaitFor(Function() sm.CheckBoxSecurityEnabled.Enabled, 5000)
                                                           statusShown = sm.ToolStripStatusLabel2.Text
                                                           sm.CheckBoxSecurityEnabled.Checked = True
                                                           sm.MenuItemAddUser.PerformClick()

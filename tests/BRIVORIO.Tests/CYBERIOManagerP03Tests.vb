@@ -499,15 +499,6 @@ Public Class CYBERIOManagerP03Tests
         Return w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Select(Function(r) CStr(r.Cells("Name").Value)).ToList()
     End Function
 
-    ''' <summary>Lets the window's own threads and timers run until the condition holds (at most 10 s).</summary>
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        Dim limit As DateTime = DateTime.Now.AddSeconds(10)
-        While Not condition() AndAlso DateTime.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     ''' <summary>
     ''' The window lists the neutral groups and the chosen group's steps and exports the group as
     ''' XML; a new group is refused by the licence, as saving default technology needs it; a step
@@ -530,23 +521,23 @@ Public Class CYBERIOManagerP03Tests
             Using driver As New WindowDriver(60)
                 driver.OnWindow("frmDefaultTechnology", Sub(f)
                                                             Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
-                                                            WaitFor(Function() GroupsFilled(w))
+                                                            WaitFor(Function() GroupsFilled(w), 10000)
                                                             groups = Names(w.ComboBoxDefaultGroups)
                                                             SelectById(w.ComboBoxDefaultGroups, id)
-                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
+                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix), 10000)
                                                             steps.AddRange(StepNames(w))
                                                             w.MenuItemExport.PerformClick()
-                                                            WaitFor(Function() File.Exists(xml) AndAlso New FileInfo(xml).Length > 0)
+                                                            WaitFor(Function() File.Exists(xml) AndAlso New FileInfo(xml).Length > 0, 10000)
                                                             w.ButtonAddDefaultGroup.PerformClick()
                                                             ' The step is edited on the technology editor's page in the window.
                                                             SelectById(w.ComboBoxDefaultGroups, id)
-                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix))
+                                                            WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix), 10000)
                                                             Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
                                                             w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
                                                             stepRow.Selected = True
                                                             ' The selected step is saved as a process file.
                                                             w.MenuItemStepsSavePRC.PerformClick()
-                                                            WaitFor(Function() File.Exists(prc))
+                                                            WaitFor(Function() File.Exists(prc), 10000)
                                                             w.MenuItemStepsEdit.PerformClick()
                                                             Application.DoEvents()
                                                             shown = w.PanelTechPage.Visible

@@ -67,7 +67,7 @@ Public Class CYBERIOManagerToolsTests
     ''' current one already, another is picked first, so the window fills its tools.
     ''' </summary>
     Private Shared Sub SelectGroup(ByVal combo As ComboBox, ByVal id As Guid)
-        WindowDriver.WaitFor(Function() combo.Items.Cast(Of CuttingToolGroup)().Any(Function(g) g.Id = id))
+        WaitFor(Function() combo.Items.Cast(Of CuttingToolGroup)().Any(Function(g) g.Id = id), 5000)
         Dim index As Integer = combo.Items.Cast(Of CuttingToolGroup)().ToList().FindIndex(Function(g) g.Id = id)
         If combo.SelectedIndex = index Then combo.SelectedIndex = If(index = 0, 1, 0)
         combo.SelectedIndex = index
@@ -176,7 +176,7 @@ Public Class CYBERIOManagerToolsTests
                                                     Dim w As frmCuttingTools = CType(f, frmCuttingTools)
                                                     SelectGroup(w.ComboBoxToolGroups, group(1))
                                                     ' The group buttons are enabled by the window's timer once a group is current.
-                                                    WindowDriver.WaitFor(Function() w.ButtonDeleteToolGroup.Enabled)
+                                                    WaitFor(Function() w.ButtonDeleteToolGroup.Enabled, 5000)
                                                     w.ButtonDeleteToolGroup.PerformClick()
                                                     w.Close()
                                                 End Sub)
@@ -591,14 +591,6 @@ Friend NotInheritable Class WindowDriver
         dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
     End Sub
 
-    ''' <summary>Lets the window's messages run until the condition holds, for at most five seconds.</summary>
-    Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        Dim limit As DateTime = DateTime.Now.AddSeconds(5)
-        While Not condition() AndAlso DateTime.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_Timer.Dispose()

@@ -125,14 +125,6 @@ Public Class OperationTabTests
         Next
     End Sub
 
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        Dim limit As Date = Date.Now.AddSeconds(10)
-        While Not condition() AndAlso Date.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Function SavedSetting(ByVal name As String) As Object
         Return Registry.CurrentUser.OpenSubKey(SettingsKey).GetValue(name)
     End Function
@@ -515,7 +507,7 @@ Public Class OperationTabTests
         Dim tool As ValvaFen.ITechnology = CType(Doc.HostTools.Get("DR6"), ValvaFen.ITechnology)
         tool(7).Value = "Carbide"
         Doc.HostTools.RaiseModify("DR6", 7, tool)
-        WaitFor(Function() CStr(Cell(Row("Drill holes"), "ToolComment")) = "Carbide")
+        WaitFor(Function() CStr(Cell(Row("Drill holes"), "ToolComment")) = "Carbide", 10000)
         Assert.Equal("Carbide", Cell(Row("Drill holes"), "ToolComment"))
     End Sub
 

@@ -187,6 +187,17 @@ Friend Module SetupFixture
     Function UserVersion() As String
         Return CStr(Registry.CurrentUser.OpenSubKey("SOFTWARE\D.P.Technology\ESPRIT").GetValue("CurrentUserVersion", "0.0.0.0"))
     End Function
+
+    ''' <summary>Runs this thread's messages until the condition holds; False when it does not within the time.</summary>
+    Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 20000) As Boolean
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        While Not condition()
+            If watch.ElapsedMilliseconds > milliseconds Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return True
+    End Function
 End Module
 
 ''' <summary>

@@ -274,7 +274,7 @@ Public Class TalriNixTests
                                                          import.txtMachineFile.Text = machineFile
                                                          proposed = import.txtMachineName.Text & " " & import.lblImportVersion.Text
                                                          import.btnImport.PerformClick()
-                                                         Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                         Assert.True(SetupFixture.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
                                                          TalriNixSetup.Pump(300)
                                                          afterImport = TalriNixSetup.Rows(database, "SELECT Description || ' ' || ItemValue || ' ' || Version FROM Machines")
 
@@ -283,12 +283,12 @@ Public Class TalriNixTests
                                                          import.cbMachines.SelectedIndex = TalriNixSetup.Texts(import.cbMachines).ToList().IndexOf("CLASSIC V")
                                                          import.txtUpdatedMachineName.Text = "CLASSIC V2"
                                                          import.btnRename.PerformClick()
-                                                         Assert.True(TalriNixSetup.WaitFor(Function() import.tbOptions.Enabled))
+                                                         Assert.True(SetupFixture.WaitFor(Function() import.tbOptions.Enabled))
                                                          afterRename = TalriNixSetup.Texts(import.cbMachines)
 
                                                          import.cbMachines.SelectedIndex = afterRename.ToList().IndexOf("CLASSIC V2")
                                                          import.btnDelete.PerformClick()
-                                                         Assert.True(TalriNixSetup.WaitFor(Function() import.tbOptions.Enabled))
+                                                         Assert.True(SetupFixture.WaitFor(Function() import.tbOptions.Enabled))
                                                          import.btnCancel.PerformClick()
                                                      End Sub)
                     main.btnAddMachines.PerformClick()
@@ -332,7 +332,7 @@ Public Class TalriNixTests
 
                 Using New Dialogs(DialogResult.Yes)
                     main.btnReset.PerformClick()
-                    Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso main.Enabled AndAlso Not main.BackgroundWorkerResetProc.IsBusy))
+                    Assert.True(SetupFixture.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.OK) AndAlso main.Enabled AndAlso Not main.BackgroundWorkerResetProc.IsBusy))
                     TalriNixSetup.Pump(800)
                 End Using
                 Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Texts(main.cbMachines))
@@ -440,7 +440,7 @@ Public Class TalriNixTests
                                                                   import.txtMachineFile.Text = existing
                                                                   Assert.Equal("CUT 1000", import.txtMachineName.Text)
                                                                   import.btnImport.PerformClick()
-                                                                  Assert.True(TalriNixSetup.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.No) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                                  Assert.True(SetupFixture.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.No) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
                                                                   import.btnCancel.PerformClick()
                                                               End Sub)
                     main.btnAddMachines.PerformClick()
@@ -547,16 +547,6 @@ Friend Module TalriNixSetup
             Thread.Sleep(20)
         End While
     End Sub
-
-    Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 20000) As Boolean
-        Dim watch As Stopwatch = Stopwatch.StartNew()
-        While Not condition()
-            If watch.ElapsedMilliseconds > milliseconds Then Return False
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-        Return True
-    End Function
 
     ''' <summary>The window's lists load in the background once it is shown; the busy picture goes away after.</summary>
     Sub WaitLoaded(ByVal main As TalvevioExpertMain)
