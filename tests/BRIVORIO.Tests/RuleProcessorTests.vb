@@ -181,6 +181,27 @@ Public Class RuleProcessorTests
         Assert.Superset(New HashSet(Of String) From {"ESPRIT Constants", "VB Modules", "Shop", "Mine"}, New HashSet(Of String)(classes))
     End Sub
 
+    <Fact>
+    Public Sub ExpressionEditorOpensOnTheInstallTheBuildMakes()
+        ' The install folder is bin/, as the host stand-in registers it; the user's folders are
+        ' those 042's setup makes.
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        SetupFixture.Run("/resetdefaults")
+        Dim classes As New List(Of String)
+        Using d As New Dialogs(DialogResult.OK,
+            Sub(window)
+                Dim editor As frmExpressionEditor = TryCast(window, frmExpressionEditor)
+                If editor Is Nothing Then Return
+                classes.AddRange(editor.TreeViewClasses.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                editor.ButtonCancel.PerformClick()
+            End Sub)
+            Assert.Equal("", New ExpressionBuilder().EditExpression("Feature.Through"))
+            ' No "path that is not on the disk": the install's rule folders are there, empty.
+            Assert.Empty(d.Shown)
+        End Using
+        Assert.Contains("VB Modules", classes)
+    End Sub
+
     ''' <summary>A feature chain of the document with the given draft angle.</summary>
     Private Function Chain(ByVal draftAngle As Double) As HostFeatureChain
         Dim c As HostFeatureChain = CType(App.Document.FeatureChains.Add(App.Document.Points.Add(0, 0, 0)), HostFeatureChain)
