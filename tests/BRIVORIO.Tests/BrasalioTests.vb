@@ -461,6 +461,27 @@ Public Class BrasalioTests
         Assert.Equal(New Integer() {3, 4}, p.Enums(3011))
     End Sub
 
+    <Fact>
+    Public Sub DraftRecognitionChainsLooseSegmentsAndArcs()
+        Dim doc = NewDocument()
+        ' A die outline of segments and a corner arc, two segments drawn the other way, and a hole
+        ' of two half arcs, loose in the group: the host chains them.
+        doc.HostGroup.Add(New Object() {
+            doc.Segments.Add(doc.GetPoint(0, 0, 0), doc.GetPoint(50, 0, 0)),
+            doc.Arcs.Add(doc.GetPoint(50, 10, 0), 10.0, 1.5 * Math.PI, 2 * Math.PI),
+            doc.Segments.Add(doc.GetPoint(60, 40, 0), doc.GetPoint(60, 10, 0)),
+            doc.Segments.Add(doc.GetPoint(60, 40, 0), doc.GetPoint(0, 40, 0)),
+            doc.Segments.Add(doc.GetPoint(0, 0, 0), doc.GetPoint(0, 40, 0)),
+            doc.Arcs.Add(doc.GetPoint(30, 20, 0), 5.0, 0, Math.PI),
+            doc.Arcs.Add(doc.GetPoint(30, 20, 0), 5.0, Math.PI, 2 * Math.PI)}, Nothing)
+        Dim p As New Page(doc, 500, 3011, 1, 3005, 0, 3006, 0, 3018, 0, 3023, 1.0, 3024, 1.0, 3028, 0, 2933, 0.0, 2934, 0.0, 3026, 0)
+        p.Provider.DoDefaults()
+        Assert.Empty(Boxes.Shown)
+        ' Two closed chains, one a hole: die, punch and threading. The chains were only counted.
+        Assert.Equal(New Integer() {1, 2, 5}, p.Enums(3011))
+        Assert.Equal(0, doc.FeatureChains.Count)
+    End Sub
+
 #End Region
 
 #Region "J025.9 Run operation rebuild hooks"

@@ -348,7 +348,7 @@ namespace CamHost
         public Point LeadInPoint { get; set; }
         public Point LeadOutPoint { get; set; }
 
-        // Closed when the last element ends where the first begins.
+        // Closed when the last element ends where the first begins (within the document's tolerance).
         public override bool IsClosed
         {
             get
@@ -357,7 +357,7 @@ namespace CamHost
                     return false;
                 var a = EndOf(Elements[0], false);
                 var b = EndOf(Elements[Elements.Count - 1], true);
-                return a != null && b != null && Math.Abs(a.X - b.X) < 1e-6 && Math.Abs(a.Y - b.Y) < 1e-6 && Math.Abs(a.Z - b.Z) < 1e-6;
+                return a != null && b != null && Math.Abs(a.X - b.X) <= HostDocument.Tolerance && Math.Abs(a.Y - b.Y) <= HostDocument.Tolerance && Math.Abs(a.Z - b.Z) <= HostDocument.Tolerance;
             }
             set { }
         }
