@@ -180,13 +180,27 @@ namespace ValvaFen
             Write(list, FileName);
         }
 
-        // The technology editor: the add-in that handles OnEdit edits; it answers its result code.
+        // The technology editor: the add-in that takes the edit over in OnEdit answers its result
+        // code; otherwise the host's own technology page edits it (1 for OK, 0 for Cancel).
         public int Edit(object Technology, int hWnd, espTechEditType TechEditType)
         {
             bool handled = false;
             int result = 0;
             FireOnEdit(Technology, TechEditType, ref handled, ref result);
-            return result;
+            return handled ? result : EditOnPage(Technology as ITechnology, hWnd);
+        }
+
+        // The page edits a copy, which OK copies back (without events: the page's own edits are
+        // the changes, not the copy).
+        private static int EditOnPage(ITechnology technology, int hWnd)
+        {
+            if (technology == null)
+                return 0;
+            var copy = technology.Duplicate();
+            if (!CamHost.HostPages.Show(System.Windows.Forms.Control.FromHandle(new IntPtr(hWnd)), "Technology", copy))
+                return 0;
+            copy.CopyTo(technology, false);
+            return 1;
         }
 
         public void FireOnEdit(object Technology, espTechEditType TechEditType, ref bool Override, ref int ResultCode)

@@ -312,6 +312,44 @@ Public Class CYBERIOManagerToolsTests
         Assert.Equal("20", ParameterValue(group(0), 103))
     End Sub
 
+    ''' <summary>
+    ''' Edit technology opens the host's technology page on the tool; a value typed there and OK make
+    ''' the tool edited, and its save is refused by the licence.
+    ''' </summary>
+    <Fact>
+    Public Sub EditTechnologyShowsTheHostsPageAndOKEditsTheTool()
+        Dim group As Guid() = KBMDALTests.SeedMillTool("T-EDIT-" & m_Suffix, 10, "Edit " & m_Suffix)
+        KBMDALTests.SeedMillTool("T-EDIT2-" & m_Suffix, 10, "Edit " & m_Suffix & " 2")
+        Dim page As String = Nothing
+        Dim shown As List(Of String) = Nothing
+        Using driver As New WindowDriver()
+            driver.Answer = DialogResult.OK
+            driver.OnWindow("frmCuttingTools", Sub(f)
+                                                    Dim w As frmCuttingTools = CType(f, frmCuttingTools)
+                                                    SelectGroup(w.ComboBoxToolGroups, group(1))
+                                                    SelectRow(w.CustomUltraGridTools.Grid, "T-EDIT-" & m_Suffix)
+                                                    w.MenuItemStepsEdit.PerformClick()
+                                                    shown = ToolIdsShown(w.CustomUltraGridTools.Grid)
+                                                    w.Close()
+                                                End Sub)
+            driver.OnWindow("Form", Sub(f)
+                                        page = f.Text
+                                        Dim grid As DataGridView = f.Controls.OfType(Of SplitContainer)().Single().Panel2.Controls.OfType(Of DataGridView)().Single()
+                                        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells(0).Value) = 498).Cells(2)
+                                        grid.BeginEdit(True)
+                                        grid.EditingControl.Text = "T-EDITED-" & m_Suffix
+                                        grid.EndEdit()
+                                        CType(f.AcceptButton, Button).PerformClick()
+                                    End Sub)
+            Call New UIManager().ShowCuttingToolManager()
+            driver.Check()
+            Assert.Contains(driver.Messages, Function(m) m.Contains(Globals.Strings("String60")))
+        End Using
+        Assert.Equal("Technology", page)
+        Assert.Equal(New String() {"T-EDITED-" & m_Suffix}, shown.ToArray())
+        Assert.Equal("T-EDIT-" & m_Suffix, ParameterValue(group(0), 498))
+    End Sub
+
 #End Region
 
 #Region "J012.4 tools to the document"

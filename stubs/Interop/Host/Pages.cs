@@ -1,6 +1,7 @@
-// Part of the CAM host stand-in: the host's editing pages that add-ins open through the document's
-// GUI (technology, tool, machine setup). The host's own pages are not rebuilt: a plain page lists
-// the object's properties, and a technology's parameters as a table of CL code, name and value.
+// Stand-in for the CAM host's editing pages that add-ins open through the document's GUI
+// (technology, tool, machine setup) and the technology utility's Edit. The host's own pages are
+// not rebuilt: a plain page lists the object's properties, and a technology's parameters as a
+// table of CL code, name and value.
 using System;
 using System.Drawing;
 using System.Globalization;
@@ -8,7 +9,7 @@ using System.Windows.Forms;
 
 namespace CamHost
 {
-    internal static class HostPages
+    public static class HostPages
     {
         public static void Watch(HostDocument d, IWin32Window owner)
         {
@@ -16,7 +17,7 @@ namespace CamHost
         }
 
         // True for OK.
-        private static bool Show(IWin32Window owner, string what, object item)
+        internal static bool Show(IWin32Window owner, string what, object item)
         {
             using (var page = new Form { Text = what, Size = new Size(460, 520), StartPosition = FormStartPosition.CenterParent, MinimizeBox = false, ShowInTaskbar = false })
             {
