@@ -478,7 +478,6 @@ Public Class CYBERIOManagerP03Tests
 
     ''' <summary>A neutral default technology group with one contour step, written by DataSet.</summary>
     Private Function SeedDefaultGroup() As Guid
-        KBMDALTests.EnsureCuttingCycle(CInt(EspritConstants.espTechnologyType.espTechMillContour1), "Contour", 6)
         Dim ds As New DataSets.DefaultTechnology.dsDefaultTech()
         ds.FillAll(True)
         Dim group As DataSets.DefaultTechnology.dsDefaultTech.tblDefaultTechRow = ds.tblDefaultTech.AddtblDefaultTechRow(Guid.NewGuid(), ds.tblESPUnit.FindByID(CInt(Database.DataBaseConstants.SysUnit.Neutral)), "", "Defaults " & m_Suffix)

@@ -6,7 +6,7 @@ Imports BRIVORIO.KBMDAL
 ''' <summary>
 ''' The knowledge base that the tests of the parts on 010 share: the SQL Server stand-in that
 ''' .ci/test starts (its port in KB_SQL_PORT) holds database CYBERIO, made once per test run from
-''' 012's schema script, and 010 is pointed at it through the registry value it reads
+''' 012's schema script and the constants of 012's data file, and 010 is pointed at it through the registry value it reads
 ''' (CYBERIODefaults.CurrentServer). Call Ensure first in each test class that reaches the database.
 ''' </summary>
 Friend Module KnowledgeBase
@@ -51,6 +51,11 @@ Friend Module KnowledgeBase
             If Not Database.DataConnection.IsValidConnection() Then
                 Throw New InvalidOperationException("010 cannot connect to the knowledge base on " & name & ".")
             End If
+            ' Then, as the setup does after the script, the constants of the data file it imports
+            ' (the host's cutting cycles).
+            Using import As New DataSets.ImportExport.Import() With {.ProcessConstantsData = True}
+                import.ImportData(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CYBERIOData", "CYBERIOUpdate", "Data", "CYBERIO.cyberio_bak"), True)
+            End Using
             m_Server = name
         End SyncLock
     End Sub

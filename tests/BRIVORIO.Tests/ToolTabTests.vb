@@ -441,7 +441,6 @@ Public Class ToolTabTests
             m_PreviousDefaults = ValvaFen.TechnologyUtilityClass.DefaultsFolder
             ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_Defaults
         End If
-        KBMDALTests.EnsureCuttingCycle(type, "Mill tool", 102)
         Dim ds As New BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools()
         ds.FillAll(True)
         Dim row As BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools.tblCuttingToolRow = ds.tblCuttingTool.AddtblCuttingToolRow(Guid.NewGuid(), ds.tblESPCuttingCycle.FindById(type))
@@ -517,7 +516,6 @@ Public Class ToolTabTests
     <Fact>
     Public Sub SavingUpdatingAndDeletingInTheKnowledgeBaseStayBehindItsLicence()
         SeedMillTool("KB-GROUP", "", 1)
-        KBMDALTests.EnsureCuttingCycle(EspritConstants.espTechnologyType.espToolLatheTopNotch, "Top notch threading tool", 103)
         SelectTools("TH60")
         Click(Grid.mnuSaveToCYBERIO, onWindow:=Sub(f) If f.GetType().Name = "frmAddToolsToGroup" Then Press(f, "OK"))
         Assert.Equal(0, KnowledgeBase.Query("SELECT * FROM tblCuttingToolParameter WHERE fldCLFileCode_tblCuttingToolParameter = 498 AND fldValue_tblCuttingToolParameter = 'TH60'").Rows.Count)
