@@ -270,7 +270,7 @@ Partial Public Class frmMain
             Case "SelectPageDown"
                 If d Is Nothing = False Then d.SelectPageDown()
             Case "SelectPageUp"
-                If d Is Nothing = False Then d.SelectPageDown()
+                If d Is Nothing = False Then d.SelectPageUp()
             Case "SelectRight"
                 If d Is Nothing = False Then d.SelectRight()
             Case "SelectToDocumentEnd"

@@ -265,6 +265,9 @@ Public Class NCEditTests
         SelectText(doc, 9, 0)
         NCEditApp.Click("SelectUp")
         Assert.Equal("10 G01" & vbLf & "N", doc.SelectedText)
+        SelectText(doc, 18, 0)
+        NCEditApp.Click("SelectPageUp")
+        Assert.Equal("0 G01" & vbLf & "N20 G02" & vbLf & "N3", doc.SelectedText)
         NCEditApp.Click("SelectAll")
         Assert.Equal(Text(doc), doc.SelectedText)
     End Sub
