@@ -20,7 +20,7 @@ Public Class CadFace
     End Sub
 
     Public Sub New(ByVal Name As String, ByVal Caption As String, ByVal Value As String)
-        Me.New(Name, Caption, Value, "", "", 0, "")
+        Me.New("", Name, Caption, Value, "", 0, "")
     End Sub
 
     Public Sub New(ByVal ID As String, ByVal Name As String, ByVal Caption As String, ByVal Value As String)

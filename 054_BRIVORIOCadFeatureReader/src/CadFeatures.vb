@@ -47,7 +47,7 @@ Public Class CadFeatures
     End Function
 
     Public Function Add(ByVal Name As String, ByVal Caption As String, ByVal Value As String) As CadFeature
-        Return Add(Name, Caption, Value, "", "", 0)
+        Return Add("", Name, Caption, Value, "", 0)
     End Function
 
     Public Function Add(ByVal ID As String, ByVal Name As String, ByVal Caption As String, ByVal Value As String) As CadFeature

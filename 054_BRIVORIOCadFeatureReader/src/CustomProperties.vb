@@ -43,7 +43,7 @@ Public Class CustomProperties
     End Function
 
     Public Function Add(ByVal Name As String, ByVal Caption As String, ByVal Value As String) As CustomProperty
-        Return Add(Name, Caption, Value, "", "", 0)
+        Return Add("", Name, Caption, Value, "", 0)
     End Function
 
     Public Function Add(ByVal ID As String, ByVal Name As String, ByVal Caption As String, ByVal Value As String) As CustomProperty

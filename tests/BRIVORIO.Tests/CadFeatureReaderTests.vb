@@ -11,6 +11,8 @@ Public Class CadFeatureReaderTests
         Dim hole As CadFeature = project.CadFeatures.Add("1", "Hole", "Hole 1", "10", "HOLE", 255)
         hole.CadFeatures.Add("2", "Chamfer", "Chamfer", "0.5", "CHAMFER", 0)
         project.CadFeatures.Add("3", "Pocket", "Pocket", "", "POCKET", 0)
+        project.CadProperties.Add("Material", "Steel", "S235")
+        hole.CadFaces.Add("Bottom", "Hole bottom", "Plane")
 
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".cad")
         Try
@@ -20,6 +22,9 @@ Public Class CadFeatureReaderTests
             Assert.Equal("Hole 1", back.CadFeatures(0).Caption)
             Assert.Equal("Chamfer", back.CadFeatures(0).CadFeatures(0).Name)
             Assert.Same(back.CadFeatures(0).CadFeatures, back.CadFeatures(0).CadFeatures(0).Parent)
+            Dim material As CustomProperty = back.CadProperties("Material")
+            Assert.Equal({"", "Steel", "S235"}, {material.ID, material.Caption, material.Value})
+            Assert.Equal("Plane", back.CadFeatures(0).CadFaces("Bottom").Value)
         Finally
             IO.File.Delete(file)
         End Try
