@@ -135,6 +135,27 @@ Public Class NCCodeOutputTests
     End Sub
 
     <Fact>
+    Public Sub BrowsingAPostOfANameInThePostFolderAsksBeforeOverwritingIt()
+        File.WriteAllText(Path.Combine(Posts, "Mill3x.pst"), "old")
+        Dim boxes As New List(Of String)
+        ShowList(DialogResult.Yes, Sub(f)
+                                       SelectRows(f, 0)
+                                       f.btnEdit.PerformClick()
+                                   End Sub,
+            Sub(e)
+                Using d As New Dialogs(DialogResult.Yes, Sub(w) NCEditApp.AnswerFileDialog(w, Sample("posts/Mill3x.pst")))
+                    e.btnBrowsePosts.PerformClick()
+                    boxes.AddRange(d.Shown)
+                End Using
+                e.btnCancel.PerformClick()
+            End Sub, boxes)
+
+        ' Both the list's and the browse's dialog answerers may see the one question.
+        Assert.Equal("NCCode Output|A post processor file of the same name is already in the post folder." & vbLf & "Do you want to overwrite it with the file you chose?", Assert.Single(boxes.Distinct()))
+        Assert.Equal(File.ReadAllText(Sample("posts/Mill3x.pst")), File.ReadAllText(Path.Combine(Posts, "Mill3x.pst")))
+    End Sub
+
+    <Fact>
     Public Sub MergeJoinsThePostsAndTheSplitViewShowsTheFileOfEachPost()
         Dim split As String() = Nothing
         ShowList(DialogResult.OK, Sub(f)

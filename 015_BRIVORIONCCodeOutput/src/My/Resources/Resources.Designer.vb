@@ -245,7 +245,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to NCCode file is empty.
+        '''  Looks up a localized string similar to NCCode Output.
         '''</summary>
         Friend ReadOnly Property NcCodeOutputMessage() As String
             Get
@@ -308,8 +308,8 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Another NCCodeOutput is using the same PostFiles as the one you are editing. 
-        '''Do you want to edit the common PostFiles instead of the selected NCCodeOutput.
+        '''  Looks up a localized string similar to A post processor file of the same name is already in the post folder.
+        '''Do you want to overwrite it with the file you chose?.
         '''</summary>
         Friend ReadOnly Property PostProcessorFileOverwrite() As String
             Get
