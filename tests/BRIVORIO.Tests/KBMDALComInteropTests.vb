@@ -56,6 +56,11 @@ Public Class KBMDALComInteropTests
 
     <Fact>
     Public Sub SystemInfoGivesTheTempFolderAndWhetherItIsWritable()
+        ' Without the Temp variable (Linux sets none) the system's temp folder stands in; the owner
+        ' is read without the Windows-only WOW64 query.
+        Environment.SetEnvironmentVariable("Temp", Nothing)
+        Assert.Equal(IO.Path.GetTempPath().TrimEnd(IO.Path.DirectorySeparatorChar), IxriRia.SystemInfo.TempPath)
+        Assert.Equal("", IxriRia.SystemInfo.RegisteredOwner)
         ' The part reads the Temp variable that Windows sets for every process.
         Dim temp As String = IO.Path.Combine(IO.Path.GetTempPath(), "kb-temp-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(temp)

@@ -52,7 +52,8 @@ Public Class Registry
                 m_IsFirst = False
 
                 Dim p As Process = Process.GetCurrentProcess
-                If Not (IsWow64Process(p.Handle, m_IsWow64)) Then
+                ' WOW64 is a Windows layer; elsewhere (Mono on Linux) kernel32 has no such entry.
+                If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Not (IsWow64Process(p.Handle, m_IsWow64)) Then
                     MessageBox.Show("Failed to Run IsWow64Process API call", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     m_IsWow64 = False
                 End If

@@ -10,7 +10,7 @@ Public Class SystemInfo
 
     Public Shared ReadOnly Property TempPath() As String
         Get
-            TempPath = Environment.GetEnvironmentVariable("Temp").ToString
+            TempPath = If(Environment.GetEnvironmentVariable("Temp"), IO.Path.GetTempPath().TrimEnd(IO.Path.DirectorySeparatorChar))
         End Get
     End Property
 
