@@ -571,6 +571,10 @@ Public Class NCEditTests
         NCEditApp.Click("Exit")
         Assert.True(File.Exists(Utilities.GetCommandDefaultsFile()))
         Assert.True(File.Exists(Utilities.GetTreeDefaultsFile()))
+        NCEditApp.Start()
+        NCEditApp.OpenMenu("Toolbars")
+        Assert.True(NCEditApp.Main.UltraToolbarsManager1.LockToolbars)
+        Assert.True(CType(NCEditApp.Main.UltraToolbarsManager1.Tools("LockToolbars"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked)
     End Sub
 
 #Region "Oversized file (J046.1)"

@@ -513,7 +513,7 @@ namespace Infragistics.Win.UltraWinToolbars
             }
         }
 
-        // ---- saved layout (toolbar visibility and place, state of state buttons) ----
+        // ---- saved layout (toolbar visibility and place, state of state buttons, LockToolbars) ----
 
         public void SaveAsBinary(string fileName, bool saveUserCustomizations)
         {
@@ -532,6 +532,7 @@ namespace Infragistics.Win.UltraWinToolbars
             var states = tools.List.OfType<StateButtonTool>().ToList();
             w.Write(states.Count);
             foreach (var s in states) { w.Write(s.Key); w.Write(s.Checked); }
+            w.Write(LockToolbars);
             w.Flush();
         }
 
@@ -559,6 +560,8 @@ namespace Infragistics.Win.UltraWinToolbars
                     var s = tools.Find(key) as StateButtonTool;
                     if (s != null) s.Checked = c;
                 }
+                // A layout saved before the lock state was kept ends here.
+                if (stream.Position < stream.Length) LockToolbars = r.ReadBoolean();
             }
             finally { updateLevel--; }
             if (built) Build();
