@@ -572,9 +572,21 @@ Public Class NCEditTests
         Assert.True(File.Exists(Utilities.GetCommandDefaultsFile()))
         Assert.True(File.Exists(Utilities.GetTreeDefaultsFile()))
         NCEditApp.Start()
-        NCEditApp.OpenMenu("Toolbars")
+        ' After the restart View > Toolbars, opened from the menu bar, shows Lock toolbars checked.
+        Dim item As Func(Of ToolStripItemCollection, String, ToolStripDropDownItem) =
+            Function(items, key) items.OfType(Of ToolStripDropDownItem)().First(Function(i) CType(i.Tag, Infragistics.Win.UltraWinToolbars.ToolBase).Key = key)
+        Dim locked As Boolean
+        NCEditApp.OnUi(Sub()
+                           Dim view As ToolStripDropDownItem = item(NCEditApp.Main.MainMenuStrip.Items, "ViewPopUpMenu")
+                           view.ShowDropDown()
+                           Dim bars As ToolStripDropDownItem = item(view.DropDownItems, "Toolbars")
+                           bars.ShowDropDown()
+                           Application.DoEvents()
+                           locked = CType(item(bars.DropDownItems, "LockToolbars"), ToolStripMenuItem).Checked
+                           view.HideDropDown()
+                       End Sub)
+        Assert.True(locked)
         Assert.True(NCEditApp.Main.UltraToolbarsManager1.LockToolbars)
-        Assert.True(CType(NCEditApp.Main.UltraToolbarsManager1.Tools("LockToolbars"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked)
     End Sub
 
 #Region "Oversized file (J046.1)"

@@ -623,7 +623,11 @@ namespace Infragistics.Win.UltraWinToolbars
             var h = BeforeToolDropdown;
             if (h == null) return true;
             var e = new BeforeToolDropdownEventArgs(tool);
-            h(this, e);
+            // A handler that changes the tools (046 refills its toolbar list) rebuilds no menu while
+            // one is open: it changes popups, and a popup is filled from its tools as it opens.
+            bool pending = rebuildPending;
+            updateLevel++;
+            try { h(this, e); } finally { updateLevel--; rebuildPending = pending; }
             return !e.Cancel;
         }
 
