@@ -171,6 +171,7 @@ Public Class CYBERIOManagerCoreTests
                                                           statusShown = sm.ToolStripStatusLabel2.Text
                                                           sm.CheckBoxSecurityEnabled.Checked = True
                                                           sm.MenuItemAddUser.PerformClick()
+                                                          sm.RefreshDataToolStripMenuItem.PerformClick()
                                                           sm.Close()
                                                       End Sub)
                 Using ui As New UIManager()
@@ -179,6 +180,8 @@ Public Class CYBERIOManagerCoreTests
                 driver.Check()
                 Assert.Contains(R.String148, driver.Messages)
                 Assert.Contains(R.String140, driver.Messages)
+                ' Refresh asks first, with the text it shares with the tool delete prompt.
+                Assert.Contains("This cannot be undone." & vbCrLf & vbCrLf & "Do you want to continue?", driver.Messages)
             End Using
             Assert.Equal(R.String145, statusShown)
             Assert.True(Database.SecurityUtilities.GetSecurityStatus())
