@@ -663,6 +663,29 @@ Public Class CYBERIOManagerP03Tests
     End Sub
 
     <Fact>
+    Public Sub ShowAllWithAFeatureKindListsTheFeatureTypesOfThatKindOfEveryPartType()
+        Dim p As SeededPart = SeedPart()
+        Dim chains As List(Of String) = Nothing
+        Dim points As List(Of String) = Nothing
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmProcessTechnology", Sub(f)
+                                                        Dim w As frmProcessTechnology = CType(f, frmProcessTechnology)
+                                                        w.ToolStripMenuItemUnitNeutral.PerformClick()
+                                                        w.ToolStripMenuItemShowAll.PerformClick()
+                                                        w.ToolStripMenuItemFeatureTypeChainFeature.PerformClick()
+                                                        chains = w.PartsFeatures1.MultiSelectTreeView1.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+                                                        w.ToolStripMenuItemFeatureTypePtopFeature.PerformClick()
+                                                        points = w.PartsFeatures1.MultiSelectTreeView1.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowPartFeatureProcessesManager()
+            driver.Check()
+        End Using
+        Assert.Contains("Bore " & m_Suffix, chains)
+        Assert.DoesNotContain("Bore " & m_Suffix, points)
+    End Sub
+
+    <Fact>
     Public Sub ProcessesOfTheFeatureCaseOfTheChosenValuesAreListed()
         Dim p As SeededPart = SeedPart()
         Dim processes As New List(Of String)

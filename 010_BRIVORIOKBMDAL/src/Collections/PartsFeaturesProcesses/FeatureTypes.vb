@@ -55,7 +55,7 @@ Namespace Collections.PartsFeaturesProcesses
 
          ReDim paramArr(0)
          paramArr(0) = New SqlClient.SqlParameter("@EspFeatureType", espFeatureType)
-         rows = DataBaseUtilities.ExecuteSql(SQLProcedures.FeatureType.GetByPartType_EspfeatureType, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, paramArr)
+         rows = DataBaseUtilities.ExecuteSql(SQLProcedures.FeatureType.GetByEspFeatureType, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, paramArr)
          FillFromTable(rows)
       End Sub
 
