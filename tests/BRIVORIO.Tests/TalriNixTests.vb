@@ -301,7 +301,7 @@ Public Class TalriNixTests
         ' Deleting takes the machine's whole tree; the master's machines stay.
         Assert.Equal({"CUT 1000", "VERTEX 2/3"}, TalriNixSetup.Rows(database, "SELECT Description FROM Machines ORDER BY Description"))
         Dim master As String = Path.Combine(Path.GetDirectoryName(GetType(DalvoViaDBManager).Assembly.Location), "Data/Technology/DalvoVia/CYBERIO/DalvoVia-EDM.mdb")
-        For Each table As String In {"Workpiece", "Wires", "PieceHeight", "CutSettings", "Cuts"}
+        For Each table As String In {"Workpiece", "Wires", "PieceHeight", "TaperAngle", "CutSettings", "Cuts"}
             Assert.Equal(TalriNixSetup.Rows(master, "SELECT COUNT(*) FROM " & table), TalriNixSetup.Rows(database, "SELECT COUNT(*) FROM " & table))
         Next
         Assert.False(File.Exists(Path.Combine(Users, "tempTalvevioCompacted.mdb")))

@@ -612,6 +612,7 @@ Public Class DatabaseTools
         retList.Add(nozzleTypeData)
         retList.Add(sandBlastData)
         retList.Add(variocutData)
+        retList.Add(taperAngleData)
         retList.Add(technologyPriorityData)
         retList.Add(toleranceData)
         retList.Add(pieceData)
