@@ -1,6 +1,6 @@
 ''' <summary>
-''' Opens the expression editor on an expression and gives back the edited expression, or an empty
-''' string when the editor is cancelled (the callers keep their expression then).
+''' Opens the expression editor on an expression and gives back the edited expression, or the
+''' expression as it was given when the editor is cancelled.
 ''' </summary>
 Public Class ExpressionBuilder
 
@@ -15,7 +15,7 @@ Public Class ExpressionBuilder
                 Return Editor.Expression
             End If
         End Using
-        Return ""
+        Return Expression
     End Function
 
 End Class

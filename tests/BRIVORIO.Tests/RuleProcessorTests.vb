@@ -154,7 +154,7 @@ Public Class RuleProcessorTests
     End Sub
 
     <Fact>
-    Public Sub ExpressionEditorGivesBackTheEditedExpressionOrNothingOnCancel()
+    Public Sub ExpressionEditorGivesBackTheEditedExpressionOrTheGivenOneOnCancel()
         WriteRuleLibrary()
         Dim classes As New List(Of String)
         Dim cancel As Boolean = False
@@ -176,7 +176,8 @@ Public Class RuleProcessorTests
             Assert.Equal("IsSteep(Feature.DraftAngle) And Feature.Through", New ExpressionBuilder().EditExpression("Feature.Through"))
             Assert.Equal(New String() {"Expression Builder|The expression is longer than 250 characters."}, d.Shown.ToArray())
             cancel = True
-            Assert.Equal("", New ExpressionBuilder().EditExpression("Feature.Through", Nothing))
+            ' Cancel leaves the expression as it was, also for 010's rule editor, which stores what it gets.
+            Assert.Equal("Feature.Through", New ExpressionBuilder().EditExpression("Feature.Through", Nothing))
         End Using
         Assert.Superset(New HashSet(Of String) From {"ESPRIT Constants", "VB Modules", "Shop", "Mine"}, New HashSet(Of String)(classes))
     End Sub
