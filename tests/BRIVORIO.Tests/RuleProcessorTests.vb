@@ -196,7 +196,7 @@ Public Class RuleProcessorTests
                 classes.AddRange(editor.TreeViewClasses.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
                 editor.ButtonCancel.PerformClick()
             End Sub)
-            Assert.Equal("", New ExpressionBuilder().EditExpression("Feature.Through"))
+            Assert.Equal("Feature.Through", New ExpressionBuilder().EditExpression("Feature.Through"))
             ' No "path that is not on the disk": the install's rule folders are there, empty.
             Assert.Empty(d.Shown)
         End Using
