@@ -253,13 +253,38 @@ Public Class TechEditorTests
             ' The mill tools only: the turning tool does not suit a drilling operation.
             Assert.Equal({"DR6", "EM10"}, combo.Items.Cast(Of ParameterToolItem)().Select(Function(i) i.ToolId).OrderBy(Function(t) t).ToArray())
             Assert.Equal("DR6", combo.Text)
-            Dim popup = EditorHost.Member(Of ParameterToolToolStripHost)(combo, "m_PopupControlHost")
-            popup.RefreshTools(combo.Text)
-            Dim tree = CType(popup.Control, ParameterToolViewer).UltraTree1
-            Dim em10 = tree.Nodes.Cast(Of Infragistics.Win.UltraWinTree.UltraTreeNode)().Single(Function(n) n.Text = "EM10")
-            em10.Selected = True
+            ' The user presses the box: the tool tree drops down; its Turrets button shows it by turret and station.
+            Dim press = Message.Create(combo.Handle, &H201, IntPtr.Zero, IntPtr.Zero)
+            GetType(ParameterToolComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {press})
+            Application.DoEvents()
+            Dim dropDown = EditorHost.Member(Of ToolStripDropDown)(combo, "m_DropDown")
+            Dim viewer = CType(EditorHost.Member(Of ParameterToolToolStripHost)(combo, "m_PopupControlHost").Control, ParameterToolViewer)
+            Assert.True(dropDown.Visible)
+            Assert.True(dropDown.ClientRectangle.Contains(viewer.Bounds), viewer.Bounds.ToString() & " lies outside the drop-down's " & dropDown.ClientRectangle.ToString())
+            viewer.ToolStripDropDownButtonViewTurretsStations.PerformClick()
+            Dim tree = viewer.UltraTree1
+            Dim em10 = tree.GetNodeByKey("1").Nodes("1-1").Nodes.Cast(Of Infragistics.Win.UltraWinTree.UltraTreeNode)().Single()
+            Assert.Equal("EM10", em10.Text)
+            em10.EnsureVisible()
+            Dim spot = New Drawing.Point(em10.Bounds.X + 4, em10.Bounds.Y + em10.Bounds.Height \ 2)
+            Assert.True(tree.ClientRectangle.Contains(spot))
+            ' A click on it picks it and closes the drop-down.
+            For Each name In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New MouseEventArgs(MouseButtons.Left, 1, spot.X, spot.Y, 0)})
+            Next
             Assert.Equal("EM10", tech("498").Value)
             Assert.Equal("EM10", combo.Text)
+            Assert.False(dropDown.Visible)
+            ' Again, in the plain list and by the keys: the drop-down leaves the arrows to the tree,
+            ' which picks DR6 below EM10.
+            GetType(ParameterToolComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {press})
+            Application.DoEvents()
+            viewer.ToolStripDropDownButtonViewStandard.PerformClick()
+            Assert.Equal("EM10", tree.ActiveNode.Text)
+            Dim down = Message.Create(dropDown.Handle, &H100, New IntPtr(Keys.Down), IntPtr.Zero)
+            Assert.NotEqual(PreProcessControlState.MessageProcessed, dropDown.PreProcessControlMessage(down))
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New KeyEventArgs(Keys.Down)})
+            Assert.Equal("DR6", tech("498").Value)
         End Using
     End Sub
 

@@ -148,6 +148,10 @@ Namespace TechControls
         Private Sub SetPopUp()
             m_DropDown = New ToolStripDropDown()
             m_PopupControlHost = New ParameterToolToolStripHost(m_Techhandler, m_ParameterToolItems)
+            ' The viewer scales itself to the font it inherits (AutoScaleMode Font) once the drop-down
+            ' shows it; in the drop-down's own larger font it outgrows the size its host and the
+            ' drop-down took from it (Mono's host does not follow its control), so it keeps its font.
+            m_DropDown.Font = m_PopupControlHost.Control.Font
 
             AddHandler m_PopupControlHost.KeyDown, AddressOf OnPopupKeyDown
             AddHandler m_PopupControlHost.ParameterToolSelect, AddressOf OnParameterToolitemClick
@@ -237,6 +241,14 @@ Namespace TechControls
                 End If
             Next
 
+        End Sub
+
+        ''' <summary>
+        ''' Mono's shown drop-down takes each key before the focused control and moves between its
+        ''' own items with them; the keys but Escape are left to the tool tree that has the focus.
+        ''' </summary>
+        Private Sub m_DropDown_PreviewKeyDown(ByVal sender As Object, ByVal e As PreviewKeyDownEventArgs) Handles m_DropDown.PreviewKeyDown
+            e.IsInputKey = e.KeyCode <> Keys.Escape AndAlso m_PopupControlHost.Control.ContainsFocus
         End Sub
 
         Private Sub OnPopupKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)

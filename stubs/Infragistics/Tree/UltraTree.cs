@@ -189,6 +189,15 @@ namespace Infragistics.Win.UltraWinTree
             }
         }
 
+        // Mono's tree reports its moves by the keys as Unknown, not ByKeyboard.
+        private bool inKeyDown;
+
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            inKeyDown = true;
+            try { base.OnKeyDown(e); } finally { inKeyDown = false; }
+        }
+
         protected override void OnAfterSelect(TreeViewEventArgs e)
         {
             base.OnAfterSelect(e);
@@ -196,7 +205,7 @@ namespace Infragistics.Win.UltraWinTree
             if (n == null) return;
             // Only the user's choice selects; a node made current by code (or by the tree getting
             // the focus) is only active.
-            bool byUser = e.Action == TreeViewAction.ByMouse || e.Action == TreeViewAction.ByKeyboard;
+            bool byUser = e.Action == TreeViewAction.ByMouse || e.Action == TreeViewAction.ByKeyboard || inKeyDown;
             bool additive = MultiSelect && (ModifierKeys & (Keys.Control | Keys.Shift)) != 0 && e.Action == TreeViewAction.ByMouse;
             if (byUser && !additive && !inSelect) { anchor = n; SetSelection(new[] { n }); }
             var h = AfterActivate;
