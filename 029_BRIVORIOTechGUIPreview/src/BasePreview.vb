@@ -62,7 +62,8 @@ Public MustInherit Class BasePreview
         If Not ISDoc() Then Exit Sub
         PlotGeo = Objs
         For Each Item In PlotGeo
-            Dim VA As VisualAttribute = New VisualAttributeClass()
+            ' Made through its interface, as the other parts make it: the coclass itself is COM's.
+            Dim VA As VisualAttribute = New VisualAttribute()
             VA.Object = Item
             VA.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black)
             VA.LineType = espLineType.espLinePlain

@@ -181,6 +181,7 @@ namespace CamHost
             d.HostOperations.OnReorder += ScheduleList;
             d.HostGroup.OnChanged += ScheduleList;
             d.OnRefresh += (t, hint) => ScheduleList();
+            d.HostVisualAttributes.Changed += ScheduleList;
             d.OnActiveSelectionSetChanged += () => Ui(() => ShowPrompt(d));
             // The list stands in for the document's graphics window.
             d.Windows = new HostWindows(list.Handle.ToInt32());
@@ -274,6 +275,10 @@ namespace CamHost
                     foreach (var x in solid.Entities)
                         Row("", HostSolidKinds.Name(x.Type), "", "of solid " + g.Key + ", tag " + x.Tag + Highlight(d, x), x).Selected = d.HostGroup.Contains(x);
             }
+            // What an add-in has the host draw that is no object of the document (a preview).
+            foreach (VisualAttribute a in d.HostVisualAttributes)
+                if (a.Object is IGraphicObject g && !d.HostGraphicsCollection.Contains(g))
+                    Row("", (g as HostGraphicObject)?.TypeName ?? g.GraphicObjectType.ToString(), Convert.ToString(g.GetType().GetProperty("Name")?.GetValue(g, null)), Describe(g) + " (drawn)", g);
             foreach (NCOutput o in d.MachineNCOutputs)
                 Row("", "NC output", "", o.ToString(), o);
             foreach (ValvaFen.ITechnology t in d.HostTools)
@@ -302,6 +307,7 @@ namespace CamHost
                 case HostCircle c: return "center " + P(c.CenterPoint) + " radius " + c.Radius;
                 case HostOperation o: return (o.Technology as ValvaFen.ITechnology)?.TechnologyType + " on " + (o.Feature == null ? "no feature" : o.Feature.Key);
                 case HostRuledFeature r when r.Inputs.Count > 0: return "cut " + r.CutSide + ", made from " + r.Inputs.Count + " objects";
+                case HostCurve c when c.Count > 0: return c.Count + " elements from " + P(c.Extremity(espExtremityType.espExtremityStart)) + " to " + P(c.Extremity(espExtremityType.espExtremityEnd));
                 case HostFeature f: return f.Count + " elements" + (f.Layer == null ? "" : ", layer " + f.Layer.Name);
                 case HostSurface s when s.Origin != null: return s.Origin;
                 case HostWorkCoordinate w: return "origin " + string.Format("({0}, {1}, {2})", w.HostPlane.X, w.HostPlane.Y, w.HostPlane.Z);

@@ -74,7 +74,8 @@ namespace EspritConstants
     public enum espCadFileStatus { espCadFileStatusUnchanged = 1 }
     public enum espCommands { espCmdCancel = 0, espCmdContourMove = 1, espCmdContourOnly = 2, espCmdDrawColorSelected = 3, espCmdImportAcisSatFile = 4, espCmdImportDXFFile = 5, espCmdImportIgesFile = 6, espCmdImportStlFile = 7, espCmdNCOptimization = 8, espCmdOperationAdd = 9, espCmdPolyline = 10, espCmdSelectLines = 11, espCmdSketchMode = 12, espCommandSelect = 13 }
     public enum espCoordinateSystem { espMachine = 0, espWorkCoordinate = 1 }
-    public enum espCurveFromSurfaceType { espSurfaceEdgeCurves = 0 }
+    // 613's curve type (CL 6707): 025's rules show the position inputs for 1, the type 611 passes too.
+    public enum espCurveFromSurfaceType { espSurfaceEdgeCurves = 1 }
     public enum espDigitizeType { espAnnotation = 12, espArc = 5, espChainFeature = 1004, espCircle = 3, espComGraphicObject = 18, espCurve = 9, espDigFeatureChain = 6, espDigFeatureConicDraft = 1001, espDigFeaturePTOP = 7, espDigFeatureSet = 11, espDigFreeFormFeature = 1003, espDigGroupFeature = 1005, espDigitizePoint = 1, espDigitizeSolidFace = 2002, espDigitizeSolidVertex = 2010, espDigRuledFeature = 1002, espDigSolid = 10, espDimension = 13, espDraftConicFeature = 1001, espFeatureChain = 6, espFeaturePtop = 7, espFeatureSet = 11, espFreeFormFeature = 1003, espGroupFeature = 1005, espHatch = 15, espLeader = 14, espLine = 2, espOperation = 8, espPoint = 1, espRuledFeature = 1002, espSegment = 4, espSolidEdge = 2005, espSolidFace = 2002, espSolidLoop = 2004, espSolidModel = 10, espSurface = 19, espVertex = 2010, espWorkCoordinate = 16, espBore = 0, espDigFeaturePolyCurve = 17, espDigitizeAll = 20, espDigitizeFeatureApex = 21, espDigitizeFeatureEnd = 22, espDigitizeImpliedFace = 23, espDigitizePoints = 24, espDigitizeSolids = 25, espDigitizeSurfaces = 26, espDigPromptOnObject = 27, espDVFace = 28, espGeometry = 29, espSolidBody = 30, espSpline = 31, espStlModel = 17, espWindow = 33 }
     public enum espExtremityType { espExtremityStart = 0, espExtremityEnd = 1, espExtremityFirst = 0, espExtremityLast = 1, espExtremityMiddle = 2, espStart = 0, espEnd = 1 }
     public enum espFeatureType { espIslandPocket = 0 }
@@ -99,7 +100,8 @@ namespace EspritConstants
     public enum espOptionFlag { espOptionFlag_CreateNewTools = 0, espOptionFlag_Turn = 1 }
     public enum espOptions { espOptionSaveAsCopy = 0 }
     public enum espOptionType { espSurfHidden = 0 }
-    public enum espParametricCuttingDirection { espCuttingU = 0, espCuttingV = 1, espParametricCutU = 0, espParametricCutV = 1 }
+    // The cutting directions 025's rules offer for 613's CL 6015: U 1, V 2.
+    public enum espParametricCuttingDirection { espCuttingU = 1, espCuttingV = 2, espParametricCutU = 1, espParametricCutV = 2 }
     public enum espPropertyType { espPropertyString = 8, espPropertyTypeString = 8, espPropString = 8, espString = 8 }
     public enum espRefreshType { espRefreshAll = 0, espRefreshPropertiesAllFeatures = 1 }
     public enum espSpindleOrientation { espXNegative = 0, espXPositive = 1, espYNegative = 2, espYPositive = 3 }
@@ -595,7 +597,8 @@ namespace EspritConstants
     public enum espEDMMoveType { espEDMMoveTypeFix, espEDMMoveTypeTangent, espEDMMoveTypeNormalTangent, espEDMMoveTypeTangentTangent, espEDMMoveTypeTapered, espEDMMoveTypeMeander, espEDMMoveTypeParafore, espEDMMoveTypeMeanderParafore }
     public enum espEdmContourStrategy1 { espEdmContourStrategy1Continuous, espEdmContourStrategy1PreserveBridge, espEdmContourStrategy1AutoRoute }
     public enum espEdm4ContourStrategy1 { espEdm4ContourStrategy1Continuous, espEdm4ContourStrategy1PreserveBridge, espEdm4ContourStrategy1AutoRoute }
-    public enum espCurveType { espCurveFaceShape, espCurveFaceShapeDrafty, espCurveFaceShapePlaneIntercept, espCurveFaceShapeShortestPath }
+    // 611's curve type (CL 6001), by the values 025's rules show its inputs for.
+    public enum espCurveType { espCurveFaceShape = 4, espCurveFaceShapeDrafty = 3, espCurveFaceShapePlaneIntercept = 2, espCurveFaceShapeShortestPath = 1 }
     public enum espMillWrapPocketMoveType { }
     public enum espCuttingCategory { espCuttingCategoryNC_PROGRAMMING }
     public enum esProductLicense { esPM_ReportGenerator }

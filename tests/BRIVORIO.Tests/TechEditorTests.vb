@@ -25,7 +25,7 @@ Friend Class TechEditorHost
     Private ReadOnly m_Tabs As New List(Of Form)
 
     ''' <param name="OnWindow">What the user does in a dialog window the editor shows.</param>
-    Public Sub New(Optional ByVal OnWindow As Action(Of Form) = Nothing, Optional ByVal Answer As DialogResult = DialogResult.OK)
+    Public Sub New(Optional ByVal OnWindow As Action(Of Form) = Nothing, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal Sample As String = "techeditor.xml")
         KnowledgeBase.Ensure()
         Registry.CurrentUser.DeleteSubKeyTree("Software\D.P.Technology\esprit\ExtensionSettings\EspritTechEditor", False)
         Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
@@ -42,7 +42,7 @@ Friend Class TechEditorHost
                 f.Show()
             End Sub
         DocumentFile.Attach(App)
-        App.Open(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.xml")), Type.Missing)
+        App.Open(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", Sample)), Type.Missing)
         AddHandler Cmds.OnTechPageExit, Sub(s, e) Exits.Add(CType(e, TechPageExitEventArgs))
     End Sub
 
@@ -239,6 +239,36 @@ Public Class TechEditorTests
             Assert.Empty(H.Shown)
         End Using
     End Sub
+
+#End Region
+
+#Region "J023.13 Preview curve from surface"
+
+    <Fact>
+    Public Sub SplitFacePagePreviewsItsCurveWhileEditedAndRemovesItOnClose()
+        Using H As New TechEditorHost(Sample:="surfacecurves.xml")
+            H.Cmds.EditTech(H.App, Nothing, H.Op("31"), espTechEditType.espTechEdit, True, 1)
+            Assert.NotNull(H.Tab("Split face"))
+            ' The parametric curve of the tilted face (Z -10 to 10 over Y 0 to 40) moves to a quarter.
+            Dim position = CType(H.Item(6025), TechParameterText).CustomTextBox1
+            position.Text = "25"
+            position.ValidateText()
+            Assert.Equal({"(0, 10, -5) to (60, 10, -5)"}, Drawn(H.Doc))
+            ' Where the face crosses the active plane.
+            CType(H.Item(6001), TechParameterEnum).ParameterEnumComboBox1.SetValue(2)
+            Assert.True(H.Item(6002).Visible)
+            Assert.Equal({"(0, 20, 0) to (60, 20, 0)"}, Drawn(H.Doc))
+            H.Cmds.TechHandler.TechPage.ExitDialog()
+            Assert.Empty(Drawn(H.Doc))
+        End Using
+    End Sub
+
+    ''' <summary>The curves the document draws that are not its objects: the preview.</summary>
+    Private Shared Function Drawn(ByVal doc As HostDocument) As String()
+        Dim P = Function(pt As Esprit.Point) String.Format(Globalization.CultureInfo.InvariantCulture, "({0:0.###}, {1:0.###}, {2:0.###})", pt.X, pt.Y, pt.Z)
+        Return doc.HostVisualAttributes.Cast(Of Esprit.VisualAttribute)().Select(Function(a) a.Object).OfType(Of HostCurve)().
+            Select(Function(c) P(c.Extremity(espExtremityType.espExtremityStart)) & " to " & P(c.Extremity(espExtremityType.espExtremityEnd))).ToArray()
+    End Function
 
 #End Region
 

@@ -256,14 +256,19 @@ namespace CamHost
     {
         public VisualAttribute this[object Index] => Get(Index);
 
+        // What the document draws changed (the host's view follows).
+        public event Action Changed;
+
         public void Add(VisualAttribute pVal)
         {
             AddItem(pVal);
+            Changed?.Invoke();
         }
 
         public void Insert(int Index, VisualAttribute pVal)
         {
             base.Insert(Index, pVal);
+            Changed?.Invoke();
         }
 
         // The attribute drawn for that object, if any.
@@ -291,6 +296,13 @@ namespace CamHost
                 Items.Remove(a);
             else
                 base.Remove(IndexOrObject);
+            Changed?.Invoke();
+        }
+
+        public override void RemoveAll()
+        {
+            base.RemoveAll();
+            Changed?.Invoke();
         }
     }
 }
