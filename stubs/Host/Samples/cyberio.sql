@@ -1,7 +1,7 @@
 -- Knowledge-base rows for the sample document cyberio.xml (058, the knowledge-base extension): a part
 -- type with two pocket feature types told apart by their recognition rules and a recess type, a key of the closed
 -- pocket with two values, a speed/feed standard with a material class and condition, a type of cut, a cutter material and their drilling speed and feed (6 mm: 100 m/min, 0.1 mm a revolution), and a metric
--- default-technology group with a drilling step (depth 7.5). Run on database CYBERIO after 012's
+-- default-technology group with a drilling step (tool DR6, depth 7.5; a step saved from a technology holds its tool). Run on database CYBERIO after 012's
 -- schema script; each row is written afresh.
 DELETE FROM tblPartType WHERE fldpkNameIdentifierID_tblPartType = '{5a0c6d1e-0001-4c58-9b1a-0000000000a1}'
 INSERT INTO tblPartType (fldpkNameIdentifierID_tblPartType, fldName_tblPartType, fldDescription_tblPartType) VALUES ('{5a0c6d1e-0001-4c58-9b1a-0000000000a1}', 'Housings', 'Milled housings')
@@ -40,3 +40,4 @@ DELETE FROM tblDefaultTechStep WHERE fldPKNameIdentifierId_tblDefaultTechStep = 
 INSERT INTO tblDefaultTechStep (fldPKNameIdentifierId_tblDefaultTechStep, fldfkDefaultTechId_tblDefaultTechStep, fldESPCuttingCycleId_tblDefaultTechStep, fldName_tblDefaultTechStep) VALUES ('{5a0c6d1e-000a-4c58-9b1a-000000000131}', '{5a0c6d1e-0009-4c58-9b1a-000000000121}', 173, 'Drill')
 DELETE FROM tblDefaultTechStepParameter WHERE fldPkDefaultTechStepID_tblDefaultTechStepParameter = '{5a0c6d1e-000a-4c58-9b1a-000000000131}'
 INSERT INTO tblDefaultTechStepParameter (fldPkDefaultTechStepID_tblDefaultTechStepParameter, fldPkCLFileCode_tblDefaultTechStepParameter, fldValue_tblDefaultTechStepParameter, fldHidden_tblDefaultTechStepParameter, fldLocked_tblDefaultTechStepParameter, fldExpression_tblDefaultTechStepParameter, fldCaption_tblDefaultTechStepParameter) VALUES ('{5a0c6d1e-000a-4c58-9b1a-000000000131}', 600, '7.5', 0, 0, '', 'Depth')
+INSERT INTO tblDefaultTechStepParameter (fldPkDefaultTechStepID_tblDefaultTechStepParameter, fldPkCLFileCode_tblDefaultTechStepParameter, fldValue_tblDefaultTechStepParameter, fldHidden_tblDefaultTechStepParameter, fldLocked_tblDefaultTechStepParameter, fldExpression_tblDefaultTechStepParameter, fldCaption_tblDefaultTechStepParameter) VALUES ('{5a0c6d1e-000a-4c58-9b1a-000000000131}', 498, 'DR6', 0, 0, '', 'Tool ID')
