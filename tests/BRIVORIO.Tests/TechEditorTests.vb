@@ -249,14 +249,24 @@ Public Class TechEditorTests
         Using H As New TechEditorHost(Sample:="surfacecurves.xml")
             H.Cmds.EditTech(H.App, Nothing, H.Op("31"), espTechEditType.espTechEdit, True, 1)
             Assert.NotNull(H.Tab("Split face"))
+            ' The list of faces shows the two faces it holds, and opening the page leaves it as it is.
+            Dim faces = CType(H.Item(6002), TechGraphicObjectMultiSelect).MultiItemDigitizeControl1
+            Assert.Equal({"11", "13"}, faces.Objects.Cast(Of Esprit.IGraphicObject)().Select(Function(f) f.Key).ToArray())
+            Assert.Equal("11;13", H.Op("31")("6002").Value)
             ' The parametric curve of the tilted face (Z -10 to 10 over Y 0 to 40) moves to a quarter.
             Dim position = CType(H.Item(6025), TechParameterText).CustomTextBox1
             position.Text = "25"
             position.ValidateText()
             Assert.Equal({"(0, 10, -5) to (60, 10, -5)"}, Drawn(H.Doc))
-            ' Where the face crosses the active plane.
+            ' Where the faces of the list cross the active plane.
             CType(H.Item(6001), TechParameterEnum).ParameterEnumComboBox1.SetValue(2)
             Assert.True(H.Item(6002).Visible)
+            Assert.Equal({"(0, 20, 0) to (60, 20, 0)", "(0, 60, 0) to (60, 60, 0)"}, Drawn(H.Doc))
+            ' The user takes the second face off the list.
+            faces.UltraTree1.SelectedNodes.Clear()
+            faces.UltraTree1.Nodes(1).Selected = True
+            faces.DeleteSelected()
+            Assert.Equal("11", H.Op("31")("6002").Value)
             Assert.Equal({"(0, 20, 0) to (60, 20, 0)"}, Drawn(H.Doc))
             H.Cmds.TechHandler.TechPage.ExitDialog()
             Assert.Empty(Drawn(H.Doc))

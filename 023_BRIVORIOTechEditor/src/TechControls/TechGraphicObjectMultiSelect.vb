@@ -119,10 +119,12 @@ Partial Friend Class TechGraphicObjectMultiSelect
                     ' re-encoded list.
                     For Each geom In geoms
                         If geom IsNot Nothing Then
-                            MultiItemDigitizeControl1.SelectionSet.Add(geom, Nothing)
                             objects.Add(geom)
                         End If
                     Next geom
+                    ' In one call: the set reports each call's objects, and the list then stores what
+                    ' it holds as the user's edit, which one face at a time would cut short.
+                    MultiItemDigitizeControl1.SelectionSet.Add(objects.ToArray(), Nothing)
                 End If
             Else
                 Me.Text = ""
