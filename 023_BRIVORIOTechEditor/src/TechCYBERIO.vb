@@ -206,6 +206,8 @@ Friend Class TechCYBERIO
         defSteps.FillByGroupId_TechType(defGroup.Id, TechHandler.EditTechnology.TechnologyType)
         If defSteps.Count > 0 Then
             m_DefaultTechStep = defSteps(0)
+            ' The step's technology is made in the document's unit, as its group is found by it.
+            m_DefaultTechStep.SetNewTechnologyDefaultUnit(GetKBMespUnit())
         End If
     End Sub
     Public ReadOnly Property DocumentDefaultTechStep() As DefaultTechStep

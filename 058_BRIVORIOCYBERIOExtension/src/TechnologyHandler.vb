@@ -1733,7 +1733,11 @@ Partial Public Class TechnologyHandler
         Dim oDefaultTechnologyCollection As New DefaultTechSteps(False)
         oDefaultTechnologyCollection.FillByGroupId_TechType(oDefaultTechGroup.Id, Tech.TechnologyType)
         oDefaultTechStep = Nothing
-        If oDefaultTechnologyCollection.Count > 0 Then oDefaultTechStep = oDefaultTechnologyCollection(0)
+        If oDefaultTechnologyCollection.Count > 0 Then
+            oDefaultTechStep = oDefaultTechnologyCollection(0)
+            ' The step's technology is made in the document's unit, as its group is found by it.
+            oDefaultTechStep.SetNewTechnologyDefaultUnit(GetDBespUnit())
+        End If
         Return oDefaultTechStep
     End Function
 

@@ -438,6 +438,7 @@ namespace EspritConstants
         espTechEDM_DalvoViaCustom = 490,
         espSubTechEDM_DalvoViaRoughCut = 491,
         espSubTechEDM_DalvoViaSkimCut = 492,
+        espDraftFeatureRecognition = 500,
         espToolMillUndercutMill = 501,
         espTechMill5xSwarf = 502,
         espTechLatheMill5xSwarf = 503,
@@ -560,7 +561,10 @@ namespace EspritConstants
     public enum espToolBarControl { espButtonControl = 0, espSeperatorControl = 1, espToolBarButtonPopup = 2, espToolBarSeparator = 3 }
     public enum espToolBarPosition { espToolBarPositionBottom = 0, espToolBarPositionFloating = 1, espToolBarPositionLeft = 2, espToolBarPositionRight = 3, espToolBarPositionTop = 4 }
     public enum espToolPathItemType { espCircle = 0, espExpandedPoint = 1, espExpandedRapidMove = 2, espPoint = 3, espRapidMove = 4, espToolpathFeedSeg = 5, espToolpathSubProgCall = 6 }
-    public enum espToolType { espTTypeBoringBar = 0, espTTypeBullNoseMill = 1, espTTypeDrill = 2, espTTypeDrillMill = 3, espTTypeFaceMill = 4, espTTypeMill = 5, espTTypeSphereMill = 6, espTTypeTchlChamferer = 7, espTTypeTchlConical = 8, espTTypeTchlDrill = 9, espTTypeTchlForm = 10, espTTypeTchlMill = 11, espTTypeTchlReamer = 12, espTTypeTchlTap = 13, espTTypeTchlThread = 14, espTTypeUndercutMill = 15 }
+    // The tool styles (a knowledge-base tool keeps its style as CL 110): the mill styles the parts
+    // name, then one for each lathe tool type, named after it.
+    public enum espToolType { espTTypeBoringBar = 0, espTTypeBullNoseMill = 1, espTTypeDrill = 2, espTTypeDrillMill = 3, espTTypeFaceMill = 4, espTTypeMill = 5, espTTypeSphereMill = 6, espTTypeTchlChamferer = 7, espTTypeTchlConical = 8, espTTypeTchlDrill = 9, espTTypeTchlForm = 10, espTTypeTchlMill = 11, espTTypeTchlReamer = 12, espTTypeTchlTap = 13, espTTypeTchlThread = 14, espTTypeUndercutMill = 15,
+        espTTypeLatheTurning = 16, espTTypeLatheGroove = 17, espTTypeLatheDrill = 18, espTTypeLatheCenterDrill = 19, espTTypeLatheCustom = 20, espTTypeLatheFullRadius = 21, espTTypeLatheTopNotch = 22, espTTypeLatheLayDown = 23, espTTypeLatheMiniTurning = 24, espTTypeLatheMiniGrooving = 25, espTTypeLatheMiniBoring = 26 }
     public enum espUnitType { espENGLISH = 70, espInch = 70, espInches = 70, espMetric = 71, espSystemINCH = 70, espUnit_English = 70, espUNIT_INCH = 70, espUnit_Metric = 71, espUNIT_MILLIMETER = 71, espUnitINCH = 70, espUnitMetric = 71 }
     public enum espMaterialRemoval { espRemoveMaterial = 0, espRetainMaterial = 1 }
     public enum espUnit {  }

@@ -100,6 +100,7 @@ namespace ValvaFen
                     // As the host's conversion of text to a whole number: "1.0000" is 1.
                     return v is string si ? (object)System.Convert.ToInt32(double.Parse(si, NumberStyles.Float, ci)) : System.Convert.ToInt32(v, ci);
                 case 2:
+                case 8: // a drill's point angle
                     return v is string sd ? (object)double.Parse(sd, ci) : System.Convert.ToDouble(v, ci);
                 case 3:
                     return System.Convert.ToString(v, ci);

@@ -27,10 +27,11 @@ namespace ValvaFen
         public bool TechPageShowCustomTab { get; set; }
         public object UTechno { get; set; } = new UTechnoClass();
 
+        // A type's defaults as its file holds them (Read starts no technology from defaults).
         internal static TechnologyClass DefaultsOf(espTechnologyType type, espUnitType unit)
         {
             var file = Path.Combine(DefaultsFolder, type + "_" + (unit == espUnitType.espInch ? "inch" : "metric") + ".prc");
-            return File.Exists(file) ? Read(file).FirstOrDefault() : null;
+            return File.Exists(file) ? FromXml(XDocument.Load(file), false).FirstOrDefault() : null;
         }
 
         public ITechnology CreateTechnology(espTechnologyType TechnologyType, espUnitType Unit)
@@ -53,6 +54,29 @@ namespace ValvaFen
             return n.StartsWith("espTool", StringComparison.Ordinal) || n.EndsWith("Tool", StringComparison.Ordinal);
         }
 
+        // The style of each tool type; the first type of a style is the one a tool of that style
+        // becomes (a knowledge-base tool is read back from its style, CL 110).
+        private static readonly (espTechnologyType, espToolType)[] ToolStyles =
+        {
+            (espTechnologyType.espToolMillEndMill, espToolType.espTTypeMill), (espTechnologyType.espToolMillBullNose, espToolType.espTTypeBullNoseMill),
+            (espTechnologyType.espToolMillDrill, espToolType.espTTypeDrill), (espTechnologyType.espToolMillCenterDrill, espToolType.espTTypeDrillMill),
+            (espTechnologyType.espToolMillFaceMill, espToolType.espTTypeFaceMill), (espTechnologyType.espToolMillBallMill, espToolType.espTTypeSphereMill),
+            (espTechnologyType.espToolMillBoringBar, espToolType.espTTypeBoringBar), (espTechnologyType.espToolMillUndercutMill, espToolType.espTTypeUndercutMill),
+            (espTechnologyType.espToolMillTap, espToolType.espTTypeTchlTap), (espTechnologyType.espToolMillReamer, espToolType.espTTypeTchlReamer),
+            (espTechnologyType.espToolMillThreadMill, espToolType.espTTypeTchlThread), (espTechnologyType.espToolMillChamferMill, espToolType.espTTypeTchlChamferer),
+            (espTechnologyType.espToolMillTaperRadiusEndMill, espToolType.espTTypeTchlConical), (espTechnologyType.espToolMillCornerRoundMill, espToolType.espTTypeTchlForm),
+            (espTechnologyType.espToolMillCustom, espToolType.espTTypeTchlMill), (espTechnologyType.espToolMillDrill, espToolType.espTTypeTchlDrill),
+            (espTechnologyType.espToolMillDoveTail, espToolType.espTTypeTchlForm), (espTechnologyType.espToolMillSlotMill, espToolType.espTTypeMill),
+            (espTechnologyType.espTechnologyMillTool, espToolType.espTTypeMill), (espTechnologyType.espTapTool, espToolType.espTTypeTchlTap),
+            (espTechnologyType.espToolLatheTurning, espToolType.espTTypeLatheTurning), (espTechnologyType.espToolLatheGroove, espToolType.espTTypeLatheGroove),
+            (espTechnologyType.espToolLatheDrill, espToolType.espTTypeLatheDrill), (espTechnologyType.espToolLatheCenterDrill, espToolType.espTTypeLatheCenterDrill),
+            (espTechnologyType.espToolLatheCustom, espToolType.espTTypeLatheCustom), (espTechnologyType.espToolLatheFullrad, espToolType.espTTypeLatheFullRadius),
+            (espTechnologyType.espToolLatheTopNotch, espToolType.espTTypeLatheTopNotch), (espTechnologyType.espToolLatheLayDown, espToolType.espTTypeLatheLayDown),
+            (espTechnologyType.espToolLatheMiniTurning, espToolType.espTTypeLatheMiniTurning), (espTechnologyType.espToolLatheMiniGrooving, espToolType.espTTypeLatheMiniGrooving),
+            (espTechnologyType.espToolLatheMiniBoring, espToolType.espTTypeLatheMiniBoring),
+        };
+
+        // An operation's style is that of the tool its name tells.
         private static readonly (string, espToolType)[] ToolNames =
         {
             ("BallMill", espToolType.espTTypeSphereMill), ("BullNose", espToolType.espTTypeBullNoseMill),
@@ -65,6 +89,9 @@ namespace ValvaFen
 
         public espToolType ToolTypeFromTechnologyType(espTechnologyType TechnologyType)
         {
+            foreach (var (type, style) in ToolStyles)
+                if (type == TechnologyType)
+                    return style;
             var n = TechnologyType.ToString();
             foreach (var (key, type) in ToolNames)
                 if (n.IndexOf(key, StringComparison.Ordinal) >= 0)
@@ -75,9 +102,9 @@ namespace ValvaFen
         public espTechnologyType TechnologyTypeFromToolType(object ToolType)
         {
             var tt = (espToolType)Convert.ToInt32(ToolType, Inv);
-            foreach (espTechnologyType t in Enum.GetValues(typeof(espTechnologyType)))
-                if (IsTool(t) && t.ToString().StartsWith("espToolMill", StringComparison.Ordinal) && ToolTypeFromTechnologyType(t) == tt)
-                    return t;
+            foreach (var (type, style) in ToolStyles)
+                if (style == tt)
+                    return type;
             return espTechnologyType.espToolMillEndMill;
         }
 
@@ -256,26 +283,31 @@ namespace ValvaFen
             return new XDocument(root);
         }
 
-        internal static TechnologyClass[] FromXml(XDocument doc)
+        // A technology read from a file starts from its type's defaults and takes the file's
+        // parameters over them (a parameter the defaults lack is added), as the host's are whole.
+        internal static TechnologyClass[] FromXml(XDocument doc, bool fromDefaults = true)
         {
             var list = new List<TechnologyClass>();
             foreach (var e in doc.Root.Elements("Technology"))
             {
-                var t = new TechnologyClass((espTechnologyType)(int)e.Attribute("Type"), (espUnitType)(int)e.Attribute("Unit"))
-                {
-                    Name = (string)e.Attribute("Name"),
-                    Caption = (string)e.Attribute("Caption"),
-                    PostCode = (string)e.Attribute("PostCode") ?? "",
-                    Category = (int?)e.Attribute("Category") ?? 0,
-                    Id = (string)e.Attribute("Id") ?? Guid.NewGuid().ToString("B"),
-                };
+                var type = (espTechnologyType)(int)e.Attribute("Type");
+                var unit = (espUnitType)(int)e.Attribute("Unit");
+                var t = new TechnologyClass(type, unit);
+                var d = fromDefaults ? DefaultsOf(type, unit) : null;
+                if (d != null)
+                    d.CopyTo(t, false);
+                t.Name = (string)e.Attribute("Name") ?? t.Name;
+                t.Caption = (string)e.Attribute("Caption") ?? t.Caption;
+                t.PostCode = (string)e.Attribute("PostCode") ?? "";
+                t.Category = (int?)e.Attribute("Category") ?? 0;
+                t.Id = (string)e.Attribute("Id") ?? Guid.NewGuid().ToString("B");
                 foreach (var pe in e.Elements("Parameter"))
                 {
                     var p = new ParameterClass((int)pe.Attribute("ClCode"), (espTechnologyCodeType)(int)pe.Attribute("CodeType"), (string)pe.Attribute("Name"))
                     {
                         Technology = t,
                         Caption = (string)pe.Attribute("Caption"),
-                        Source = (espTechItemSourceType)(int)pe.Attribute("Source"),
+                        Source = (espTechItemSourceType)((int?)pe.Attribute("Source") ?? 0),
                         Expression = (string)pe.Attribute("Expression") ?? "",
                         Hidden = (bool?)pe.Attribute("Hidden") ?? false,
                         Locked = (bool?)pe.Attribute("Locked") ?? false,
@@ -287,7 +319,11 @@ namespace ValvaFen
                     var v = pe.Attribute("Value");
                     if (v != null)
                         p.SetQuietly(v.Value);
-                    t.List.Add(p);
+                    var at = t.List.FindIndex(x => x.ClCode == p.ClCode);
+                    if (at >= 0)
+                        t.List[at] = p;
+                    else
+                        t.List.Add(p);
                 }
                 foreach (var ce in e.Elements("CustomProperty"))
                     ((EspritProperties.CustomPropertiesClass)t.CustomProperties).Add((string)ce.Attribute("Name"), (string)ce.Attribute("Caption"), (espPropertyType)(int)ce.Attribute("Type"), (string)ce.Attribute("Value"));
