@@ -79,16 +79,11 @@ Public Class BrasalioTests
         End Sub
     End Class
 
+    ''' <summary>A new technology of the type as the host makes it (with its type's parameters), given these values.</summary>
     Friend Shared Function NewTechnology(ByVal Type As Integer, ByVal ParamArray Params() As Object) As ValvaFen.TechnologyClass
-        Dim t As New ValvaFen.TechnologyClass(CType(Type, espTechnologyType), espUnitType.espMetric)
+        Dim t = CType(New ValvaFen.TechnologyUtility().CreateTechnology(CType(Type, espTechnologyType), espUnitType.espMetric), ValvaFen.TechnologyClass)
         For i As Integer = 0 To Params.Length - 1 Step 2
-            Dim v As Object = Params(i + 1)
-            Dim codeType As espTechnologyCodeType = espTechnologyCodeType.espInteger
-            If TypeOf v Is Double Then codeType = espTechnologyCodeType.espReal
-            If TypeOf v Is String Then codeType = espTechnologyCodeType.espString
-            If TypeOf v Is Boolean Then codeType = espTechnologyCodeType.espBoolean
-            t.AddClCode(CInt(Params(i)), codeType, "P" & CStr(Params(i)))
-            t(CStr(Params(i))).Value = v
+            t(CStr(Params(i))).Value = Params(i + 1)
         Next
         Return t
     End Function
@@ -97,7 +92,7 @@ Public Class BrasalioTests
         Return New CamHost.HostApplication().HostDocument
     End Function
 
-    ''' <summary>A mill tool in the document's tool list, found by its ID (498).</summary>
+    ''' <summary>A tool in the document's tool list, found by its ID (498).</summary>
     Private Shared Sub AddTool(ByVal Doc As CamHost.HostDocument, ByVal Type As espTechnologyType, ByVal ParamArray Params() As Object)
         Doc.HostTools.Add(NewTechnology(Type, Params))
     End Sub
@@ -130,7 +125,9 @@ Public Class BrasalioTests
 
     <Fact>
     Public Sub TechnologyTypeWithoutPageIsLeftAlone()
-        Dim p As New Page(NewDocument(), 9999, 217, 1.0)
+        ' No type of the host lacks a page: a number it does not know, with a parameter of its own.
+        Dim p As New Page(NewDocument(), 9999)
+        p.Tech.AddClCode(217, espTechnologyCodeType.espReal, "P217").Value = 1.0
         p.Provider.DoDefaults()
         p.Modify(217, 2.0)
         p.Provider.DoAfterSetSpeedFeeds()
@@ -489,9 +486,7 @@ Public Class BrasalioTests
     <Fact>
     Public Sub DrillChamferDepthIsRebuiltUnlessTheUserSetIt()
         Dim doc = NewDocument()
-        Dim drill = NewTechnology(espTechnologyType.espToolMillDrill, 498, "DR10")
-        drill.AddClCode(1001, espTechnologyCodeType.espTechCodeIsDrillPointAngle, "PointAngle")
-        drill("1001").Value = 90.0
+        Dim drill = NewTechnology(espTechnologyType.espToolMillDrill, 498, "DR10", 108, 90.0)
         doc.HostTools.Add(drill)
         Dim p As New Page(doc, 173, 498, "DR10", 1734, True, 429, 8.0, 176, 0.0)
         p.Provider.DoBeforeRebuild()

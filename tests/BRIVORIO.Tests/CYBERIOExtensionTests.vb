@@ -251,15 +251,12 @@ Public Class CYBERIOExtensionTests
                                          ({"ZFeedRateFactor", "40"})}
             Doc.HostCustomProperties.Add("CYBERIO_" & setting(0), "CYBERIO_" & setting(0), espPropertyType.espString, setting(1))
         Next
-        Doc.Tools("DR6").AddClCode(420, espTechnologyCodeType.espString, "ToolMaterial").Value = "{5a0c6d1e-000c-4c58-9b1a-000000000151}"
+        Doc.Tools("DR6")("420").Value = "{5a0c6d1e-000c-4c58-9b1a-000000000151}"
         Connect.Start(App)
         Dim tech = NewDrilling()
         tech("498").Value = "DR6"
-        tech.AddClCode(432, espTechnologyCodeType.espString, "TypeOfCut").Value = "{5a0c6d1e-000b-4c58-9b1a-000000000141}"
-        tech.AddClCode(1762, espTechnologyCodeType.espBoolean, "usefeedspeedkb").Value = True
-        For Each code As Integer In {194, 418, 191, 416, 192}
-            tech.AddClCode(code, espTechnologyCodeType.espReal, "SpeedFeed" & code)
-        Next
+        tech("432").Value = "{5a0c6d1e-000b-4c58-9b1a-000000000141}"
+        tech("1762").Value = True
         Doc.TechnologyUtility.FireTechnologyDefaults(tech)
         Assert.Equal(100.0, CDbl(tech("418").Value), 3)
         Assert.Equal(5305.0, CDbl(tech("194").Value), 0)

@@ -18,29 +18,13 @@ Public Class CYBERIOManagerToolsTests
     Implements IDisposable
 
     Private ReadOnly m_Suffix As String = Guid.NewGuid().ToString("N").Substring(0, 8)
-    Private ReadOnly m_PreviousDefaults As String = ValvaFen.TechnologyUtilityClass.DefaultsFolder
-    Private ReadOnly m_Defaults As String
     Private ReadOnly m_Files As New List(Of String)
 
     Public Sub New()
         KnowledgeBase.Ensure()
-        m_Defaults = KBMDALTests.MillToolDefaults()
-        ' As the host's defaults, these give each parameter a value, which a copied tool is saved with.
-        Dim utility As New ValvaFen.TechnologyUtility()
-        For Each defaults As String In Directory.GetFiles(m_Defaults, "*.prc")
-            Dim technologies As Object() = CType(utility.OpenProcess(defaults), Object())
-            For Each technology As ValvaFen.Technology In technologies
-                technology("498").Value = ""
-                technology("101").Value = 1
-                technology("103").Value = 1.0
-            Next
-            utility.SaveProcess(technologies, defaults)
-        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_PreviousDefaults
-        Directory.Delete(m_Defaults, True)
         For Each f As String In m_Files
             If File.Exists(f) Then File.Delete(f)
         Next

@@ -14,16 +14,12 @@ Public Class CustomTechControlsTests
     Implements IDisposable
 
     Private ReadOnly Window As New Form With {.Width = 500, .Height = 200}
-    Private ReadOnly Tech As New TechnologyClass(espTechnologyType.espTechnologyMillTool, espUnitType.espMetric)
+    Private ReadOnly Tech As TechnologyClass = CType(New TechnologyUtility().CreateTechnology(espTechnologyType.espTechnologyMillTool, espUnitType.espMetric), TechnologyClass)
 
     Public Sub New()
+        ' The spinning tool's own diameter parameter, as 048 adds it.
         Tech.AddClCode(4100, espTechnologyCodeType.espReal, "TD").Caption = "Geometry|Tool Diameter (D)"
         Tech(4100).Value = 12.5
-        Tech.AddClCode(498, espTechnologyCodeType.espTechString, "ToolID").Caption = "General|Tool ID"
-        Tech.AddClCode(813, espTechnologyCodeType.espInteger, "NCUnit").Caption = "General|NC Unit"
-        Tech(813).Value = 71
-        Tech.AddClCode(402, espTechnologyCodeType.espInteger, "ToolOrientation").Caption = "General|Orientation"
-        Tech(402).Value = 11
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

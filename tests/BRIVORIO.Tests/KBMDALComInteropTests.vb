@@ -27,31 +27,24 @@ Public Class KBMDALComInteropTests
 
     <Fact>
     Public Sub ToolingFindsTheDocumentsToolsByIdAndKnowledgeBaseId()
-        Dim previous As String = ValvaFen.TechnologyUtilityClass.DefaultsFolder
-        Dim defaults As String = KBMDALTests.MillToolDefaults()
-        Try
-            Dim tools As New EspritTools.ToolsClass()
-            Dim utility As New ValvaFen.TechnologyUtility()
-            For Each entry As Object() In New Object()() {New Object() {"T1", 4}, New Object() {"T2", 7}}
-                Dim tool As ValvaFen.Technology = CType(utility.CreateTechnology(CType(KBMDALTests.MillToolType, EspritConstants.espTechnologyType), EspritConstants.espUnitType.espMetric), ValvaFen.Technology)
-                tool("498").Value = entry(0)
-                tool("101").Value = entry(1)
-                tools.Add(tool)
-            Next
-            Dim kbId As Guid = Guid.NewGuid()
-            KBMDAL.TechnologyUtilities.Tooling.SetToolDatabaseId(kbId, CType(tools("T2"), ValvaFen.Technology))
+        Dim tools As New EspritTools.ToolsClass()
+        Dim utility As New ValvaFen.TechnologyUtility()
+        For Each entry As Object() In New Object()() {New Object() {"T1", 4}, New Object() {"T2", 7}}
+            Dim tool As ValvaFen.Technology = CType(utility.CreateTechnology(CType(KBMDALTests.MillToolType, EspritConstants.espTechnologyType), EspritConstants.espUnitType.espMetric), ValvaFen.Technology)
+            tool("498").Value = entry(0)
+            tool("101").Value = entry(1)
+            tools.Add(tool)
+        Next
+        Dim kbId As Guid = Guid.NewGuid()
+        KBMDAL.TechnologyUtilities.Tooling.SetToolDatabaseId(kbId, CType(tools("T2"), ValvaFen.Technology))
 
-            Dim tooling As _Tooling = CType(CreateByProgId("ESPRIT_KBMDALComInterop.Tooling"), _Tooling)
-            tooling.EspritTools = tools
-            Assert.Equal("T1", CStr(tooling.GetToolById("t1")("498").Value))
-            Assert.Null(tooling.GetToolById("T9"))
-            Assert.Equal("T2", CStr(tooling.GetToolByGuid(kbId.ToString("B"))("498").Value))
-            Assert.Null(tooling.GetToolByGuid(Guid.NewGuid().ToString()))
-            Assert.Equal(8, tooling.NextToolNumber())
-        Finally
-            ValvaFen.TechnologyUtilityClass.DefaultsFolder = previous
-            IO.Directory.Delete(defaults, True)
-        End Try
+        Dim tooling As _Tooling = CType(CreateByProgId("ESPRIT_KBMDALComInterop.Tooling"), _Tooling)
+        tooling.EspritTools = tools
+        Assert.Equal("T1", CStr(tooling.GetToolById("t1")("498").Value))
+        Assert.Null(tooling.GetToolById("T9"))
+        Assert.Equal("T2", CStr(tooling.GetToolByGuid(kbId.ToString("B"))("498").Value))
+        Assert.Null(tooling.GetToolByGuid(Guid.NewGuid().ToString()))
+        Assert.Equal(8, tooling.NextToolNumber())
     End Sub
 
     <Fact>

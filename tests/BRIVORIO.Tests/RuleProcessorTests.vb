@@ -211,9 +211,8 @@ Public Class RuleProcessorTests
     End Function
 
     Private Shared Function Tool(ByVal id As String, ByVal number As Integer) As ValvaFen.TechnologyClass
-        Dim t As New ValvaFen.TechnologyClass(espTechnologyType.espFormMill, espUnitType.espMetric)
+        Dim t = CType(New ValvaFen.TechnologyUtility().CreateTechnology(espTechnologyType.espToolMillEndMill, espUnitType.espMetric), ValvaFen.TechnologyClass)
         t.ToolID = id
-        t.AddClCode(101, espTechnologyCodeType.espInteger, "ToolNumber")
         t.ParameterByClCode(101).Value = number
         Return t
     End Function

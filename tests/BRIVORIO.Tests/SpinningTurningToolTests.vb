@@ -198,9 +198,9 @@ Public Class SpinningTurningToolTests
 
     <Fact>
     Public Sub ZigZagPocketRunsEveryOtherPassBackwards()
-        Dim pocket As New TechnologyClass(CType(espTechnologies.espMillPocket, espTechnologyType), espUnitType.espMetric)
-        pocket.AddClCode(498, espTechnologyCodeType.espTechString, "ToolID").Value = "OD55"
-        pocket.AddClCode(270, espTechnologyCodeType.espInteger, "PocketStrategy").Value = 2
+        Dim pocket = CType(App.HostDocument.TechnologyUtility.CreateTechnology(espTechnologyType.espTechMillPocket2, espUnitType.espMetric), TechnologyClass)
+        pocket("498").Value = "OD55"
+        pocket("270").Value = 2
         Dim pass As Esprit.Operation = App.HostDocument.Operations.Add(pocket, Nothing, Type.Missing)
         Dim rapid As espToolPathItemType = espToolPathItemType.espRapidMove, feed As espToolPathItemType = espToolPathItemType.espToolpathFeedSeg
         For Each i In {Item(rapid, 0, 0, 0, 0), Item(feed, 0, 0, 10, 0), Item(feed, 10, 0, 20, 0), Item(rapid, 20, 0, 0, 5),

@@ -470,9 +470,14 @@ Public Class TechEditorTests
             ' knowledge base, the tool's diameter and flutes, its material, the type of cut, the
             ' part's material standard and condition, metric calculation.
             Dim tech = CType(H.Op("19"), ValvaFen.TechnologyClass)
-            tech.AddClCode(1762, espTechnologyCodeType.espBoolean, "usefeedspeedkb").Value = True
+            tech("1762").Value = True
+            tech("239").Value = 4
+            ' The page reads its inputs of material and type of cut under the codes of the speed
+            ' and feeds it writes (191, 192, 194), which the host's contour holds as numbers.
+            For Each code As Integer In {191, 192, 194}
+                tech.RemoveClCode(code)
+            Next
             tech.AddClCode(218, espTechnologyCodeType.espReal, "ToolDiameter").Value = 10.0
-            tech.AddClCode(239, espTechnologyCodeType.espInteger, "Flutes").Value = 4
             tech.AddClCode(191, espTechnologyCodeType.espString, "ToolMaterial").Value = "{7e1c0a4d-0007-4d2a-8c3e-000000000007}"
             tech.AddClCode(192, espTechnologyCodeType.espString, "TypeOfCut").Value = "{7e1c0a4d-0006-4d2a-8c3e-000000000006}"
             tech.AddClCode(194, espTechnologyCodeType.espString, "MaterialStandard").Value = "{7e1c0a4d-0003-4d2a-8c3e-000000000003}"

@@ -35,10 +35,6 @@ Public Class ToolTabTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Tab.Dispose()
-        If m_Defaults IsNot Nothing Then
-            ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_PreviousDefaults
-            Directory.Delete(m_Defaults, True)
-        End If
     End Sub
 
     Private Shared Function Sample(ByVal name As String) As String
@@ -418,29 +414,10 @@ Public Class ToolTabTests
 
     ''' <summary>
     ''' A mill tool in a new group of the knowledge base with its tool ID, comment, turret and
-    ''' station, written through 010's cutting-tool DataSet; its knowledge-base id. The host makes
-    ''' its technology from the defaults of a mill tool that the test writes (with the general
-    ''' parameters the tab reads).
+    ''' station, written through 010's cutting-tool DataSet; its knowledge-base id.
     ''' </summary>
     Private Function SeedMillTool(ByVal toolId As String, ByVal comment As String, ByVal station As Integer) As Guid
         Dim type As EspritConstants.espTechnologyType = CType(KBMDALTests.MillToolType, EspritConstants.espTechnologyType)
-        If m_Defaults Is Nothing Then
-            m_Defaults = Path.Combine(Path.GetTempPath(), "p08-defaults-" & Guid.NewGuid().ToString("N"))
-            Directory.CreateDirectory(m_Defaults)
-            Dim utility As New ValvaFen.TechnologyUtility()
-            For Each unit As String In {"inch", "metric"}
-                Dim tool As ValvaFen.TechnologyClass = CType(utility.CreateTechnology(type, EspritConstants.espUnitType.espMetric), ValvaFen.TechnologyClass)
-                For Each code As Integer In {7, 498}
-                    tool.AddClCode(code, EspritConstants.espTechnologyCodeType.espString, "P" & code)
-                Next
-                For Each code As Integer In {101, 121, 856, 857}
-                    tool.AddClCode(code, EspritConstants.espTechnologyCodeType.espInteger, "P" & code)
-                Next
-                utility.SaveProcess(New Object() {tool}, Path.Combine(m_Defaults, type.ToString() & "_" & unit & ".prc"))
-            Next
-            m_PreviousDefaults = ValvaFen.TechnologyUtilityClass.DefaultsFolder
-            ValvaFen.TechnologyUtilityClass.DefaultsFolder = m_Defaults
-        End If
         Dim ds As New BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools()
         ds.FillAll(True)
         Dim row As BRIVORIO.KBMDAL.DataSets.CuttingTools.dsCuttingTools.tblCuttingToolRow = ds.tblCuttingTool.AddtblCuttingToolRow(Guid.NewGuid(), ds.tblESPCuttingCycle.FindById(type))
@@ -456,8 +433,6 @@ Public Class ToolTabTests
         ds.UpdateAll(True, False)
         Return row.Id
     End Function
-
-    Private m_Defaults, m_PreviousDefaults As String
 
     Private Shared Function KBTool(ByVal id As Guid) As BRIVORIO.KBMDAL.Collections.CuttingTools.CuttingTool
         Dim tools As New BRIVORIO.KBMDAL.Collections.CuttingTools.CuttingTools()
