@@ -220,9 +220,9 @@ Public Class BrasalioTests
     Public Sub LatheSurfaceSpeedAndFeedsConvert()
         Dim p As New Page(NewDocument(), 396, 103, 50.0, 418, 200.0, 194, 0.0, 416, 0.2, 191, 0.0)
         p.Provider.DoDefaults()
-        ' Surface speed 200 m/min on a diameter of 50 mm is 200 / π / 50 × 1000 turns a minute.
+        ' Surface speed 200 m/min on a diameter of 50 mm is 200 / π / 50 × 1000 turns a minute (whole turns).
         p.Provider.DoModify(418)
-        Assert.Equal(200 / Math.PI / 50 * 1000, CDbl(p(194)), 6)
+        Assert.Equal(Math.Round(200 / Math.PI / 50 * 1000), CDbl(p(194)))
         ' A feed of 0.2 a turn is then 0.2 × RPM a minute.
         Assert.Equal(0.2 * CDbl(p(194)), CDbl(p(191)), 6)
         p.Modify(194, 1000.0)
@@ -254,7 +254,7 @@ Public Class BrasalioTests
                           419, 0.0, 190, 0.0, 189, False)
         p.Provider.DoDefaults()
         p.Provider.DoModify(418)
-        Assert.Equal(200 * 1000 / Math.PI / 10, CDbl(p(194)), 6)
+        Assert.Equal(Math.Round(200 * 1000 / Math.PI / 10), CDbl(p(194)))
         ' Per minute is per tooth × RPM × the tool's 4 flutes.
         Assert.Equal(0.05 * CDbl(p(194)) * 4, CDbl(p(191)), 6)
     End Sub
