@@ -240,6 +240,8 @@ Public Class CYBERIOExtensionTests
         Doc.TechnologyUtility.FireTechnologyDefaults(tech)
         Assert.Equal(7.5, CDbl(tech("600").Value))
         Assert.Equal(espTechItemSourceType.espTechItemSourceCYBERIODefaults, tech("600").Source)
+        ' What the step does not hold comes from its technology, made in the document's unit.
+        Assert.Equal(10.0, CDbl(tech("176").Value))
         Assert.Equal("Drill 2", tech("613").Value)
     End Sub
 

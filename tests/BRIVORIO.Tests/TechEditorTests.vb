@@ -448,6 +448,10 @@ Public Class TechEditorTests
             Assert.Equal(12.0, tech("176").Value)
             depth.MenuSetExpToValue()
             Assert.Equal("12", tech("176").Expression)
+            ' All to the default step: the step's technology is made in the document's unit, so a
+            ' parameter the step does not hold takes its metric default.
+            H.Cmds.TechHandler.SytemDefaultAll()
+            Assert.Equal(10.0, CDbl(tech("600").Value))
             ' Saving into the knowledge base needs the host's administrator option, which it refuses.
             Dim page = H.Cmds.TechHandler.TechPage
             depth.MenuOpening(page)
