@@ -280,14 +280,12 @@ Public Class CYBERIOExtensionTests
             Doc.HostCustomProperties.Add("CYBERIO_" & setting(0), "CYBERIO_" & setting(0), espPropertyType.espString, setting(1))
         Next
         SetDocumentSettings()
-        Doc.Tools("DR6").AddClCode(420, espTechnologyCodeType.espString, "ToolMaterial").Value = "{5a0c6d1e-000c-4c58-9b1a-000000000151}"
+        Doc.Tools("DR6")("420").Value = "{5a0c6d1e-000c-4c58-9b1a-000000000151}"
         Connect.Start(App)
         Dim tech = NewDrilling()
-        tech.AddClCode(432, espTechnologyCodeType.espString, "TypeOfCut").Value = "{5a0c6d1e-000b-4c58-9b1a-000000000141}"
-        tech.AddClCode(1762, espTechnologyCodeType.espBoolean, "usefeedspeedkb").Value = True
-        tech.AddClCode(194, espTechnologyCodeType.espReal, "RPM")
         Doc.TechnologyUtility.FireTechnologyDefaults(tech)
-        ' The group's step is a whole technology: its depth and its tool, whose speed the knowledge base gives.
+        ' The group's step is a whole technology: its depth, its tool and type of cut, and speeds
+        ' and feeds from the knowledge base, which gives that tool's speed.
         Assert.Equal(7.5, CDbl(tech("600").Value))
         Assert.Equal("DR6", tech("498").Value)
         Assert.Equal(5305.0, CDbl(tech("194").Value), 0)
