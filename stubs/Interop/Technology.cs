@@ -64,15 +64,18 @@ namespace ValvaFen
 
         // Setting a value converts it to the parameter's type and marks it modified; where the
         // value changed, it raises the parameter's and its technology's OnModify, then the
-        // parameter's OnUpdate.
+        // parameter's OnUpdate. A real that agrees with the held one to six decimals is the value
+        // held, no change: the parameter pages show reals to six decimals and write back what
+        // they show (a rule's computed value too, as the user's edit).
         public object Value
         {
             get => value;
             set
             {
                 var v = Convert(value, TechnologyCodeType);
-                var changed = !Equals(this.value, v);
-                this.value = v;
+                var changed = !Equals(this.value, v) && !(this.value is double held && v is double d && Math.Abs(held - d) < 5e-7);
+                if (changed)
+                    this.value = v;
                 Modified = true;
                 if (!changed)
                     return;

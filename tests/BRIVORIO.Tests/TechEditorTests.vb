@@ -498,6 +498,31 @@ Public Class TechEditorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SurfaceSpeedTypedOnTheDrillingPageSetsTheSpeedAndFeedOnce()
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("20")
+            ' The page writes back each value a rule sets as it shows it (six decimals); a rule
+            ' that answers again would go on without end, so past 50 changes they are refused.
+            Dim changes As Integer = -1
+            AddHandler CType(tech, ValvaFen.TechnologyClass).OnModify,
+                Sub(c As Integer, u As Boolean, t As espTechEditType)
+                    If changes >= 0 Then changes += 1
+                    If changes > 50 Then Throw New InvalidOperationException("Endless changes")
+                End Sub
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            changes = 0
+            ' 45 m/min on the 6 mm drill: 2387 turns a minute; 0.1 mm a turn is 238.7 mm a minute.
+            CType(H.Item(418), TechParameterText).CustomTextBox1.Text = "45"
+            Assert.Equal(45.0, tech("418").Value)
+            Assert.Equal(2387, tech("194").Value)
+            Assert.Equal(238.7, CDbl(tech("191").Value), 6)
+            Assert.Equal(0.1, CDbl(tech("416").Value), 6)
+            Assert.Equal("238.700000", CType(H.Item(191), TechParameterText).CustomTextBox1.Text)
+            Assert.Empty(H.Shown)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "J023.9 Pick EDM cut data"
