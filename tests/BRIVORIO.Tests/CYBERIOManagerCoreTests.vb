@@ -419,6 +419,8 @@ Public Class CYBERIOManagerSetupTests
         Assert.Contains(R.String549, text)
         Assert.Equal(version, StoredBuild())
         Assert.Equal(1, KnowledgeBase.Query("SELECT name FROM sys.server_principals WHERE name = @name AND type IN ('S')", New SqlClient.SqlParameter("@name", "cyberio")).Rows.Count)
+        ' The data file's cutting cycles: one a number of the host's technology types, espNone left out.
+        Assert.Equal([Enum].GetValues(GetType(EspritConstants.espTechnologyType)).Cast(Of Integer)().Distinct().Count() - 1, CInt(KnowledgeBase.Query("SELECT COUNT(*) FROM tblESPCuttingCycle").Rows(0)(0)))
         ' Run again: the user is made anew and the build is already the installed one.
         text = SilentSetup()
         Assert.Contains(R.String609, text)
