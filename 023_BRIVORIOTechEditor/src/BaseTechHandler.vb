@@ -53,15 +53,21 @@ Partial Public MustInherit Class BaseTechHandler
         CL_SF_USE_SPEED_FEED_1762 = 1762
         CL_SF_USE_SPEED_FEED_FINISH_1763 = 1763
         CL_SF_USE_SPEED_FEED_FLOOR_1766 = 1766
-        ' Speed and feed inputs (TechSpeedsFeeds); each value is the code its name ends in.
+        ' Speed and feed inputs (TechSpeedsFeeds), read where they are written: the main tool's
+        ' diameter, flutes, pitch and material under the tool's codes above (as a tool and a
+        ' knowledge-base step hold them), the types of cut under the codes of the page's lists. The
+        ' others are the code their name ends in, save where that code is a speed the page writes
+        ' (194, 418) or a host parameter of its own (222, a cut direction): there the reader's next
+        ' code. No technology holds the material standard, class and condition (the document's
+        ' settings), so they read as any.
         CL_DIAMETER_1704 = 1704
         CL_MATERIALCONDITIONID_221 = 221
-        CL_MATERIALCONDITIONID_222 = 222
+        CL_MATERIALCONDITIONID_222 = CL_MATERIALCONDITIONID_335
         CL_MATERIALCONDITIONID_335 = 335
-        CL_MATERIALSTANDARDID_194 = 194
+        CL_MATERIALSTANDARDID_194 = CL_MATERIALSTANDARDID_333
         CL_MATERIALSTANDARDID_333 = 333
         CL_MATERIALTYPE_334 = 334
-        CL_MATERIALTYPE_418 = 418
+        CL_MATERIALTYPE_418 = CL_MATERIALTYPE_334
         CL_MATERIAL_1723 = 1723
         CL_MATERIAL_1724 = 1724
         CL_MATERIAL_FREE_1727 = 1727
@@ -72,15 +78,15 @@ Partial Public MustInherit Class BaseTechHandler
         CL_PITCH_1726 = 1726
         CL_SPEEDFEEDCALCUNIT_493 = 493
         CL_TIP_1702 = 1702
-        CL_TOOLDIAM_218 = 218
-        CL_TOOLMATERIAL_191 = 191
+        CL_TOOLDIAM_218 = CL_REFERENCE_DIAMETER_103
+        CL_TOOLMATERIAL_191 = CL_TOOL_MATERIAL_420
         CL_TOOLNOFLUTES_1711 = 1711
-        CL_TOOLNOFLUTES_239 = 239
-        CL_TOOLPITCH_240 = 240
+        CL_TOOLNOFLUTES_239 = CL_TOOL_NO_FLUTES_111
+        CL_TOOLPITCH_240 = CL_TOOL_PITCH_1856
         CL_TOTALTIPDESPESS_1721 = 1721
-        CL_TYPEAOFCUT2_258 = 258
-        CL_TYPEAOFCUT3_1718 = 1718
-        CL_TYPEAOFCUT_192 = 192
+        CL_TYPEAOFCUT2_258 = CL_TYPE_OF_CUT_FINISH_1764
+        CL_TYPEAOFCUT3_1718 = CL_TYPE_OF_CUT_FLOOR_1767
+        CL_TYPEAOFCUT_192 = CL_TYPE_OF_CUT_432
         ' The tool material kept as a knowledge-base id (the database control of code 420).
         CL_TOOLMATERIAL = CL_TOOL_MATERIAL_420
     End Enum

@@ -490,8 +490,9 @@ Public Class TechSpeedsFeeds
 
     ''' <summary>
     ''' Collects the material, unit, cut style and per-tool data for the main, finish and floor
-    ''' tools. A missing code leaves 0 or Guid.Empty, never an error. A present id code whose value
-    ''' is not a GUID string makes New Guid throw a FormatException.
+    ''' tools. A missing code leaves 0 or Guid.Empty, never an error; so does a type of cut that is
+    ''' not chosen (""). Another present id code whose value is not a GUID string makes New Guid
+    ''' throw a FormatException.
     ''' </summary>
     Friend Function GetTechnologySpeedFeedParameters(ByRef Tech As ValvaFen.Technology) As TechnologySpeedFeedParameters
         Dim techParameters As TechnologySpeedFeedParameters
@@ -553,7 +554,7 @@ Public Class TechSpeedsFeeds
             techParameters.CutDepthFinish = 0
         End If
         If Tech.HasClCode(CLCodes.CL_TYPEAOFCUT2_258) Then
-            techParameters.TypeOfCutIdFinish = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT2_258)).Value))
+            techParameters.TypeOfCutIdFinish = TechHandler.TechCYBERIO.GuidFromString(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT2_258)).Value))
         Else
             techParameters.TypeOfCutIdFinish = Guid.Empty
         End If
@@ -595,13 +596,13 @@ Public Class TechSpeedsFeeds
             techParameters.CutDepthFloor = 0
         End If
         If Tech.HasClCode(CLCodes.CL_TYPEAOFCUT3_1718) Then
-            techParameters.TypeOfCutIdFloor = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT3_1718)).Value))
+            techParameters.TypeOfCutIdFloor = TechHandler.TechCYBERIO.GuidFromString(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT3_1718)).Value))
         Else
             techParameters.TypeOfCutIdFloor = Guid.Empty
         End If
         'récupération du type de coupe
         If Tech.HasClCode(CLCodes.CL_TYPEAOFCUT_192) Then
-            techParameters.TypeOfCutId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT_192)).Value))
+            techParameters.TypeOfCutId = TechHandler.TechCYBERIO.GuidFromString(CStr(Tech.Parameter(CStr(CLCodes.CL_TYPEAOFCUT_192)).Value))
         Else
             techParameters.TypeOfCutId = Guid.Empty
         End If

@@ -470,23 +470,14 @@ Public Class TechEditorTests
     Public Sub SpeedsAndFeedsOfTheKnowledgeBaseAreSetWhenThePageOpens()
         Using H As New TechEditorHost()
             KnowledgeBase.Query(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.sql")))
-            ' The contour's cut as the knowledge-base pages set it: speeds and feeds from the
-            ' knowledge base, the tool's diameter and flutes, its material, the type of cut, the
-            ' part's material standard and condition, metric calculation.
-            Dim tech = CType(H.Op("19"), ValvaFen.TechnologyClass)
+            ' The contour asks for the knowledge base's speeds and feeds with the type of cut its
+            ' page's list writes (432), on its tool's diameter and flutes (103, 111); the host's
+            ' technology calculates in its unit (493).
+            Dim tech = H.Op("19")
             tech("1762").Value = True
-            tech("239").Value = 4
-            ' The page reads its inputs of material and type of cut under the codes of the speed
-            ' and feeds it writes (191, 192, 194), which the host's contour holds as numbers.
-            For Each code As Integer In {191, 192, 194}
-                tech.RemoveClCode(code)
-            Next
-            tech.AddClCode(218, espTechnologyCodeType.espReal, "ToolDiameter").Value = 10.0
-            tech.AddClCode(191, espTechnologyCodeType.espString, "ToolMaterial").Value = "{7e1c0a4d-0007-4d2a-8c3e-000000000007}"
-            tech.AddClCode(192, espTechnologyCodeType.espString, "TypeOfCut").Value = "{7e1c0a4d-0006-4d2a-8c3e-000000000006}"
-            tech.AddClCode(194, espTechnologyCodeType.espString, "MaterialStandard").Value = "{7e1c0a4d-0003-4d2a-8c3e-000000000003}"
-            tech.AddClCode(221, espTechnologyCodeType.espString, "MaterialCondition").Value = "{7e1c0a4d-0004-4d2a-8c3e-000000000004}"
-            tech.AddClCode(493, espTechnologyCodeType.espInteger, "SpeedFeedUnit").Value = 1
+            tech("432").Value = "{7e1c0a4d-0006-4d2a-8c3e-000000000006}"
+            tech("103").Value = 10.0
+            tech("111").Value = 4
             H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
             ' 100 m/min on a 10 mm cutter: 3183 turns a minute; 0.05 mm a flute on 4 flutes: 636.6
             ' mm a minute in the plane, half of it in Z (the settings' Z factor of 50 %, as the
