@@ -61,6 +61,8 @@ namespace CamHost
                 lathe.Add(Props(new XElement("Turret"), t, d, t.HostStations.ToArray().Select(s => Props(new XElement("Station"), s, d)), CustomTurretFile.Element(t)));
             lathe.Add(d.HostLatheMachineSetup.HostSpindles.ToArray().Select(s => Props(new XElement("Spindle"), s, d)));
             lathe.Add(d.HostLatheMachineSetup.HostHeads.ToArray().Select(h => Props(new XElement("Head"), h, d)));
+            lathe.Add(d.HostLatheMachineSetup.HostSteadyRests.ToArray().OfType<HostSteadyRest>().Select(r => Props(new XElement("SteadyRest",
+                r.Turret == null ? null : new XAttribute("Turret", r.Turret.TurretID)), r, null)));
             root.Add(lathe);
             root.Add(Props(new XElement("MillMachineSetup"), d.HostMillMachineSetup, d,
                 d.HostMillMachineSetup.HostCustomTurretStations.ToArray().Select(s => Props(new XElement("Station"), s, d))));
@@ -401,6 +403,12 @@ namespace CamHost
                     setup.HostSpindles.AddItem(r.Props(e, new HostSpindle()));
                 foreach (var e in lathe.Elements("Head"))
                     setup.HostHeads.AddItem(r.Props(e, new HostHead()));
+                // A steady rest names its turret by the turret's ID.
+                foreach (var e in lathe.Elements("SteadyRest"))
+                    setup.HostSteadyRests.AddItem(r.Props(e, new HostSteadyRest(null)
+                    {
+                        Turret = setup.HostTurrets.ToArray().FirstOrDefault(t => t.TurretID == ((int?)e.Attribute("Turret") ?? -1)),
+                    }));
             }
             var mill = root.Element("MillMachineSetup");
             if (mill != null)

@@ -53,15 +53,15 @@ Friend Class TechParameterDynamicEnum
                 Exit Sub
             End If
 
-            ' Both the selected tag and the parameter value go through CInt, so a non-numeric
-            ' value throws. When they differ, the matching item is selected and the method returns
-            ' at once. That skips the colours, MyBase.SetParameters and SetHiddenStatus on this
-            ' pass.
-            If Not CInt(oitem.Tag).Equals(CInt(Parameter1.Value)) Then
+            ' The selected tag and the parameter value are compared as text, as the list's values
+            ' are (a number or a file name). When they differ, the matching item is selected and
+            ' the method returns at once. That skips the colours, MyBase.SetParameters and
+            ' SetHiddenStatus on this pass.
+            If Not CStr(oitem.Tag).Equals(CStr(Parameter1.Value)) Then
                 For i As Integer = 0 To OwnerDrawCombo1.Items.Count - 1
                     Dim citem As OwnerDrawComboItem
                     citem = OwnerDrawCombo1.Items(i)
-                    If CInt(citem.Tag).Equals(CInt(Parameter1.Value)) Then
+                    If CStr(citem.Tag).Equals(CStr(Parameter1.Value)) Then
                         OwnerDrawCombo1.SelectedIndex = i
                         Exit Sub
                     End If

@@ -21,7 +21,8 @@ namespace ValvaFen
     public partial class TechnologyClass : Flyout
     {
         // The fly-out of that CL code: each item's caption, value and (for a picture item) a blank
-        // bitmap; none when the host lists no values for the code.
+        // bitmap; none when the host lists no values for the code. A list given for some
+        // technology types (Types, their numbers) is taken for those before the code's own.
         public Array GetValues(int ClCode)
         {
             var file = Path.Combine(TechnologyUtilityClass.DefaultsFolder, "Flyouts.xml");
@@ -29,6 +30,11 @@ namespace ValvaFen
                 return new FLYOUTITEM[0];
             return XDocument.Load(file).Root.Elements("Parameter")
                 .Where(p => (int)p.Attribute("ClCode") == ClCode)
+                .Select(p => new { List = p, Types = ((string)p.Attribute("Types"))?.Split(' ') })
+                .Where(p => p.Types == null || p.Types.Contains(((int)TechnologyType).ToString(CultureInfo.InvariantCulture)))
+                .OrderBy(p => p.Types == null)
+                .Take(1)
+                .Select(p => p.List)
                 .Elements("Item")
                 .Select(i => new FLYOUTITEM
                 {
