@@ -1,6 +1,7 @@
 Imports System.IO
 Imports BRIVORIO.Brasalio
 Imports BRIVORIO.Brasalio.Const.Milling
+Imports BRIVORIO.TechEditor.TechControls
 Imports EspritConstants
 Imports Microsoft.Win32
 Imports Xunit
@@ -96,6 +97,21 @@ Public Class BrasalioTests
     Private Shared Sub AddTool(ByVal Doc As CamHost.HostDocument, ByVal Type As espTechnologyType, ByVal ParamArray Params() As Object)
         Doc.HostTools.Add(NewTechnology(Type, Params))
     End Sub
+
+    ''' <summary>What the user types into a number field of the page.</summary>
+    Private Shared Sub Type(ByVal Item As BaseTechParameterControl, ByVal Text As String)
+        Dim box = CType(Item, TechParameterText).CustomTextBox1
+        box.Text = Text
+        box.ValidateText()
+    End Sub
+
+    ''' <summary>The values a list of the page offers.</summary>
+    Private Shared Function Listed(ByVal Item As BaseTechParameterControl) As String()
+        If TypeOf Item Is TechParameterEnum Then
+            Return CType(Item, TechParameterEnum).ParameterEnumComboBox1.Items.Cast(Of ParameterEnumItem)().Select(Function(i) i.Caption).ToArray()
+        End If
+        Return CType(Item, TechParameterDynamicEnum).OwnerDrawCombo1.Items.Cast(Of BRIVORIO.Controls.OwnerDrawComboItem)().Select(Function(i) i.Name).ToArray()
+    End Function
 
 #Region "J025.1 Set up an operation page"
 
@@ -287,6 +303,29 @@ Public Class BrasalioTests
         Assert.Equal(0.5, CDbl(p(898)), 6)
     End Sub
 
+    <Fact>
+    Public Sub LathePagesListTheSetupAndFollowTheThreadDepths()
+        Using H As New TechEditorHost(Sample:="lathe.xml")
+            Dim thread = H.Op("8")
+            H.Cmds.EditTech(H.App, Nothing, thread, espTechEditType.espTechEdit, True, 8)
+            Assert.Equal({"Head-1", "Head-2"}, Listed(H.Item(797)))
+            Assert.Equal({"Main spindle", "Sub spindle"}, Listed(H.Item(793)))
+            ' Depth 1.5 - 0.7 with a first pass of 0.25: 10 passes; 4 passes start at 0.8 / √4.
+            Type(H.Item(351), "0.7")
+            Assert.Equal(10, thread("218").Value)
+            Type(H.Item(218), "4")
+            Assert.Equal(0.4, CDbl(thread("898").Value), 6)
+            H.Cmds.TechHandler.TechPage.ExitDialog()
+            ' The steady rest of the lower turret takes that turret and locks it.
+            Dim rest = H.Op("9")
+            H.Cmds.EditTech(H.App, Nothing, rest, espTechEditType.espTechEdit, True, 9)
+            Assert.Equal({"Steady rest on lower turret", "Travelling steady rest"}, Listed(H.Item(799)))
+            CType(H.Item(799), TechParameterDynamicEnum).OwnerDrawCombo1.SelectedIndex = 0
+            Assert.Equal(2.0, CDbl(rest("792").Value))
+            Assert.False(CType(H.Item(792), TechParameterDynamicEnum).OwnerDrawCombo1.Enabled)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "J025.5 Apply wire-EDM page rules"
@@ -311,6 +350,20 @@ Public Class BrasalioTests
         Assert.Equal("Distance", p.Caption(227))
         Assert.Equal(CInt(espEDMMoveType.espEDMMoveTypeFix), p(5237))
         Assert.Equal("Distance", p.Caption(5238))
+    End Sub
+
+    <Fact>
+    Public Sub WirePageShowsTheEntryMoveAndTheCutOffMessage()
+        Using H As New TechEditorHost(Sample:="wireedm.xml")
+            H.Cmds.EditTech(H.App, Nothing, H.Op("9"), espTechEditType.espTechEdit, True, 9)
+            ' A tangent entry has no radius; a zero primary cut-off distance is an error.
+            Assert.False(H.Item(226).Visible)
+            Assert.Equal("Tangent length", H.Item(227).Caption)
+            Assert.Equal("The primary cut-off distance cannot be zero.", H.Item(90).FeedbackMessage)
+            CType(H.Item(228), TechParameterEnum).ParameterEnumComboBox1.SetValue(CInt(espEDMMoveType.espEDMMoveTypeFix))
+            Assert.Equal("Distance", H.Item(227).Caption)
+            Assert.Equal("Fix", CType(H.Item(5237), TechParameterEnum).ParameterEnumComboBox1.Text)
+        End Using
     End Sub
 
 #End Region
@@ -396,6 +449,39 @@ Public Class BrasalioTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Cut20ListOfTheWirePageImportsTheChosenTechnology()
+        ' A CUT20 technology of three passes (offsets 0.185, 0.12, 0.08 mm): 71-byte records, the
+        ' passes after three others, each offset in 1/10000 mm at bytes 21 and 22.
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "cut20-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim tec(71 * 6 - 1) As Byte
+        For Each pass In {(1, 1850), (2, 1200), (3, 800)}
+            tec(71 * (2 + pass.Item1) + 21) = CByte(pass.Item2 And 255)
+            tec(71 * (2 + pass.Item1) + 22) = CByte(pass.Item2 >> 8)
+        Next
+        File.WriteAllBytes(Path.Combine(dir, "CUT1.TEC"), tec)
+        Const Key As String = "Software\D.P.Technology\ESPRIT\AddInSettings\ESPRIT.CUT20Technology"
+        Using k = Registry.CurrentUser.CreateSubKey(Key)
+            k.SetValue("Path", dir)
+            k.SetValue("Status", "ON")
+        End Using
+        Try
+            Using H As New TechEditorHost(Sample:="wireedm.xml")
+                Dim tech = H.Op("9")
+                H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 9)
+                Assert.Equal({"", "CUT1"}, Listed(H.Item(602)))
+                CType(H.Item(602), TechParameterDynamicEnum).OwnerDrawCombo1.SelectedIndex = 1
+                Assert.Equal("CUT1", tech("602").Value)
+                Assert.Equal(2, tech("5011").Value)
+                Assert.Equal({0.185, 0.12, 0.08}, {5148, 5149, 5150}.Select(Function(cl) CDbl(tech(CStr(cl)).Value)))
+            End Using
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree(Key, False)
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
 #End Region
 
 #Region "J025.7 Apply mold and 5-axis rules"
@@ -426,6 +512,18 @@ Public Class BrasalioTests
         Dim p As New Page(NewDocument(), 542, 1361, 1)
         p.Provider.DoDefaults()
         Assert.Equal(New Integer() {1, 2, 3}, p.Enums(1361))
+    End Sub
+
+    <Fact>
+    Public Sub MoldPageOffersCollisionDetectionWithoutAutotilt()
+        Using H As New TechEditorHost(Sample:="mold.xml")
+            H.Cmds.EditTech(H.App, Nothing, H.Op("2"), espTechEditType.espTechEdit, True, 2)
+            Assert.Equal({"Off", "Tool clearances", "Tool clearances and trimming"}, Listed(H.Item(6630)))
+            Assert.False(H.Item(3225).Visible)
+            CType(H.Item(6630), TechParameterEnum).ParameterEnumComboBox1.SetValue(2)
+            Assert.True(H.Item(3225).Visible)
+            Assert.True(H.Item(6631).Visible)
+        End Using
     End Sub
 
 #End Region
@@ -477,6 +575,19 @@ Public Class BrasalioTests
         ' Two closed chains, one a hole: die, punch and threading. The chains were only counted.
         Assert.Equal(New Integer() {1, 2, 5}, p.Enums(3011))
         Assert.Equal(0, doc.FeatureChains.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DraftPageChainsTheLooseGeometryAndOffersItsCutTypes()
+        Using H As New TechEditorHost(Sample:="draft.xml")
+            H.Cmds.EditTech(H.App, Nothing, H.Op("10"), espTechEditType.espTechEdit, True, 10)
+            ' The die outline and the hole of loose segments and arcs: die, punch and threading.
+            Assert.Empty(H.Shown)
+            Assert.Equal({"Die", "Punch", "Threading"}, Listed(H.Item(3011)))
+            Assert.Equal(0, H.Doc.FeatureChains.Count)
+            CType(H.Item(3011), TechParameterEnum).ParameterEnumComboBox1.SetValue(5)
+            Assert.False(H.Item(3024).Visible)
+        End Using
     End Sub
 
 #End Region
