@@ -349,8 +349,10 @@ Public Class TechInfo
 
 
             ' Each parameter gets a control of its own, chosen by GetGUIObject from its CL code or
-            ' data type and named after the parameter.
+            ' data type and named after the parameter; one that GetGUIObject gives none (1356) is
+            ' left off the page.
             newGui = Utilities.GetGUIObject(iParam)
+            If newGui Is Nothing Then Continue For
             newGui.Name = iParam.Name
             iGuiParent.Add(newGui)
             ' The parameter is keyed by its CL code as a string and added only if the control does
