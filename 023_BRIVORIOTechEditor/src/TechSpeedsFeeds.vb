@@ -719,6 +719,8 @@ Public Class TechSpeedsFeeds
     ''' </summary>
     Sub New(ByVal handler As BaseTechHandler)
         m_techHandler = handler
+        ' The technology tells of a change of what its speeds and feeds depend on.
+        AddHandler handler.EditTechnology.OnFeedSpeed, AddressOf OnFeedSpeed
     End Sub
 
 #End Region
@@ -728,6 +730,7 @@ Public Class TechSpeedsFeeds
     ' IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
 
+        If disposing AndAlso m_techHandler.EditTechnology IsNot Nothing Then RemoveHandler m_techHandler.EditTechnology.OnFeedSpeed, AddressOf OnFeedSpeed
 
     End Sub
 

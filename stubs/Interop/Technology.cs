@@ -429,11 +429,18 @@ namespace ValvaFen
             return new CamHost.HostPicture(64, 64, false);
         }
 
-        // A value set through the API is no user's edit (the host's own page is not rebuilt).
+        // A value set through the API is no user's edit (the host's own page is not rebuilt). A
+        // change of what speeds and feeds hang on (the tools, the switches that ask for the
+        // knowledge base's, the types of cut) is told as OnFeedSpeed too, which 023's page and
+        // 058 follow to work them out again.
         internal void RaiseModify(int clCode)
         {
             OnModify?.Invoke(clCode, false, 0);
+            if (Array.IndexOf(FeedSpeedCodes, clCode) >= 0)
+                OnFeedSpeed?.Invoke(clCode, false, 0);
         }
+
+        private static readonly int[] FeedSpeedCodes = { 498, 711, 1707, 1762, 1763, 1766, 432, 1764, 1767 };
 
         // Raises the technology's events, as the host does from its technology page.
         public void RaiseShutdown(int ResultCode) => OnShutdown?.Invoke(ResultCode);

@@ -467,24 +467,45 @@ Public Class TechEditorTests
 #Region "J023.8 Compute speeds and feeds"
 
     <Fact>
-    Public Sub SpeedsAndFeedsOfTheKnowledgeBaseAreSetWhenThePageOpens()
-        Using H As New TechEditorHost()
+    Public Sub SpeedsAndFeedsOfTheKnowledgeBaseFollowTheTypeOfCutAndTheToolPickedOnThePage()
+        Dim expression As String = Nothing
+        Dim H As TechEditorHost = Nothing
+        H = New TechEditorHost(
+            Sub(f)
+                Dim properties = TryCast(f, ParameterProperties)
+                If properties Is Nothing Then Return
+                properties.TextBoxExpression.Text = expression
+                properties.DialogResult = DialogResult.OK
+            End Sub)
+        Using H
             KnowledgeBase.Query(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.sql")))
-            ' The contour asks for the knowledge base's speeds and feeds with the type of cut its
-            ' page's list writes (432), on its tool's diameter and flutes (103, 111); the host's
-            ' technology calculates in its unit (493).
             Dim tech = H.Op("19")
-            tech("1762").Value = True
-            tech("432").Value = "{7e1c0a4d-0006-4d2a-8c3e-000000000006}"
-            tech("103").Value = 10.0
-            tech("111").Value = 4
             H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
+            ' The contour's inputs of its tool's diameter and flutes (103, 111) take the tool's by
+            ' expressions given in their properties (035 runs them with the operation's tools).
+            For Each code In {103, 111}
+                expression = "Tool1.Item(""" & code & """).Value"
+                H.Item(code).MenuEditProperties()
+            Next
+            Assert.Equal(10.0, CDbl(tech("103").Value))
+            ' The user asks for the knowledge base's speeds and feeds (025 shows the type of cut)
+            ' and picks a type of cut of its list.
+            CType(H.Item(1762), TechParameterEnum).ParameterEnumComboBox1.SetValue(-1)
+            Assert.True(H.Item(432).Visible)
+            Dim cuts = CType(H.Item(432), TechParameterDBControl).ComboBoxDBItems
+            cuts.SelectedIndex = cuts.Items.Cast(Of BRIVORIO.Controls.OwnerDrawComboItem)().ToList().FindIndex(Function(i) i.Name = "Side milling")
             ' 100 m/min on a 10 mm cutter: 3183 turns a minute; 0.05 mm a flute on 4 flutes: 636.6
             ' mm a minute in the plane, half of it in Z (the settings' Z factor of 50 %, as the
-            ' document sets none). The codes of the inputs take the results.
-            Assert.Equal(3183.0, CDbl(tech("194").Value))
+            ' document sets none).
+            Assert.Equal("3183", CType(H.Item(194), TechParameterText).CustomTextBox1.Text)
             Assert.Equal(636.6, CDbl(tech("191").Value), 1)
             Assert.Equal(318.3, CDbl(tech("192").Value), 1)
+            ' Another tool of the tool box: its diameter and flutes (6 mm, 2), its speed and feed.
+            Dim tools = CType(H.Item(498), TechParameterToolControl).ComboBoxTools
+            tools.SelectedItem = tools.Items.Cast(Of ParameterToolItem)().Single(Function(i) i.ToolId = "DR6")
+            Assert.Equal(6.0, CDbl(tech("103").Value))
+            Assert.Equal(5305, CInt(tech("194").Value))
+            Assert.Equal(530.5, CDbl(tech("191").Value), 1)
             Assert.Empty(H.Shown)
         End Using
     End Sub
