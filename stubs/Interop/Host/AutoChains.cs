@@ -18,6 +18,10 @@ namespace CamHost
         // The document's linear tolerance: end points closer than this are one point, where
         // elements chain and a chain closes (the host's usual setting, in the document's unit).
         public const double Tolerance = 0.001;
+
+        // Two end points that are one point (where elements chain and a chain closes).
+        internal static bool Meet(Point a, Point b) => Math.Abs(a.X - b.X) <= Tolerance
+            && Math.Abs(a.Y - b.Y) <= Tolerance && Math.Abs(a.Z - b.Z) <= Tolerance;
     }
 
     public partial class HostFeatureRecognition
@@ -71,10 +75,6 @@ namespace CamHost
             }
         }
 
-        // As a chain's ends meet when it is closed.
-        private static bool Meet(Point a, Point b) => Math.Abs(a.X - b.X) <= HostDocument.Tolerance
-            && Math.Abs(a.Y - b.Y) <= HostDocument.Tolerance && Math.Abs(a.Z - b.Z) <= HostDocument.Tolerance;
-
         // Each chain starts at the first element left, grows at its end and then at its start by
         // an element that meets it there (the first one given, where several do), and stops where
         // it closes or nothing meets it.
@@ -87,15 +87,15 @@ namespace CamHost
                 var run = new List<Piece> { left[0] };
                 left.RemoveAt(0);
                 foreach (bool atEnd in new[] { true, false })
-                    while (!Meet(run[0].Start, run[run.Count - 1].End))
+                    while (!HostDocument.Meet(run[0].Start, run[run.Count - 1].End))
                     {
                         var at = atEnd ? run[run.Count - 1].End : run[0].Start;
-                        var next = left.FirstOrDefault(p => Meet(p.From, at) || Meet(p.To, at));
+                        var next = left.FirstOrDefault(p => HostDocument.Meet(p.From, at) || HostDocument.Meet(p.To, at));
                         if (next == null)
                             break;
                         left.Remove(next);
                         // At the end it must start where the chain ends; at the start, end where the chain starts.
-                        next.Reversed = atEnd ? !Meet(next.From, at) : !Meet(next.To, at);
+                        next.Reversed = atEnd ? !HostDocument.Meet(next.From, at) : !HostDocument.Meet(next.To, at);
                         run.Insert(atEnd ? run.Count : 0, next);
                     }
                 var chain = new HostFeatureChain(document);

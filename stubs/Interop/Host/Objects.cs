@@ -357,7 +357,7 @@ namespace CamHost
                     return false;
                 var a = EndOf(Elements[0], false);
                 var b = EndOf(Elements[Elements.Count - 1], true);
-                return a != null && b != null && Math.Abs(a.X - b.X) <= HostDocument.Tolerance && Math.Abs(a.Y - b.Y) <= HostDocument.Tolerance && Math.Abs(a.Z - b.Z) <= HostDocument.Tolerance;
+                return a != null && b != null && HostDocument.Meet(a, b);
             }
             set { }
         }
