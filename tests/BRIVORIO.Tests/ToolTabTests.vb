@@ -325,6 +325,10 @@ Public Class ToolTabTests
         Assert.Equal(8, lines.Length)
         Assert.Contains("""Tool ID""", lines(0).Split(","c))
         Assert.Contains(lines, Function(l) l.Contains("""DR10""") AndAlso l.Contains("""Drill 10"""))
+        ' The Diameter column: a drill's diameter (103), a turning tool's nose radius (437).
+        Dim diameter As Integer = Array.IndexOf(lines(0).Split(","c), """Diameter""")
+        Assert.Equal({"""10""", """0.8"""}, {"DR10", "OD55"}.Select(Function(t) lines.Single(Function(l) l.Contains("""" & t & """")).Split(","c)(diameter)))
+        Assert.Equal({10.0, 0.8}, {CDbl(Row("DR10").Cells("Diameter").Value), CDbl(Row("OD55").Cells("Diameter").Value)})
         Dim txt As String = TempFile("grid.txt")
         ClickHeader("ToolID", Grid.MenuItemExportGrid, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, txt))
         Assert.Contains("""Tool ID""", File.ReadAllLines(txt)(0).Split(CChar(vbTab)))
