@@ -326,6 +326,28 @@ Public Class TechEditorTests
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New KeyEventArgs(Keys.Down)})
             Assert.Equal("DR6", tech("498").Value)
         End Using
+        ' A pocket's wall finishing tool (1707) names a tool the document lacks: the box shows the
+        ' missing-tool entry; a tool picked from the tree is set and the entry goes.
+        Using H As New TechEditorHost(Sample:="operations.xml")
+            Dim tech = H.Op("23")
+            tech("1707").Value = "EM12"
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 3)
+            Dim combo = CType(H.Item(1707), TechParameterToolControl).ComboBoxTools
+            Assert.Equal("--??????--", combo.Text)
+            Dim press = Message.Create(combo.Handle, &H201, IntPtr.Zero, IntPtr.Zero)
+            GetType(ParameterToolComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {press})
+            Application.DoEvents()
+            Dim viewer = CType(EditorHost.Member(Of ParameterToolToolStripHost)(combo, "m_PopupControlHost").Control, ParameterToolViewer)
+            viewer.ToolStripDropDownButtonViewStandard.PerformClick()
+            Dim dr6 = viewer.UltraTree1.Nodes.Cast(Of Infragistics.Win.UltraWinTree.UltraTreeNode)().Single(Function(n) n.Text = "DR6")
+            Dim spot = New Drawing.Point(dr6.Bounds.X + 4, dr6.Bounds.Y + dr6.Bounds.Height \ 2)
+            For Each name In {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(viewer.UltraTree1, {New MouseEventArgs(MouseButtons.Left, 1, spot.X, spot.Y, 0)})
+            Next
+            Assert.Equal("DR6", tech("1707").Value)
+            Assert.Equal("DR6", combo.Text)
+            Assert.DoesNotContain("--??????--", combo.Items.Cast(Of ParameterToolItem)().Select(Function(i) i.ToolId))
+        End Using
     End Sub
 
     <Fact>

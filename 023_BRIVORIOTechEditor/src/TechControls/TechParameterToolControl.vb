@@ -113,7 +113,11 @@ Friend Class TechParameterToolControl
         For i As Integer = Me.ComboBoxTools.Items.Count - 1 To 0 Step -1
             Dim pti As ParameterToolItem = CType(Me.ComboBoxTools.Items(i), ParameterToolItem)
             If pti.ToolId = "--??????--" Then
+                ' Mono's combo moves its selection down by one as the entry goes, so that it stays
+                ' on the picked tool, and reports that move: no pick of the user's.
+                m_Initialize = True
                 Me.ComboBoxTools.Items.RemoveAt(i)
+                m_Initialize = False
                 Return
             End If
         Next
