@@ -9,8 +9,8 @@ Imports Xunit
 ''' <summary>
 ''' The NC output settings (015) as the host joins them: the host stand-in's application opens the
 ''' sample document, and the host's call LoadNCOutputSettings(App, outputs of the machine setup, ...)
-''' shows the NC output list, which the tests drive as its user does. The host's post folder is a
-''' folder of the test's own holding one of the sample's two posts.
+''' shows the NC output list, which the tests drive as its user does. The host's install folder is a
+''' folder of the test's own; its post folder (Data/PostProcessor) holds one of the sample's two posts.
 ''' </summary>
 <Collection("Registry")>
 Public Class NCCodeOutputTests
@@ -19,7 +19,8 @@ Public Class NCCodeOutputTests
     Private Const SettingsKey As String = "Software\CallaNia\esprit\ExtensionSettings\ESPRIT.NCCodeOutput"
     Private ReadOnly App As New CamHost.HostApplication()
     Private ReadOnly Manager As New NCCodeOutputManager()
-    Private ReadOnly Posts As String = Path.Combine(Path.GetTempPath(), "nccodeoutput-posts-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Install As String = Path.Combine(Path.GetTempPath(), "nccodeoutput-install-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Posts As String = Path.Combine(Install, "Data", "PostProcessor")
 
     Public Sub New()
         Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
@@ -27,12 +28,12 @@ Public Class NCCodeOutputTests
         App.Open(Sample("ncoutput.xml"), Type.Missing)
         Directory.CreateDirectory(Posts)
         File.Copy(Sample("posts/Mill3x.pst"), Path.Combine(Posts, "Mill3x.pst"))
-        App.Configuration.SetFileDirectory(EspritConstants.espFileType.espFileTypePostProcessor, Posts)
+        App.Path = Install
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Manager.Dispose()
-        Directory.Delete(Posts, True)
+        Directory.Delete(Install, True)
     End Sub
 
     Private Shared Function Sample(ByVal name As String) As String
@@ -138,11 +139,20 @@ Public Class NCCodeOutputTests
     Public Sub BrowsingAPostOfANameInThePostFolderAsksBeforeOverwritingIt()
         File.WriteAllText(Path.Combine(Posts, "Mill3x.pst"), "old")
         Dim boxes As New List(Of String)
+        Dim added As String() = Nothing
+        Dim kept As String = Nothing
         ShowList(DialogResult.Yes, Sub(f)
                                        SelectRows(f, 0)
                                        f.btnEdit.PerformClick()
                                    End Sub,
             Sub(e)
+                ' The browse opens in the post folder: a post picked there is added by name, not copied.
+                Dim before As Integer = e.listboxPosts.Items.Count
+                Using d As New Dialogs(DialogResult.Yes, Sub(w) NCEditApp.AnswerFileDialog(w, "Mill3x.pst"))
+                    e.btnBrowsePosts.PerformClick()
+                End Using
+                added = e.listboxPosts.Items.Cast(Of Object)().Skip(before).Select(Function(p) CStr(p)).ToArray()
+                kept = File.ReadAllText(Path.Combine(Posts, "Mill3x.pst"))
                 Using d As New Dialogs(DialogResult.Yes, Sub(w) NCEditApp.AnswerFileDialog(w, Sample("posts/Mill3x.pst")))
                     e.btnBrowsePosts.PerformClick()
                     boxes.AddRange(d.Shown)
@@ -150,6 +160,8 @@ Public Class NCCodeOutputTests
                 e.btnCancel.PerformClick()
             End Sub, boxes)
 
+        Assert.Equal("old", kept)
+        Assert.Equal({"Mill3x.pst"}, added)
         ' Both the list's and the browse's dialog answerers may see the one question.
         Assert.Equal("NCCode Output|A post processor file of the same name is already in the post folder." & vbLf & "Do you want to overwrite it with the file you chose?", Assert.Single(boxes.Distinct()))
         Assert.Equal(File.ReadAllText(Sample("posts/Mill3x.pst")), File.ReadAllText(Path.Combine(Posts, "Mill3x.pst")))

@@ -134,7 +134,7 @@ namespace CamHost
     }
 
     // The application's settings: language, unit, file folders. The folders lie under the
-    // install folder's Data folder unless set otherwise.
+    // install folder's Data folder unless set otherwise, with no trailing separator.
     public partial class HostConfiguration : Configuration
     {
         private readonly HostApplication application;
@@ -157,7 +157,7 @@ namespace CamHost
             // The NC editor that the host installs beside itself: the suite's NC editor program.
             if (FileType == espFileType.espFileTypeNCEditor)
                 return System.IO.Path.Combine(application.Path, "BRIVORIO.NCEdit.exe");
-            return System.IO.Path.Combine(application.Path, "Data", FileType.ToString().Replace("espFileType", "").Replace("esp", "")) + System.IO.Path.DirectorySeparatorChar;
+            return System.IO.Path.Combine(application.Path, "Data", FileType.ToString().Replace("espFileType", "").Replace("esp", ""));
         }
 
         public void SetFileDirectory(espFileType FileType, string DirectoryPath)
