@@ -154,6 +154,16 @@ Public Class TechEditorTests
             H.Cmds.TechHandler.TechPage.ExitDialog()
             Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, H.Exits.Single().ExitCode)
             Assert.Null(H.Tab("Drill holes"))
+            ' A layout with tabs (the contour's) closes the same way: the pointer enters Cancel (the
+            ' toolbar takes the focus from the page's tabs) and clicks.
+            H.Cmds.EditTech(H.App, Nothing, H.Op("19"), espTechEditType.espTechEdit, True, 1)
+            Dim page = H.Cmds.TechHandler.TechPage
+            Assert.True(page.TechPageControl.ShowTabControl)
+            Application.DoEvents()
+            GetType(ToolStripItem).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page.ToolStripButtonExit, {EventArgs.Empty})
+            page.ToolStripButtonExit.PerformClick()
+            Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, H.Exits.Last().ExitCode)
+            Assert.Null(H.Tab("Contour 1"))
         End Using
     End Sub
 

@@ -165,7 +165,10 @@ Namespace TechControls
 #Region " BeginUpdate "
 
         Public Sub BeginUpdate()
-            If Me.IsDisposed Then
+            ' Disposing: under Mono a control whose removal from its parent threw while disposed
+            ' (a pending validation of the page's tabs) stays Disposing, never IsDisposed, and its
+            ' tab page has lost its panel.
+            If Me.IsDisposed OrElse Me.Disposing Then
                 Exit Sub
             End If
 
@@ -185,7 +188,7 @@ Namespace TechControls
 #Region " EndUpdate "
 
         Public Sub EndUpdate()
-            If Me.IsDisposed Then
+            If Me.IsDisposed OrElse Me.Disposing Then
                 Exit Sub
             End If
 
