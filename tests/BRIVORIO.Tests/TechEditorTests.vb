@@ -397,7 +397,7 @@ Public Class TechEditorTests
                 If properties Is Nothing Then Return
                 properties.TextBoxExpression.Text = expression
                 properties.DialogResult = DialogResult.OK
-            End Sub)
+            End Sub, DialogResult.Yes)
         Using H
             Dim tech = H.Op("20")
             tech.ProcessExpressionOnEdit = True
@@ -407,10 +407,16 @@ Public Class TechEditorTests
             Assert.Equal("2*7.5", tech("176").Expression)
             Assert.Equal(15.0, tech("176").Value)
             Assert.Equal("15.000000", depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text)
+            ' An expression that does not evaluate is refused: Yes puts back the previous expression and value.
+            expression = "Flutes"
+            depth.MenuEditProperties()
+            Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown.Single())
+            Assert.Equal("2*7.5", tech("176").Expression)
+            Assert.Equal(15.0, tech("176").Value)
             ' Past 250 characters the expression is refused and the value stays.
             expression = "1" & String.Concat(Enumerable.Repeat("+1", 125))
             depth.MenuEditProperties()
-            Assert.EndsWith("|The expression is longer than 250 characters.", H.Shown.Single())
+            Assert.EndsWith("|The expression is longer than 250 characters.", H.Shown.Last())
             Assert.Equal(15.0, tech("176").Value)
         End Using
     End Sub

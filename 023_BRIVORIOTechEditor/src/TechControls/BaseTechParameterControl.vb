@@ -580,6 +580,7 @@ Friend Class BaseTechParameterControl
                     If .LockValue <> Dlg.CheckBoxreadOnly.Checked Then .LockValue = Dlg.CheckBoxreadOnly.Checked : hasChanged = True
 
                     ' -- Check if expression has changed
+                    Dim oldExpression As String = .Expression
                     If .Expression <> Dlg.TextBoxExpression.Text Then .Expression = Dlg.TextBoxExpression.Text : hasChanged = True
 
                     If hasChanged Then
@@ -592,7 +593,6 @@ Friend Class BaseTechParameterControl
 
                         ' -- Process any changes in the expression.
                         Dim newExpression As String = Dlg.TextBoxExpression.Text()
-                        Dim oldExpression As String = .Expression
                         Dim oldvalue As Object = .Value
                         Dim CLCode As Integer = .ClCode
                         ' This returns True in the base class, so OnExpression always runs here
