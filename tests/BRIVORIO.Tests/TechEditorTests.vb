@@ -154,6 +154,16 @@ Public Class TechEditorTests
             H.Cmds.TechHandler.TechPage.ExitDialog()
             Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, H.Exits.Single().ExitCode)
             Assert.Null(H.Tab("Drill holes"))
+            ' A layout with tabs (the contour's) closes the same way: the pointer enters Cancel (the
+            ' toolbar takes the focus from the page's tabs) and clicks.
+            H.Cmds.EditTech(H.App, Nothing, H.Op("19"), espTechEditType.espTechEdit, True, 1)
+            Dim page = H.Cmds.TechHandler.TechPage
+            Assert.True(page.TechPageControl.ShowTabControl)
+            Application.DoEvents()
+            GetType(ToolStripItem).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page.ToolStripButtonExit, {EventArgs.Empty})
+            page.ToolStripButtonExit.PerformClick()
+            Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, H.Exits.Last().ExitCode)
+            Assert.Null(H.Tab("Contour 1"))
         End Using
     End Sub
 
@@ -409,7 +419,7 @@ Public Class TechEditorTests
                 If properties Is Nothing Then Return
                 properties.TextBoxExpression.Text = expression
                 properties.DialogResult = DialogResult.OK
-            End Sub)
+            End Sub, DialogResult.Yes)
         Using H
             Dim tech = H.Op("20")
             tech.ProcessExpressionOnEdit = True
@@ -419,10 +429,16 @@ Public Class TechEditorTests
             Assert.Equal("2*7.5", tech("176").Expression)
             Assert.Equal(15.0, tech("176").Value)
             Assert.Equal("15.000000", depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text)
+            ' An expression that does not evaluate is refused: Yes puts back the previous expression and value.
+            expression = "Flutes"
+            depth.MenuEditProperties()
+            Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown.Single())
+            Assert.Equal("2*7.5", tech("176").Expression)
+            Assert.Equal(15.0, tech("176").Value)
             ' Past 250 characters the expression is refused and the value stays.
             expression = "1" & String.Concat(Enumerable.Repeat("+1", 125))
             depth.MenuEditProperties()
-            Assert.EndsWith("|The expression is longer than 250 characters.", H.Shown.Single())
+            Assert.EndsWith("|The expression is longer than 250 characters.", H.Shown.Last())
             Assert.Equal(15.0, tech("176").Value)
         End Using
     End Sub
