@@ -255,11 +255,17 @@ Public Class BrasalioTests
         Assert.Null(p.Message(194))
         p.Provider.DoDefaults()
         p.Provider.DoAfterSetSpeedFeeds()
-        Assert.Equal("The spindle speed is zero.", p.Message(194))
-        Assert.Equal("The spindle speed is zero.", p.Message(191))
+        Assert.Equal("The spindle speed or feed rate is zero.", p.Message(194))
+        Assert.Equal("The spindle speed or feed rate is zero.", p.Message(191))
         p.Modify(194, 800.0)
         p.Provider.DoAfterSetSpeedFeeds()
         Assert.Null(p.Message(194))
+        ' Feed 0 typed on a drilling page: the warning on the feed speaks of the feed too.
+        Dim d As New Page(NewDocument(), 173, 194, 1000.0, 418, 0.0, 416, 0.1, 191, 100.0)
+        d.Provider.DoDefaults()
+        Assert.Null(d.Message(191))
+        d.Modify(191, 0.0)
+        Assert.Equal("The spindle speed or feed rate is zero.", d.Message(191))
     End Sub
 
     <Fact>
