@@ -428,6 +428,10 @@ Public Class BrasalioTests
             Assert.Equal({0.15, 0.1, 0.0}, {CDbl(p(5148)), CDbl(p(5149)), CDbl(p(5150))})
             ' Two operations in the sequence: the primary strategy takes 2 - 1.
             Assert.Equal(1, p(5011))
+            ' The land cut's list fills the closed side's slots the same way.
+            p.Modify(601, "CUT1")
+            Assert.Equal({12.0, 3.0, 0.0}, {CDbl(p(5071)), CDbl(p(5072)), CDbl(p(5073))})
+            Assert.Equal({2.5, 4.0, 0.0}, {CDbl(p(5082)), CDbl(p(5083)), CDbl(p(5084))})
             ' A file without a height clears it.
             p.Modify(602, "CUT2")
             Assert.Equal(0.0, CDbl(p(5068)))
@@ -481,6 +485,11 @@ Public Class BrasalioTests
                 Assert.Equal("CUT1", tech("602").Value)
                 Assert.Equal(2, tech("5011").Value)
                 Assert.Equal({0.185, 0.12, 0.08}, {5148, 5149, 5150}.Select(Function(cl) CDbl(tech(CStr(cl)).Value)))
+                ' The closed side's list: its passes, offsets and registers.
+                CType(H.Item(601), TechParameterDynamicEnum).OwnerDrawCombo1.SelectedIndex = 1
+                Assert.Equal({1, 2, 3, 0}, {5071, 5072, 5073, 5074}.Select(Function(cl) CInt(tech(CStr(cl)).Value)))
+                Assert.Equal({0.185, 0.12, 0.08}, {5093, 5094, 5095}.Select(Function(cl) CDbl(tech(CStr(cl)).Value)))
+                Assert.Equal({1, 2, 3, 0}, {5181, 5182, 5183, 5184}.Select(Function(cl) CInt(tech(CStr(cl)).Value)))
             End Using
         Finally
             Registry.CurrentUser.DeleteSubKeyTree(Key, False)
