@@ -120,11 +120,12 @@ namespace ValvaFen
             return latheOp == latheTool;
         }
 
-        // Without a tool: whether any tool of that type suits the operation.
+        // Without a tool: whether any tool type of that style suits the operation (the types
+        // listed with a style; the lathe tools with none, spindle and tailstock, only fall back to a mill's).
         private bool IsToolOfOperation(espTechnologyType OperationType, espToolType ToolType)
         {
-            foreach (espTechnologyType t in Enum.GetValues(typeof(espTechnologyType)))
-                if (IsTool(t) && ToolTypeFromTechnologyType(t) == ToolType && IsToolValidForOperation(OperationType, ToolType, new TechnologyClass(t, espUnitType.espMetric)))
+            foreach (var (t, style) in ToolStyles)
+                if (style == ToolType && IsToolValidForOperation(OperationType, ToolType, new TechnologyClass(t, espUnitType.espMetric)))
                     return true;
             return false;
         }

@@ -406,6 +406,9 @@ Public Class CYBERIOManagerToolsTests
         Dim technology As ValvaFen.Technology = Assert.IsAssignableFrom(Of ValvaFen.Technology)(picked)
         Assert.Equal("T-PICK-" & m_Suffix, CStr(technology("498").Value))
         Assert.Equal(group(0), TechnologyUtilities.Tooling.GetToolDatabaseId(technology))
+        ' A lathe operation lists no mill tools.
+        Assert.Null(PickTool(CInt(EspritConstants.espTechnologyType.espTechLatheContour1), group(1), "T-PICK-" & m_Suffix, False, listed))
+        Assert.Empty(listed)
     End Sub
 
     <Fact>
