@@ -261,6 +261,7 @@ Public Class CYBERIOManagerToolsTests
         Dim xml As String = TempFile(".xml")
         Dim tools As String = TempFile(".etl")
         Dim table As String = TempFile(".csv")
+        Dim process As String = TempFile(".prc")
         Dim asked As New List(Of String)
         Using driver As New WindowDriver()
             driver.Answer = DialogResult.No
@@ -270,6 +271,8 @@ Public Class CYBERIOManagerToolsTests
                                                     SelectRow(w.CustomUltraGridTools.Grid, "T-XML-" & m_Suffix)
                                                     w.MenuItemStepsSavePRC.PerformClick()
                                                     w.MenuItemStepsSavePRC.PerformClick()
+                                                    ' A file type Save as does not write is refused.
+                                                    w.MenuItemStepsSavePRC.PerformClick()
                                                     w.MenuItemExport.PerformClick()
                                                     ' The diameter changes in the knowledge base; the file still holds 20.
                                                     KnowledgeBase.Query("UPDATE tblCuttingToolParameter SET fldValue_tblCuttingToolParameter = '99' WHERE fldfkCuttingToolId_tblCuttingToolParameter = @Id AND fldCLFileCode_tblCuttingToolParameter = 103", New SqlParameter("@Id", group(0)))
@@ -278,13 +281,15 @@ Public Class CYBERIOManagerToolsTests
                                                 End Sub)
             driver.OnWindow("DialogForm", Sub(f)
                                               asked.Add(f.Text)
-                                              WindowDriver.AnswerFileDialog(f, {tools, table, xml, xml}(asked.Count - 1))
+                                              WindowDriver.AnswerFileDialog(f, {tools, table, process, xml, xml}(asked.Count - 1))
                                           End Sub)
             Call New UIManager().ShowCuttingToolManager()
             driver.Check()
             Assert.Contains(driver.Messages, Function(m) m.Contains("Preserve original data"))
+            Assert.Contains("This file type is not supported.", driver.Messages)
         End Using
-        Assert.Equal(4, asked.Count)
+        Assert.Equal(5, asked.Count)
+        Assert.False(File.Exists(process))
         ' The selected tool went into the tool library file and the table, the group with its tool
         ' into the XML file.
         Assert.Contains("T-XML-" & m_Suffix, File.ReadAllText(tools))
