@@ -33,6 +33,8 @@ namespace MSAPC
         private const string GlobalsModule = "_ApcAppObject";
         // The compiler's errors for VBA's statement forms: a numbered line, Variant, Set/Let.
         private const string NumberedLine = "BC30801", VariantType = "BC30804", SetOrLet = "BC30807";
+        // VBA continues a line only after " _": Visual Basic 9, before the implicit line continuation.
+        private static readonly VisualBasicParseOptions Vba = new VisualBasicParseOptions(LanguageVersion.VisualBasic9);
         private static readonly System.Text.RegularExpressions.Regex LabelAfterNumber = new System.Text.RegularExpressions.Regex(@"^[ \t]+[A-Za-z_]\w*:(?!=)");
 
         internal static object Run(Project project, ProjectItem item, string name, object[] args)
@@ -71,7 +73,7 @@ namespace MSAPC
                 trees.Add(tree);
                 modules[tree] = Tuple.Create(item.Name, options.Count + 1);
             }
-            trees.Add(VisualBasicSyntaxTree.ParseText(Globals(project.Apc.AppObject)));
+            trees.Add(VisualBasicSyntaxTree.ParseText(Globals(project.Apc.AppObject), Vba));
 
             var references = project.VBProject.References.Items;
             var paths = references.Select(r => r.FullPath).ToList();
@@ -113,7 +115,7 @@ namespace MSAPC
         {
             for (int pass = 0; pass < 4; pass++)
             {
-                var tree = VisualBasicSyntaxTree.ParseText(text);
+                var tree = VisualBasicSyntaxTree.ParseText(text, Vba);
                 var found = tree.GetDiagnostics().Where(d => d.Id == NumberedLine || d.Id == VariantType || d.Id == SetOrLet)
                     .GroupBy(d => d.Location.SourceSpan.Start).Select(g => g.First()).OrderByDescending(d => d.Location.SourceSpan.Start).ToList();
                 if (found.Count == 0)
@@ -141,7 +143,7 @@ namespace MSAPC
                 }
                 text = sb.ToString();
             }
-            return VisualBasicSyntaxTree.ParseText(text);
+            return VisualBasicSyntaxTree.ParseText(text, Vba);
         }
 
         // The application object's properties, as globals of the code.

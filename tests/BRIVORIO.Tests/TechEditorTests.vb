@@ -435,6 +435,12 @@ Public Class TechEditorTests
             Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown.Single())
             Assert.Equal("2*7.5", tech("176").Expression)
             Assert.Equal(15.0, tech("176").Value)
+            ' A statement ends at its line end: an expression cut off after an operator is refused too.
+            expression = "2*"
+            depth.MenuEditProperties()
+            Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown(1))
+            Assert.Equal("2*7.5", tech("176").Expression)
+            Assert.Equal(15.0, tech("176").Value)
             ' Past 250 characters the expression is refused and the value stays.
             expression = "1" & String.Concat(Enumerable.Repeat("+1", 125))
             depth.MenuEditProperties()
