@@ -570,6 +570,19 @@ Public Class TechEditorTests
             Assert.Equal(0.1, CDbl(tech("416").Value), 6)
             Assert.Equal("238.700000", CType(H.Item(191), TechParameterText).CustomTextBox1.Text)
             Assert.Empty(H.Shown)
+            ' A feed of 0 is warned about on the row in "Feeds and speeds"; Mono's error provider
+            ' puts the row's icon after it among the box's controls. The icon, whose tooltip is the
+            ' warning, lies in the box clear of every row (it was laid out as a row of no height,
+            ' under its row).
+            CType(H.Item(191), TechParameterText).CustomTextBox1.Text = "0"
+            Dim row As BaseTechParameterControl = H.Item(191)
+            Assert.Equal("The spindle speed or feed rate is zero.", row.FeedbackMessage)
+            Dim icon As Control = row.Parent.Controls(row.Parent.Controls.GetChildIndex(row) + 1)
+            Assert.True(icon.Visible AndAlso icon.Height > 0)
+            Assert.True(row.Parent.ClientRectangle.Contains(icon.Bounds))
+            For Each c As Control In row.Parent.Controls
+                If c IsNot icon AndAlso c.Visible Then Assert.False(c.Bounds.IntersectsWith(icon.Bounds), c.Name)
+            Next
         End Using
     End Sub
 

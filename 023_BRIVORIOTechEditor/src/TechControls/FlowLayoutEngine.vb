@@ -48,6 +48,9 @@ Namespace TechControls
                 If Control Is CaptionControl Then Continue For
 
                 Dim controlSize As Size = Control.GetPreferredSize(panel.DisplayRectangle.Size)
+                ' Mono's error provider puts a row's icon into the box as a control of no preferred
+                ' size: it keeps its own height, on a line of its own below the row.
+                If controlSize.IsEmpty Then controlSize = Control.Size
                 ' Hidden controls take no space.
                 If Control.Visible Then
                     Control.SetBounds(newLoc.X, newLoc.Y, panel.DisplayRectangle.Width - 2, controlSize.Height, BoundsSpecified.All)

@@ -255,7 +255,10 @@ Public Class TechExpandableGroupBox
 
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)
         MyBase.OnControlAdded(e)
-        m_OriginalOrder.Add(e.Control)
+        ' Mono's error provider adds a row's icon while the row is being added (from its
+        ' ParentChanged, before this event for the row), and places it after the row in Controls:
+        ' each control takes its place in Controls, so the icon follows its row.
+        m_OriginalOrder.Insert(Math.Min(Me.Controls.GetChildIndex(e.Control), m_OriginalOrder.Count), e.Control)
 
     End Sub
 
