@@ -98,6 +98,17 @@ End Class
 <Collection("Registry")>
 Public Class TechEditorTests
 
+    ''' <summary>A host whose Edit properties dialog takes the expression of that moment, then OK.</summary>
+    Private Shared Function PropertiesHost(ByVal expression As Func(Of String), Optional ByVal answer As DialogResult = DialogResult.OK) As TechEditorHost
+        Return New TechEditorHost(
+            Sub(f)
+                Dim properties = TryCast(f, ParameterProperties)
+                If properties Is Nothing Then Return
+                properties.TextBoxExpression.Text = expression()
+                properties.DialogResult = DialogResult.OK
+            End Sub, answer)
+    End Function
+
 #Region "J023.1 Edit technology in tab or dialog"
 
     <Fact>
@@ -412,15 +423,7 @@ Public Class TechEditorTests
     <Fact>
     Public Sub ExpressionOfThePropertiesDialogIsStoredAndEvaluatedWithinItsLimit()
         Dim expression As String = "2*7.5"
-        Dim H As TechEditorHost = Nothing
-        H = New TechEditorHost(
-            Sub(f)
-                Dim properties = TryCast(f, ParameterProperties)
-                If properties Is Nothing Then Return
-                properties.TextBoxExpression.Text = expression
-                properties.DialogResult = DialogResult.OK
-            End Sub, DialogResult.Yes)
-        Using H
+        Using H = PropertiesHost(Function() expression, DialogResult.Yes)
             Dim tech = H.Op("20")
             tech.ProcessExpressionOnEdit = True
             H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
@@ -429,18 +432,17 @@ Public Class TechEditorTests
             Assert.Equal("2*7.5", tech("176").Expression)
             Assert.Equal(15.0, tech("176").Value)
             Assert.Equal("15.000000", depth.SingleItemDigitizeControl1.ValidatedTextBox1.Text)
-            ' An expression that does not evaluate is refused: Yes puts back the previous expression and value.
-            expression = "Flutes"
-            depth.MenuEditProperties()
-            Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown.Single())
-            Assert.Equal("2*7.5", tech("176").Expression)
-            Assert.Equal(15.0, tech("176").Value)
-            ' A statement ends at its line end: an expression cut off after an operator is refused too.
-            expression = "2*"
-            depth.MenuEditProperties()
-            Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown(1))
-            Assert.Equal("2*7.5", tech("176").Expression)
-            Assert.Equal(15.0, tech("176").Value)
+            ' An expression that does not evaluate is refused, one cut off after an operator too (a
+            ' statement ends at its line end): Yes puts back the previous expression and value.
+            For Each refused In {"Flutes", "2*"}
+                expression = refused
+                Dim shown = H.Shown.Count
+                depth.MenuEditProperties()
+                Assert.Equal(shown + 1, H.Shown.Count)
+                Assert.EndsWith("|The expression is not valid." & vbCrLf & vbCrLf & "Put back the previous expression and value?", H.Shown.Last())
+                Assert.Equal("2*7.5", tech("176").Expression)
+                Assert.Equal(15.0, tech("176").Value)
+            Next
             ' Past 250 characters the expression is refused and the value stays.
             expression = "1" & String.Concat(Enumerable.Repeat("+1", 125))
             depth.MenuEditProperties()
@@ -513,15 +515,7 @@ Public Class TechEditorTests
     <Fact>
     Public Sub SpeedsAndFeedsOfTheKnowledgeBaseFollowTheTypeOfCutAndTheToolPickedOnThePage()
         Dim expression As String = Nothing
-        Dim H As TechEditorHost = Nothing
-        H = New TechEditorHost(
-            Sub(f)
-                Dim properties = TryCast(f, ParameterProperties)
-                If properties Is Nothing Then Return
-                properties.TextBoxExpression.Text = expression
-                properties.DialogResult = DialogResult.OK
-            End Sub)
-        Using H
+        Using H = PropertiesHost(Function() expression)
             KnowledgeBase.Query(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "Host", "Samples", "techeditor.sql")))
             Dim tech = H.Op("19")
             H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 1)
