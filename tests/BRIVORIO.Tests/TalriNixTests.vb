@@ -56,6 +56,9 @@ Public Class TalriNixTests
     Public Sub SetupListsMachinesMaterialsAndWiresOfTheChosenControlAndDatabase()
         TalriNixSetup.WithMain(
             Sub(main)
+                ' Once the start-up has ended, the settings can be chosen.
+                Assert.True(main.pnParameters.Enabled)
+                Assert.True(main.cbControl.Enabled)
                 ' VISION: the lists of the VISION data file.
                 Assert.IsType(Of OldVisionGui)(main.VisionControlPanel.Controls(0))
                 Assert.Equal({"Aluminum", "Brass", "Cold Die Steel", "Electrolytic Cu"}, TalriNixSetup.Texts(main.cbWorkpieceMaterial))
@@ -81,6 +84,12 @@ Public Class TalriNixTests
                 main.cbControl.SelectedIndex = 1
                 TalriNixSetup.Pump(800)
                 Assert.True(File.Exists(Path.Combine(Users, "UDalvoVia-EDM.mdb")))
+            End Sub,
+            Sub(loading)
+                ' While the start-up fills the lists nothing can be picked: it sets its own defaults.
+                Assert.True(loading.PictureBox1.Visible)
+                Assert.False(loading.pnParameters.Enabled)
+                Assert.False(loading.cbControl.Enabled)
             End Sub)
     End Sub
 
@@ -556,12 +565,14 @@ Friend Module TalriNixSetup
     ''' <summary>
     ''' Opens the program's window as Program.Main does, waits for its lists and runs the body on it. The
     ''' window's file watcher keeps a thread of its own until it is disposed, which a test process must do.
+    ''' A check given as whileLoading runs on the shown window before its lists have loaded.
     ''' </summary>
-    Sub WithMain(ByVal body As Action(Of TalvevioExpertMain))
+    Sub WithMain(ByVal body As Action(Of TalvevioExpertMain), Optional ByVal whileLoading As Action(Of TalvevioExpertMain) = Nothing)
         OnUiThread(Sub()
                        Dim main As New TalvevioExpertMain()
                        Try
                            main.Show()
+                           If whileLoading IsNot Nothing Then whileLoading(main)
                            WaitLoaded(main)
                            body(main)
                        Finally
