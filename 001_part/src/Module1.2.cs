@@ -765,7 +765,7 @@ internal partial class Module1
     internal static unsafe void TerminateTechnologyInTab(bool bAborted)
     {
         // bvc counts nested entries, so djd runs only for the outermost call, when bvc reaches 1.
-        // A re-entrant call skips djd but still runs the teardown below.
+        // A re-entrant call skips djd and leaves the teardown below to the outermost call.
         ++bvc;
 
         if (bwi != null && bvc == 1)
@@ -775,9 +775,9 @@ internal partial class Module1
 
         --bvc;
 
-        // The counter is lowered before the editor is deleted, so the teardown is not limited by
-        // nesting depth.
-        if (bwi != null)
+        // The counter is lowered before the editor is deleted, and only the outermost call,
+        // when bvc is back at 0, deletes it.
+        if (bwi != null && bvc == 0)
         {
             CTechEditor* pThis = bwi;
 
