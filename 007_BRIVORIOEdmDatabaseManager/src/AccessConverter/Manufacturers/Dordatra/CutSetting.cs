@@ -122,14 +122,14 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Dordatra
                         this.Aic = new Aic(this.Id, id);
 
                         this.Aic.Param1 = rdr.GetString(1);
-                        this.Aic.Param2 = rdr.GetString(1);
-                        this.Aic.Param3 = rdr.GetString(1);
-                        this.Aic.Param4 = rdr.GetString(1);
-                        this.Aic.Param5 = rdr.GetString(1);
-                        this.Aic.Param6 = rdr.GetString(1);
-                        this.Aic.Param7 = rdr.GetString(1);
-                        this.Aic.Param8 = rdr.GetString(1);
-                        this.Aic.Param9 = rdr.GetString(1);
+                        this.Aic.Param2 = rdr.GetString(2);
+                        this.Aic.Param3 = rdr.GetString(3);
+                        this.Aic.Param4 = rdr.GetString(4);
+                        this.Aic.Param5 = rdr.GetString(5);
+                        this.Aic.Param6 = rdr.GetString(6);
+                        this.Aic.Param7 = rdr.GetString(7);
+                        this.Aic.Param8 = rdr.GetString(8);
+                        this.Aic.Param9 = rdr.GetString(9);
                     }
                 }
             }
