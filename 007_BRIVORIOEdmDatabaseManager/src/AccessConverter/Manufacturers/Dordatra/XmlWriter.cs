@@ -410,7 +410,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Dordatra
                         {
                             // For oil, Ry 0.5 goes to "- 0.7", Ry 2.5 to "1.0 - 3.9" and Ry 4.0 to
                             // "4.0 -".
-                            if (cutsRycs < 0.7)
+                            if (cutsRycs < 0.8)
                             {
                                 if (x3OrMore_0dot7 == null)
                                 {
@@ -630,19 +630,19 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Dordatra
         {
             // Values are joined with commas in a fixed order, with no trailing comma.
             StringBuilder sb = new StringBuilder();
-            sb.Append(cutSetting.DownDice + ",");
-            sb.Append(cutSetting.UpperNozzleDiameter + ",");
-            sb.Append(cutSetting.DownNozzleDiameter + ",");
-            sb.Append(cutSetting.UpperNozzleDistance + ",");
-            sb.Append(cutSetting.DownNozzleDistance + ",");
-            sb.Append(cutSetting.Ps1 + ",");
-            sb.Append(cutSetting.Ps2 + ",");
-            sb.Append(cutSetting.Up1 + ",");
-            sb.Append(cutSetting.Up2 + ",");
-            sb.Append(cutSetting.Dn1 + ",");
-            sb.Append(cutSetting.Dn2 + ",");
-            sb.Append(cutSetting.Resistance + ",");
-            sb.Append(cutSetting.TaperOffset);
+            sb.Append(cutSetting.DownDice.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.UpperNozzleDiameter.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.DownNozzleDiameter.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.UpperNozzleDistance.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.DownNozzleDistance.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Ps1.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Ps2.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Up1.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Up2.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Dn1.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Dn2.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.Resistance.ToString(CultureInfo.InvariantCulture) + ",");
+            sb.Append(cutSetting.TaperOffset.ToString(CultureInfo.InvariantCulture));
 
             return sb.ToString();
         }
@@ -718,7 +718,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Dordatra
             sb.Append(cut.Wt + ";");
             sb.Append(cut.Ws + ";");
             sb.Append(cut.Wp + ";");
-            sb.Append(cut.Offset + ";");
+            sb.Append(cut.Offset.ToString(CultureInfo.InvariantCulture) + ";");
             sb.Append(cut.Pc + ";");
             sb.Append(cut.Sk + ";");
             sb.Append(this.GetFormatedDoubleNoRounding(cut.Sv, 4, 1) + ";");
@@ -776,7 +776,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Dordatra
 
             double tValue = Math.Truncate(value * trailingMultiplier) / trailingMultiplier;
 
-            ret = tValue.ToString("F" + trailingdigits);
+            ret = tValue.ToString("F" + trailingdigits, CultureInfo.InvariantCulture);
 
             if (ret.Length < leadingdigits + trailingdigits + 1)
             {
