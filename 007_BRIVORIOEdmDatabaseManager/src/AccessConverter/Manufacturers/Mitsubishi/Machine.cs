@@ -116,7 +116,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Mitsubishi
                             {
                                 // WireType gets the open connection, so this must run before the
                                 // finally block closes it.
-                                wireDiameter.WireTypes.Add(new WireType(Id, iWireData.Id,iWireData2.WireName,ref conn));
+                                wireDiameter.WireTypes.Add(new WireType(Id, iWireData2.Id,iWireData2.WireName,ref conn));
                             }
                         }
                     }
