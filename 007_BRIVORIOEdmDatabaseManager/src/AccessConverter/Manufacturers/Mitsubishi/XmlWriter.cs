@@ -112,7 +112,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Mitsubishi {
             foreach (var wireDiameter in machine.WireDiameters) {
                 // Only the wire diameter is scaled at this level. Material, process, taper,
                 // thickness, finish and step values are written as stored.
-                XElement xWireDiameter = new XElement("WireDiameter", new XAttribute("Value", (double.Parse(wireDiameter.Value) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture)));
+                XElement xWireDiameter = new XElement("WireDiameter", new XAttribute("Value", (double.Parse(wireDiameter.Value, CultureInfo.InvariantCulture) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture)));
                 xWorkpieceData.Add(xWireDiameter);
 
                 foreach (var wireType in wireDiameter.WireTypes) {
