@@ -116,6 +116,9 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
                 // Populate all Wire Diameters with Wire Types
                 foreach (WireData wireDiameterData in wireDatas)
                 {
+                    if (WireDiameters.Exists(d => d.Value == wireDiameterData.WireDiameter))
+                        continue;
+
                     // Create new Wire Diameter and add it to list
                     WireDiameter wireDiameter = new WireDiameter(Id, wireDiameterData.Id, wireDiameterData.WireDiameter);
                     WireDiameters.Add(wireDiameter);
@@ -126,7 +129,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
                         // Grouping is by exact diameter text.
                         if (wireTypeData.WireDiameter == wireDiameter.Value)
                         {
-                            wireDiameter.WireTypes.Add(new WireType(Id, wireDiameterData.Id, wireTypeData.WireName, ref conn)); 
+                            wireDiameter.WireTypes.Add(new WireType(Id, wireTypeData.Id, wireTypeData.WireName, ref conn)); 
                         }
                     }
                 }
