@@ -107,12 +107,12 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
                 var workpieceElement = new XElement("WorkpieceData");
                 foreach (var wireDiameter in machine.WireDiameters)
                 {
-                    // The diameter is stored as text. double.Parse uses the current culture, and
-                    // the output uses the invariant culture, so the file always has '.' as the
+                    // The diameter is stored as text. double.Parse and the output both use the
+                    // invariant culture, so the file always has '.' as the
                     // decimal separator. Text that does not parse stops the whole file.
                     var diamElement = new XElement("WireDiameter",
                         new XAttribute("Value", 
-                        (double.Parse(wireDiameter.Value) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture))
+                        (double.Parse(wireDiameter.Value, CultureInfo.InvariantCulture) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture))
                         );
                     workpieceElement.Add(diamElement);
                     foreach (var wireType in wireDiameter.WireTypes)
@@ -153,7 +153,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
                                             // technology and finish values are copied as they are.
                                             var thicknessElement = new XElement("Thickness",
                                                 new XAttribute("Value", 
-                                                (double.Parse(materialThickness.Value) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture))
+                                                (double.Parse(materialThickness.Value, CultureInfo.InvariantCulture) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture))
                                                 );
                                             technologyElement.Add(thicknessElement);
                                             foreach (var surfaceFinish in materialThickness.SurfaceFinishes)
