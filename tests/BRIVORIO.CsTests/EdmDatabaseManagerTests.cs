@@ -47,10 +47,10 @@ namespace BRIVORIO.CsTests
     </WorkpieceMaterial>
     <WorkpieceMaterial Value=""Copper"" Caption=""CopperAlloy"">
       <Thickness Value=""10.0000"">
+        <CutInfo><Ra Value=""0.8"" /></CutInfo>
         <CutDataTable>
           <Rough Spool=""201"" Offset=""0.1540"" />
         </CutDataTable>
-        <CutInfo><Ra Value=""0.8"" /></CutInfo>
       </Thickness>
     </WorkpieceMaterial>
   </WorkpieceData>
@@ -102,6 +102,8 @@ namespace BRIVORIO.CsTests
             Assert.Equal(new object[] { "111", "0.1880" }, rough.Cells.Select(c => c.Value));
             var ra = Assert.IsAssignableFrom<ICutInfoSingleValue>(Assert.Single(cuts.CutInfoItems));
             Assert.Equal("3.2", ra.Value);
+            // A table that follows its cut info in the file is read the same.
+            Assert.Equal(new object[] { "201", "0.1540" }, materials[1].ListItems[0].CutData.CutDataTable.Rows[0].Cells.Select(c => c.Value));
         }
 
         [Fact]

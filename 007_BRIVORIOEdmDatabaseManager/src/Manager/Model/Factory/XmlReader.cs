@@ -479,8 +479,8 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.Model.Factory
             }
             foreach (var node in element.Elements())
             {
-                // A child without attributes is taken as the cut data holder, and its children are
-                // the table rows.
+                // A child without attributes is taken as the cut data holder, and the children of
+                // each CutDataTable element are the table rows.
                 if (node.FirstAttribute == null) // cutdata
                 {
                   foreach (var cutDataTableElement in node.Parent.Descendants("CutDataTable"))
@@ -496,7 +496,7 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.Model.Factory
                         cutData.CutDataTable.Columns.Add(column);
                     }
 
-                    foreach (var element3 in node.Elements())
+                    foreach (var element3 in cutDataTableElement.Elements())
                     {
                         // Errors in this loop report the line of the CutDataTable element, not of
                         // the row.
