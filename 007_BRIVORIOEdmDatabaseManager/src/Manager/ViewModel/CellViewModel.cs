@@ -38,9 +38,9 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.ViewModel
                         try
                         {
 
-                            // The cast throws when Cell.Value is not a string. The catch turns
-                            // that into "Error" like any other formatting failure.
-                            var b = TextProcessor.GetFormattedNumber((string)Cell.Value, CutDataViewModel.DbManagerViewModel.TrailingDigits, Convert.ToChar("."), true, out retVal);
+                            // A value that is not a string is converted to invariant text first.
+                            // The catch turns any formatting failure into "Error".
+                            var b = TextProcessor.GetFormattedNumber(Convert.ToString(Cell.Value, CultureInfo.InvariantCulture), CutDataViewModel.DbManagerViewModel.TrailingDigits, Convert.ToChar("."), true, out retVal);
 
                             if (!b)
                             {
