@@ -85,8 +85,8 @@ namespace BRIVORIO.EdmDatabaseManager
                 List<XElement> xeles = new List<XElement>(xele.Elements(key1));
                 if (xeles.Count > 0)
                 {
-                    List<XElement> xeles1 = new List<XElement>(xele.Elements(key2));
-                    if (xeles.Count > 0)
+                    List<XElement> xeles1 = new List<XElement>(xeles[0].Elements(key2));
+                    if (xeles1.Count > 0)
                     {
                         return xeles1[0].Value;
                     }
