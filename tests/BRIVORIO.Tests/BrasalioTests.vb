@@ -113,7 +113,7 @@ Public Class BrasalioTests
         Return CType(Item, TechParameterDynamicEnum).OwnerDrawCombo1.Items.Cast(Of BRIVORIO.Controls.OwnerDrawComboItem)().Select(Function(i) i.Name).ToArray()
     End Function
 
-#Region "J025.1 Set up an operation page"
+#Region "Set up an operation page"
 
     <Fact>
     Public Sub MillContourDefaultsSetVisibilityCaptionsAndLocks()
@@ -167,7 +167,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.2 Apply field-change rules"
+#Region "Apply field-change rules"
 
     <Fact>
     Public Sub MillContourChangesFollowTheRules()
@@ -230,7 +230,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.3 Check speeds and feeds"
+#Region "Check speeds and feeds"
 
     <Fact>
     Public Sub LatheSurfaceSpeedAndFeedsConvert()
@@ -283,7 +283,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.4 Fill lathe setup lists"
+#Region "Fill lathe setup lists"
 
     <Fact>
     Public Sub LatheThreadListsHeadsAndSpindlesAndComputesPasses()
@@ -334,7 +334,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.5 Apply wire-EDM page rules"
+#Region "Apply wire-EDM page rules"
 
     <Fact>
     Public Sub WireContourDefaultsAndEntryMoves()
@@ -374,7 +374,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.6 Import vendor EDM technology data"
+#Region "Import vendor EDM technology data"
 
     ''' <summary>An install folder in the registry with Lorvalor technology files and CT-Expert machines.</summary>
     Private Shared Function LorvalorInstall() As String
@@ -499,7 +499,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.7 Apply mold and 5-axis rules"
+#Region "Apply mold and 5-axis rules"
 
     <Fact>
     Public Sub MoldCollisionDetectionWithoutTheAutotiltOption()
@@ -543,7 +543,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.8 Recognise draft features"
+#Region "Recognise draft features"
 
     ''' <summary>A closed chain of two half circles round (X, 0): a hole.</summary>
     Private Shared Function HoleChain(ByVal Doc As CamHost.HostDocument, ByVal X As Double, ByVal R As Double) As Esprit.FeatureChain
@@ -607,7 +607,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "J025.9 Run operation rebuild hooks"
+#Region "Run operation rebuild hooks"
 
     <Fact>
     Public Sub DrillChamferDepthIsRebuiltUnlessTheUserSetIt()

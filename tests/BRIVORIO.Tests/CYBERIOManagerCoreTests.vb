@@ -104,7 +104,7 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
-#Region "J012.1 manager window"
+#Region "Manager window"
 
     <Fact>
     Public Sub ManagerWindowOpensChildWindowsAndKeepsTheLicenceCheck()
@@ -140,7 +140,7 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
-#Region "J012.16 security"
+#Region "Security"
 
     <Fact>
     Public Sub AdministratorLogsInEnablesSecurityAndAddsAUser()
@@ -195,7 +195,7 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
-#Region "J012.17 options"
+#Region "Options"
 
     <Fact>
     Public Sub OptionsAreSavedOnOkAndNotOnCancel()
@@ -235,7 +235,7 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
-#Region "J012.18 whole-base import and export"
+#Region "Whole-base import and export"
 
     <Fact>
     Public Sub ImportExportWindowExportsTheKnowledgeBaseAndRefusesAMissingImportFile()
@@ -282,7 +282,7 @@ Public Class CYBERIOManagerCoreTests
 
 #End Region
 
-#Region "J012.20 connection"
+#Region "Connection"
 
     <Fact>
     Public Sub ConnectionWindowTestsTheServerAndSavesItOnOk()
@@ -356,7 +356,7 @@ Public Class CYBERIOManagerSetupTests
         Next
     End Sub
 
-#Region "J011.4 and J012.19 database setup"
+#Region "Database setup"
 
     ''' <summary>
     ''' An install folder as the installer leaves it: the host's program (with a file version) under

@@ -91,7 +91,7 @@ Public Class CYBERIOManagerP03Tests
         Return combo.Items.Cast(Of Object)().Select(Function(o) CStr(CallByName(o, "Name", CallType.Get))).ToArray()
     End Function
 
-#Region "J012.12 speed and feed reference tables"
+#Region "Speed and feed reference tables"
 
     <Fact>
     Public Sub SpeedsFeedsWindowListsTheStandardsTablesAndAddsAStandard()
@@ -241,7 +241,7 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
-#Region "J012.13 speed and feed data"
+#Region "Speed and feed data"
 
     Private Shared Function DataOf(ByVal s As Seeded) As SpeedFeedDatas
         Dim data As New SpeedFeedDatas()
@@ -356,7 +356,7 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
-#Region "J012.14 graph"
+#Region "Graph"
 
     <Fact>
     Public Sub GraphPlotsTheFeedOverTheCutDepth()
@@ -382,7 +382,7 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
-#Region "J012.15 calculator"
+#Region "Calculator"
 
     Private Shared Sub EnterCutting(ByVal w As frmCalculator, ByVal diameter As String, ByVal depth As String, ByVal flutes As String)
         w.TextBoxDiameter.Text = diameter
@@ -474,7 +474,7 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
-#Region "J012.7 and J012.8 default technology"
+#Region "Default technology"
 
     ''' <summary>A neutral default technology group with one contour step, written by DataSet.</summary>
     Private Function SeedDefaultGroup() As Guid
@@ -575,7 +575,7 @@ Public Class CYBERIOManagerP03Tests
 
 #End Region
 
-#Region "J012.9 to J012.11 parts, features, processes and variables"
+#Region "Parts, features, processes and variables"
 
     Private Class SeededPart
         Public Part, Feature, Key, Shallow, Small As Guid

@@ -86,7 +86,7 @@ Public Class CYBERIOManagerToolsTests
         Return file
     End Function
 
-#Region "J012.2 tool groups and tools"
+#Region "Tool groups and tools"
 
     <Fact>
     Public Sub ManagerListsAGroupsToolsAndAddsTheSelectedToolToOtherGroups()
@@ -252,7 +252,7 @@ Public Class CYBERIOManagerToolsTests
 
 #End Region
 
-#Region "J012.3 files"
+#Region "Files"
 
     <Fact>
     Public Sub AGroupIsExportedToXmlAndItsFileReadBackReplacesChangedValues()
@@ -341,7 +341,7 @@ Public Class CYBERIOManagerToolsTests
 
 #End Region
 
-#Region "J012.4 tools to the document"
+#Region "Tools to the document"
 
     <Fact>
     Public Sub ToolListWindowHandsTheSelectedToolsToItsCallerAndStaysOneWindow()
@@ -381,7 +381,7 @@ Public Class CYBERIOManagerToolsTests
 
 #End Region
 
-#Region "J012.5 picking a tool"
+#Region "Picking a tool"
 
     Private Function PickTool(ByVal operation As Integer, ByVal group As Guid, ByVal toolId As String, ByVal ok As Boolean, ByRef listed As List(Of String)) As Object
         Dim shown As List(Of String) = Nothing
@@ -431,7 +431,7 @@ Public Class CYBERIOManagerToolsTests
 
 #End Region
 
-#Region "J012.6 tool library file into a group"
+#Region "Tool library file into a group"
 
     <Fact>
     Public Sub ToolLibraryFileIsReadIntoTheChosenGroupBehindTheLicence()

@@ -4,7 +4,7 @@ Imports Xunit
 
 ' 028, 034, 036, 043, 053, 055, 059, 060: the host creates StringLocalization by its ProgId, sets
 ' DefaultLanguage, calls Initialize, asks GetStrings for English text and LocalizeAllVBControls for
-' its legacy forms (J028.1, J034.1, J036.1, J043.1, J053.1, J055.1, J059.1, J060.1).
+' its legacy forms.
 Public Class LocalizationAssembliesTests
 
     ' The late-bound face of a legacy (VB6) form as LocalizeAllVBControls reaches it: Font

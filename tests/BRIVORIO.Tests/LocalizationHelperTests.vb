@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports BRIVORIO.LocalizationHelper
 Imports Xunit
 
-' 014: number text checks and formatting per culture (J014.1); language index and culture (J014.2).
+' 014: number text checks and formatting per culture; language index and culture.
 Public Class LocalizationHelperTests
 
     <Fact>

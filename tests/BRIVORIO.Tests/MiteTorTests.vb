@@ -301,7 +301,7 @@ Public Class MiteTorTests
         MiteTorFixture.Rethrow()
     End Sub
 
-#Region "Lookup entry removed (J022.2)"
+#Region "Lookup entry removed"
     <Fact>
     Public Sub WorkpieceRemovedFromTheCustomDatabaseLeavesItsList()
         Dim listed As String = ""
@@ -329,7 +329,7 @@ Public Class MiteTorTests
     End Sub
 #End Region
 
-#Region "Help (J022.1)"
+#Region "Help"
     <Fact>
     Public Sub HelpOpensTheDordatraTopicOfTheSuitesHelpFileInTheHelpViewer()
         Using viewer As New HelpViewer()

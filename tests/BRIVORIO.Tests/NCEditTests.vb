@@ -589,7 +589,7 @@ Public Class NCEditTests
         Assert.True(NCEditApp.Main.UltraToolbarsManager1.LockToolbars)
     End Sub
 
-#Region "Oversized file (J046.1)"
+#Region "Oversized file"
     <Fact>
     Public Sub AFileOverTenMegabytesOnTheCommandLineIsHandedToWordPadAndTheEditorCloses()
         NCEditApp.Stop()
@@ -618,7 +618,7 @@ Public Class NCEditTests
     End Sub
 #End Region
 
-#Region "Toolbar list and customize (J046.22)"
+#Region "Toolbar list and customize"
     <Fact>
     Public Sub ToolbarsShownOrHiddenFromTheListOrTheCustomizeWindowStaySoAfterARestart()
         Open(NcFile("a.nc"))

@@ -86,7 +86,6 @@ Public Class ReportGeneratorTests
         Return If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
     End Function
 
-    ' J019.1
     <Fact>
     Public Sub HostCallIsRefusedWithoutTheLicenceAndTheSelectorListsTheTemplateFolders()
         Dim shown As New List(Of String)
@@ -120,7 +119,6 @@ Public Class ReportGeneratorTests
         Assert.False(f.MenuItemCreateReports.Enabled)
     End Sub
 
-    ' J019.2
     <Fact>
     Public Sub CreateWritesTheSetUpSheetWithPicturesAndShowsItInTheViewer()
         Dim viewer As String = Program(Path.Combine(Folder, "viewer"))
@@ -205,7 +203,6 @@ Public Class ReportGeneratorTests
         Assert.True(f.ButtonOK.Enabled)
     End Sub
 
-    ' J019.3
     <Fact>
     Public Sub UserToolGetsTheDocumentDataAndIsStarted()
         Dim f As FrmReportSelector = Open("LatheSetupSheet")
@@ -229,7 +226,6 @@ Public Class ReportGeneratorTests
         Assert.True(File.Exists(Path.Combine(dist, "General.xml")))
     End Sub
 
-    ' J019.4
     <Fact>
     Public Sub OptionsAreKeptOnOkAndLeftOnCancel()
         Dim f As FrmReportSelector = Open()
@@ -280,7 +276,6 @@ Public Class ReportGeneratorTests
         Assert.Equal("00:02:05", Utilities.FormatCycleTime(125))
     End Sub
 
-    ' J019.5
     <Fact>
     Public Sub BrowseOpensTheSelectedTemplateFolderInTheFileManager()
         Dim bin As String = Path.Combine(Folder, "bin")

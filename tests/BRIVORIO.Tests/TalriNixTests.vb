@@ -462,7 +462,7 @@ Public Class TalriNixTests
         Assert.Equal({"2.0"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
     End Sub
 
-#Region "Help (J002.2)"
+#Region "Help"
     <Fact>
     Public Sub HelpOpensTheDalvoViaTopicOfTheHostsHelpFileInTheHelpViewer()
         Using viewer As New HelpViewer()

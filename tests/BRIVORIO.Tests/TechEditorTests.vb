@@ -109,7 +109,7 @@ Public Class TechEditorTests
             End Sub, answer)
     End Function
 
-#Region "J023.1 Edit technology in tab or dialog"
+#Region "Edit technology in tab or dialog"
 
     <Fact>
     Public Sub OperationPageInTheTabRunsTheRulesAndKeepsTheValuesOnOK()
@@ -209,7 +209,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.2 Embed technology page"
+#Region "Embed technology page"
 
     <Fact>
     Public Sub PageForAnotherWindowHoldsTheLayoutItemsAndTheWarmUpLeavesNothingBehind()
@@ -235,7 +235,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.3 Apply technology defaults for a caller"
+#Region "Apply technology defaults for a caller"
 
     <Fact>
     Public Sub DefaultsAndRulesAreAppliedToTheCallersTechnology()
@@ -263,7 +263,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.13 Preview curve from surface"
+#Region "Preview curve from surface"
 
     <Fact>
     Public Sub SplitFacePagePreviewsItsCurveWhileEditedAndRemovesItOnClose()
@@ -303,7 +303,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.4 Pick operation tools"
+#Region "Pick operation tools"
 
     <Fact>
     Public Sub ToolPickedFromTheToolTreeIsSetOnTheOperation()
@@ -394,7 +394,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.5 Digitize geometry into parameters"
+#Region "Digitize geometry into parameters"
 
     <Fact>
     Public Sub TotalDepthIsDigitizedFromAPointBelowTheHoles()
@@ -418,7 +418,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.6 Edit parameter expressions"
+#Region "Edit parameter expressions"
 
     <Fact>
     Public Sub ExpressionOfThePropertiesDialogIsStoredAndEvaluatedWithinItsLimit()
@@ -474,7 +474,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.7 Save or reset against defaults"
+#Region "Save or reset against defaults"
 
     <Fact>
     Public Sub ItemResetsToItsOpeningValueAndTheKnowledgeBaseDefaultWhileSavingNeedsTheLicence()
@@ -510,7 +510,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.8 Compute speeds and feeds"
+#Region "Compute speeds and feeds"
 
     <Fact>
     Public Sub SpeedsAndFeedsOfTheKnowledgeBaseFollowTheTypeOfCutAndTheToolPickedOnThePage()
@@ -588,7 +588,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.9 Pick EDM cut data"
+#Region "Pick EDM cut data"
 
     <Fact>
     Public Sub CutSettingsOfTheHostsCuttingDatabaseFillTheWireOperationsGrid()
@@ -613,7 +613,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.10 Open, save or print technology file"
+#Region "Open, save or print technology file"
 
     <Fact>
     Public Sub TechnologyFileIsSavedOpenedIntoThePageAndPrinted()
@@ -658,7 +658,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.11 Arrange page and keep its state"
+#Region "Arrange page and keep its state"
 
     <Fact>
     Public Sub CollapsedBoxesAndTheActiveTabAreKeptForTheNextPageOfTheType()
@@ -695,7 +695,7 @@ Public Class TechEditorTests
 
 #End Region
 
-#Region "J023.12 Open help or generate help files"
+#Region "Open help or generate help files"
 
     <Fact>
     Public Sub HelpFilesOfALayoutAreWrittenNextToItAndMissingHelpShowsNothing()

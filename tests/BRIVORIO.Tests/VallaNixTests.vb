@@ -219,7 +219,7 @@ Public Class VallaNixTests
         Assert.Equal("Update attempt failed", other.Select("MachineID = 'M3'")(0).RowError)
     End Sub
 
-#Region "Program start (J038.1)"
+#Region "Program start"
     <Fact>
     Public Sub ProgramShowsTheInchCutsOfTheDefaultDatabaseAndOkEndsIt()
         Dim shown As String = Nothing
