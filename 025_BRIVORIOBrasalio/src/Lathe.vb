@@ -25,7 +25,7 @@ Public Class Lathe
 
         If BaseTech.TechEditType = 0 Then
             RefreshToolOrientations(ToolStyle, BaseTech)
-            ' Bug #358: P172402.325: change tool, when tool orientation is not default, the new one is incorrect
+            ' On a tool change with an orientation that is not the default, the new orientation would otherwise be incorrect
             OperationOrientationIsToolOrientation(ToolStyle, BaseTech)
             SetLockStatusToolOrientation(ToolStyle, BaseTech)
         End If

@@ -36,7 +36,6 @@ Partial Public Class espTechMillDrill4x_18
 
     Public Overrides Sub DoDefaults()
 
-        '(Ticket#2011101810000152)
         Lathe.SetLatheHeadsSpindles(Me)
         ' Unlocking comes before the cycle type and knowledge-base values are set. CL1734 then
         ' applies visibility, and the feed check runs last.

@@ -545,7 +545,7 @@ Public Property TrailingDigits() As Integer
             If IsAllowedValue(e.AllowedValues, CType(Parameter1.Value, Integer)) = False Then
                 Parameter1.Value = e.AllowedValues(0)
             End If
-            'Repopulate the combo so that the allowed values can be restricted (Bug#022408)
+            'Repopulate the combo so that the allowed values can be restricted
             ParameterEnumComboBox1.InitializeControl(DirectCast(TechHandler.espDocument, Esprit.Document), Parameter1, TechHandler.EditTechnology, e.AllowedValues, Me.m_ImageColumns)
 
         End If
