@@ -5,7 +5,6 @@ namespace GroupManagerRes
     using System.Collections;
     using System.Reflection;
     using System.Resources;
-    using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
 
     /// <summary>
@@ -63,9 +62,9 @@ namespace GroupManagerRes
             {
                 // When two keys share the same English text, the first one enumerated wins and the
                 // later ones are skipped.
-                if (!this.ResourceTable.ContainsKey(RuntimeHelpers.GetObjectValue(enumerator.Value)))
+                if (!this.ResourceTable.ContainsKey(enumerator.Value))
                 {
-                    this.ResourceTable.Add(RuntimeHelpers.GetObjectValue(enumerator.Value), RuntimeHelpers.GetObjectValue(enumerator.Key));
+                    this.ResourceTable.Add(enumerator.Value, enumerator.Key);
                 }
             }
         }
@@ -84,11 +83,11 @@ namespace GroupManagerRes
             {
                 return Conversions.ToString(LookUpString);
             }
-            if (this.ResourceTable.ContainsKey(RuntimeHelpers.GetObjectValue(LookUpString)))
+            if (this.ResourceTable.ContainsKey(LookUpString))
             {
                 // This returns null if the key has no translation and the neutral fallback is also
                 // missing.
-                return GroupManagerRes.My.Resources.Resources.ResourceManager.GetString(Conversions.ToString(this.ResourceTable[RuntimeHelpers.GetObjectValue(LookUpString)]), GroupManagerRes.My.Resources.Resources.Culture);
+                return GroupManagerRes.My.Resources.Resources.ResourceManager.GetString(Conversions.ToString(this.ResourceTable[LookUpString]), GroupManagerRes.My.Resources.Resources.Culture);
             }
             return Conversions.ToString(LookUpString);
         }

@@ -1,5 +1,4 @@
 using System;
-using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
@@ -54,16 +53,14 @@ namespace GroupManagerRes
             {
                 // The loop walks Controls from 0 to count - 1. An empty collection gives -1, so
                 // the loop body never runs.
-                int itemcount2 = (int)Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(NewLateBinding.LateGet(VBForm, null, "Controls", (new object[0]), null, null, null), null, "count", (new object[0]), null, null, null), 1));
-                var loopTo1 = itemcount2;
-                for (int j = 0; j <= loopTo1; j++)
+                int lastIndex = Conversions.ToInteger(Operators.SubtractObject(NewLateBinding.LateGet(NewLateBinding.LateGet(VBForm, null, "Controls", (new object[0]), null, null, null), null, "count", (new object[0]), null, null, null), 1));
+                for (int j = 0; j <= lastIndex; j++)
                 {
                     // Controls without a Font property throw here; the error is swallowed per
                     // control, so the rest are still updated.
                     try
                     {
-                        var obj = NewLateBinding.LateGet(NewLateBinding.LateGet(VBForm, null, "Controls", (new object[0]), null, null, null), null, "item", (new object[1] { j }), null, null, null);
-                        item = RuntimeHelpers.GetObjectValue(obj);
+                        item = NewLateBinding.LateGet(NewLateBinding.LateGet(VBForm, null, "Controls", (new object[0]), null, null, null), null, "item", (new object[1] { j }), null, null, null);
                         NewLateBinding.LateSetComplex(Interaction.CallByName(item, "Font", CallType.Get), null, "Charset", (new object[1] { m_Lang.FontCharSet }), null, null, false, true);
                         NewLateBinding.LateSetComplex(Interaction.CallByName(item, "Font", CallType.Get), null, "name", (new object[1] { (m_Lang.FontName) }), null, null, false, true);
                         NewLateBinding.LateSetComplex(Interaction.CallByName(item, "Font", CallType.Get), null, "Size", (new object[1] { (m_Lang.FontSize) }), null, null, false, true);
