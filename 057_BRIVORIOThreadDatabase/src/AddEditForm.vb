@@ -81,7 +81,7 @@ Public Class AddEditForm
     ''' <summary>
     ''' Deleting a row also counts as a pending modification.
     ''' </summary>
-    Private Sub foo(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles mDTable.RowDeleted
+    Private Sub OnRowDeleted(ByVal sender As Object, ByVal e As DataRowChangeEventArgs) Handles mDTable.RowDeleted
         RaiseEvent PendingModification(True)
     End Sub
     ''' <summary>
@@ -91,7 +91,6 @@ Public Class AddEditForm
     ''' </summary>
     Private Sub UpdateGrid(ByVal sender As Object, ByVal e As EventArgs) Handles mCM_ListItems.PositionChanged
         If Me.mCM_ListItems.Count Then
-            Dim dtc As DataTable = CType(mCM_ListItems.Current, DataTable)
             mDTable = CType(mCM_ListItems.Current, DataTable)
             DataGridViewEntities.DataSource = mDTable
             SetColumnsFormat()
