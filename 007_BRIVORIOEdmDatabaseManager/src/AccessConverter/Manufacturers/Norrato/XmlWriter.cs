@@ -108,8 +108,8 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
                 foreach (var wireDiameter in machine.WireDiameters)
                 {
                     // The diameter is stored as text. double.Parse and the output both use the
-                    // invariant culture, so the file always has '.' as the
-                    // decimal separator. Text that does not parse stops the whole file.
+                    // invariant culture, so the file always has '.' as the decimal separator. Text
+                    // that does not parse stops the whole file.
                     var diamElement = new XElement("WireDiameter",
                         new XAttribute("Value", 
                         (double.Parse(wireDiameter.Value, CultureInfo.InvariantCulture) * Factor).ToString(DecFormat, CultureInfo.InvariantCulture))
