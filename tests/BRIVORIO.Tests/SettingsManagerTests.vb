@@ -121,6 +121,8 @@ Public Class SettingsManagerTests
         Dim p As Process = Process.Start(New ProcessStartInfo("/bin/chmod", "+x " & host) With {.UseShellExecute = False})
         p.WaitForExit()
         Dim running As Process = Process.Start(New ProcessStartInfo(host, "60") With {.UseShellExecute = False})
+        ' Mono's Process.Start returns before the child has taken its program's name.
+        Threading.SpinWait.SpinUntil(Function() Process.GetProcessesByName("esprit").Length > 0, 10000)
         Try
             Using d As New Dialogs(DialogResult.Cancel, Sub(w) w.Close())
                 StartUp.Main(New String() {})
