@@ -168,8 +168,8 @@ Public Class AdoHelper
         Using da As New OleDb.OleDbDataAdapter(Command(), connection)
             For Each obj As String In relatedColumnValues
                 ' Each value runs its own DELETE, so the values before a failing one are
-                ' already deleted. The table and column names are not bracketed here.
-                Using comm = New OleDb.OleDbCommand(String.Format("DELETE * FROM {0} WHERE {1}='{2}'", tableName, relatedColumnId, EscapeValue(obj)), connection)
+                ' already deleted. The table and column names are bracketed here.
+                Using comm = New OleDb.OleDbCommand(String.Format("DELETE * FROM [{0}] WHERE [{1}]='{2}'", tableName, relatedColumnId, EscapeValue(obj)), connection)
                     comm.ExecuteNonQuery()
                 End Using
             Next
@@ -248,7 +248,7 @@ Public Class AdoHelper
                                       ByVal commandCreator As Func(Of String, String, String, String), _
                                       ByVal processor As Func(Of DataRow, T)) As T
         Dim element As T = Nothing
-        Dim command As String = String.Format(commandCreator.Invoke(tableName, targetColumnName, targetValue))
+        Dim command As String = commandCreator.Invoke(tableName, targetColumnName, targetValue)
         If connection IsNot Nothing AndAlso connection.State = ConnectionState.Closed Then connection.Open()
         Dim ds As DataSet = New DataSet
         Using da As New OleDb.OleDbDataAdapter(command, connection)
@@ -291,8 +291,8 @@ Public Class AdoHelper
     Public Shared Sub UpdateDatabase(ByVal dataset As DataSet, _
                                      ByVal connection As OleDb.OleDbConnection, _
                                      ByVal notifier As ITaskNotify)
-        ' An OleDbException ends the loop with no rethrow, so tables written before it stay
-        ' updated and the caller sees no error.
+        ' An OleDbException ends the loop and is rethrown, so tables written before it stay
+        ' updated and the caller sees the error.
         Try
             Dim progress As Integer = 0
             ' There is one step per table plus one for completion. For 3 tables, TaskCount is
@@ -319,7 +319,7 @@ Public Class AdoHelper
             Next
             If notifier IsNot Nothing Then notifier.ReportProgress(notifier.TaskCount, My.Resources.ImportComplete)
         Catch ex As OleDb.OleDbException
-
+            Throw
         End Try
     End Sub
 
