@@ -143,8 +143,13 @@ Public Class DBParams
         Dim result As New List(Of String)()
         If Not ht.Count = 0 Then
             Dim i As Integer
-            For i = 0 To ht.Count - 1
-                result.Add(ht(i))
+            Dim keys As New List(Of Integer)()
+            For Each k As Object In ht.Keys
+                keys.Add(CInt(k))
+            Next
+            keys.Sort()
+            For Each i In keys
+                result.Add(CStr(ht(i)))
             Next
         End If
         Return result
