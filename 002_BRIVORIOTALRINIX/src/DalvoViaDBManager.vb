@@ -117,7 +117,7 @@ Public Class DalvoViaDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -146,7 +146,7 @@ Public Class DalvoViaDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -171,7 +171,7 @@ Public Class DalvoViaDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
