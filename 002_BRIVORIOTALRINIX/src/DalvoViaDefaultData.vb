@@ -34,9 +34,9 @@ Partial Public Class DalvoViaDefaultData
 
 
 	''' <summary>
-	''' Any exception during setup is caught and dropped, so the object can come back with only
-	''' some fields filled. A null upperData throws ArgumentNullException below, which is also
-	''' swallowed here.
+	''' The host may pass Nothing for any section (a null upperData throws ArgumentNullException
+	''' below) and values it got back may be Nothing; the sections are read first, so such an
+	''' exception leaves only the remaining common fields at their defaults.
 	''' </summary>
 	Sub New(ByVal upperData As DBParams, ByVal cylindricalData As DBParams, ByVal lowerData As DBParams)
 		Try
@@ -45,13 +45,13 @@ Partial Public Class DalvoViaDefaultData
 			_cylindricalParams = cylindricalData
 			_lowerParams = lowerData
 
-			' Common fields come from the upper table alone. The same keys in the cylindrical
-			' and lower tables are not read, but UpdateParams writes them to all three.
-			InitializeCommonDataFromHashtable(_upperParams)
-
 			SetSpecialInfo(_upperParams, _upperTaperSettings, _upperOffsets)
 			SetSpecialInfo(_cylindricalParams, _cylindricalSettings, _cylindricalOffsets)
 			SetSpecialInfo(_lowerParams, _lowerTaperSettings, _lowerOffsets)
+
+			' Common fields come from the upper table alone. The same keys in the cylindrical
+			' and lower tables are not read, but UpdateParams writes them to all three.
+			InitializeCommonDataFromHashtable(_upperParams)
 
 		Catch e As Exception
 
@@ -356,7 +356,7 @@ Partial Public Class DalvoViaDefaultData
 			End If
 
 			' Stored as "name;index". Because empty parts are dropped, "M1;" gives one part,
-			' so Machine stays "M1;" and the index is looked up by that whole text. Parts
+			' so Machine becomes "M1" and the index is looked up by that name. Parts
 			' after the second are ignored.
 			If paramtable.Contains(Convert.ToInt32(1)) Then
 				Dim machine As String = paramtable(Convert.ToInt32(1)).ToString()
@@ -367,7 +367,7 @@ Partial Public Class DalvoViaDefaultData
 					Me._machine = splits(0)
 					Me._machineIndex = splits(1)
 				Else
-					Me._machine = machine
+					Me._machine = machine.Split(New Char() {";"c})(0)
 					'Machine = inchworm5000; Index = ??? take the machineIndex from the machineList
 					Me._machineIndex = CStr(Me._dataMapper.GetMachineValueFromName(Me._machine))
 				End If
@@ -467,9 +467,9 @@ Partial Public Class DalvoViaDefaultData
 	''' </summary>
 	Public Sub UpdateChanges(ByVal isOldVision As Boolean)
 		_isOldVisionUpdate = isOldVision
-		UpdateParams(UpperParams, UpperTaperSettings, UpperOffsets)
-		UpdateParams(CylindricalParams, CylindricalSettings, CylindricalOffsets)
-		UpdateParams(LowerParams, LowerTaperSettings, LowerOffsets)
+		UpdateParams(_upperParams, UpperTaperSettings, UpperOffsets)
+		UpdateParams(_cylindricalParams, CylindricalSettings, CylindricalOffsets)
+		UpdateParams(_lowerParams, LowerTaperSettings, LowerOffsets)
 	End Sub
 
 	Private Sub UpdateParams(ByRef params As DBParams, ByVal settingInfo As VisionSettingInfo, ByVal offsetInfo As VisionOffsetInfo)
