@@ -91,7 +91,9 @@ Public Class DalvoViaMainPresenter
 			View.CurrentTechnologySource = _model.TechnologySources.Where(Function(p) p.TechnologyType = _defaultState.TechnologyType).FirstOrDefault()
 			' The edition mode reads both mode and source, so it is updated only after both
 			' are set.
-			UpdateEditionMode()
+			If View.CurrentTechnologyMode IsNot Nothing AndAlso View.CurrentTechnologySource IsNot Nothing Then
+				UpdateEditionMode()
+			End If
 			View.CurrentDatabase = _model.Databases.Where(Function(p) p.DatabaseType = _defaultState.DatabaseType).FirstOrDefault()
 		End If
 		_online = True
@@ -134,7 +136,7 @@ Public Class DalvoViaMainPresenter
 			End If
 
 		Catch ex As Exception
-
+			ShowWarning(ex.Message)
 		End Try
 	End Sub
 
