@@ -32,6 +32,7 @@ Public Class DataGridViewAdvancedButtonCell
 
         Dim clonedCell As DataGridViewAdvancedButtonCell = CType(MyBase.Clone(), DataGridViewAdvancedButtonCell)
         clonedCell.Enabled = Enabled
+        clonedCell.Image = Image
         Return clonedCell
 
     End Function
@@ -74,8 +75,8 @@ Public Class DataGridViewAdvancedButtonCell
             Dim buttonArea As Rectangle = cellBounds
             Dim buttonAdjustment As Rectangle = BorderWidths(advancedBorderStyle)
 
-            buttonArea.X += buttonAdjustment.X + Style.Padding.Top
-            buttonArea.Y += buttonAdjustment.Y + Style.Padding.Left
+            buttonArea.X += buttonAdjustment.X + Style.Padding.Left
+            buttonArea.Y += buttonAdjustment.Y + Style.Padding.Top
             buttonArea.Height -= buttonAdjustment.Height + Style.Padding.Bottom + Style.Padding.Top
             buttonArea.Width -= buttonAdjustment.Width + Style.Padding.Right + Style.Padding.Left
             ButtonRenderer.DrawButton(graphics, buttonArea, System.Windows.Forms.VisualStyles.PushButtonState.Disabled)
