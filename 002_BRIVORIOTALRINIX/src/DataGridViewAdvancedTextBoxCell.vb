@@ -76,8 +76,8 @@ Public Class DataGridViewAdvancedTextBoxCell
             Dim buttonArea As Rectangle = cellBounds
             Dim buttonAdjustment As Rectangle = Me.BorderWidths(advancedBorderStyle)
 
-            buttonArea.X += buttonAdjustment.X + Me.Style.Padding.Top
-            buttonArea.Y += buttonAdjustment.Y + Me.Style.Padding.Left
+            buttonArea.X += buttonAdjustment.X + Me.Style.Padding.Left
+            buttonArea.Y += buttonAdjustment.Y + Me.Style.Padding.Top
             buttonArea.Height -= buttonAdjustment.Height + Me.Style.Padding.Bottom + Me.Style.Padding.Top
             buttonArea.Width -= buttonAdjustment.Width + Me.Style.Padding.Right + Me.Style.Padding.Left
 
@@ -96,8 +96,8 @@ Public Class DataGridViewAdvancedTextBoxCell
             MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
             Dim buttonArea As Rectangle = cellBounds
             Dim buttonAdjustment As Rectangle = Me.BorderWidths(advancedBorderStyle)
-            buttonArea.X += buttonAdjustment.X + Me.Style.Padding.Top
-            buttonArea.Y += buttonAdjustment.Y + Me.Style.Padding.Left
+            buttonArea.X += buttonAdjustment.X + Me.Style.Padding.Left
+            buttonArea.Y += buttonAdjustment.Y + Me.Style.Padding.Top
             ' Padding.Vertical is Top + Bottom and Padding.Horizontal is Left + Right, the same
             ' sums the disabled path writes out.
             buttonArea.Height -= buttonAdjustment.Height + Me.Style.Padding.Vertical
@@ -115,7 +115,7 @@ Public Class DataGridViewAdvancedTextBoxCell
                 If c IsNot Nothing Then
 
                     c.BorderStyle = BorderStyle.Fixed3D
-                    c.BackColor = Color.White
+                    c.BackColor = If(mEditingControlBackColor.IsEmpty, Color.White, mEditingControlBackColor)
                     c.Top = 0
                     c.Left = 0
                     c.Width = buttonArea.Width
@@ -135,10 +135,12 @@ Public Class DataGridViewAdvancedTextBoxCell
                 graphics.DrawLine(dgBorderPen, buttonArea.X, buttonArea.Y, buttonArea.X + buttonArea.Width - 2, buttonArea.Y)
                 graphics.DrawLine(dgBorderPen, buttonArea.X, buttonArea.Y, buttonArea.X, buttonArea.Y + tb.Height - 2)
 
+                dgBorderPen.Dispose()
                 dgBorderPen = New Pen(SystemColors.Highlight)
                 graphics.DrawLine(dgBorderPen, buttonArea.X, buttonArea.Y + tb.Height - 1, buttonArea.X + buttonArea.Width - 1, buttonArea.Y + tb.Height - 1)
 
                 graphics.DrawLine(dgBorderPen, buttonArea.X + buttonArea.Width - 1, buttonArea.Y, buttonArea.X + buttonArea.Width - 1, buttonArea.Y + tb.Height - 1)
+                dgBorderPen.Dispose()
 
             End If
 
