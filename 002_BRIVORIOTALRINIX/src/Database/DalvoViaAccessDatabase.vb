@@ -190,7 +190,7 @@ Namespace Database
 				Return result
 
 			Catch ex As Exception
-				Return Nothing
+				Throw
 			End Try
 		End Function
 
@@ -204,7 +204,7 @@ Namespace Database
 				Dim result = AdoHelper.FillTable(Of T)(mainTableName, _connection, AdoHelper.SelectById(mainTableName, ParentColumnName, parentId.ToString()), rowProcessor)
 				Return result
 			Catch ex As Exception
-				Return Nothing
+				Throw
 			End Try
 		End Function
 
@@ -220,7 +220,7 @@ Namespace Database
 				Dim rows = AdoHelper.FillTable(tableName, _connection, commandText).Tables(tableName).Rows
 				Return rows.Cast(Of DataRow)().OrderBy(Function(r) r(orderColumnName)).Select(rowProcessor).ToList()
 			Catch ex As Exception
-				Return Nothing
+				Throw
 			End Try
 		End Function
 	End Class
