@@ -20,11 +20,11 @@ Public Class DatabaseManager
         If DbType = BRIVORIO.TALRINIX.Managers.DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase Then
             DefaultText = mGlobalRes.SeylSpecRes("DefaultText")
             DatabaseIndex = 0
-            DbType = BRIVORIO.TALRINIX.Managers.DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase
+            Me.DbType = BRIVORIO.TALRINIX.Managers.DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase
         Else
             DefaultText = mGlobalRes.SeylSpecRes("CustomText")
             DatabaseIndex = 1
-            DbType = BRIVORIO.TALRINIX.Managers.DalvoViaEnums.DatabaseType.UserDefinedDatabase
+            Me.DbType = BRIVORIO.TALRINIX.Managers.DalvoViaEnums.DatabaseType.UserDefinedDatabase
         End If
     End Sub
 
