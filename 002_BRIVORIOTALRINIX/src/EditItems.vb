@@ -209,7 +209,7 @@ Schwarz:
             ' Clearing the other box keeps the text boxes tied to one list at a time.
             Me.lslListed.ClearSelected()
             ' Binding
-            If Me.lstAvailable.SelectedItems.Count > 1 Then
+            If Me.lstAvailable.SelectedItems.Count > 1 OrElse Not Me.rbEdit.Checked Then
                 ' One text box cannot show several entries, so a multi-selection leaves the fields
                 ' unbound.
                 Me.txtName.DataBindings.Clear()
