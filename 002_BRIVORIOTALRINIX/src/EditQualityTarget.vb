@@ -90,9 +90,9 @@ Public Class EditQualityTarget
             ' Update the entries of the current machine from the list of all machines.
             Dim allmachinesOfCurrentMode As BindingList(Of QualityTargetData) = New BindingList(Of QualityTargetData)
             For Each item As QualityTargetData In mTempLi
-                ' Keeps every entry except those of this mode, machine name and machine index;
-                ' those are replaced by the remaining edited ones below.
-                If item.Mode <> _mode Or item.MachineName <> _machineName Or item.MachineIndex <> _machineIndex Then
+                ' Keeps every entry except those of this mode whose machine name or machine index
+                ' matches; those are replaced by the remaining edited ones below.
+                If item.Mode <> _mode OrElse Not (item.MachineName.Equals(_machineName) Or item.MachineIndex.Equals(_machineIndex)) Then
                     allmachinesOfCurrentMode.Add(item)
                 End If
             Next
@@ -171,10 +171,10 @@ Public Class EditQualityTarget
 
     Private Sub Delete()
         If lbQtdItems.SelectedItems IsNot Nothing Then
-            For i As Integer = 0 To lbQtdItems.SelectedItems.Count - 1
-                ' Count - 1 is read again on each pass, so each pass removes whichever selected
-                ' entry is last at that moment.
-                _machineSpecificList.Remove(DirectCast(lbQtdItems.SelectedItems(lbQtdItems.SelectedItems.Count - 1), QualityTargetData))
+            ' The selection is copied first, because removing from the bound list resets it.
+            Dim selectedEntries As List(Of QualityTargetData) = lbQtdItems.SelectedItems.Cast(Of QualityTargetData)().ToList()
+            For Each entry As QualityTargetData In selectedEntries
+                _machineSpecificList.Remove(entry)
                 _itemDeleted = True
             Next
         End If
