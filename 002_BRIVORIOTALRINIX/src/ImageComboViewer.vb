@@ -83,4 +83,9 @@ Public Class ImageComboViewer
         RaiseEvent CancelViewing(Me, Nothing)
     End Sub
 
+    '''Release the shared tooltip together with this control
+    Private Sub ImageComboViewer_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        m_TT.Dispose()
+    End Sub
+
 End Class
