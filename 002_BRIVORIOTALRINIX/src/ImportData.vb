@@ -12,6 +12,8 @@ Public Class ImportData
     Private _notifier As ITaskNotify
     Private _deleteNotifier As ITaskNotify
     Private _machineListLoaded As Boolean
+    Private _closePending As Boolean
+    Private _machineDeleteFound As Boolean
 
     ''' <summary>
     ''' One connection is reused by import, list, delete and rename, and is disposed when the form
@@ -43,18 +45,17 @@ Public Class ImportData
     End Sub
 
     ''' <summary>
-    ''' Reads every line split on commas and parses it on the UI thread. The loop body runs before
-    ''' EndOfStream is tested, so the file must hold at least one line; on an empty file ReadLine
-    ''' returns Nothing.
+    ''' Reads every line split on commas and parses it on the UI thread. EndOfStream is tested
+    ''' before each read, so an empty file yields an empty list.
     ''' </summary>
     Private Sub ReadFile()
         Dim fs As New IO.StreamReader(strFileName)
         Dim myContents As List(Of String())
         Try
             myContents = New List(Of String())
-            Do
+            Do Until fs.EndOfStream
                 myContents.Add(fs.ReadLine().Split(","c))
-            Loop Until fs.EndOfStream
+            Loop
             Dim impX As New Methods.ImportExportEntities
 
             Me._importManager.ProcessFileOutput(_notifier, myContents)
@@ -71,7 +72,9 @@ Public Class ImportData
     ''' btnCancel_Click handles the same Click event, so both run on one click.
     ''' </summary>
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        If Not BackgroundWorkerImportData.IsBusy Then
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+        End If
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImport.Click
@@ -117,8 +120,8 @@ Public Class ImportData
 
         If BackgroundWorkerImportData.IsBusy Then
             If MessageBox.Show(My.Resources.ImportCancelMessage, My.Resources.DalvoViaMessage, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                ' CancelAsync only sets CancellationPending; the form closes without waiting for
-                ' the worker to stop.
+                ' CancelAsync only sets CancellationPending; FormClosing defers the close until
+                ' the worker has stopped.
                 BackgroundWorkerImportData.CancelAsync()
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
@@ -133,9 +136,20 @@ Public Class ImportData
     End Sub
 
     Private Sub BackgroundWorkerImportData_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerImportData.RunWorkerCompleted
+        If _closePending Then
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.Close()
+            Exit Sub
+        End If
         Me.btnImport.Enabled = True
         Me.tbOptions.Enabled = True
         Me.pnProgress.Visible = False
+        If e.Error IsNot Nothing Then
+            lblStatusMessage.Text = My.Resources.ImportError
+            MessageBox.Show(My.Resources.ImportError, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            _machineListLoaded = False
+        End If
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
@@ -162,6 +176,11 @@ Public Class ImportData
     End Sub
 
     Private Sub ImportData_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        If BackgroundWorkerImportData.IsBusy OrElse BackgroundWorkerDeleteData.IsBusy Then
+            _closePending = True
+            e.Cancel = True
+            Exit Sub
+        End If
         If _localConnection IsNot Nothing Then
 
             If _localConnection.State = ConnectionState.Open Then
@@ -346,6 +365,7 @@ Public Class ImportData
             End If
         Next
 
+        _machineDeleteFound = machineFound
         If machineFound Then
             ' The total is the row count of the first table of each dependency set, so the bar's
             ' maximum equals the rows to delete.
@@ -405,7 +425,16 @@ Public Class ImportData
 
     Private Sub BackgroundWorkerDeleteData_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerDeleteData.RunWorkerCompleted
         ' Completion runs on the UI thread, so the combo box can be rebound here.
-        MessageBox.Show(My.Resources.MachineDeleted, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If _closePending Then
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.Close()
+            Exit Sub
+        End If
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf _machineDeleteFound Then
+            MessageBox.Show(My.Resources.MachineDeleted, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         ' Resetting the flag makes LoadMachineList query the database again instead of returning
         ' at once.
         _machineListLoaded = False
@@ -418,7 +447,7 @@ Public Class ImportData
     Private Sub txtUpdatedMachineName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUpdatedMachineName.TextChanged
         ' Rename is enabled only for a non-blank name that differs from the current one other than
         ' by case.
-        If Not txtUpdatedMachineName.Text.Equals(_currentMachine.Name, StringComparison.OrdinalIgnoreCase) AndAlso Not String.IsNullOrEmpty(txtUpdatedMachineName.Text.Trim()) Then
+        If _currentMachine IsNot Nothing AndAlso Not txtUpdatedMachineName.Text.Equals(_currentMachine.Name, StringComparison.OrdinalIgnoreCase) AndAlso Not String.IsNullOrEmpty(txtUpdatedMachineName.Text.Trim()) Then
             btnRename.Enabled = True
         Else
             btnRename.Enabled = False
@@ -496,7 +525,11 @@ Public Class ImportData
     End Sub
 
     Private Sub BackgroundWorkerRenameData_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerRenameData.RunWorkerCompleted
-        MessageBox.Show(My.Resources.MachineRenamed, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show(My.Resources.MachineRenamed, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         _machineListLoaded = False
         LoadMachineList()
         tbOptions.Enabled = True
