@@ -17,7 +17,7 @@ Public Class DatabaseTools
     ''' <param name="setTaskCount">if set to <c>true</c> [set task count].</param>
     Public Shared Sub UpdateDatabases(ByVal mainDataset As DataSet, ByVal connection As OleDbConnection, ByVal worker As ITaskNotify, ByVal message As String, Optional ByVal setTaskCount As Boolean = True)
         ' Writes every table that has pending changes through UpdateDatabase, in the order the
-        ' tables sit in the dataset. Exceptions are swallowed, so the caller gets no error signal.
+        ' tables sit in the dataset. Exceptions are passed on to the caller.
         Try
             If mainDataset Is Nothing Or connection Is Nothing Then
                 Throw New ArgumentNullException("Dataset")
@@ -61,7 +61,7 @@ Public Class DatabaseTools
                 Next
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
 
@@ -110,12 +110,12 @@ Public Class DatabaseTools
     Private Shared Function InitRKHashtable() As Hashtable
         ' Maps each table to the columns that reference its parent in the Machines to Cuts chain.
         ' Every table written through UpdateDatabase needs an entry here. For an unknown name the
-        ' lookup gives Nothing, AddRange throws, and that table's write ends without notice.
+        ' lookup gives Nothing, AddRange throws, and that table's write ends with that error.
         Dim hash As New Hashtable
         With hash
             .Add("Machines", New String() {})
             .Add("Workpiece", New String() {"MachineId"})
-            .Add("Wires", New String() {"WorkpieceMaterialId"})
+            .Add("Wires", New String() {"WorkpieceMaterialId", "WorkpieceId"})
             .Add("PieceHeight", New String() {"WireId"})
             .Add("Tolerance", New String() {"PieceHeightId"})
             .Add("TechnologyPriority", New String() {"ToleranceId"})
@@ -333,6 +333,9 @@ Public Class DatabaseTools
                 idx += 1
             End If
         Next
+        If updateQuery.EndsWith(", ") Then
+            updateQuery = updateQuery.Substring(0, updateQuery.Length - 2)
+        End If
 
         ' SQL NULL never equals NULL, so each column's test also accepts NULL on both sides. That
         ' uses two ? per column: for three columns A, B, C the WHERE clause takes six parameters,
@@ -369,7 +372,7 @@ Public Class DatabaseTools
     Public Shared Function CompactDatabase(ByVal filePath As String)
         ' DAO cannot compact a file onto itself, so it writes a compacted copy beside the original
         ' and then swaps it in. No other connection may hold the file open while this runs. Errors
-        ' are swallowed.
+        ' give False.
         Try
             Dim compactFile As String
             Dim fi As FileInfo
@@ -399,7 +402,7 @@ Public Class DatabaseTools
                 File.Move(compactFile, fi.FullName)
             End If
         Catch ex As Exception
-
+            Return False
         End Try
         Return True
     End Function
@@ -413,7 +416,7 @@ Public Class DatabaseTools
         Dim retval As Integer
         Dim columncount As Integer = dtSource.Columns.Count
         Dim htSourceTargetIdMatching As New Hashtable
-        ' Any exception ends this table's pass silently. Rows accepted before it stay accepted,
+        ' Any exception ends this table's pass and reaches the caller. Rows accepted before it stay accepted,
         ' and the remaining rows stay pending. rIndex is ByRef so the caller's counter carries
         ' over to the next table.
         Try
@@ -428,6 +431,7 @@ Public Class DatabaseTools
                 Dim rowState As DataViewRowState = DataViewRowState.Added Or DataViewRowState.Deleted Or DataViewRowState.ModifiedOriginal
                 Dim rowCount As Integer = dtSource.Select("", "", rowState).Length
                 For Each dr As DataRow In dtSource.Select("", "", rowState)
+                    retval = 0
                     Select Case dr.RowState
                         Case DataRowState.Added
                             If CheckRowValidity(dtSource, dr) Then
@@ -460,6 +464,7 @@ Public Class DatabaseTools
                 Next
             End Using
         Catch ex As Exception
+            Throw
         End Try
 
         Return htSourceTargetIdMatching
