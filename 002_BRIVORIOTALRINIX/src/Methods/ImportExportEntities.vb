@@ -323,6 +323,7 @@ Namespace Methods
 
                 End If
 
+                success = True
                 Return success
             Catch ex As Exception
                 ' Any malformed field anywhere aborts the rest of the file; entries parsed before
@@ -421,9 +422,15 @@ Namespace Methods
 
                 DatabaseTools.CompactDatabase(appPath)
 
+                bSuccess = True
                 MessageBox.Show(My.Resources.ImportComplete, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
+                If connection IsNot Nothing AndAlso connection.State = ConnectionState.Open Then
+                    connection.Close()
+                End If
+                MessageBox.Show(My.Resources.DatabaseImportError, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
+            Return bSuccess
         End Function
 
         Private Function GenrateNewMachineName(ByVal name As String) As String
@@ -823,6 +830,18 @@ Namespace Methods
             'clear the MainDataset of any residual data
             MainDataset = New DataSet
             MainDataset.Tables.Clear()
+            WorkpieceMaterialKey.Clear()
+            WireMaterialKey.Clear()
+            WireDiameterKey.Clear()
+            HeightKey.Clear()
+            NozzleTypeKey.Clear()
+            VariocutKey.Clear()
+            TechnologyPriorityKey.Clear()
+            SandBlastKey.Clear()
+            TaperAngleKey.Clear()
+            raKey.Clear()
+            FormToleranceKey.Clear()
+            CutParamsKey.Clear()
 
             'create a master table for the machine
             Dim machineTable As New DataTable("Machines")
