@@ -280,9 +280,9 @@ Partial Public Class NewVisionGui
         ' RowIndex -1 is the column header row.
         If Not (e.RowIndex = -1) Then
             Try
-                ' For a row whose section is not enabled, one click starts editing and opens the
+                ' For a row whose section is enabled, one click starts editing and opens the
                 ' combo list, so the user does not need a second click.
-                If Not CBool(GetSettingsInfoByIndex(e.RowIndex).IsEnabled) Then
+                If CBool(GetSettingsInfoByIndex(e.RowIndex).IsEnabled) Then
                     settingsDatagrid.SelectionMode = DataGridViewSelectionMode.CellSelect
                     settingsDatagrid.BeginEdit(True)
                     Dim comboBox1 As DataGridViewComboBoxEditingControl = TryCast(settingsDatagrid.EditingControl, DataGridViewComboBoxEditingControl)
