@@ -58,8 +58,8 @@ Partial Public Class NewVisionGui
             Dim settingsGrid As DataGridView = GetCutSettingGridByIndex(rowIndex)
             ' A Nothing list unbinds both grids of the section and leaves the headers alone.
             If cuts Is Nothing Then
-                offsetGrid.DataSource = Nothing
-                settingsGrid.DataSource = Nothing
+                If offsetGrid IsNot Nothing Then offsetGrid.DataSource = Nothing
+                If settingsGrid IsNot Nothing Then settingsGrid.DataSource = Nothing
 
                 Return
             End If
@@ -177,9 +177,10 @@ Partial Public Class NewVisionGui
 
                 End If
 
-                settingsDatagrid.ResumeLayout()
             Catch ex As Exception
-
+                Throw
+            Finally
+                settingsDatagrid.ResumeLayout()
             End Try
 
         End Sub
