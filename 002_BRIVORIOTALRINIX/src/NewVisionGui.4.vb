@@ -85,7 +85,10 @@ Partial Public Class NewVisionGui
                 Me.settingsDatagrid.ResumeLayout()
             End If
         Catch ex As Exception
-
+            If Not Me.InvokeRequired Then
+                Me.settingsDatagrid.ResumeLayout()
+            End If
+            Throw
         End Try
     End Sub
 
@@ -158,7 +161,7 @@ Partial Public Class NewVisionGui
 
     ''' <summary>
     ''' This needs the three rows created by BuildSettingsGridTemplates. If they are missing,
-    ''' Rows(0) throws and the catch below swallows it, leaving the rows unset.
+    ''' Rows(0) throws and the catch below resumes the layout and passes the exception on.
     ''' </summary>
     Public Sub SetupSettingsGridRows(ByVal eMode As EditionMode)
         Try
@@ -169,7 +172,8 @@ Partial Public Class NewVisionGui
             Me.SetupSettingsGridRowItem(Me.settingsDatagrid.Rows(2), 2, eMode)
             Me.settingsDatagrid.ResumeLayout()
         Catch ex As Exception
-
+            Me.settingsDatagrid.ResumeLayout()
+            Throw
         End Try
 
     End Sub
@@ -616,7 +620,9 @@ Partial Public Class NewVisionGui
     Private Sub GetOffsetSettings(ByVal cutInfo As VisionOffsetInfo, ByVal rowIndex As Integer)
         ' A disabled section keeps whatever NumberOfCuts it already had.
         If Not cutInfo.IsEnabled Then Exit Sub
-        cutInfo.NumberOfCuts = GetCurrentStrategyItem(rowIndex).ItemValue
+        Dim currentStrategyItem = GetCurrentStrategyItem(rowIndex)
+        If currentStrategyItem Is Nothing Then Exit Sub
+        cutInfo.NumberOfCuts = currentStrategyItem.ItemValue
     End Sub
 
 #Region "Settings Grid Get and Set Data to the physic implementation"
