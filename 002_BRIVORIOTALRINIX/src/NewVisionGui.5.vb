@@ -76,8 +76,8 @@ Partial Public Class NewVisionGui
     ''' Builds the quality target data from the settings grid
     ''' </summary>
     Public Function RetrieveQualityTargets(control As String, machine As String, machineIndex As String, workpiece As String, wirematerial As String, wirediameter As Double, wirematerial2 As String, wirediameter2 As Double) As List(Of Entities.QualityTargetData) Implements IVision5ControlView.RetrieveQualityTargets
-        ' Any exception, including a cell whose Value is Nothing, ends here and returns Nothing,
-        ' the same result as a failed name check.
+        ' Any exception, including a cell whose Value is Nothing, ends here: the error is shown
+        ' and Nothing is returned, the same result as a failed name check.
         Try
             'first check everything is ok
             For i As Integer = 0 To settingsDatagrid.Rows.Count - 1
@@ -100,8 +100,8 @@ Partial Public Class NewVisionGui
 
             ' Uses the same filter as the check loop, so every row taken here has a name.
             For i As Integer = 0 To settingsDatagrid.Rows.Count - 1
-                If GetSettingsInfoByIndex(i).IsEnabled AndAlso Not String.IsNullOrEmpty(settingsDatagrid.Rows(i).Cells("clQualityTargetName").Value.ToString()) _
-                    AndAlso Not settingsDatagrid.Rows(i).ReadOnly Then
+                If GetSettingsInfoByIndex(i).IsEnabled AndAlso Not settingsDatagrid.Rows(i).ReadOnly _
+                    AndAlso Not String.IsNullOrEmpty(settingsDatagrid.Rows(i).Cells("clQualityTargetName").Value.ToString()) Then
 
 
                     Dim element As New Entities.QualityTargetData()
@@ -158,8 +158,8 @@ Partial Public Class NewVisionGui
                     End If
 
                     ' IsCustomOffsetGridData needs an entry for every enabled row index. A short
-                    ' or unset array throws, and the catch then makes the whole call return
-                    ' Nothing.
+                    ' or unset array throws, and the catch then shows the error and makes the
+                    ' whole call return Nothing.
                     If (IsCustomOffsetGridData(i)) Then
                         element.isCustomCut = True
                         Select Case i
@@ -205,7 +205,8 @@ Partial Public Class NewVisionGui
             Next
             Return qtList
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError(ex.ToString())
+            MessageBox.Show(ex.Message, My.Resources.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Nothing
     End Function
