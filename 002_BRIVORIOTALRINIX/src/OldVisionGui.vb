@@ -280,6 +280,7 @@ Partial Public Class OldVisionGui
 			intWidth = CInt(g.MeasureString(dgvc.HeaderText, Me.Font).Width)
 			If intWidth + 32 > dgvc.Width Then dgvc.Width = intWidth + 32
 		Next
+		g.Dispose()
 		offsetsDataGrid.ResumeLayout()
 	End Sub
 
@@ -344,9 +345,9 @@ Partial Public Class OldVisionGui
 				qualityTargetData.WireMaterial = wirematerial
 				qualityTargetData.WireDiameter = wirediameter
 				qualityTargetData.Name = settingsDataGrid.Rows(i).Cells("clQualityTargetName").Value.ToString
-				qualityTargetData.Ra = settingsDataGrid.Rows(i).Cells("clRa").Value.ToString
-				qualityTargetData.Tkm = settingsDataGrid.Rows(i).Cells("clTkm").Value.ToString
-				qualityTargetData.Te = settingsDataGrid.Rows(i).Cells("clTe").Value.ToString
+				qualityTargetData.Ra = Convert.ToString(settingsDataGrid.Rows(i).Cells("clRa").Value)
+				qualityTargetData.Tkm = Convert.ToString(settingsDataGrid.Rows(i).Cells("clTkm").Value)
+				qualityTargetData.Te = Convert.ToString(settingsDataGrid.Rows(i).Cells("clTe").Value)
 				' An Ra of "" or "-" marks the record as RequestMode, and any other Ra marks it as
 				' UserMode. UserNew cells start as "-", so they stay RequestMode unless replaced.
 				qualityTargetData.Mode = If(String.IsNullOrEmpty(qualityTargetData.Ra) Or qualityTargetData.Ra = "-", DalvoViaEnums.VisionSettingsMode.RequestMode, DalvoViaEnums.VisionSettingsMode.UserMode)
@@ -628,7 +629,9 @@ Partial Public Class OldVisionGui
 				' keeps UpdateNumberOfCuts from running once per earlier edit.
 				RemoveHandler cb.SelectedIndexChanged, AddressOf UpdateNumberOfCuts
 				AddHandler cb.SelectedIndexChanged, AddressOf UpdateNumberOfCuts
+				RemoveHandler cb.DropDown, AddressOf cb_DropDown
 				AddHandler cb.DropDown, AddressOf cb_DropDown
+				RemoveHandler cb.GotFocus, AddressOf cb_GotFocus
 				AddHandler cb.GotFocus, AddressOf cb_GotFocus
 				' The editing control takes on the cell style, which may be the grey Control
 				' color, so White is forced here and again on focus and drop-down.
@@ -824,7 +827,7 @@ Partial Public Class OldVisionGui
 
         Dim upperTaperRow As New DataGridViewRow()
         upperTaperRow.CreateCells(settingsDataGrid)
-        upperTaperRow.Cells(0).Value = If(Not _presenter.UpperTaperSettings.IsEnabled, "", If(_presenter.UseFinisQuality, My.Resources.Finish, My.Resources.Upper))
+        upperTaperRow.Cells(0).Value = If(Not _presenter.UpperTaperSettings.IsEnabled, "", If(_presenter.UseFinisQuality AndAlso _presenter.LoadType = DalvoViaEnums.ExpertSystemLoadType.Pocket, My.Resources.Finish, My.Resources.Upper))
 
         ' The description cell uses the offsets grid's Window background as its selection color,
         ' so selecting it shows no highlight.
@@ -832,18 +835,18 @@ Partial Public Class OldVisionGui
 
         Dim cylindricalRow As New DataGridViewRow()
         cylindricalRow.CreateCells(settingsDataGrid)
-        cylindricalRow.Cells(0).Value = If(Not _presenter.CylindricalSettings.IsEnabled, "", If(_presenter.UseFinisQuality, My.Resources.Rough, My.Resources.Vertical))
+        cylindricalRow.Cells(0).Value = If(Not _presenter.CylindricalSettings.IsEnabled, "", If(_presenter.UseFinisQuality AndAlso _presenter.LoadType = DalvoViaEnums.ExpertSystemLoadType.Pocket, My.Resources.Rough, My.Resources.Vertical))
         cylindricalRow.Cells(0).Style.SelectionBackColor = offsetsDataGrid.DefaultCellStyle.BackColor
 
         Dim lowerTaperRow As New DataGridViewRow()
         lowerTaperRow.CreateCells(settingsDataGrid)
-        lowerTaperRow.Cells(0).Value = If(Not _presenter.LowerTaperSettings.IsEnabled, "", If(_presenter.UseFinisQuality, My.Resources.Finish, My.Resources.Lower))
+        lowerTaperRow.Cells(0).Value = If(Not _presenter.LowerTaperSettings.IsEnabled, "", If(_presenter.UseFinisQuality AndAlso _presenter.LoadType = DalvoViaEnums.ExpertSystemLoadType.Pocket, My.Resources.Finish, My.Resources.Lower))
         lowerTaperRow.Cells(0).Style.SelectionBackColor = offsetsDataGrid.DefaultCellStyle.BackColor
 
         Me.settingsDataGrid.Rows.AddRange(upperTaperRow, cylindricalRow, lowerTaperRow)
 
         ' For load types other than Pocket, finish quality is switched off here. The row labels
-        ' above were already chosen from the earlier UseFinisQuality value.
+        ' above already treat finish quality as off for these load types.
         If _presenter.LoadType <> DalvoViaEnums.ExpertSystemLoadType.Pocket Then
             Me._presenter.ChangeFinishQuality(False)
         End If
@@ -999,7 +1002,7 @@ Partial Public Class OldVisionGui
         ' Clicks on column headers arrive with RowIndex -1.
         If e.RowIndex = -1 Then Return
         Try
-            If Not Me.GetCutSettingByIndex(e.RowIndex).IsEnabled Then
+            If Me.GetCutSettingByIndex(e.RowIndex).IsEnabled Then
                 settingsDataGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
                 settingsDataGrid.BeginEdit(True)
                 Dim cb = TryCast(settingsDataGrid.EditingControl, DataGridViewComboBoxEditingControl)
@@ -1091,9 +1094,9 @@ Partial Public Class OldVisionGui
                 offsetsDataGrid.Rows(rowIndex).Cells(i).Value = CType(offsetInfo.Offsets(i - 2), Double)
             Next
         Else
-            ' A row that is already loaded gets the first list item itself, not its integer value,
-            ' and its count is reset to 1.
-            offsetsDataGrid.Rows(rowIndex).Cells(1).Value = _presenter.OffsetCutsNameList.First
+            ' A row that is already loaded gets the integer value of the first list item, and its
+            ' count is reset to 1.
+            offsetsDataGrid.Rows(rowIndex).Cells(1).Value = CInt(_presenter.OffsetCutsNameList.First.ItemValue)
             offsetInfo.NumberOfCuts = 1
         End If
     End Sub
@@ -1108,8 +1111,8 @@ Partial Public Class OldVisionGui
 #End Region
 
     Public Sub SetupOffsetGridTemplates(eLoadType As DalvoViaEnums.ExpertSystemLoadType)
-        ' The rows are added only on the first call. Later calls only relabel them, using the
-        ' plain Upper, Vertical and Lower texts whatever the load type or finish-quality setting.
+        ' The rows are added only on the first call. Later calls only relabel them, keeping the
+        ' Pocket or Ruled label of row 1 but ignoring the finish-quality setting.
         If Not Me.owpGridInitialized Then
             offsetsDataGrid.SuspendLayout()
             offsetsDataGrid.RowTemplate = CreateRowTemplate()
@@ -1154,7 +1157,7 @@ Partial Public Class OldVisionGui
         Else
             'reload the OWP Rows
             offsetsDataGrid.Rows(0).Cells(0).Value = IIf(Not _presenter.UpperOffsets.IsEnabled, "", My.Resources.UpperTaper)
-            offsetsDataGrid.Rows(1).Cells(0).Value = IIf(Not _presenter.CylindricalOffsets.IsEnabled, "", My.Resources.Vertical)
+            offsetsDataGrid.Rows(1).Cells(0).Value = IIf(Not _presenter.CylindricalOffsets.IsEnabled, "", If(eLoadType = DalvoViaEnums.ExpertSystemLoadType.Pocket, My.Resources.Pocket, If(eLoadType = DalvoViaEnums.ExpertSystemLoadType.Contour4, My.Resources.Ruled, My.Resources.Vertical)))
             offsetsDataGrid.Rows(2).Cells(0).Value = IIf(Not _presenter.LowerOffsets.IsEnabled, "", My.Resources.LowerTaper)
         End If
 
