@@ -187,8 +187,8 @@ Public Class DalvoViaRepository(Of T As DataItem)
             ' InvalidOperationException when the form tolerance has no cut settings.
             Return cutSettings.First()
         ElseIf dataType Is GetType(Cut) Then
-            ' For Cut, data is ignored and the whole query result is cast to T.
-            Return DirectCast(CObj(_database.GetCutsByCutSettingId(parentId)), T)
+            ' For Cut, data is ignored and the first cut of the query result is returned.
+            Return CType(_database.GetCutsByCutSettingId(parentId), IEnumerable(Of T)).FirstOrDefault()
         End If
 
         Return Nothing
