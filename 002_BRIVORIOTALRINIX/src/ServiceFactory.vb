@@ -98,11 +98,11 @@ Public Class ServiceFactory
     End Function
 
     ''' <summary>
-    ''' Delegates the format check to the database, so _database must be set before this is called.
+    ''' Delegates the format check to the database; returns False when _database is not set.
     ''' </summary>
     Public Function IsValidDatabase() As Boolean Implements IServiceFactory.IsValidDatabase
 
-        Return _database.IsValidFormat()
+        Return _database IsNot Nothing AndAlso _database.IsValidFormat()
 
     End Function
 End Class
