@@ -316,7 +316,7 @@ Partial Class TalvevioExpertMain
         '
         Me.FileSystemWatcherAV.EnableRaisingEvents = True
         Me.FileSystemWatcherAV.Filter = "*UQualityTargetData.xml*"
-        Me.FileSystemWatcherAV.NotifyFilter = System.IO.NotifyFilters.LastAccess
+        Me.FileSystemWatcherAV.NotifyFilter = System.IO.NotifyFilters.LastAccess Or System.IO.NotifyFilters.LastWrite
         Me.FileSystemWatcherAV.SynchronizingObject = Me
         '
         'panelWarning
