@@ -149,11 +149,11 @@ Public Class TalvevioExpertMain
 
 
   ''' <summary>
-  ''' On failure the error is shown but ValueProvided is still raised, so listeners may see output
-  ''' values that are Nothing or left over from an earlier launch.
+  ''' On failure the error is shown, ValueProvided is not raised and the form stays open.
   ''' </summary>
   Private Sub OnExpertSystemLaunch() Handles Me.ExpertSystemLaunch
 
+    dataReady = False
     Try
       _presenter.RetrieveData()
 
@@ -169,18 +169,22 @@ Public Class TalvevioExpertMain
         OutputValues2 = _presenter.OldVisionPresenter.CylindricalOffsets.OutputValues
         OutputValues3 = _presenter.OldVisionPresenter.LowerOffsets.OutputValues
       End If
+      dataReady = True
 
     Catch ex As Exception
 
       MessageBox.Show(My.Resources.ExportError, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
-    RaiseEvent ValueProvided()
+    If dataReady Then
+      RaiseEvent ValueProvided()
+    End If
   End Sub
 
   Private Sub cbTechnologyType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbMode.SelectedIndexChanged
     Try
       _presenter.TechnologyModeChanged()
     Catch ex As Exception
+      MessageBox.Show(ex.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Try
 
@@ -286,16 +290,18 @@ Public Class TalvevioExpertMain
   ''' After an edit is confirmed, the control-change handler reloads the lists from the edited data.
   ''' </summary>
   Private Sub btnEditMaterial_Click(sender As Object, e As EventArgs) Handles btnEditMaterial.Click
-    Dim myEditItems As EditItems = New EditItems(DalvoViaEnums.EditType.Material)
-    If myEditItems.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-      cbControl_SelectedIndexChanged(sender, e)
-    End If
+    Using myEditItems As EditItems = New EditItems(DalvoViaEnums.EditType.Material)
+      If myEditItems.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        cbControl_SelectedIndexChanged(sender, e)
+      End If
+    End Using
   End Sub
   Private Sub btnEditWire_Click(sender As Object, e As EventArgs) Handles btnEditWire.Click
-    Dim myEditItems As EditItems = New EditItems(DalvoViaEnums.EditType.Wire)
-    If myEditItems.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-      cbControl_SelectedIndexChanged(sender, e)
-    End If
+    Using myEditItems As EditItems = New EditItems(DalvoViaEnums.EditType.Wire)
+      If myEditItems.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        cbControl_SelectedIndexChanged(sender, e)
+      End If
+    End Using
   End Sub
 
   ''' <summary>
@@ -402,6 +408,9 @@ Public Class TalvevioExpertMain
   ''' </summary>
   Private Sub buttonOk_Click(sender As System.Object, e As EventArgs) Handles btnOK.Click
     RaiseEvent ExpertSystemLaunch()
+    If Not dataReady Then
+      Return
+    End If
     Me.DialogResult = DialogResult.OK
     Me.Close()
   End Sub
@@ -452,13 +461,16 @@ Public Class TalvevioExpertMain
   End Sub
 
   ''' <summary>
-  ''' This fires even when initialisation threw, because e.Error is not checked, so the panels are
-  ''' enabled in either case.
+  ''' This fires even when initialisation threw; the error is then shown and the panels stay
+  ''' disabled.
   ''' </summary>
   Private Sub BackgroundWorkerInitPageItems_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerInitPageItems.RunWorkerCompleted
 
     PictureBox1.Visible = False
-
+    If e.Error IsNot Nothing Then
+      MessageBox.Show(e.Error.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Return
+    End If
 
     VisionControlPanel.Enabled = True
     pnParameters.Enabled = True
@@ -469,7 +481,7 @@ Public Class TalvevioExpertMain
   End Sub
 
   Private Sub btnEditQuality_Click(sender As System.Object, e As EventArgs) Handles btnEditQuality.Click
-    Dim myEditQuality As EditQualityTarget = New EditQualityTarget(_presenter.CurrentControl.IsOldVision, _presenter.CurrentTechnologyMode.ModeType, _presenter.CurrentMachine.Description, CStr(_presenter.CurrentMachine.ItemValue))
+    Using myEditQuality As EditQualityTarget = New EditQualityTarget(_presenter.CurrentControl.IsOldVision, _presenter.CurrentTechnologyMode.ModeType, _presenter.CurrentMachine.Description, CStr(_presenter.CurrentMachine.ItemValue))
     If myEditQuality.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
       If _presenter.CurrentControl.IsOldVision Then
@@ -482,6 +494,7 @@ Public Class TalvevioExpertMain
         End If
       End If
     End If
+    End Using
   End Sub
 
   Private Sub FileSystemWatcherAV_Changed(sender As Object, e As System.IO.FileSystemEventArgs) Handles FileSystemWatcherAV.Changed
@@ -519,11 +532,15 @@ Public Class TalvevioExpertMain
   End Sub
 
   ''' <summary>
-  ''' RunWorkerCompleted runs even if the reset threw, so the form is always re-enabled. The
-  ''' control-change handler then reloads the lists, but only when the presenter is online.
+  ''' RunWorkerCompleted runs even if the reset threw, so the form is always re-enabled. After a
+  ''' successful reset the control-change handler reloads the lists, but only when the presenter is online.
   ''' </summary>
   Private Sub BackgroundWorkerResetProc_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerResetProc.RunWorkerCompleted
     Me.Enabled = True
+    If e.Error IsNot Nothing Then
+      MessageBox.Show(e.Error.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Return
+    End If
     cbControl_SelectedIndexChanged(sender, e)
   End Sub
 
@@ -678,6 +695,7 @@ Public Class TalvevioExpertMain
     Try
       _presenter.TechnologySourceChanged()
     Catch ex As Exception
+      MessageBox.Show(ex.Message, My.Resources.DalvoViaMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Try
   End Sub
