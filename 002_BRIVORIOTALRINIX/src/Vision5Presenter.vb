@@ -1070,10 +1070,10 @@ Partial Public Class Vision5Presenter
         Dim offsetInfo As VisionOffsetInfo = GetOffsetInfoByIndex(rowIndex)
         offsetIndex = 0
         For Each currentCut As Cut In _model.Cuts(rowIndex)
-            If offsetInfo.Feedrates IsNot Nothing AndAlso Math.Abs(currentCut.StepSpeed - offsetInfo.Feedrates(offsetIndex)) > 0.000001 Then
+            If offsetInfo.Feedrates IsNot Nothing AndAlso (offsetIndex >= offsetInfo.Feedrates.Length OrElse Math.Abs(currentCut.StepSpeed - offsetInfo.Feedrates(offsetIndex)) > 0.000001) Then
                 Return False
             End If
-            If offsetInfo.Offsets IsNot Nothing AndAlso Math.Abs(currentCut.Offset - offsetInfo.Offsets(offsetIndex)) > 0.000001 Then
+            If offsetInfo.Offsets IsNot Nothing AndAlso (offsetIndex >= offsetInfo.Offsets.Length OrElse Math.Abs(currentCut.Offset - offsetInfo.Offsets(offsetIndex)) > 0.000001) Then
                 Return False
             End If
             offsetIndex += 1
@@ -1618,7 +1618,7 @@ Partial Public Class Vision5Presenter
                 Dim wire2 As Double = 0
                 Double.TryParse(data.WireDiameter, wire1)
                 Double.TryParse(data.WireDiameter2, wire2)
-                _model.LowerQualityTargets = New BindingList(Of QualityTargetData)(_model.UpperQualityTargets.
+                _model.LowerQualityTargets = New BindingList(Of QualityTargetData)(_model.CylindricalQualityTargets.
                         Where(Function(p) p.WorkpieceName.Equals(data.Workpiece) AndAlso _
                             p.WireMaterial.Equals(data.WireMaterial) AndAlso _
                             p.WireMaterial2.Equals(data.WireMaterial2) AndAlso _
@@ -1754,6 +1754,9 @@ Partial Public Class Vision5Presenter
     ''' </summary>
     Private Function GetCutSettingsForQualityTarget(ByVal qtd As QualityTargetData) As IEnumerable(Of CutItem)
         Dim cutSettings As List(Of CutItem)
+        If qtd Is Nothing Then
+            Return Nothing
+        End If
         Dim machineList As List(Of Machine) = _talvevioServiceFacade.MachineRepository.GetAllItems().ToList()
         Dim foundMachine As Machine = machineList.Where(Function(p) p.Description.Equals(qtd.MachineName)).FirstOrDefault()
         If foundMachine Is Nothing Then
