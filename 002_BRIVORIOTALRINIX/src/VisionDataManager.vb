@@ -449,14 +449,44 @@ Public Class VisionDataManager
 
     End Sub
     ''' <summary>
+    ''' Appends a custom-cut entry's cuts as a Cuts element. It must come after UpdateNewVisionElement,
+    ''' whose InnerXml assignment would erase it, and stay the last child, because
+    ''' LoadQualityTargetData looks for it as a sibling after OptionOutput. The count attribute is not
+    ''' read back, and Offset is stored both as an attribute and as text, of which only the attribute
+    ''' is read back.
+    ''' </summary>
+    Private Shared Sub AppendCutsElement(xmlDoc As XmlDocument, rootElement As XmlElement, Item As QualityTargetData)
+        If Item.isCustomCut AndAlso Item.Cuts.Count > 0 Then
+            Dim cutsElement As XmlElement = xmlDoc.CreateElement("Cuts")
+            Dim cutsElementCountAttribute As XmlAttribute = xmlDoc.CreateAttribute("count")
+            cutsElementCountAttribute.Value = Item.Cuts.Count.ToString()
+            cutsElement.Attributes.Append(cutsElementCountAttribute)
+            For Each cut As QualityTargetCut In Item.Cuts
+                Dim cutElement As XmlElement = xmlDoc.CreateElement("Cut")
+                Dim spoolAttribute As XmlAttribute = xmlDoc.CreateAttribute("Spool")
+                spoolAttribute.Value = cut.Spool
+                cutElement.Attributes.Append(spoolAttribute)
+                Dim speedAttribute As XmlAttribute = xmlDoc.CreateAttribute("Speed")
+                speedAttribute.Value = cut.Speed.ToString
+                cutElement.Attributes.Append(speedAttribute)
+                Dim OffsetAttribute As XmlAttribute = xmlDoc.CreateAttribute("Offset")
+                OffsetAttribute.Value = cut.Offset.ToString
+                cutElement.Attributes.Append(OffsetAttribute)
+                cutElement.InnerText = cut.Offset.ToString
+                cutsElement.AppendChild(cutElement)
+            Next
+            rootElement.AppendChild(cutsElement)
+        End If
+    End Sub
+    ''' <summary>
     ''' Remove all the QTD for given vision. Setting zero object count in the list will discard all the QTD for specific vision
     ''' </summary>
     ''' <param name="objVal">List of item to be removed [Setting Zero will discard all item]</param>
     ''' <param name="isOldVision">flag to mark object for old/new vision</param>
     Public Shared Function UpdateQualityTargetData(objVal As IList(Of QualityTargetData), isOldVision As Boolean) As Boolean
         ' Rewrites the whole OldVision or NewVision section from objVal and leaves the other
-        ' section untouched. Cuts elements are not written here, so new-generation entries saved
-        ' through this method carry no Cuts.
+        ' section untouched. New-generation entries with custom cuts also get their Cuts
+        ' element.
         Try
 
             Dim strDirectory As String = DataHelpers.GetUserDatabaseFolder
@@ -513,6 +543,7 @@ Public Class VisionDataManager
 
                     Else
                         UpdateNewVisionElement(rootElement, Item)
+                        AppendCutsElement(xmlDoc, rootElement, Item)
 
 
                         xmlDoc.DocumentElement.GetElementsByTagName("NewVision").Item(0).AppendChild(rootElement)
@@ -567,10 +598,10 @@ Public Class VisionDataManager
                 If overWrite Then
                     If canSave Then
                         Dim selectAllElements As XmlNodeList
-                        ' The "//" path searches both the OldVision and NewVision sections. The
-                        ' first entry with a matching name is replaced, whichever section it is
-                        ' in. If no entry matches, nothing is written for this item.
-                        selectAllElements = xmlDoc.SelectNodes("//QualityTargetNameData")
+                        ' The path searches only the chosen OldVision or NewVision section. The
+                        ' first entry there with a matching name is replaced. If no entry
+                        ' matches, nothing is written for this item.
+                        selectAllElements = xmlDoc.SelectNodes(If(isOldVision, "//OldVision/QualityTargetNameData", "//NewVision/QualityTargetNameData"))
                         For Each node As XmlNode In selectAllElements
                             ' An entry without a name attribute makes this throw, which ends the
                             ' save through the catch.
@@ -602,34 +633,7 @@ Public Class VisionDataManager
 
                                     UpdateNewVisionElement(rootElement, Item)
 
-                                    ' Cuts must be appended after UpdateNewVisionElement, because
-                                    ' its InnerXml assignment would erase a Cuts child added
-                                    ' earlier. It must also stay the last child, because
-                                    ' LoadQualityTargetData looks for it as a sibling after
-                                    ' OptionOutput. The count attribute is not read back.
-                                    If Item.isCustomCut AndAlso Item.Cuts.Count > 0 Then
-                                        Dim cutsElement As XmlElement = xmlDoc.CreateElement("Cuts")
-                                        Dim cutsElementCountAttribute As XmlAttribute = xmlDoc.CreateAttribute("count")
-                                        cutsElementCountAttribute.Value = Item.Cuts.Count.ToString()
-                                        cutsElement.Attributes.Append(cutsElementCountAttribute)
-                                        For Each cut As QualityTargetCut In Item.Cuts
-                                            Dim cutElement As XmlElement = xmlDoc.CreateElement("Cut")
-                                            Dim spoolAttribute As XmlAttribute = xmlDoc.CreateAttribute("Spool")
-                                            spoolAttribute.Value = cut.Spool
-                                            cutElement.Attributes.Append(spoolAttribute)
-                                            Dim speedAttribute As XmlAttribute = xmlDoc.CreateAttribute("Speed")
-                                            speedAttribute.Value = cut.Speed.ToString
-                                            cutElement.Attributes.Append(speedAttribute)
-                                            Dim OffsetAttribute As XmlAttribute = xmlDoc.CreateAttribute("Offset")
-                                            OffsetAttribute.Value = cut.Offset.ToString
-                                            cutElement.Attributes.Append(OffsetAttribute)
-                                            ' Offset is stored both as an attribute and as text,
-                                            ' and only the attribute is read back.
-                                            cutElement.InnerText = cut.Offset.ToString
-                                            cutsElement.AppendChild(cutElement)
-                                        Next
-                                        rootElement.AppendChild(cutsElement)
-                                    End If
+                                    AppendCutsElement(xmlDoc, rootElement, Item)
 
                                     ' ReplaceChild keeps the entry's position within its section.
                                     node.ParentNode.ReplaceChild(rootElement, node)
@@ -664,27 +668,7 @@ Public Class VisionDataManager
 
                     Else
                         UpdateNewVisionElement(rootElement, Item)
-                        If Item.isCustomCut AndAlso Item.Cuts.Count > 0 Then
-                            Dim cutsElement As XmlElement = xmlDoc.CreateElement("Cuts")
-                            Dim cutsElementCountAttribute As XmlAttribute = xmlDoc.CreateAttribute("count")
-                            cutsElementCountAttribute.Value = Item.Cuts.Count.ToString()
-                            cutsElement.Attributes.Append(cutsElementCountAttribute)
-                            For Each cut As QualityTargetCut In Item.Cuts
-                                Dim cutElement As XmlElement = xmlDoc.CreateElement("Cut")
-                                Dim spoolAttribute As XmlAttribute = xmlDoc.CreateAttribute("Spool")
-                                spoolAttribute.Value = cut.Spool
-                                cutElement.Attributes.Append(spoolAttribute)
-                                Dim speedAttribute As XmlAttribute = xmlDoc.CreateAttribute("Speed")
-                                speedAttribute.Value = cut.Speed.ToString
-                                cutElement.Attributes.Append(speedAttribute)
-                                Dim OffsetAttribute As XmlAttribute = xmlDoc.CreateAttribute("Offset")
-                                OffsetAttribute.Value = cut.Offset.ToString
-                                cutElement.Attributes.Append(OffsetAttribute)
-                                cutElement.InnerText = cut.Offset.ToString
-                                cutsElement.AppendChild(cutElement)
-                            Next
-                            rootElement.AppendChild(cutsElement)
-                        End If
+                        AppendCutsElement(xmlDoc, rootElement, Item)
 
                         xmlDoc.DocumentElement.GetElementsByTagName("NewVision").Item(0).AppendChild(rootElement)
                     End If
@@ -749,7 +733,8 @@ Public Class VisionDataManager
                                 ' The Source attribute is not read in the old-generation branch.
                                 ' Source keeps the constructor value, or "0" if that is Nothing.
                                 tmpQTD.Source = CStr(IIf(tmpQTD.Source Is Nothing, "0", tmpQTD.Source)).Trim
-                                tmpQTD.QtId = CStr(IIf(String.IsNullOrEmpty(tmpQTD.QtId), Guid.NewGuid.ToString, tmpQTD.Source))
+                                tmpQTD.QtId = visionReader.GetAttribute("QtId")
+                                tmpQTD.QtId = CStr(IIf(String.IsNullOrEmpty(tmpQTD.QtId), Guid.NewGuid.ToString, tmpQTD.QtId))
                                 ' Only the presence of Mode is checked here. The value is replaced
                                 ' further down.
                                 Dim tmp = visionReader.GetAttribute("Mode")
@@ -819,7 +804,8 @@ Public Class VisionDataManager
                                 ' it is missing, Trim throws, which goes to the load-error prompt.
                                 tmpQTD.Source = visionReader.GetAttribute("Source").Trim
                                 tmpQTD.Source = CStr(IIf(tmpQTD.Source Is Nothing, "0", tmpQTD.Source))
-                                tmpQTD.QtId = CStr(IIf(String.IsNullOrEmpty(tmpQTD.QtId), Guid.NewGuid.ToString, tmpQTD.Source))
+                                tmpQTD.QtId = visionReader.GetAttribute("QtId")
+                                tmpQTD.QtId = CStr(IIf(String.IsNullOrEmpty(tmpQTD.QtId), Guid.NewGuid.ToString, tmpQTD.QtId))
                                 Dim tmp = visionReader.GetAttribute("Mode")
                                 If tmp Is Nothing Then
                                     tmpQTD.Mode = VisionSettingsMode.RequestMode
@@ -982,23 +968,24 @@ Public Class VisionDataManager
                     reader.ReadToFollowing("OldVision")
                     If Not reader.IsEmptyElement Then
                         Dim visionReader As XmlReader = reader.ReadSubtree()
-                        ' The result is not checked, so when the section has no entry the body
-                        ' still runs once and adds the Nothing returned by GetAttribute.
-                        visionReader.ReadToDescendant("QualityTargetNameData")
-                        Do
-                            Dim curNode = visionReader.GetAttribute("name")
-                            data.Add(curNode)
-                        Loop While visionReader.ReadToFollowing("QualityTargetNameData")
+                        ' The body runs only when the section has at least one entry.
+                        If visionReader.ReadToDescendant("QualityTargetNameData") Then
+                            Do
+                                Dim curNode = visionReader.GetAttribute("name")
+                                data.Add(curNode)
+                            Loop While visionReader.ReadToFollowing("QualityTargetNameData")
+                        End If
                     End If
                 Else
                     reader.ReadToFollowing("NewVision")
                     If Not reader.IsEmptyElement Then
                         Dim visionReader As XmlReader = reader.ReadSubtree()
-                        visionReader.ReadToDescendant("QualityTargetNameData")
-                        Do
-                            Dim curNode = visionReader.GetAttribute("name")
-                            data.Add(curNode)
-                        Loop While visionReader.ReadToFollowing("QualityTargetNameData")
+                        If visionReader.ReadToDescendant("QualityTargetNameData") Then
+                            Do
+                                Dim curNode = visionReader.GetAttribute("name")
+                                data.Add(curNode)
+                            Loop While visionReader.ReadToFollowing("QualityTargetNameData")
+                        End If
                     End If
                 End If
                 reader.Close()
@@ -1022,6 +1009,7 @@ Public Class VisionDataManager
     ''' </summary>
     Public Shared Function LoadVisionWire(bUser As Boolean) As IEnumerable(Of WireMaterial)
 
+        Dim readerW As XmlTextReader = Nothing
         Try
 
             ' The data should contain Owner & Type as attributes
@@ -1029,7 +1017,6 @@ Public Class VisionDataManager
             Dim strDirectoryUser As String = DataHelpers.GetUserDatabaseFolder
             Dim strDirectoryMaster As String = DataHelpers.GetMasterDatabaseFolder
 
-            Dim readerW As XmlTextReader
             If bUser Then
                 ' setup operator database, get a copy from Master
                 If (IO.File.Exists(strDirectoryUser + "/UDalvoViaData.xml") = False) Then
@@ -1061,6 +1048,7 @@ Public Class VisionDataManager
             readerW.Close()
             Return listWireMaterial
         Catch ex As Exception
+            If readerW IsNot Nothing Then readerW.Close()
             Return New List(Of WireMaterial)
         End Try
 
@@ -1153,7 +1141,7 @@ Public Class VisionDataManager
         Return matBindingList
     End Function
     ''' <summary>
-    ''' There is no Try here. A Wire element without a Value attribute makes Trim throw, and the
+    ''' There is no Catch here. A Wire element without a Value attribute makes Trim throw, and the
     ''' exception reaches the caller.
     ''' </summary>
     Public Shared Function LoadWireData(bUser As Boolean) As BindingList(Of WireItem)
@@ -1178,6 +1166,7 @@ Public Class VisionDataManager
         readerW.XmlResolver = Nothing
 
         Dim WireBindingList As New BindingList(Of WireItem)
+        Try
         readerW.ReadToFollowing("Wire")
 
         Do
@@ -1190,12 +1179,14 @@ Public Class VisionDataManager
             WireBindingList.Add(WireItem)
 
         Loop While readerW.ReadToFollowing("Wire")
-        readerW.Close()
+        Finally
+            readerW.Close()
+        End Try
         Return WireBindingList
     End Function
     ''' <summary>
-    ''' Copies the shared fields plus the fields of one generation only. Source, QtId, Mode, Cuts
-    ''' and isCustomCut are left at the constructor defaults.
+    ''' Copies the shared fields plus the fields of one generation only, with a new-generation
+    ''' entry's custom cuts. Source, QtId and Mode are left at the constructor defaults.
     ''' </summary>
     Public Shared Function CloneQtd(qtd_Orig As QualityTargetData, isOldVision As Boolean) As QualityTargetData
         Dim qtd_Copy As New QualityTargetData()
@@ -1232,6 +1223,8 @@ Public Class VisionDataManager
             qtd_Copy.SandBlastOutput = qtd_Orig.SandBlastOutput
             qtd_Copy.OptionOutput = qtd_Orig.OptionOutput
             qtd_Copy.StrategyOutput = qtd_Orig.StrategyOutput
+            qtd_Copy.Cuts = qtd_Orig.Cuts
+            qtd_Copy.isCustomCut = qtd_Orig.isCustomCut
         End If
 
 
