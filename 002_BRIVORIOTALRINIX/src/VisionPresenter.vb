@@ -839,7 +839,7 @@ Public Class VisionPresenter
                 End If
             End If
         Catch ex As Exception
-
+            _loadindQualityTarget = False
         End Try
     End Sub
     ''' <summary>
@@ -926,7 +926,7 @@ Public Class VisionPresenter
             View.SetQualityTargets(_model.LowerQualityTargets, 2)
         Else
             UpdateQualityTargetLists(_commonQualityTargetInfo)
-            View.SetQualityTargets(_model.UpperQualityTargets, 2)
+            View.SetQualityTargets(_model.LowerQualityTargets, 2)
         End If
     End Sub
     ''' <summary>
