@@ -54,6 +54,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
     ''' </summary>
     Public Function LoadExpertSystem(Optional ByVal en As Unit = Unit.Inch) As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements ILorvalorOrangeDB.LoadExpertSystem
         Try
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(en)
             ' OutputRetriever subscribes to the reader's ValueProvided event, so it is created
             ' before ShowDialog.
@@ -80,6 +81,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
             ' dbp is kept even when the dialog is cancelled, so GetParams then returns the
             ' caller's object, possibly Nothing.
             params = dbp
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(en, dbp)
             OutR = New OutputRetriever(mpf)
             If mpf.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -89,7 +91,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -98,6 +100,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
         Try
             params = dbp
 
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(dbp)
             OutR = New OutputRetriever(mpf)
             If mpf.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -107,7 +110,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     ''' <summary>
