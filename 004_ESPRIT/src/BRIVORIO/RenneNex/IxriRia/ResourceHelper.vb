@@ -267,14 +267,10 @@ Namespace ESPRIT.RenneNex.IxriRia
                         StringToReturn = m_EmbeddedResourceManager.GetString(Id, m_CultureInfo)
 
                         ' ResourceManager returns Nothing for an unknown key, and in VB Nothing =
-                        ' "" is True, so a missing key also returns Id here.
-                        If StringToReturn = "" Then
-                            StringToReturn = Id
+                        ' "" is True, so a missing key falls through to the EXE resource below.
+                        If StringToReturn <> "" Then
+                            Return StringToReturn
                         End If
-
-                        ' Returning here means the EXE resource is only consulted when the
-                        ' embedded lookup throws, not when it merely lacks the key.
-                        Return StringToReturn
                     Catch ex As Exception
                         'Do nothing, ressource from .DLL not found in this scenario
                     End Try
@@ -359,6 +355,8 @@ Namespace ESPRIT.RenneNex.IxriRia
                     ' A value that is not convertible gives specific en-US (&H409), unlike the
                     ' neutral English (&H9) from the mapping tables.
                     Return New CultureInfo(&H409)
+                Finally
+                    sub_key.Close()
                 End Try
             Else
                 'If registry value is not availible, then we must get the licensed language
@@ -395,9 +393,11 @@ Namespace ESPRIT.RenneNex.IxriRia
             End If
             If Not sub_key Is Nothing Then
                 Try
-                    RegistryLanguageId = CInt(sub_key.GetValue("LanguageID"))
+                    RegistryLanguageId = CInt(sub_key.GetValue("LanguageID", &H409))
                 Catch ex As Exception
                     RegistryLanguageId = &H409
+                Finally
+                    sub_key.Close()
                 End Try
             End If
 
@@ -478,10 +478,14 @@ Namespace ESPRIT.RenneNex.IxriRia
         ''' Releases the cached resource sets; the instance cannot be used for lookups afterwards.
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
-            m_ResourceManager.ReleaseAllResources()
+            If m_ResourceManager IsNot Nothing Then
+                m_ResourceManager.ReleaseAllResources()
+            End If
             m_ResourceManager = Nothing
 
-            m_EmbeddedResourceManager.ReleaseAllResources()
+            If m_EmbeddedResourceManager IsNot Nothing Then
+                m_EmbeddedResourceManager.ReleaseAllResources()
+            End If
             m_EmbeddedResourceManager = Nothing
 
             m_Assembly = Nothing
@@ -499,9 +503,11 @@ Namespace ESPRIT.RenneNex.IxriRia
             Dim sw As New StreamWriter(Filename, append, System.Text.Encoding.Default)
 
             'Write the contents of the strings to disk
-            sw.Write(sContents)
-
-            sw.Close()
+            Try
+                sw.Write(sContents)
+            Finally
+                sw.Close()
+            End Try
             sw = Nothing
 
         End Sub
@@ -559,8 +565,11 @@ Namespace ESPRIT.RenneNex.IxriRia
 
             Try
                 Dim fileOutput As FileStream = New FileStream(OutputFolder & "\" & EmbbeddedFileName, FileMode.Create)
-                fileOutput.Write(binary, 0, binary.Length)
-                fileOutput.Close()
+                Try
+                    fileOutput.Write(binary, 0, binary.Length)
+                Finally
+                    fileOutput.Close()
+                End Try
             Catch ex As Exception
                 Throw ex
             End Try
