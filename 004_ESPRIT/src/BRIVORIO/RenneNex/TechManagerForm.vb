@@ -858,7 +858,7 @@ Public Class TechManagerForm
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, My.Resources.Resources.RenneNex, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 
@@ -876,7 +876,7 @@ Public Class TechManagerForm
 
         params.TechFileName = mFileData.TechFileName.ToUpper.Replace(".INI", "")
         params.FileLocation = mFileData.fileLocation
-        params.SequenceFileName = mFileData.TechFileName.ToUpper.Replace(".TEC", "")
+        params.SequenceFileName = If(mFileData.SequenceFileName, "").ToUpper.Replace(".TEC", "")
         params.PartHeight = mFileData.partHeight
         params.Unit = mFileData.unit
 
@@ -1063,7 +1063,10 @@ Public Class TechManagerForm
         ' Clearing a cell removes the whole row. Otherwise the other empty cells are set to 0, so
         ' save and export never read DBNull from a committed row.
         If dgvSequence.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value Then
-            dgvSequence.Rows.RemoveAt(e.RowIndex)
+            If Not dgvSequence.Rows(e.RowIndex).IsNewRow Then
+                ' The row is removed once the end of the edit has completed.
+                Me.BeginInvoke(New Action(Of DataGridViewRow)(AddressOf RemoveSequenceRow), dgvSequence.Rows(e.RowIndex))
+            End If
         Else
             For Each cell As DataGridViewCell In dgvSequence.Rows(e.RowIndex).Cells
                 If cell.Value Is DBNull.Value Then
@@ -1075,11 +1078,21 @@ Public Class TechManagerForm
         End If
 
         ' This limits the grid to 10 rows. While adding is allowed, Rows.Count also counts the
-        ' placeholder row.
-        If dgvSequence.Rows.Count >= 10 Then
+        ' placeholder row, so it is left out of the count.
+        If dgvSequence.Rows.Count - If(dgvSequence.NewRowIndex >= 0, 1, 0) >= 10 Then
             dgvSequence.AllowUserToAddRows = False
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' removes a sequence row after the cell edit has ended
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Sub RemoveSequenceRow(ByVal row As DataGridViewRow)
+        If row.DataGridView Is dgvSequence AndAlso Not row.IsNewRow Then
+            dgvSequence.Rows.Remove(row)
+        End If
     End Sub
 
     ''' <summary>
@@ -1103,7 +1116,7 @@ Public Class TechManagerForm
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub dgvSequence_RowLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSequence.RowLeave
-        If dgvSequence.Rows.Count >= 10 Then
+        If dgvSequence.Rows.Count - If(dgvSequence.NewRowIndex >= 0, 1, 0) >= 10 Then
             dgvSequence.AllowUserToAddRows = False
         End If
     End Sub
