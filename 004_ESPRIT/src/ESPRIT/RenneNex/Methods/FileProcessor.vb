@@ -1,5 +1,6 @@
 Imports System.Text
 Imports System.IO
+Imports System.Globalization
 Imports ESPRIT.RenneNex.Data
 Imports ESPRIT.RenneNex.Managers
 
@@ -96,7 +97,7 @@ Namespace ESPRIT.RenneNex.Methods
                 End If
                 ' Both spellings are accepted because saveData writes "Heigth".
                 If item.Contains("Height") Or item.Contains("Heigth") Then
-                  fData.partHeight = CDbl(item.Split("="c)(1).Replace(",", "."))
+                  fData.partHeight = Double.Parse(item.Split("="c)(1).Replace(",", "."), CultureInfo.InvariantCulture)
                 End If
               Next
             Case "[SequenceNumber]"
@@ -125,11 +126,11 @@ Namespace ESPRIT.RenneNex.Methods
               ' More entries than allocated cuts throw, which ends processing.
               For Each item As String In mainInfo
                 If item.Contains("OffsetD0") Then
-                  fData.offset(offsetCount) = CDbl(item.Split("="c)(1).Replace(",", "."))
+                  fData.offset(offsetCount) = Double.Parse(item.Split("="c)(1).Replace(",", "."), CultureInfo.InvariantCulture)
                   offsetCount += 1
                 End If
                 If item.Contains("CuttingSpeed") Then
-                  fData.feedrate(feedrateCount) = CDbl(item.Split("="c)(1).Replace(",", "."))
+                  fData.feedrate(feedrateCount) = Double.Parse(item.Split("="c)(1).Replace(",", "."), CultureInfo.InvariantCulture)
                   feedrateCount += 1
                 End If
               Next
