@@ -22,7 +22,7 @@ Namespace ESPRIT.RenneNex.Methods
         tm = New Timer
         ' The interval assumes one pixel per tick, though each tick moves up to 10. For example,
         ' time 300 and a difference of 150 give 2 ms per tick.
-        tm.Interval = Math.Round(time / Math.Abs(k))
+        tm.Interval = Math.Max(1, CInt(Math.Round(time / Math.Abs(k))))
         AddHandler tm.Tick, AddressOf resizeWindow
       End If
 
