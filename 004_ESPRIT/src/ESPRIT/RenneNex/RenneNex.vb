@@ -19,14 +19,15 @@ Namespace ESPRIT.RenneNex
     ''' copied into params here, so GetParams keeps what an earlier call stored.
     ''' </summary>
     Public Function LoadLorvalorTechManager(Optional ByVal oType As Managers.TechManagerEnums.OperationType = Managers.TechManagerEnums.OperationType.Create) As Boolean Implements IRenneNex.LoadLorvalorTechManager
-      Dim frm As New TechManagerForm(oType)
-      Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
+      Using frm As New TechManagerForm(oType)
+        Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
 
-      If dlg = Windows.Forms.DialogResult.OK Then
-        Return True
-      Else
-        Return False
-      End If
+        If dlg = Windows.Forms.DialogResult.OK Then
+          Return True
+        Else
+          Return False
+        End If
+      End Using
     End Function
 
     Public Function OpenLorvalorTechManager(ByVal machName As String, _
@@ -39,39 +40,41 @@ Namespace ESPRIT.RenneNex
                                               ByVal fileLocation As String, _
                                               ByVal fileName As String, _
                                               Optional ByVal oType As Managers.TechManagerEnums.OperationType = Managers.TechManagerEnums.OperationType.Create) As Boolean Implements IRenneNex.OpenLorvalorTechManager
-      Dim frm As New TechManagerForm(machName, technologyFile, height, NumberOfCuts, _
-                                     power, Feedrate, offsets, fileLocation, fileName, _
-                                     oType)
-      Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
+      Using frm As New TechManagerForm(machName, technologyFile, height, NumberOfCuts, _
+                                       power, Feedrate, offsets, fileLocation, fileName, _
+                                       oType)
+        Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
 
-      If dlg = Windows.Forms.DialogResult.OK Then
-        ' params is replaced only on OK. On cancel the previous values stay available through
-        ' GetParams.
-        params = frm.params
-        Return True
-      Else
-        Return False
-      End If
+        If dlg = Windows.Forms.DialogResult.OK Then
+          ' params is replaced only on OK. On cancel the previous values stay available through
+          ' GetParams.
+          params = frm.params
+          Return True
+        Else
+          Return False
+        End If
+      End Using
     End Function
 
     Public Function OpenLorvalorTechManager(ByVal dbp As DBParams, _
                                               Optional ByVal oType As Managers.TechManagerEnums.OperationType = Managers.TechManagerEnums.OperationType.Create) As Boolean Implements IRenneNex.OpenLorvalorTechManager
       params = dbp
-      Dim frm As New TechManagerForm(dbp, oType)
-      ' The retriever must be created before ShowDialog so it already handles ValueProvided while
-      ' the modal dialog runs.
-      outR = New OutputRetriever(frm)
-      Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
+      Using frm As New TechManagerForm(dbp, oType)
+        ' The retriever must be created before ShowDialog so it already handles ValueProvided
+        ' while the modal dialog runs.
+        outR = New OutputRetriever(frm)
+        Dim dlg As Windows.Forms.DialogResult = frm.ShowDialog
 
-      If dlg = Windows.Forms.DialogResult.OK Then
-        ' dbp is ByVal, so this does not reach the caller. Callers read the result through
-        ' GetParams.
-        dbp = frm.params
-        Me.params = frm.params
-        Return True
-      Else
-        Return False
-      End If
+        If dlg = Windows.Forms.DialogResult.OK Then
+          ' dbp is ByVal, so this does not reach the caller. Callers read the result through
+          ' GetParams.
+          dbp = frm.params
+          Me.params = frm.params
+          Return True
+        Else
+          Return False
+        End If
+      End Using
     End Function
 
     Public Function GetParams() As DBParams Implements IRenneNex.GetParams
@@ -99,7 +102,11 @@ Namespace ESPRIT.RenneNex
     ''' </summary>
     Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements IRenneNex.GetValues
       If Not outR Is Nothing Then
-        Return outR.OutputItem(i)
+        Try
+          Return outR.OutputItem(i)
+        Catch ex As NullReferenceException
+          Return 0
+        End Try
       End If
       Return 0
     End Function
