@@ -132,7 +132,7 @@ ExpandableGroupBox : Inherits UserControl
         End Property
 
         <Category("Appearance"), Description("The border color used to paint the TitleBar."), _
-        DefaultValueAttribute(GetType(Color), "WindowFrame")> _
+        DefaultValueAttribute(GetType(Color), "Black")> _
         Public Overloads Property BorderColor() As Color
             Get
                 Return Me.TitleBar.BorderColor
@@ -275,7 +275,7 @@ ExpandableGroupBox : Inherits UserControl
         Private m_Caption As String = "Expandable Group Box"
 
 
-        <DefaultValueAttribute(GetType(String), "ExpandableGroupBox"), _
+        <DefaultValueAttribute(GetType(String), "Expandable Group Box"), _
         Description("The title bar text."), Category("TitleBar")> _
         Public Property Caption() As String
             Get
