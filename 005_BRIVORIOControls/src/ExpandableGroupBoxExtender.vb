@@ -41,7 +41,11 @@ Public Class ExpandableGroupBoxExtender
       If m_ArrowDown Is Nothing Then
         ' Loaded from the embedded resource on first use and cached for the lifetime of the
         ' extender. The resource name must match namespace plus file name.
-        m_ArrowDown = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDown.ico")).ToBitmap
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDown.ico")
+          Using ico As New System.Drawing.Icon(s)
+            m_ArrowDown = ico.ToBitmap
+          End Using
+        End Using
       End If
       Return m_ArrowDown
     End Get
@@ -50,7 +54,11 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowDownHot() As Image
     Get
       If m_ArrowDownHot Is Nothing Then
-        m_ArrowDownHot = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDownHot.ico")).ToBitmap
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDownHot.ico")
+          Using ico As New System.Drawing.Icon(s)
+            m_ArrowDownHot = ico.ToBitmap
+          End Using
+        End Using
       End If
       Return m_ArrowDownHot
     End Get
@@ -59,7 +67,11 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowUp() As Image
     Get
       If m_ArrowUp Is Nothing Then
-        m_ArrowUp = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUp.ico")).ToBitmap
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUp.ico")
+          Using ico As New System.Drawing.Icon(s)
+            m_ArrowUp = ico.ToBitmap
+          End Using
+        End Using
       End If
       Return m_ArrowUp
     End Get
@@ -68,7 +80,11 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowUpHot() As Image
     Get
       If m_ArrowUpHot Is Nothing Then
-        m_ArrowUpHot = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUpHot.ico")).ToBitmap
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUpHot.ico")
+          Using ico As New System.Drawing.Icon(s)
+            m_ArrowUpHot = ico.ToBitmap
+          End Using
+        End Using
       End If
       Return m_ArrowUpHot
     End Get
@@ -149,7 +165,7 @@ Public Class ExpandableGroupBoxExtender
     End If
     ' While the mouse is over the header, the hot arrow replaces the default one. Otherwise False
     ' lets the default drawing run.
-    If drawPhase = Infragistics.Win.DrawPhase.BeforeDrawBackColor AndAlso TypeOf drawParams.Element Is Infragistics.Win.Misc.GroupBoxExpansionIndicatorUIElement Then
+    If drawPhase = Infragistics.Win.DrawPhase.BeforeDrawImage AndAlso TypeOf drawParams.Element Is Infragistics.Win.Misc.GroupBoxExpansionIndicatorUIElement Then
 
       ' Get the GroupBoxHeaderUIElement from the element being drawn
       Dim headerElement As Infragistics.Win.UIElement = drawParams.Element.GetAncestor(GetType(Infragistics.Win.Misc.GroupBoxHeaderUIElement))
@@ -174,7 +190,7 @@ Public Class ExpandableGroupBoxExtender
 
   Public Function GetPhasesToFilter(ByRef drawParams As Infragistics.Win.UIElementDrawParams) As Infragistics.Win.DrawPhase Implements Infragistics.Win.IUIElementDrawFilter.GetPhasesToFilter
     ' Only these two phases are passed to DrawElement.
-    Return Infragistics.Win.DrawPhase.BeforeDrawBackColor Or Infragistics.Win.DrawPhase.BeforeDrawBorders
+    Return Infragistics.Win.DrawPhase.BeforeDrawImage Or Infragistics.Win.DrawPhase.BeforeDrawBorders
 
   End Function
 End Class

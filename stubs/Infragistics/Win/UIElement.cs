@@ -216,6 +216,7 @@ namespace Infragistics.Win
                 if (Phase(filter, phases, DrawPhase.BeforeDrawElement, ref dp)) return;
                 if (!Phase(filter, phases, DrawPhase.BeforeDrawTheme, ref dp) && !Phase(filter, phases, DrawPhase.BeforeDrawBackColor, ref dp))
                     DrawBackColor(ref dp);
+                if (!Phase(filter, phases, DrawPhase.BeforeDrawImage, ref dp)) DrawImage(ref dp);
                 if (!Phase(filter, phases, DrawPhase.BeforeDrawForeground, ref dp)) DrawForeground(ref dp);
                 if (!Phase(filter, phases, DrawPhase.BeforeDrawBorders, ref dp)) DrawBorders(ref dp);
             }
@@ -245,6 +246,7 @@ namespace Infragistics.Win
             if (!a.BackColor.IsEmpty) DrawUtility.FillBack(drawParams.Graphics, Rect, a.BackColor, a.BackColor2, a.BackGradientStyle);
         }
 
+        protected virtual void DrawImage(ref UIElementDrawParams drawParams) { }
         protected virtual void DrawForeground(ref UIElementDrawParams drawParams) { }
         protected virtual void DrawBorders(ref UIElementDrawParams drawParams) { }
 
