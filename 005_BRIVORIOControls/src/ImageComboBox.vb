@@ -28,6 +28,9 @@ Public Class ImageComboBox
         If m.Msg = WM_LBUTTONDOWN Then
             If ShowIcons Then
 
+                If m_DropDown IsNot Nothing Then
+                    m_DropDown.Dispose()
+                End If
                 m_DropDown = New ToolStripDropDown
                 Dim ParameterEnumItemList As New System.Collections.Generic.List(Of ImageComboItem)
                 For Each Parm In Me.Items
@@ -82,12 +85,12 @@ Public Class ImageComboBox
     End Sub
 
     Private Sub OnImageComboItemClick(ByVal sender As Object, ByVal e As ImageComboItemEventArgs)
-        ' Every entry in Items must be an ImageComboItem, since CType throws on any other type.
+        ' Entries in Items that are not an ImageComboItem are skipped.
         ' Matching is by Value, so with duplicate values the last match wins.
         m_DropDown.Close(ToolStripDropDownCloseReason.ItemClicked)
         For i = 0 To Me.Items.Count - 1
-            Dim PMI As ImageComboItem = CType(Me.Items.Item(i), ImageComboItem)
-            If e.ParameterEnumItem.Value = PMI.Value Then
+            Dim PMI As ImageComboItem = TryCast(Me.Items.Item(i), ImageComboItem)
+            If PMI IsNot Nothing AndAlso e.ParameterEnumItem.Value = PMI.Value Then
                 Me.SelectedIndex = i
             End If
         Next
