@@ -54,7 +54,9 @@ Partial Public Class MultiItemDigitizeControl
         ' ShowSelectionArrow is set.
         PanelSelectionArrow.Visible = ShowSelectionArrow
         ' The resource name must match the embedded icon's full manifest name, namespace included.
-        ButtonDigitize.Image = New Icon(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico")).ToBitmap
+        Using iconStream As System.IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico"), arrowIcon As New Icon(iconStream)
+            ButtonDigitize.Image = arrowIcon.ToBitmap
+        End Using
     End Sub
 #End Region
 
@@ -397,7 +399,7 @@ Public ReadOnly Property Objects() As Object()
                     m_Document.ActiveSelectionSet = Nothing
 
                     If ClearVisualAttributesOnDocSSChange Then
-                        For Each obj In SelectedObjects
+                        For Each obj In Objects
                             Dim VA As Esprit.VisualAttribute = Nothing
                             VA = FindVisualAtttribute(obj)
                             If Not VA Is Nothing Then
@@ -633,15 +635,13 @@ Public ReadOnly Property Objects() As Object()
                 fNode.Remove()
             End If
 
-            If ShowActiveSelectionColor Then
-                Dim VA As Esprit.VisualAttribute = Nothing
-                ' The attribute is looked up in the document rather than in VAObjLookup, so
-                ' whatever attribute the document holds for the object is removed.
-                VA = m_Document.VisualAttributes.Find(obj)
-                If Not VA Is Nothing Then
-                    m_Document.VisualAttributes.Remove(VA)
-                    RemoveVisualAtttribute(obj)
-                End If
+            Dim VA As Esprit.VisualAttribute = Nothing
+            ' The attribute is looked up in VAObjLookup, so only the attribute this control
+            ' added for the object is removed.
+            VA = FindVisualAtttribute(obj)
+            If Not VA Is Nothing Then
+                m_Document.VisualAttributes.Remove(VA)
+                RemoveVisualAtttribute(obj)
             End If
         Next
 
