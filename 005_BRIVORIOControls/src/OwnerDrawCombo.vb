@@ -62,10 +62,10 @@ Public Class OwnerDrawCombo
         End If
         ' Every entry must be an OwnerDrawComboItem; any other item type fails this conversion.
         Dim ITEM As OwnerDrawComboItem = Me.Items.Item(e.Index)
-        Select Case e.State
-            ' Only these two exact state values get highlight text; any other flag combination
-            ' uses ForeColor.
-            Case (DrawItemState.Focus Or DrawItemState.Selected), DrawItemState.Selected
+        Select Case e.State And DrawItemState.Selected
+            ' Any state carrying the Selected flag gets highlight text; all other states
+            ' use ForeColor.
+            Case DrawItemState.Selected
                 b = SystemBrushes.HighlightText
             Case Else
                 b = New SolidBrush(Me.ForeColor)
@@ -86,6 +86,7 @@ Public Class OwnerDrawCombo
         Else
             e.Graphics.DrawString(ITEM.Name, e.Font, b, e.Bounds.Left, x)
         End If
+        If b IsNot SystemBrushes.HighlightText Then b.Dispose()
 
     End Sub
 
