@@ -401,7 +401,7 @@ Public Class SingleItemDigitizeControl
             ' Color.Empty means unset, so assigning Color.Empty brings back the default of (255,
             ' 220, 185).
             If m_ActiveSelectionColor.Equals(Color.Empty) Then
-                ActiveSelectionColor = Color.FromArgb(255, 220, 185)
+                m_ActiveSelectionColor = Color.FromArgb(255, 220, 185)
             End If
             Return m_ActiveSelectionColor
         End Get
@@ -522,12 +522,12 @@ Public Class SingleItemDigitizeControl
             m_SelectionSet.DigitizePrompt = Utilities.GetDigitizePrompt(DigitizeMask)
         End If
 
-        ' Errors from activating the set are swallowed, which leaves the control in its active
+        ' Errors from activating the set end the selection, which restores the control's normal
         ' look.
         Try
             m_Document.ActiveSelectionSet = m_SelectionSet
         Catch ex As Exception
-
+            EndSelection()
         End Try
 
     End Sub
@@ -663,8 +663,8 @@ Public Class SingleItemDigitizeControl
                 va = m_Document.VisualAttributes.Find(eObj)
                 If Not va Is Nothing Then
                     m_Document.VisualAttributes.Remove(va)
-                    ValidatedTextBox1.Text = ""
                 End If
+                ValidatedTextBox1.Text = ""
                 SelectedObject = Nothing
                 RaiseEvent AfterSelectedObjectChanged(Me, New System.EventArgs)
                 Exit Sub
