@@ -26,7 +26,11 @@ Public Class SingleValuePointDigitizeControl
         InitializeComponent()
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-        ButtonDigitize.Image = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico")).ToBitmap
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico")
+            Using ico As New Icon(s)
+                ButtonDigitize.Image = ico.ToBitmap
+            End Using
+        End Using
     End Sub
 
 #Region "inits all stuff for several infragistic comtrols like combos etc"
