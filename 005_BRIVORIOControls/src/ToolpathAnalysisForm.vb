@@ -73,9 +73,9 @@ Public Class ToolpathAnalysisForm
             CheckShowHolder.DataBindings.Add("Checked", m_Source, "ShowHolder", False, DataSourceUpdateMode.OnPropertyChanged)
             CheckTransparent.DataBindings.Add("Checked", m_Source, "Transparent", False, DataSourceUpdateMode.OnPropertyChanged)
 
-            TrackBarPosition.DataBindings.Add("Value", m_Source, "Position", False, DataSourceUpdateMode.OnPropertyChanged)
-            TrackBarPosition.DataBindings.Add("MinValue", m_Source, "MinPosition", False, DataSourceUpdateMode.OnPropertyChanged)
             TrackBarPosition.DataBindings.Add("MaxValue", m_Source, "MaxPosition", False, DataSourceUpdateMode.OnPropertyChanged)
+            TrackBarPosition.DataBindings.Add("MinValue", m_Source, "MinPosition", False, DataSourceUpdateMode.OnPropertyChanged)
+            TrackBarPosition.DataBindings.Add("Value", m_Source, "Position", False, DataSourceUpdateMode.OnPropertyChanged)
 
             ' Formatting is on, so the value shows with up to six decimals and no trailing zeros:
             ' 1.5 shows as "1.5" and 0.1234567 as "0.123457". A null value shows as an empty
