@@ -152,11 +152,14 @@ Public Class Utilities
         Dim inValue As System.Drawing.Imaging.EncoderParameter = New EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CLng(Compression))
 
         EnBag.Param(0) = inValue
-        bmp.Save(outputfile, ECodec, EnBag)
-
-        inValue.Dispose()
-        EnBag.Dispose()
-        bmp.Dispose()
+        Try
+            bmp.Save(outputfile, ECodec, EnBag)
+            ok = True
+        Finally
+            inValue.Dispose()
+            EnBag.Dispose()
+            bmp.Dispose()
+        End Try
 
         GC.Collect()
 
@@ -370,8 +373,11 @@ Public Class Utilities
             Dim ip As IntPtr = New System.IntPtr(Ipic.Handle)
             Dim bp As Bitmap = Bitmap.FromHbitmap(ip)
 
-            bp.Save(Filename)
-            bp.Dispose()
+            Try
+                bp.Save(Filename, ImageFormat.Bmp)
+            Finally
+                bp.Dispose()
+            End Try
 
         Catch ex As Exception
             Throw ex
