@@ -401,7 +401,7 @@ Public Class CutsItems
     Private Sub DBnullTreatment()
         For Each Row As DataRow In CurrentDt.Rows
             If Row.RowState <> DataRowState.Deleted Then
-                If (Row.Item("CutNumber") = 0) And (Not (Row.Item("Offset") Is DBNull.Value)) Then
+                If Not Row.IsNull("CutNumber") AndAlso (Row.Item("CutNumber") = 0) And (Not (Row.Item("Offset") Is DBNull.Value)) Then
                     Row.Item("Offset") = DBNull.Value
                 End If
 
