@@ -303,14 +303,15 @@ Namespace EdmGeneric_Pages.Methods
                     Case "Standard Cuts"
                         CutsKey = mainDs.Tables(MainTableName)
                         myKey = CutsKey
-
+                    Case Else
+                        Return Nothing
                 End Select
             Catch Exp As Exception
+                Return Nothing
             End Try
 
-            ' myKey is set only for the eight listed names, so for any other name, or a failed
-            ' load, it still holds the table of an earlier call. It must not be Nothing here,
-            ' because this line is outside the Try.
+            ' myKey is set for each of the eight listed names, and any other name or a failed
+            ' load returns Nothing above, so myKey holds the table just loaded here.
             Return (myKey.DefaultView)
         End Function
 
@@ -378,12 +379,14 @@ Namespace EdmGeneric_Pages.Methods
                     Case "Standard Cuts"
                         CutsKeyG = ds.Tables(MainTableName)
                         myKeyG = CutsKeyG
-
+                    Case Else
+                        Return Nothing
                 End Select
             Catch Exp As Exception
+                Return Nothing
             End Try
-            ' myKeyG keeps its previous table when the name is not one of the eight or the load
-            ' fails.
+            ' Any other name or a failed load returns Nothing above, so myKeyG holds the table
+            ' just loaded here.
             If Not myKeyG Is Nothing Then
                 LoadByName = myKeyG.DefaultView
             Else
@@ -748,6 +751,7 @@ Namespace EdmGeneric_Pages.Methods
                 counter += 1
             Next
 
+            If strColsList.EndsWith(", ") Then strColsList = strColsList.Substring(0, strColsList.Length - 2)
             updateCommand &= strColsList & " WHERE " & strColsandParam
 
 
@@ -798,6 +802,7 @@ Namespace EdmGeneric_Pages.Methods
                 ' it from the table, does not disturb the loop. ModifiedOriginal is what brings in
                 ' the rows whose RowState is Modified.
                 For Each row As DataRow In dtSource.Select("", "", modFlags)
+                    updateCount = 0
                     Select Case row.RowState
                         Case DataRowState.Added
                             ' A new row whose ID column, as named by InitIDHashtable2, holds
