@@ -193,6 +193,7 @@ Public Class CutsItems
                 ' index.
                 For Each row As DataGridViewRow In DataGridView1.Rows
 
+                    If row.IsNewRow Then Continue For
                     If ind + 1 > nC Then
                         MessageBox.Show(mGlobalRes.SeylSpecRes("TooManyRowAdded"), mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit For
@@ -314,6 +315,7 @@ Public Class CutsItems
 
     Private Sub dataGridView1_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
         Dim anError As Exception = e.Exception
+        MessageBox.Show(anError.Message, mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
 
