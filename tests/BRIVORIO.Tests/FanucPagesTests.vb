@@ -112,7 +112,7 @@ Public Class FanucPagesTests
         Assert.Equal(1, Operations.LoadTableByName("Cutting Conditions", "CuttingConditionsDescription", "1").Count)
         ' A count that is no number loads nothing.
         Assert.Null(Operations.LoadTableByName("Cutting Conditions", "CuttingConditionsDescription", "three"))
-        Assert.Equal(2, op.LoadByName("Cutting Conditions", "CuttingConditionsDescription", "three").Count)
+        Assert.Null(op.LoadByName("Cutting Conditions", "CuttingConditionsDescription", "three"))
         Assert.True(op.LoadById("Standard Cuts", "CuttingConditionsID", "CC2"))
         Assert.Equal(3, op.CutsKey.Rows.Count)
         Assert.Equal(2, op.LoadAllByName("Wire Types").Count)

@@ -230,9 +230,9 @@ Public Class Operations
 
             End Select
         Catch ex As System.Exception
+            Return Nothing
         End Try
-        ' If the load failed, this returns the previously loaded myKey. If nothing was ever
-        ' loaded, it throws here.
+        ' A failed load returns Nothing above.
         Return myKey.DefaultView
 
     End Function
@@ -278,7 +278,7 @@ Public Class Operations
                     a = "CutsCount"
                     oAdapter.SelectCommand = New OleDbCommand("SELECT DISTINCT [" & DescColomnName & "] FROM [" & MainTableName & "]" & "WHERE [" & a & "]=?", conn)
                     ' Parsed with InvariantCulture, so "2.5" reads the same on any system locale.
-                    ' Text that is not a number throws, and the Catch leaves myKeyG as it was.
+                    ' Text that is not a number throws, and the Catch returns Nothing.
                     oAdapter.SelectCommand.Parameters.AddWithValue(a, Double.Parse(mParam, Globalization.CultureInfo.InvariantCulture))
 
                 Else
@@ -312,9 +312,10 @@ Public Class Operations
                     myKeyG = CutsKeyG
             End Select
         Catch ex As System.Exception
+            Return Nothing
         End Try
-        ' After a failed load or an unlisted table name, this returns the view from the previous
-        ' call, if there was one.
+        ' After an unlisted table name, this returns the view from the previous call, if there
+        ' was one.
         If Not myKeyG Is Nothing Then Return myKeyG.DefaultView Else Return Nothing
 
     End Function
@@ -634,6 +635,8 @@ Public Class Operations
 
         Next
 
+        setpart = setpart.TrimEnd(" "c, ","c)
+
         count = 0
         For Each col As DataColumn In dt.Columns
 
@@ -701,6 +704,7 @@ Public Class Operations
             For Each row As DataRow In dtSource.Select("", "", SaveMode)
                 '-- Check the rowstate and cast row version appropriately
 
+                DBAction = 0
                 Select Case row.RowState
                     Case DataRowState.Added
                         If CheckRowValidity(dtSource, row) Then
