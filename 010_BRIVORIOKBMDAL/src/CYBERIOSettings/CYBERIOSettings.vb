@@ -275,6 +275,8 @@ Namespace CYBERIOSettings
       ' Boolean treats any nonzero value as True.
       SaveRegSetting("DataBase", "DebugMode", CInt(m_DebugMode))
       SaveRegSetting("DataBase", "IgnoreErrorsOnUpdate", m_IgnoreErrorsOnUpdate)
+      SaveRegSetting("DataBase", "SQLMode", m_SQLMode)
+      SaveRegSetting("DataBase", "SQLCeFile", m_SQLCeFile)
     End Sub
     Public Sub Reset()
       m_ConnectionTimeOut = 30
