@@ -165,6 +165,10 @@ Namespace CYBERIOSettings
             m_CutDepthInch = 0.0
             m_ToolDiameterInch = 0.0
             m_FeedInch = 0.0
+            m_SpeedMetric = 0
+            m_CutDepthMetric = 0.0
+            m_ToolDiameterMetric = 0.0
+            m_FeedMetric = 0.0
             m_CalculationStyle = 0
             m_CalculatorShowFilters = True
             m_ShowMaterials = False
