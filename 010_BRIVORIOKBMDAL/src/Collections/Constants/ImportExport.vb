@@ -44,6 +44,7 @@ Public Class ImportExport
         Catch ex As Exception
             dsAllData.Dispose()
             RaiseEvent AfterExportXML(Me, Nothing)
+            MessageBox.Show(ex.Message, Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End Try
         dsAllData.Dispose()
