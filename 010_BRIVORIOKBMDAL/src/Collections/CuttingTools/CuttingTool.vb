@@ -378,6 +378,8 @@ Ex:
         Result = DataBaseUtilities.ExecuteSql(SQLProcedures.CuttingToolGeometry.GetById(), CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, SqlParam)
         If Result IsNot Nothing Then
             ToolBorders = CType(Result, DataTable)
+        Else
+            Exit Sub
         End If
 
         'Init
@@ -681,7 +683,7 @@ Ex:
         Catch ex As Exception
 
         End Try
-        dt.Dispose()
+        If dt IsNot Nothing Then dt.Dispose()
         Return ToolM
 
     End Function
