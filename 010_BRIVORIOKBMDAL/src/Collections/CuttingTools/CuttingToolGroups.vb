@@ -38,6 +38,7 @@ Namespace Collections.CuttingTools
 #Region " Fill "
         Public Overloads Sub Fill(ByVal ToolId As String)
             ' Each Fill overload replaces the current contents instead of appending to them.
+            WaitForFill()
             Clear()
 
             Dim Params(0) As SqlParameter
@@ -49,6 +50,7 @@ Namespace Collections.CuttingTools
 
 
         Public Overloads Sub Fill(ByVal GroupId As Guid)
+            WaitForFill()
             Clear()
 
             Dim Params(0) As SqlParameter
@@ -59,6 +61,7 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Sub FillByCuttingToolId(ByVal CuttingToolId As Guid)
+            WaitForFill()
             Clear()
 
             Dim Params(0) As SqlParameter
@@ -70,6 +73,7 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             Clear()
 
             Dim Table As Object = DataBaseUtilities.ExecuteSql(SQLProcedures.CuttingToolGroups.GetAll(), CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -170,10 +174,22 @@ Namespace Collections.CuttingTools
             m_ThreadParamTable = Table
             If (Asynchronous) Then
                 Dim Thread As New Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = Thread
                 Thread.Start()
             Else
                 Internal_FillFromTable()
             End If
+        End Sub
+
+        Private m_FillThread As Thread
+
+        ''' <summary>
+        ''' A new fill waits for the thread of the previous one before it clears the list or sets the
+        ''' table field.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim Previous As Thread = m_FillThread
+            If Previous IsNot Nothing AndAlso Previous IsNot Thread.CurrentThread Then Previous.Join()
         End Sub
 
 #End Region
