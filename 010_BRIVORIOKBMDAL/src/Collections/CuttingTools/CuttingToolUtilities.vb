@@ -9,10 +9,11 @@ Namespace Collections.CuttingTools
             params(0) = New System.Data.SqlClient.SqlParameter("@Id", Id)
             Dim dt As Object = Nothing
             Try
-                ' If the query throws, dt stays Nothing and the function returns False, the same
-                ' result as no matching row.
+                ' If the query throws, the error is passed on to the caller rather than being
+                ' reported as no matching row.
                 dt = KBMDAL.Database.DataBaseUtilities.ExecuteSql(SQLProcedures.CuttingTools.GetById, Data.CommandType.Text, KBMDAL.Database.DataBaseUtilities.SQLType.ExecuteQuery, params)
             Catch ex As Exception
+                Throw
             End Try
             Dim _exists As Boolean
             If Not dt Is Nothing Then
@@ -91,6 +92,7 @@ Namespace Collections.CuttingTools
 
             ' Links are read first, then each tool row is deleted by Id, one statement per Id. A
             ' tool linked to two of the listed groups appears twice and its delete runs twice.
+            If GroupIds.Count = 0 Then Exit Sub
             Dim Ids As List(Of Guid) = GetToolIdsBygroupIds(GroupIds)
 
             For Each Id As Guid In Ids
