@@ -158,7 +158,7 @@ Namespace Collections.CuttingTools
             If ToolIds Is Nothing Then
                 Return
             End If
-            RaiseEvent BeforeExportCSV(Me, Nothing)
+            RaiseEvent BeforeExportPRC(Me)
 
             Dim i As Integer
             ' There is one slot per requested id, but i only advances for tools found. Ids not in
@@ -183,7 +183,7 @@ Namespace Collections.CuttingTools
                 End If
             Next
             TechUtil.SaveProcess(technologies, Filename)
-            RaiseEvent AfterExportCSV(Me, Nothing)
+            RaiseEvent AfterExportPRC(Me)
 
         End Sub
 
@@ -288,6 +288,7 @@ Namespace Collections.CuttingTools
             Try
                 oleDataAdapter.Fill(ds, "test")
             Catch ex As Exception
+                oleConnection.Close()
                 MessageBox.Show("Error importing csv file." & vbCrLf & vbCrLf & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return
             End Try
@@ -490,6 +491,9 @@ Namespace Collections.CuttingTools
             Try
                 IxriRia.FileIO.WriteTextFile(Filename, sCSV.ToString, False)
             Catch ex As Exception
+                RaiseEvent AfterExportCSV(Me, Nothing)
+                MessageBox.Show(ex.Message, Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
             End Try
             RaiseEvent AfterExportCSV(Me, Nothing)
 
@@ -556,6 +560,7 @@ Namespace Collections.CuttingTools
                     End Select
                 Else
                     ToolId = Guid.NewGuid
+                    Links = False
                 End If
 
                 'we need to get the tool back out of the database now and assign it to the tgrp collection
