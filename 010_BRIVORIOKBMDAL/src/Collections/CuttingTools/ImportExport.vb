@@ -27,6 +27,21 @@ Namespace Collections.CuttingTools
         Private m_ThreadParm_Filename As String
         Private m_ThreadParm_ToolGroupIds As List(Of Guid)
         Private m_ThreadParm_PreserveChanges As Boolean
+        Private ReadOnly m_ThreadParmLock As New Object
+
+        ''' <summary>
+        ''' Worker entry point: sets the parameter fields and runs the given method while holding
+        ''' the lock, so concurrent workers do not overwrite each other's arguments.
+        ''' </summary>
+        Private Sub Internal_RunThread(ByVal state As Object)
+            Dim parms() As Object = DirectCast(state, Object())
+            SyncLock m_ThreadParmLock
+                m_ThreadParm_Filename = DirectCast(parms(0), String)
+                m_ThreadParm_ToolGroupIds = DirectCast(parms(1), List(Of Guid))
+                m_ThreadParm_PreserveChanges = DirectCast(parms(2), Boolean)
+                DirectCast(parms(3), Threading.ThreadStart).Invoke()
+            End SyncLock
+        End Sub
 
 
 #Region " Import from XML"
@@ -77,7 +92,15 @@ Namespace Collections.CuttingTools
                 Exit Sub
             End Try
             ' Merged rows are written to the database only after the merge succeeded.
-            ds.UpdateAll(True, False)
+            Try
+                ds.UpdateAll(True, False)
+            Catch ex As Exception
+                xDs.Dispose()
+                ds.Dispose()
+                RaiseEvent AfterImportXML(Me, Nothing)
+                MessageBox.Show(ex.Message, Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End Try
             xDs.Dispose()
             ds.Dispose()
 
@@ -85,14 +108,14 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
-            m_ThreadParm_PreserveChanges = PreserveChanges
-            m_ThreadParm_Filename = FileName
             If Asynchronous = True Then
                 ' The thread is not joined. ImportXML returns at once, and only AfterImportXML
                 ' signals that the import is done.
-                Dim _thread As New Threading.Thread(AddressOf Internal_ImportXML)
-                _thread.Start()
+                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
+                _thread.Start(New Object() {FileName, Nothing, PreserveChanges, New Threading.ThreadStart(AddressOf Internal_ImportXML)})
             Else
+                m_ThreadParm_PreserveChanges = PreserveChanges
+                m_ThreadParm_Filename = FileName
                 Internal_ImportXML()
             End If
 
@@ -161,9 +184,11 @@ Namespace Collections.CuttingTools
             Try
                 ds.WriteXml(m_ThreadParm_Filename, Data.XmlWriteMode.IgnoreSchema)
             Catch ex As Exception
-                ' A write error here returns without AfterExportXML and without a message, unlike
-                ' the full export.
+                ' A write error here raises AfterExportXML and shows a message, like the full
+                ' export.
                 ds.Dispose()
+                RaiseEvent AfterExportXML(Me, Nothing)
+                MessageBox.Show("Error writing XML!", Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End Try
 
@@ -172,11 +197,11 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Sub ExportToXML(ByVal Filename As String)
-            m_ThreadParm_Filename = Filename
             If Asynchronous = True Then
-                Dim _thread As New Threading.Thread(AddressOf Internal_ExportAllToXML)
-                _thread.Start()
+                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
+                _thread.Start(New Object() {Filename, Nothing, False, New Threading.ThreadStart(AddressOf Internal_ExportAllToXML)})
             Else
+                m_ThreadParm_Filename = Filename
                 Internal_ExportAllToXML()
             End If
         End Sub
@@ -186,12 +211,12 @@ Namespace Collections.CuttingTools
         ''' Exports only the listed groups, the tools linked to them, and those links.
         ''' </summary>
         Public Sub ExportToXML(ByVal ToolGroupIds As List(Of Guid), ByVal Filename As String)
-            m_ThreadParm_ToolGroupIds = ToolGroupIds
-            m_ThreadParm_Filename = Filename
             If Asynchronous = True Then
-                Dim _thread As New Threading.Thread(AddressOf Internal_ExportToXML)
-                _thread.Start()
+                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
+                _thread.Start(New Object() {Filename, ToolGroupIds, False, New Threading.ThreadStart(AddressOf Internal_ExportToXML)})
             Else
+                m_ThreadParm_ToolGroupIds = ToolGroupIds
+                m_ThreadParm_Filename = Filename
                 Internal_ExportToXML()
             End If
         End Sub
