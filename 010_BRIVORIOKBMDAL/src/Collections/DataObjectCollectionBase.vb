@@ -398,6 +398,7 @@ Namespace Collections
             Dim matchedidx As Integer = -1
             For idx = 0 To Me.List.Count - 1
                 Dim cmpr As Object = [property].GetValue(Me.List.Item(idx))
+                If cmpr Is Nothing Then Continue For
                 If cmpr.Equals(key) Then
                     matchedidx = idx
                 End If
@@ -623,12 +624,19 @@ Namespace Collections
         End Sub
 
         ''' <summary>
-        ''' The snapshot from the last sort replaces the current contents. Items added since then
-        ''' disappear, and items removed since then come back.
+        ''' The snapshot from the last sort gives the order to restore. Items added since then
+        ''' follow at the end, and items removed since then stay out.
         ''' </summary>
         Public Sub RemoveSort() Implements System.ComponentModel.IBindingList.RemoveSort
             If Not IsSorted Then Return
-            ResetList(m_OriginalList)
+            Dim restored As New ArrayList
+            For Each o As Object In m_OriginalList
+                If InnerList.Contains(o) Then restored.Add(o)
+            Next
+            For Each o As Object In InnerList
+                If Not restored.Contains(o) Then restored.Add(o)
+            Next
+            ResetList(restored)
             m_SortDirection = ListSortDirection.Ascending
             m_SortProperty = Nothing
             RaiseEvent ListChanged(Me, New ListChangedEventArgs(ListChangedType.Reset, 0))
