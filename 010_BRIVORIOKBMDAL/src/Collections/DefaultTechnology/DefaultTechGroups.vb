@@ -69,6 +69,7 @@ Public Class DefaultTechGroups
     ''' Clear runs only once, so the result holds the metric groups followed by the neutral groups.
     ''' </summary>
     Public Sub FillByMetricAndNeutral()
+        Me.WaitForFill()
         Me.Clear()
         Dim Table As Object
         Dim params(0) As SqlParameter
@@ -85,6 +86,7 @@ Public Class DefaultTechGroups
     ''' Clear runs only once, so the result holds the inch groups followed by the neutral groups.
     ''' </summary>
     Public Sub FillByInchAndNeutral()
+        Me.WaitForFill()
         Me.Clear()
         Dim Table As Object
         Dim params(0) As SqlParameter
@@ -98,6 +100,7 @@ Public Class DefaultTechGroups
     End Sub
 
     Public Overloads Sub Fill(ByVal Unit As DataBaseConstants.SysUnit)
+        Me.WaitForFill()
         Me.Clear()
         Dim Table As Object
         Dim params(0) As SqlParameter
@@ -107,6 +110,7 @@ Public Class DefaultTechGroups
     End Sub
 
     Public Overloads Sub Fill(ByVal GroupId As Guid)
+        Me.WaitForFill()
         Me.Clear()
         ' An empty Guid leaves the collection empty and runs no query.
         If GroupId.Equals(Guid.Empty) Then
@@ -120,6 +124,7 @@ Public Class DefaultTechGroups
     End Sub
 
     Public Overrides Sub Fill()
+        Me.WaitForFill()
         Me.Clear()
         Dim Table As Object
         Table = DataBaseUtilities.ExecuteSql(DefaultTech.GetAll, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -208,13 +213,24 @@ Public Class DefaultTechGroups
     ''' marks the end.
     ''' </summary>
     Private Sub FillFromTable(ByVal Table As Object)
+        Me.WaitForFill()
         m_ThreadParamTable = Table
         If Me.Asynchronous Then
             Dim g As New Threading.Thread(AddressOf Internal_FillFromTable)
+            m_FillThread = g
             g.Start()
         Else
             Me.Internal_FillFromTable()
         End If
+    End Sub
+    Private m_FillThread As Threading.Thread
+    ''' <summary>
+    ''' Waits for the thread of the previous fill, so only one thread loads the list at a time and
+    ''' the list and the table field are not changed under it.
+    ''' </summary>
+    Private Sub WaitForFill()
+        Dim g As Threading.Thread = m_FillThread
+        If g IsNot Nothing AndAlso g IsNot Threading.Thread.CurrentThread Then g.Join()
     End Sub
 #End Region
 
@@ -260,7 +276,7 @@ Public Class DefaultTechGroups
                 ' under the new Id.
                 vNewDefaultTechSteps.FillByGroupId(vNewDefaultTechGroup.Id)
                 For Each vDefaultTechStep As DefaultTechStep In vOldDefaultTechSteps
-                    Dim vStepName As String = ClipboardHelper.GetUniqueName(Me.GetNames, vDefaultTechStep.Name)
+                    Dim vStepName As String = ClipboardHelper.GetUniqueName(vNewDefaultTechSteps.GetNames, vDefaultTechStep.Name)
                     Dim vNewDefaultTechStep As New DefaultTechStep(Guid.NewGuid, vStepName, vNewDefaultTechGroup.Id, vDefaultTechStep.espCuttingCycle)
                     vNewDefaultTechStep.SetTechnology(vDefaultTechStep.GetTechnology)
                     ' Only one step per cutting cycle is kept. When two old steps share a cycle,
