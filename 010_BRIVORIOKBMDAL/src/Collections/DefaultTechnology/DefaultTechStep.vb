@@ -405,17 +405,19 @@ Public Class DefaultTechStep
             'Caption
             SqlParams(6) = New SqlClient.SqlParameter("@Caption", ParamStructs(toolparam).Caption)
 
-            ' The insert or update is chosen per parameter. Database errors are ignored, so a
-            ' failed write leaves that row unchanged without any notice.
+            ' The insert or update is chosen per parameter. Database errors are passed on to the
+            ' caller, so a failed write is reported.
             If Not ParamExistsInDB(ParamStructs(toolparam).ClCode) Then
                 Try
                     Database.DataBaseUtilities.ExecuteSql(SQLProcedures.DefaultTechStepParameter.Add, CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteNonQuery, SqlParams)
                 Catch ex As Exception
+                    Throw
                 End Try
             Else
                 Try
                     Database.DataBaseUtilities.ExecuteSql(SQLProcedures.DefaultTechStepParameter.Update, CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteNonQuery, SqlParams)
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
         Next toolparam
