@@ -89,6 +89,7 @@ Namespace Collections.DefaultTechnology
         ''' no query.
         ''' </summary>
         Public Sub FillByGroupId_TechType(ByVal DefaultTechGroupId As Guid, ByVal TechType As Integer)
+            WaitForFill()
             Me.Clear()
             ' The group id is kept even when empty, since pasted steps are assigned to it.
             m_GroupId = DefaultTechGroupId
@@ -102,6 +103,7 @@ Namespace Collections.DefaultTechnology
         End Sub
 
         Public Sub FillByGroupId(ByVal DefaultTechGroupId As Guid)
+            WaitForFill()
             Me.Clear()
             m_GroupId = DefaultTechGroupId
             If DefaultTechGroupId = Guid.Empty Then Exit Sub
@@ -113,6 +115,7 @@ Namespace Collections.DefaultTechnology
         End Sub
 
         Public Overloads Sub Fill(ByVal Id As Guid)
+            WaitForFill()
             Me.Clear()
             If Id = Guid.Empty Then Exit Sub
             Dim Params(0) As SqlParameter
@@ -129,6 +132,7 @@ Namespace Collections.DefaultTechnology
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             Me.Clear()
             ' A full fill spans all groups, so no single group id applies.
             m_GroupId = Guid.Empty
@@ -396,17 +400,25 @@ Namespace Collections.DefaultTechnology
 
         End Sub
         Private Sub FillFromTable(ByVal Table As Object)
-            ' The field is overwritten on every call, so a second fill started before an
-            ' asynchronous one reads it would share the newer table.
             m_ThreadParamTable = Table
 
             If Asynchronous = True Then
                 Dim t As New Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = t
                 t.Start()
             Else
                 Internal_FillFromTable()
             End If
 
+        End Sub
+        Private m_FillThread As Thread
+        ''' <summary>
+        ''' A fill first waits for the thread of the previous one, so the list and the table field
+        ''' are not changed while that thread loads.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim t As Thread = m_FillThread
+            If t IsNot Nothing AndAlso t IsNot Thread.CurrentThread Then t.Join()
         End Sub
 #End Region
 
