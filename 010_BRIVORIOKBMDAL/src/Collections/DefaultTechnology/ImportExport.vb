@@ -26,6 +26,8 @@ Public Class ImportExport
     Private m_ThreadParm_Filename As String
     Private m_ThreadParm_DefaultGroupIds As List(Of Guid)
     Private m_ThreadParm_PreserveChanges As Boolean
+    ' Held while the fields above are set and read, so one run at a time uses them.
+    Private ReadOnly m_ThreadParm_Lock As New Object
 
     Private m_Asynchronous As Boolean = False
     Public Property Asynchronous() As Boolean
@@ -90,7 +92,15 @@ Public Class ImportExport
         End Try
         ' Reached only after a clean read, namespace match and merge. Every exit after
         ' BeforeImportXML raises AfterImportXML.
-        ds.UpdateAll(True, False) 'ESPRIT-Ressource schreiben
+        Try
+            ds.UpdateAll(True, False) 'ESPRIT-Ressource schreiben
+        Catch ex As Exception
+            ds2.Dispose()
+            ds.Dispose()
+            RaiseEvent AfterImportXML(Me, Nothing)
+            MessageBox.Show(ex.Message, AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         ds2.Dispose()
         ds.Dispose()
         RaiseEvent AfterImportXML(Me, Nothing)
@@ -98,16 +108,23 @@ Public Class ImportExport
 
     Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
 
-        m_ThreadParm_PreserveChanges = PreserveChanges
-        m_ThreadParm_Filename = FileName
-
         If Asynchronous Then
             ' The thread is not joined, so the call returns at once and the outcome shows only
             ' through events and message boxes.
-            Dim m_ImportThread = New Thread(AddressOf Me.Internal_ImportXML)
+            Dim m_ImportThread = New Thread(Sub()
+                                                SyncLock m_ThreadParm_Lock
+                                                    m_ThreadParm_PreserveChanges = PreserveChanges
+                                                    m_ThreadParm_Filename = FileName
+                                                    Internal_ImportXML()
+                                                End SyncLock
+                                            End Sub)
             m_ImportThread.Start()
         Else
-            Call Internal_ImportXML()
+            SyncLock m_ThreadParm_Lock
+                m_ThreadParm_PreserveChanges = PreserveChanges
+                m_ThreadParm_Filename = FileName
+                Call Internal_ImportXML()
+            End SyncLock
         End If
 
     End Sub
@@ -173,13 +190,19 @@ Public Class ImportExport
 
     Public Sub ExportToXML(ByVal Filename As String)
 
-        m_ThreadParm_Filename = Filename
-
         If Asynchronous Then
-            Dim m_ImportThread = New Thread(AddressOf Me.Internal_ExportAllToXML)
+            Dim m_ImportThread = New Thread(Sub()
+                                                SyncLock m_ThreadParm_Lock
+                                                    m_ThreadParm_Filename = Filename
+                                                    Internal_ExportAllToXML()
+                                                End SyncLock
+                                            End Sub)
             m_ImportThread.Start()
         Else
-            Call Internal_ExportAllToXML()
+            SyncLock m_ThreadParm_Lock
+                m_ThreadParm_Filename = Filename
+                Call Internal_ExportAllToXML()
+            End SyncLock
         End If
 
     End Sub
@@ -189,14 +212,21 @@ Public Class ImportExport
     ''' </summary>
     Public Sub ExportToXML(ByVal DefaultGroupIds As List(Of Guid), ByVal Filename As String)
 
-        m_ThreadParm_DefaultGroupIds = DefaultGroupIds
-        m_ThreadParm_Filename = Filename
-
         If Asynchronous Then
-            Dim m_ImportThread = New Thread(AddressOf Me.Internal_ExportToXML)
+            Dim m_ImportThread = New Thread(Sub()
+                                                SyncLock m_ThreadParm_Lock
+                                                    m_ThreadParm_DefaultGroupIds = DefaultGroupIds
+                                                    m_ThreadParm_Filename = Filename
+                                                    Internal_ExportToXML()
+                                                End SyncLock
+                                            End Sub)
             m_ImportThread.Start()
         Else
-            Call Internal_ExportToXML()
+            SyncLock m_ThreadParm_Lock
+                m_ThreadParm_DefaultGroupIds = DefaultGroupIds
+                m_ThreadParm_Filename = Filename
+                Call Internal_ExportToXML()
+            End SyncLock
         End If
 
     End Sub
