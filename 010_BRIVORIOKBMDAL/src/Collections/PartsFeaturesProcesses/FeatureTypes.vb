@@ -23,6 +23,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          ' Fills that are not scoped to a part type reset PartTypeID to Guid.Empty, so saves from
          ' this collection write no part-type links.
          m_PartTypeID = Nothing
@@ -39,6 +41,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Overloads Overrides Sub Fill()
          Dim rows As Object
 
+         WaitForPendingFill()
+
          m_PartTypeID = Nothing
          Me.Clear()
 
@@ -49,6 +53,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByespFeatureType(ByVal espFeatureType As Integer) 'Retrieves a subset of the partTypes collection based on espPartType
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -62,6 +68,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByPartType(ByVal PartTypeId As Guid)
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          ' Remembering the part type lets saves add or remove link rows for it.
          m_PartTypeID = PartTypeId
@@ -78,6 +86,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          m_PartTypeID = Nothing
          Me.Clear()
 
@@ -92,6 +102,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          m_PartTypeID = PartTypeId
          Me.Clear()
 
@@ -105,6 +117,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByPartType_espFeatureType_Unit(ByVal PartTypeId As Guid, ByVal espFeatureType As Integer, ByVal Unit As Integer)
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          m_PartTypeID = PartTypeId
          Me.Clear()
@@ -121,6 +135,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          m_PartTypeID = PartTypeId
          Me.Clear()
 
@@ -136,6 +152,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          m_PartTypeID = Nothing
          Me.Clear()
 
@@ -149,6 +167,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByespFeatureType_Unit(ByVal espFeatureType As Integer, ByVal Unit As Integer)
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -165,6 +185,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByOrphansOnly()
          Dim rows As Object
 
+         WaitForPendingFill()
+
          ' Orphan fills leave PartTypeID as it was.
          Me.Clear()
          rows = DataBaseUtilities.ExecuteSql(SQLProcedures.FeatureType.GetOrphans, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -174,6 +196,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByOrphans_espFeatureType(ByVal espFeatureType As Integer)
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          Me.Clear()
 
@@ -187,6 +211,8 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
+         WaitForPendingFill()
+
          Me.Clear()
 
          ReDim paramArr(1)
@@ -199,6 +225,8 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByOrphans_Unit(ByVal Unit As Integer)
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
+
+         WaitForPendingFill()
 
          Me.Clear()
 
@@ -406,7 +434,16 @@ Namespace Collections.PartsFeaturesProcesses
          RaiseEvent_OnFillComplete()
       End Sub
 
+      Private m_FillThread As Threading.Thread
+
+      Private Sub WaitForPendingFill()
+         Dim pending As Threading.Thread = m_FillThread
+
+         If pending IsNot Nothing AndAlso pending IsNot Threading.Thread.CurrentThread Then pending.Join()
+      End Sub
+
       Private Sub FillFromTable(ByVal Table As Object)
+         WaitForPendingFill()
          m_ThreadParamTable = Table
 
          ' When Asynchronous is true this method returns before any item is loaded; callers must
@@ -415,6 +452,7 @@ Namespace Collections.PartsFeaturesProcesses
             Dim NewThread As Threading.Thread
 
             NewThread = New Threading.Thread(AddressOf Internal_FillFromTable)
+            m_FillThread = NewThread
             NewThread.Start()
          Else
             Internal_FillFromTable()
