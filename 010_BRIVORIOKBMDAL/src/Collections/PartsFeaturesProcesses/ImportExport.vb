@@ -49,6 +49,7 @@ Namespace Collections.PartsFeaturesProcesses
             Catch ex As Exception
                 ds.Dispose()
                 RaiseEvent AfterExportXML(Me, Nothing)
+                MessageBox.Show(ex.Message, BRIVORIO.KBMDAL.Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End Try
             ds.Dispose()
@@ -108,7 +109,7 @@ Namespace Collections.PartsFeaturesProcesses
             Try
                 ds.WriteXml(m_ThreadParm_Filename, XmlWriteMode.IgnoreSchema)
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, BRIVORIO.KBMDAL.Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ds.Dispose()
             RaiseEvent AfterExportXML(Me, Nothing)
@@ -203,7 +204,15 @@ Namespace Collections.PartsFeaturesProcesses
             End Try
 
             ' Reached only after a successful merge.
-            ds.UpdateAll(True, False)
+            Try
+                ds.UpdateAll(True, False)
+            Catch ex As Exception
+                dscurrent.Dispose()
+                ds.Dispose()
+                RaiseEvent AfterImportXML(Me, Nothing)
+                MessageBox.Show(ex.Message, BRIVORIO.KBMDAL.Globals.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End Try
             dscurrent.Dispose()
             ds.Dispose()
             RaiseEvent AfterImportXML(Me, Nothing)
