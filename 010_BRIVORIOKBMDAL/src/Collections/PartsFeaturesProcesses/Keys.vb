@@ -10,6 +10,8 @@ Namespace Collections.PartsFeaturesProcesses
 	Public Class Keys
 		Inherits DataObjectCollectionBase
 
+        Private m_FillThread As System.Threading.Thread
+
         Public Sub New()
             MyBase.New(GetType(Key))
             Name = "Keys"
@@ -23,6 +25,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Function
 
         Public Overloads Sub Fill(ByVal KeyId As Guid)
+            WaitForFill()
             ' Clearing FeatureTypeID to the empty Guid means this fill assigns no priorities and
             ' later saves write no link rows.
             m_FeatureTypeID = New Guid
@@ -35,6 +38,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             m_FeatureTypeID = New Guid
             Clear()
             Dim Table As Object
@@ -43,6 +47,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Sub FillByOrphans()
+            WaitForFill()
             m_FeatureTypeID = New Guid
             Clear()
             Dim Table As Object
@@ -51,6 +56,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overloads Sub FillByFeatureType(ByVal FeatureTypeId As Guid)
+            WaitForFill()
             ' Keeping the id makes the fill number priorities and makes saves write link rows for
             ' this feature type.
             m_FeatureTypeID = FeatureTypeId
@@ -261,9 +267,17 @@ Namespace Collections.PartsFeaturesProcesses
 
             If Asynchronous Then
                 Dim t As System.Threading.Thread = New System.Threading.Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = t
                 t.Start()
             Else
                 Internal_FillFromTable()
+            End If
+        End Sub
+
+        Private Sub WaitForFill()
+            Dim t As System.Threading.Thread = m_FillThread
+            If t IsNot Nothing AndAlso t IsNot System.Threading.Thread.CurrentThread Then
+                t.Join()
             End If
         End Sub
 
