@@ -92,7 +92,7 @@ Namespace Collections.PartsFeaturesProcesses
         <Browsable(True)> _
         <Category("General")> _
         <Editor(GetType(PropertyGridSupport.MultiLineStringEditor), GetType(Drawing.Design.UITypeEditor))> _
-        <PropertyGridSupport.MultiLineMaxCharacters(1000)> _
+        <PropertyGridSupport.MultiLineMaxCharacters(500)> _
         Public Property Description() As String
             Get
                 Return m_Description
