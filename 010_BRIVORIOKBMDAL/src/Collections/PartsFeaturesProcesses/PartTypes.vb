@@ -9,6 +9,8 @@ Namespace Collections.PartsFeaturesProcesses
 	Public Class PartTypes
 		Inherits DataObjectCollectionBase
 
+        Private m_FillThread As System.Threading.Thread
+
         Public Sub New()
             MyBase.New(GetType(PartType))
             Name = "PartTypes"
@@ -23,6 +25,7 @@ Namespace Collections.PartsFeaturesProcesses
 
 
         Public Overloads Sub Fill(ByVal PartTypeId As Guid)
+            WaitForFill()
             Clear()
             Dim Table As Object
             Dim SqlParams(0) As SqlParameter
@@ -32,6 +35,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             Clear()
             Dim Table As Object
             Table = DataBaseUtilities.ExecuteSql(SQLProcedures.PartType.GetAll, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -43,6 +47,7 @@ Namespace Collections.PartsFeaturesProcesses
         ''' depend on it.
         ''' </summary>
         Public Sub FillByFeatureType(ByVal FeatureTypeId As Guid)
+            WaitForFill()
             Clear()
             Dim Table As Object
             Dim SqlParams(0) As SqlParameter
@@ -155,9 +160,17 @@ Namespace Collections.PartsFeaturesProcesses
 
             If Asynchronous Then
                 Dim t As System.Threading.Thread = New System.Threading.Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = t
                 t.Start()
             Else
                 Internal_FillFromTable()
+            End If
+        End Sub
+
+        Private Sub WaitForFill()
+            Dim t As System.Threading.Thread = m_FillThread
+            If t IsNot Nothing AndAlso t IsNot System.Threading.Thread.CurrentThread Then
+                t.Join()
             End If
         End Sub
 
