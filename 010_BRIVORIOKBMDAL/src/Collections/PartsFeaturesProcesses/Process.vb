@@ -167,7 +167,7 @@ Namespace Collections.PartsFeaturesProcesses
                 Return m_Description
             End Get
             Set(ByVal value As String)
-                If value.Length > 500 Then ThrowInvalidStringLengthError(Globals.Strings("String9"), 1000)
+                If value.Length > 1000 Then ThrowInvalidStringLengthError(Globals.Strings("String9"), 1000)
                 If Not m_Description = value Then
                     m_Description = value
                     SetModifiedState()
