@@ -251,7 +251,7 @@ Public Class ProcessStep
             nParamCol = nParamCol + 1
         Next
 
-        Me.m_Technology.SetParameters(oParamArray)
+        If nParamCol > 0 Then Me.m_Technology.SetParameters(oParamArray)
         Me.m_Technology.UpdateVersion()
 
 
