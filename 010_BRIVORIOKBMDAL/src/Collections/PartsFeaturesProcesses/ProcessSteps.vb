@@ -250,7 +250,7 @@ Namespace Collections.PartsFeaturesProcesses
                 Case 7 'espIPMText
                   ' Each line break becomes a concatenation with vbCrLf so multi-line text fits in
                   ' one expression. Example: A<CRLF>B becomes "A" & vbCrLf & "B".
-                  Param.Expression = """" + Replace(CType(Param.Value, String), vbCrLf, """ & vbCrLf & """) + """"
+                  Param.Expression = """" + Replace(Replace(CType(Param.Value, String), """", """"""), vbCrLf, """ & vbCrLf & """) + """"
                 Case Else
                   If Not CType(Param.Value, String) = "" Then
                     If Param.TechnologyCodeType = EspritConstants.espTechnologyCodeType.espTechCodeTypeRng Then
