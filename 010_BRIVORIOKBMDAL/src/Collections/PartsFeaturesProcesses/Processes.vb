@@ -20,6 +20,7 @@ Public Class Processes
     Private m_UnitFilter As Integer
     Private m_AddAsExactMatch As Boolean
     Private m_MaximumItemCount As Integer
+    Private m_FillThread As System.Threading.Thread
 
 #End Region
 
@@ -56,6 +57,7 @@ Public Class Processes
     ''' </summary>
     ''' <param name="ProcessId">Guid</param>
     Public Overloads Sub Fill(ByVal ProcessId As Guid)
+        WaitForFill()
         Clear()
 
         Dim sqlParams(0) As SqlParameter
@@ -77,6 +79,7 @@ Public Class Processes
     End Sub
 
     Public Overrides Sub Fill()
+        WaitForFill()
         Clear()
         Dim Table As Object = DataBaseUtilities.ExecuteSql( _
             SQLProcedures.Process.GetAll, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery)
@@ -92,6 +95,7 @@ Public Class Processes
     End Sub
 
     Public Sub FillByOrphans()
+        WaitForFill()
         Clear()
         Dim Table As Object = DataBaseUtilities.ExecuteSql( _
             SQLProcedures.Process.GetAllOrphans, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery)
@@ -107,6 +111,7 @@ Public Class Processes
     End Sub
 
     Private Sub FillByFeatureCaseId(ByVal FeatureCaseID As Guid)
+        WaitForFill()
         Dim sqlParams(0) As SqlParameter
         sqlParams(0) = New SqlParameter("@Id", FeatureCaseID)
 
@@ -121,6 +126,8 @@ Public Class Processes
     End Sub
 
     Public Sub FillByUnit(ByVal Unit As DataBaseConstants.espUnit)
+        WaitForFill()
+        Clear()
         Dim sqlParams(0) As SqlParameter
         sqlParams(0) = New SqlParameter("@Unit", CInt(Unit))
 
@@ -162,6 +169,7 @@ Public Class Processes
 
         ' Only -1, 70 or 71 are accepted. -1 means no unit filtering in Internal_FillFromTable.
         If Unit <> -1 AndAlso Unit <> 70 AndAlso Unit <> 71 Then Throw New Exception("Invalid unit, unit must equal 70 or 71")
+        WaitForFill()
         ' UnitFilter and MaximumItemCount must be set before any FillFromTable call, because
         ' Internal_FillFromTable reads them for every table. They are reset to -1 once both passes
         ' are done.
@@ -187,6 +195,7 @@ Public Class Processes
             FillByFeatureCaseId(ID)
         Next
 
+        WaitForFill()
         Me.AddAsExactMatch = False
         'Ranked Process
         If bRanked Then
@@ -201,6 +210,7 @@ Public Class Processes
 
         ' Resetting here stops the limit and unit filter of this search from cutting or filtering
         ' later fills into the same collection.
+        WaitForFill()
         Me.MaximumItemCount = -1
         Me.UnitFilter = -1
         Me.Sort("Name", ListSortDirection.Ascending)
@@ -357,7 +367,9 @@ Public Class Processes
         Dim FeatureCaseId As Guid = Guid.Empty
 
         'Try to find a match
-        Dim oFeatureCases As Generic.List(Of Guid) = Me.GetFeatureCasesExactMatches(FeatureTypeId, ValueIds, 100)
+        Dim oValueIds As Generic.List(Of Guid) = ValueIds
+        If oValueIds Is Nothing Then oValueIds = New Generic.List(Of Guid)
+        Dim oFeatureCases As Generic.List(Of Guid) = Me.GetFeatureCasesExactMatches(FeatureTypeId, oValueIds, 100)
         If oFeatureCases.Count > 0 Then
             FeatureCaseId = oFeatureCases(0)
         End If
@@ -535,10 +547,20 @@ Public Class Processes
         ' returns.
         If Asynchronous Then
             Dim oThread As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+            m_FillThread = oThread
             oThread.Start()
         Else
             Internal_FillFromTable()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Waits for the thread of the previous fill, so the list, the table and the fill settings
+    ''' are not changed while it loads.
+    ''' </summary>
+    Private Sub WaitForFill()
+        Dim oThread As System.Threading.Thread = m_FillThread
+        If oThread IsNot Nothing AndAlso oThread IsNot System.Threading.Thread.CurrentThread Then oThread.Join()
     End Sub
 
 #End Region
