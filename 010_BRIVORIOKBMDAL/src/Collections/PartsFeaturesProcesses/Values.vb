@@ -30,6 +30,7 @@ Namespace Collections.PartsFeaturesProcesses
         ''' is left empty rather than holding the old rows.
         ''' </summary>
         Public Overloads Sub Fill(ByVal ValueId As System.Guid)
+            WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -49,6 +50,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             Me.Clear()
 
             ' No parameters are passed, so every Value row is loaded.
@@ -61,6 +63,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overloads Sub FillByKey(ByVal KeyId As System.Guid)
+            WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -223,9 +226,21 @@ Namespace Collections.PartsFeaturesProcesses
             RaiseEvent_OnFillComplete()
         End Sub
 
+        Private m_FillThread As Thread
+
         ''' <summary>
-        ''' Each call overwrites the shared table field. With Asynchronous set, the thread is
-        ''' started and not waited on.
+        ''' Blocks until the worker of an earlier asynchronous fill has finished.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim tmpThread As Thread = m_FillThread
+            If tmpThread IsNot Nothing AndAlso tmpThread IsNot Thread.CurrentThread Then
+                tmpThread.Join()
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' The Fill methods call WaitForFill first, so no earlier worker still reads the table field
+        ''' this sets. With Asynchronous set, the thread is started and not waited on.
         ''' </summary>
         Private Sub FillFromTable(ByVal Table As Object)
             '## Set the Thread's UseParam.
@@ -235,6 +250,7 @@ Namespace Collections.PartsFeaturesProcesses
             If Asynchronous Then
                 '## Create a new Thread using the internal worker Function.
                 Dim tmpThread As New Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = tmpThread
                 tmpThread.Start()
             Else
                 '## Synchronous Processing.
