@@ -166,11 +166,9 @@ Namespace Collections.PartsFeaturesProcesses
                                                   Database.DataBaseUtilities.SQLType.ExecuteNonQuery, _
                                                   sqlParams)
 
-            ' After the update, each item's current name becomes its original name, and the next
-            ' update looks the row up by that name.
-            For Each tmpObj As Variable In Me
-                tmpObj.OriginalName = tmpObj.Name
-            Next
+            ' After the update, the updated item's current name becomes its original name, and its
+            ' next update looks the row up by that name.
+            DirectCast(obj, Variable).OriginalName = DirectCast(obj, Variable).Name
         End Sub
 
         ''' <summary>
@@ -334,7 +332,7 @@ Namespace Collections.PartsFeaturesProcesses
 
         Public Function Find(ByVal ValueID As String) As Variable
             For Each tmpValue As Variable In Me
-                If tmpValue.ValueId.Equals(ValueID) Then
+                If String.Equals(tmpValue.ValueId.ToString(), ValueID, StringComparison.OrdinalIgnoreCase) Then
                     Return tmpValue
                 End If
             Next
