@@ -398,7 +398,7 @@ Namespace Collections.SpeedsFeeds
 
         Public Function HorsePowerMilling(ByVal Unit As BRIVORIO.KBMDAL.Database.DataBaseConstants.CalculationUnit, ByVal UnitPower As Double, ByVal FeedPerMinute As Double, ByVal CutDepth As Double, Optional ByVal CutWidth As Double = 0) As Double
             Try
-                If Unit = DataBaseConstants.CalculationUnit.Inch Then
+                If Unit = DataBaseConstants.CalculationUnit.Metric Then
                     FeedPerMinute = FeedPerMinute / 25.4
                     CutWidth = CutWidth / 25.4
                     CutDepth = CutDepth / 25.4
@@ -406,7 +406,7 @@ Namespace Collections.SpeedsFeeds
                 Dim HP As Double = FeedPerMinute * CutWidth * CutDepth
 
                 If Unit = DataBaseConstants.CalculationUnit.Metric Then
-                    Return HorsePowerMilling * 0.7457
+                    Return HP * UnitPower * 0.7457
                 Else
                     Return HP * UnitPower
                 End If
@@ -428,7 +428,7 @@ Namespace Collections.SpeedsFeeds
                 SpeedPerMinute = SpeedPerMinute * 3.28084 'SurfaceFeet of a metric part
                 FeedPerRevolution = FeedPerRevolution / 25.4
                 CutDepth = CutDepth / 25.4
-                q = CutDepth * FeedPerRevolution * SpeedPerMinute
+                q = CutDepth * FeedPerRevolution * SpeedPerMinute * 12
                 Return q * UnitPower
 
             Catch ex As Exception
