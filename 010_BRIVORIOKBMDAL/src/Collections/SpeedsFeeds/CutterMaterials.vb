@@ -24,6 +24,7 @@ Namespace Collections.SpeedsFeeds
 
       ' Clearing first makes each fill replace the contents, so a query with no rows leaves the
       ' collection empty.
+      WaitForFill()
       Clear()
 
       Dim Parameters(0) As SqlClient.SqlParameter
@@ -38,6 +39,7 @@ Namespace Collections.SpeedsFeeds
 
     Public Overloads Sub Fill(ByVal CutterMaterialId As Guid)
 
+      WaitForFill()
       Clear()
 
       Dim Parameters(0) As SqlClient.SqlParameter
@@ -49,6 +51,7 @@ Namespace Collections.SpeedsFeeds
     End Sub
 
     Public Overrides Sub Fill()
+      WaitForFill()
       Clear()
 
       Dim Table = Database.DataBaseUtilities.ExecuteSql(GetAll(), System.Data.CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -146,11 +149,20 @@ Namespace Collections.SpeedsFeeds
       RaiseEvent_OnFillComplete()
     End Sub
 
+    Private m_FillThread As Threading.Thread
+
+    Private Sub WaitForFill()
+      ' A new fill waits for the previous worker thread, so only one thread loads the list at a time.
+      Dim Previous As Threading.Thread = m_FillThread
+      If Previous IsNot Nothing AndAlso Previous IsNot Threading.Thread.CurrentThread Then Previous.Join()
+    End Sub
+
     Private Sub FillFromTable(ByVal Table As Object)
       ' The thread start delegate takes no argument, so the table is passed through this field.
       m_ThreadParamTable = Table
       If Asynchronous = True Then
         Dim thdFill As New Threading.Thread(AddressOf Internal_FillFromTable)
+        m_FillThread = thdFill
         ' The fill method returns before the items are in the list; wait for OnFillComplete.
         thdFill.Start()
       Else
