@@ -32,6 +32,7 @@ Namespace Collections.SpeedsFeeds
 
       ' Clearing first makes each fill replace the contents, so an empty result leaves the
       ' collection empty.
+      WaitForFill()
       Clear()
 
       Dim Parameters(1) As SqlClient.SqlParameter
@@ -47,6 +48,7 @@ Namespace Collections.SpeedsFeeds
 
     Public Overloads Sub FillByMaterial_Standard(ByVal MaterialId As Guid, ByVal StandardId As Guid)
 
+      WaitForFill()
       Clear()
 
       Dim Parameters(1) As SqlClient.SqlParameter
@@ -61,6 +63,7 @@ Namespace Collections.SpeedsFeeds
 
     Public Overloads Sub FillbyCondition_Standard(ByVal ConditionId As Guid, ByVal StandardId As Guid)
 
+      WaitForFill()
       Clear()
 
       Dim Parameters(1) As SqlClient.SqlParameter
@@ -74,6 +77,7 @@ Namespace Collections.SpeedsFeeds
 
     Public Overloads Sub FillByStandard(ByVal StandardId As Guid)
 
+      WaitForFill()
       Clear()
 
       Dim Parameters(0) As SqlClient.SqlParameter
@@ -86,6 +90,7 @@ Namespace Collections.SpeedsFeeds
 
     Public Overloads Sub Fill(ByVal PartMaterialClassId As Guid)
 
+      WaitForFill()
       Clear()
 
       Dim Parameters(0) As SqlClient.SqlParameter
@@ -99,6 +104,7 @@ Namespace Collections.SpeedsFeeds
     End Sub
 
     Public Overrides Sub Fill()
+      WaitForFill()
       Clear()
 
       Dim Table = Database.DataBaseUtilities.ExecuteSql(GetAll(), System.Data.CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -198,9 +204,17 @@ Namespace Collections.SpeedsFeeds
         Dim thdFill As New Threading.Thread(AddressOf Internal_FillFromTable)
         ' The fill method returns before the items are in the list; wait for OnFillComplete.
         thdFill.Start()
+        m_FillThread = thdFill
       Else
         Internal_FillFromTable()
       End If
+    End Sub
+
+    Private m_FillThread As Threading.Thread
+
+    Private Sub WaitForFill()
+      Dim thd As Threading.Thread = m_FillThread
+      If thd IsNot Nothing AndAlso thd IsNot Threading.Thread.CurrentThread Then thd.Join()
     End Sub
 
     Public Overloads Sub Add(ByVal MaterialClass As MaterialClass)
