@@ -43,6 +43,7 @@ Public Class Operations
       Dim Parameters(0) As System.Data.SqlClient.SqlParameter
 
       ' Clearing first means each fill replaces the contents rather than appending.
+      WaitForFill()
       Clear()
 
       Parameters(0) = New System.Data.SqlClient.SqlParameter("@StandardId", StandardId)
@@ -57,6 +58,7 @@ Public Class Operations
       Dim Table As Object
       Dim Parameters(0) As System.Data.SqlClient.SqlParameter
 
+      WaitForFill()
       Clear()
 
       Parameters(0) = New System.Data.SqlClient.SqlParameter("@OperationId", OperationId)
@@ -70,6 +72,7 @@ Public Class Operations
 
       Dim Table As Object
 
+      WaitForFill()
       Clear()
 
       Table = DataBaseUtilities.ExecuteSql(SQLProcedures.Operation.GetAll(), System.Data.CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -193,8 +196,7 @@ Public Class Operations
 
    ''' <summary>
    ''' The table is handed over through a field, so with Asynchronous set this returns before any
-   ''' item is loaded, and a second fill started before the thread finishes replaces the table the
-   ''' first thread reads.
+   ''' item is loaded; a second fill waits for the thread to finish before it clears the list.
    ''' </summary>
    Private Sub FillFromTable(ByVal Table As Object)
 
@@ -203,6 +205,7 @@ Public Class Operations
       If Me.Asynchronous Then
 
          Dim FillThread As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+         m_FillThread = FillThread
          FillThread.Start()
 
       Else
@@ -210,6 +213,16 @@ Public Class Operations
          Internal_FillFromTable()
 
       End If
+
+   End Sub
+
+   Private m_FillThread As System.Threading.Thread
+
+   Private Sub WaitForFill()
+
+      Dim FillThread As System.Threading.Thread = m_FillThread
+
+      If FillThread IsNot Nothing AndAlso FillThread IsNot System.Threading.Thread.CurrentThread Then FillThread.Join()
 
    End Sub
 
