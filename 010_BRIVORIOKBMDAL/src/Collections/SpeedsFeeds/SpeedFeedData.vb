@@ -224,9 +224,9 @@ Namespace Collections.SpeedsFeeds
 				Return Me.m_Note
 			End Get
 			Set(ByVal value As String)
-				' A note longer than 500 characters raises an error before the field changes. A
+				' A note longer than 2000 characters raises an error before the field changes. A
 				' Nothing value throws at Length.
-				If value.Length > 500 Then
+				If value.Length > 2000 Then
 					ThrowInvalidStringLengthError("Note", 2000)
 				End If
 				' An empty string is stored as given. Only the getter substitutes a space.
