@@ -35,6 +35,7 @@ Namespace Collections.SpeedsFeeds
         ''' parameters bind by name, so their order does not matter.
         ''' </summary>
         Public Sub FillbyMaterialClass_MaterialCondition_Standard(ByVal MaterialClassId As Guid, ByVal MaterialConditionId As Guid, ByVal StandardId As Guid)
+            WaitForFill()
             m_MaterialClassId = MaterialClassId
             m_MaterialConditionId = MaterialConditionId
             m_MaterialGroupId = Nothing
@@ -59,6 +60,7 @@ Namespace Collections.SpeedsFeeds
         ''' The group is known directly here, so the class and condition ids are cleared.
         ''' </summary>
         Public Sub FillByGroup(ByVal GroupId As Guid)
+            WaitForFill()
             m_MaterialClassId = Nothing
             m_MaterialConditionId = Nothing
             m_MaterialGroupId = GroupId
@@ -83,6 +85,7 @@ Namespace Collections.SpeedsFeeds
         ''' never a group index.
         ''' </summary>
         Public Sub FillByStandard(ByVal StandardId As Guid)
+            WaitForFill()
             m_MaterialClassId = Nothing
             m_MaterialConditionId = Nothing
             m_MaterialGroupId = Nothing
@@ -98,6 +101,7 @@ Namespace Collections.SpeedsFeeds
         End Sub
 
         Public Overloads Sub Fill(ByVal PartMaterialId As Guid)
+            WaitForFill()
             m_MaterialClassId = Nothing
             m_MaterialConditionId = Nothing
             m_MaterialGroupId = Nothing
@@ -116,6 +120,7 @@ Namespace Collections.SpeedsFeeds
 
 
         Public Overrides Sub Fill()
+            WaitForFill()
             m_MaterialClassId = Nothing
             m_MaterialConditionId = Nothing
             m_MaterialGroupId = Nothing
@@ -306,10 +311,21 @@ Namespace Collections.SpeedsFeeds
             If Me.Asynchronous = True Then
                 Dim thDemo As New System.Threading.Thread(AddressOf Internal_FillFromTable)
                 thDemo.Start()
+                m_FillThread = thDemo
             Else
                 Internal_FillFromTable()
             End If
 
+        End Sub
+
+        Private m_FillThread As System.Threading.Thread
+
+        ''' <summary>
+        ''' Waits for a running asynchronous fill before the list is cleared again.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim l_Thread As System.Threading.Thread = m_FillThread
+            If l_Thread IsNot Nothing AndAlso l_Thread IsNot System.Threading.Thread.CurrentThread Then l_Thread.Join()
         End Sub
 
 
