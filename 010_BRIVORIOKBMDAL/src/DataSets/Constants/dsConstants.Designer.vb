@@ -404,6 +404,12 @@ Public Class dsConstants
 
     Public Sub UpdateAll(ByVal AcceptChangesDuringUpdate As Boolean, ByVal ContinueUpdateOnError As Boolean) Implements IDataSet.UpdateAll
 
+        With Me.tblESPCuttingCycleTableAdapter
+        .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
+        .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
+        .Adapter.Update(Me.tblESPCuttingCycle.Select("", "", Global.System.Data.DataViewRowState.Deleted))
+        End With
+
         With Me.tblTechnologyTypeTableAdapter
         .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
         .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
@@ -413,7 +419,7 @@ Public Class dsConstants
         With Me.tblESPCuttingCycleTableAdapter
         .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
         .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
-        .Update(Me.tblESPCuttingCycle)
+        .Adapter.Update(Me.tblESPCuttingCycle.Select("", "", Global.System.Data.DataViewRowState.Added Or Global.System.Data.DataViewRowState.ModifiedCurrent))
         End With
 
         With Me.tblESPUnitTableAdapter
