@@ -12,7 +12,7 @@ Namespace DataSets.CuttingTools
             Try
                 ob = Database.DataBaseUtilities.ExecuteSql(BRIVORIO.KBMDAL.SQLProcedures.espCuttingCycle.GetById, CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteQuery, p)
             Catch ex As Exception
-
+                Throw
             End Try
             If ob Is Nothing Then
                 Return -1
