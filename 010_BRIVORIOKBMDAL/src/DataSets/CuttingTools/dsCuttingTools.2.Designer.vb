@@ -323,7 +323,7 @@ Partial Public Class dsCuttingTools
             ds.WriteXml(FileName, XmlWriteMode.IgnoreSchema)
         Catch ex As Exception
             ds.Dispose()
-            Return
+            Throw
         End Try
         ds.Dispose()
     End Sub
