@@ -238,8 +238,8 @@ Namespace DataSets.CuttingTools
                 .Connection = Me.m_Connection
                 .CommandType = System.Data.CommandType.Text
                 .CommandText = SQLProcedures.CuttingToolGroups.IndexUpdate
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolGroupId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolGroupId", System.Data.DataRowVersion.Original, Nothing))
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolId", System.Data.DataRowVersion.Original, Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolGroupId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolGroupId", System.Data.DataRowVersion.Current, Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolId", System.Data.DataRowVersion.Current, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolGroupIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolGroupId", System.Data.DataRowVersion.Original, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ToolIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ToolId", System.Data.DataRowVersion.Original, Nothing))
                 .UpdatedRowSource = System.Data.UpdateRowSource.None
