@@ -53,7 +53,7 @@ Public Class tblCuttingToolParameterTableAdapter
             .Connection = m_Connection
             .CommandType = CommandType.Text
             .CommandText = SQLProcedures.CuttingToolParameters.Update
-            .Parameters.Add(New SqlParameter("@CLFileCode", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "CLFileCode", DataRowVersion.Current, Nothing))
+            .Parameters.Add(New SqlParameter("@CLFileCode", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "CLFileCode", DataRowVersion.Original, Nothing))
             ' The tool id comes from the row's original version, so a row whose id was edited in
             ' memory still addresses the stored record.
             .Parameters.Add(New SqlParameter("@CuttingToolId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "CuttingToolId", DataRowVersion.Original, Nothing))
@@ -103,10 +103,13 @@ Public Class tblCuttingToolParameterTableAdapter
         ' rows are added alongside existing ones or merged by primary key.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
         ' Returns the number of rows added or refreshed, which is zero when nothing matches.
-        Fill = Me.Adapter.Fill(dataTable)
-        ' Restores the select-all command so the adapter's default select is unchanged for the
-        ' next caller.
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            ' Restores the select-all command so the adapter's default select is unchanged for the
+            ' next caller.
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal CuttingToolId As System.Guid) As Integer
