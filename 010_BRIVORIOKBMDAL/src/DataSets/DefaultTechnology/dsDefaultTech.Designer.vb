@@ -1079,7 +1079,7 @@ Partial Public Class dsDefaultTech
         
         Public Function Find(ByVal DefaultTechId As Guid, ByVal techtype As Integer) As tblDefaultTechStepRow
             For Each row As tblDefaultTechStepRow In Me.Rows
-                If row.ESPCuttingCycleId = techtype Then
+                If row.RowState <> Global.System.Data.DataRowState.Deleted AndAlso row.ESPCuttingCycleId = techtype Then
                     If row.DefaultTechId.Equals(DefaultTechId) Then
                         Return row
                     End If
