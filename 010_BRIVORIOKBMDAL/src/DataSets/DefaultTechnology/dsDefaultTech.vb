@@ -180,9 +180,9 @@ Partial Class dsDefaultTech
             Catch ex As Exception
             End Try
             If Not row Is Nothing Then
-                ' Remove also takes the template's steps and their parameters out of this dataset,
-                ' through the cascading constraints.
-                tblDefaultTech.Rows.Remove(row)
+                ' Delete also marks the template's steps and their parameters as deleted in this
+                ' dataset, through the cascading constraints.
+                row.Delete()
             End If
         Next
     End Sub
@@ -224,16 +224,28 @@ Partial Class dsDefaultTech
                 .Fill(Me.tblDefaultTechStepParameter)
             End With
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
     ''' <summary>
     ''' Templates are written before steps, and steps before parameters, so new child rows reference
-    ''' ids that were already sent.
+    ''' ids that were already sent. Deleted parameters and steps go first, because a template's or
+    ''' step's delete also removes its children in the database.
     ''' </summary>
     Public Sub UpdateAll(ByVal AcceptChangesDuringUpdate As Boolean, ByVal ContinueUpdateOnError As Boolean) Implements IDataSet.UpdateAll
 
         Try
+            With Me.tblDefaultTechStepParameterTableAdapter
+                .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
+                .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
+                .Update(Me.tblDefaultTechStepParameter.Select("", "", DataViewRowState.Deleted))
+            End With
+            With Me.tblDefaultTechStepTableAdapter
+                .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
+                .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
+                .Update(Me.tblDefaultTechStep.Select("", "", DataViewRowState.Deleted))
+            End With
             With Me.tblDefaultTechTableAdapter
                 .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
                 .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
@@ -242,15 +254,16 @@ Partial Class dsDefaultTech
             With Me.tblDefaultTechStepTableAdapter
                 .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
                 .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
-                .Update(Me.tblDefaultTechStep)
+                .Update(Me.tblDefaultTechStep.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent))
             End With
             With Me.tblDefaultTechStepParameterTableAdapter
                 .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
                 .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
-                .Update(Me.tblDefaultTechStepParameter)
+                .Update(Me.tblDefaultTechStepParameter.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent))
             End With
         Catch ex As Exception
             'Cannot update
+            Throw
         End Try
 
     End Sub
