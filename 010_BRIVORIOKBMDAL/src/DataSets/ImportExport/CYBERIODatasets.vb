@@ -31,6 +31,9 @@ Namespace DataSets.ImportExport
                 If Not dsPartsFeaturesProcesses Is Nothing Then
                     dsPartsFeaturesProcesses.Dispose()
                 End If
+                If Not dsSpeedFeeds Is Nothing Then
+                    dsSpeedFeeds.Dispose()
+                End If
             End If
         End If
         Me.disposedValue = True
