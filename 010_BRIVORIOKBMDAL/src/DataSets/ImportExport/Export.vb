@@ -264,10 +264,11 @@ Namespace DataSets.ImportExport
             Try
 
                 ' Serialization runs even when a fill failed. HasError then skips the move below,
-                ' so the destination file is left as it was. A failure in Serialize is only
-                ' recorded here. An error event is raised only when the formatter itself throws.
+                ' so the destination file is left as it was. A failure in Serialize is recorded
+                ' here and reported as a file error.
                 Serialize(mCYBERIODatasets, strTempFileName)
             Catch ex As Exception
+                RaiseEvent OnFileIOError(Me, New FileIOEventArgs(strTempFileName, ex))
                 HasError = True
             End Try
 
@@ -314,6 +315,7 @@ Namespace DataSets.ImportExport
 
             ' Not reached when the early return above runs or when an exception escapes Export.
             RaiseEvent OnComplete(Me, Nothing)
+            Return Not HasError
 
         End Function
 
