@@ -165,6 +165,8 @@ Public Class Import
 
         Dim dsuTable As KBMDAL.DataSets.Security.dsSecurity.tblDatabaseRightsRow
         Dim PreserveData As Boolean
+        Dim FillSuccess As Boolean
+        Dim ImportSuccess As Boolean = True
         MergeSuccess = False
         PreserveData = False
         FileLocationDatasets = New CYBERIODatasets
@@ -175,16 +177,19 @@ Public Class Import
             End If
             If Not ImportedDatasets.dsConstants Is Nothing Then
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
-                PreserveData = False
+                PreserveData = dsConstantsPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsConstants
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsConstants.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsConstants, ImportedDatasets.dsConstants, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsConstants, ImportedDatasets.dsConstants, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -195,6 +200,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -212,14 +218,17 @@ Public Class Import
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
                 PreserveData = dsCuttingToolsPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsCuttingTools
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsCuttingTools.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsCuttingTools, ImportedDatasets.dsCuttingTools, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsCuttingTools, ImportedDatasets.dsCuttingTools, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -230,6 +239,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -248,14 +258,17 @@ Public Class Import
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
                 PreserveData = dsDefaultTechPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsDefaultTech
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsDefaultTech.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsDefaultTech, ImportedDatasets.dsDefaultTech, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsDefaultTech, ImportedDatasets.dsDefaultTech, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -266,6 +279,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -283,14 +297,17 @@ Public Class Import
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
                 PreserveData = dsPartsFeaturesProcessesPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsPartsFeaturesProcesses
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsPartsFeaturesProcesses.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsPartsFeaturesProcesses, ImportedDatasets.dsPartsFeaturesProcesses, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsPartsFeaturesProcesses, ImportedDatasets.dsPartsFeaturesProcesses, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -301,6 +318,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -318,16 +336,19 @@ Public Class Import
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
                 PreserveData = dsSpeedFeedsPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsSpeedFeeds
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsSpeedFeeds.CaseSensitive = True
                     ImportedDatasets.dsSpeedFeeds.CaseSensitive = True
                     FileLocationDatasets.dsSpeedFeeds.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsSpeedFeeds, ImportedDatasets.dsSpeedFeeds, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsSpeedFeeds, ImportedDatasets.dsSpeedFeeds, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -338,6 +359,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -355,14 +377,17 @@ Public Class Import
                 'get all the current data from the FileLocationDatabase and merge the Imported data into it the way we want
                 PreserveData = dsSecurityPreserveDataonMerge
                 DataSetEventArgs.DataSet = FileLocationDatasets.dsSecurity
+                FillSuccess = False
                 Try
                     RaiseEvent OnDataSetFill(Me, DataSetEventArgs)
                     FileLocationDatasets.dsSecurity.FillAll(True)
+                    FillSuccess = True
                 Catch ex As Exception
                     DataSetEventArgs.Exception = ex
                     RaiseEvent OnDataSetFillError(Me, DataSetEventArgs)
                 End Try
-                MergeSuccess = MergeData(FileLocationDatasets.dsSecurity, ImportedDatasets.dsSecurity, PreserveData)
+                MergeSuccess = FillSuccess AndAlso MergeData(FileLocationDatasets.dsSecurity, ImportedDatasets.dsSecurity, PreserveData)
+                If Not MergeSuccess Then ImportSuccess = False
                 'if MergeSuccess then commit changes to that dataset to the database
                 If MergeSuccess Then
                     'update the database
@@ -375,6 +400,7 @@ Public Class Import
                         Catch ex As Exception
                             DataSetEventArgs.Exception = ex
                             RaiseEvent OnDataSetUpdateError(Me, DataSetEventArgs)
+                            ImportSuccess = False
                         End Try
                     End If
                 End If
@@ -388,7 +414,7 @@ Public Class Import
         'dispose of the datasets
         FileLocationDatasets.Dispose()
         ImportedDatasets.Dispose()
-        ImportData = True
+        ImportData = ImportSuccess
     End Function
 
 
