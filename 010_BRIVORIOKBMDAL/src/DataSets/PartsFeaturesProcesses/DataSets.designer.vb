@@ -47,8 +47,8 @@ Namespace DataSets.PartsFeaturesProcesses
                 .CommandText = SQLProcedures.Value.IndexUpdate
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ValueIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "Id", System.Data.DataRowVersion.Original, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureCaseIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "FeatureCaseId", System.Data.DataRowVersion.Original, Nothing))
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ValueId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "Id", System.Data.DataRowVersion.Original, Nothing))
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureCaseId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "FeatureCaseId", System.Data.DataRowVersion.Original, Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ValueId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "Id", System.Data.DataRowVersion.Current, Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureCaseId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "FeatureCaseId", System.Data.DataRowVersion.Current, Nothing))
                 .UpdatedRowSource = System.Data.UpdateRowSource.None
             End With
             
