@@ -374,8 +374,9 @@ Namespace DataSets.PartsFeaturesProcesses
                 .Connection = Me.m_Connection
                 .CommandType = System.Data.CommandType.text
                 .CommandText = SQLProcedures.Key.IndexUpdate
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureTypeIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "Id", System.Data.DataRowVersion.Original,  Nothing))
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@KeyIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "KeyId", System.Data.DataRowVersion.Original,  Nothing))
+                ' Key.IndexUpdate sets the ids from the *Original parameters and finds the row by the others.
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureTypeIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "Id", System.Data.DataRowVersion.Current,  Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@KeyIdOriginal", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "KeyId", System.Data.DataRowVersion.Current,  Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@FeatureTypeId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "Id", System.Data.DataRowVersion.Original,  Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@KeyId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "KeyId", System.Data.DataRowVersion.Original,  Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@Priority", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, false, CType(0, Byte), CType(0, Byte), "Priority", System.Data.DataRowVersion.Current,  Nothing))
