@@ -28,6 +28,18 @@ Friend Class TechnologyType
         Return strSQLCmd.ToString
     End Function
 #End Region
+#Region "Snippet: SQLGetTechnologyTypeById"
+    Friend Shared Function GetById() As String
+        Dim strSQLCmd As New Text.StringBuilder
+
+        strSQLCmd.AppendLine("SELECT fldpkID_tlbTechnologyType AS _Id,")
+        strSQLCmd.AppendLine("fldName_tlbTechnologyType AS _Name")
+        strSQLCmd.AppendLine("FROM tblTechnologyType")
+        strSQLCmd.AppendLine("Where (fldpkID_tlbTechnologyType= @Id)")
+
+        Return strSQLCmd.ToString
+    End Function
+#End Region
 #Region "Snippet: SQLDeleteTechnologyType"
     Friend Shared Function Delete() As String
         Dim strSQLCmd As New Text.StringBuilder

@@ -613,7 +613,7 @@ Public Class tblTechnologyTypeTableAdapter
 
             .Connection = DataConnection.SQLConnection()
             .CommandType = CommandType.Text
-            .CommandText = espUnit.GetById()
+            .CommandText = TechnologyType.GetById()
         End With
 
         If Me.ClearBeforeFill Then
