@@ -448,8 +448,8 @@ Namespace DataSets.PartsFeaturesProcesses
                 ' pair of identifiers is the only data this table holds.
                 .Parameters.Add(New SqlParameter("@ProcessIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessIndexId", DataRowVersion.Original, Nothing))
                 .Parameters.Add(New SqlParameter("@FeatureCaseIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "FeatureCaseId", DataRowVersion.Original, Nothing))
-                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessIndexId", DataRowVersion.Original, Nothing))
-                .Parameters.Add(New SqlParameter("@FeatureCaseId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "FeatureCaseId", DataRowVersion.Original, Nothing))
+                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessIndexId", DataRowVersion.Current, Nothing))
+                .Parameters.Add(New SqlParameter("@FeatureCaseId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "FeatureCaseId", DataRowVersion.Current, Nothing))
                 .UpdatedRowSource = UpdateRowSource.None
             End With
 
@@ -628,8 +628,8 @@ Namespace DataSets.PartsFeaturesProcesses
                 ' being changed.
                 .Parameters.Add(New SqlParameter("@ProcessIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Original, Nothing))
                 .Parameters.Add(New SqlParameter("@MaterialClassIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Original, Nothing))
-                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Original, Nothing))
-                .Parameters.Add(New SqlParameter("@MaterialClassId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Original, Nothing))
+                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Current, Nothing))
+                .Parameters.Add(New SqlParameter("@MaterialClassId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Current, Nothing))
                 .UpdatedRowSource = UpdateRowSource.None
             End With
 
@@ -637,9 +637,9 @@ Namespace DataSets.PartsFeaturesProcesses
             With Adapter.DeleteCommand
                 .Connection = m_Connection
                 .CommandType = CommandType.Text
-                .CommandText = SQLProcedures.Process.MaterialClassIndexUpdate()
-                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessIndexId", DataRowVersion.Original, Nothing))
-                .Parameters.Add(New SqlParameter("@FeatureCaseId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "FeatureCaseId", DataRowVersion.Original, Nothing))
+                .CommandText = SQLProcedures.Process.MaterialClassIndexDelete()
+                .Parameters.Add(New SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Original, Nothing))
+                .Parameters.Add(New SqlParameter("@MaterialClassId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Original, Nothing))
                 .UpdatedRowSource = UpdateRowSource.None
             End With
 
