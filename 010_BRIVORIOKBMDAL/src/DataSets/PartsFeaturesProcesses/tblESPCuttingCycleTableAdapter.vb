@@ -146,11 +146,14 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            ' Returns the number of rows loaded, which is 0 when no cycle has this Id.
-            rowsAffected = Me.Adapter.Fill(dataTable)
-            ' Putting the all-rows query back keeps the adapter's default select the same for
-            ' later plain fills.
-            Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                ' Returns the number of rows loaded, which is 0 when no cycle has this Id.
+                rowsAffected = Me.Adapter.Fill(dataTable)
+            Finally
+                ' Putting the all-rows query back keeps the adapter's default select the same for
+                ' later plain fills.
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return rowsAffected
         End Function
 
@@ -175,8 +178,11 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            rowsAffected = Me.Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                rowsAffected = Me.Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return rowsAffected
         End Function
     End Class
