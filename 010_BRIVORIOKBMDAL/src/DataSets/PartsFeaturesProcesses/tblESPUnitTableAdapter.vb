@@ -132,9 +132,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            rowsAffected = Me.Adapter.Fill(dataTable)
-            ' Putting the all-rows query back keeps later plain fills loading every unit.
-            Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                rowsAffected = Me.Adapter.Fill(dataTable)
+            Finally
+                ' Putting the all-rows query back keeps later plain fills loading every unit.
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return rowsAffected
         End Function
     End Class
