@@ -33,11 +33,17 @@ Partial Public Class dsSecurity
 
     End Sub
     ''' <summary>
-    ''' Parents are written first, so new applications and rights reach the database before the user
-    ''' rows that point at them. With ContinueUpdateOnError, a failing row gets a row error and the
-    ''' rest are still sent.
+    ''' Deleted user rows are sent first, then parents are written, so new applications and rights reach
+    ''' the database before the user rows that point at them. With ContinueUpdateOnError, a failing row
+    ''' gets a row error and the rest are still sent.
     ''' </summary>
     Public Sub UpdateAll(ByVal AcceptChangesDuringUpdate As Boolean, ByVal ContinueUpdateOnError As Boolean) Implements IDataSet.UpdateAll
+
+        With tblUsersDataAdapter
+            .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
+            .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
+            .Update(tblDatabaseUsers.Select("", "", DataViewRowState.Deleted))
+        End With
 
         With tblApplicationsDataAdapter
             .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
@@ -54,7 +60,7 @@ Partial Public Class dsSecurity
         With tblUsersDataAdapter
             .Adapter.ContinueUpdateOnError = ContinueUpdateOnError
             .Adapter.AcceptChangesDuringUpdate = AcceptChangesDuringUpdate
-            .Update(tblDatabaseUsers)
+            .Update(tblDatabaseUsers.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent))
         End With
 
     End Sub
