@@ -148,9 +148,13 @@ Namespace DataSets.Security
 
             End If
 
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            ' Puts the select-all command back so that later fills are not limited to one id.
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                ' Puts the select-all command back so that later fills are not limited to one id.
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             ' A result of 0 means no right with that id was found.
             Return returnValue
