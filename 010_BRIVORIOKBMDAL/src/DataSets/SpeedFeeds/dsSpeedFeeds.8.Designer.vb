@@ -88,8 +88,12 @@ Public Class tblPartMaterialStandardTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
@@ -190,8 +194,12 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
