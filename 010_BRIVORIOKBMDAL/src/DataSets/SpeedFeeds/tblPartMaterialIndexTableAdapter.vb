@@ -110,10 +110,12 @@ Namespace DataSets.SpeedFeeds
             End If
 
             ' fill the table with the selected rows
-            FillByMaterialClass_MaterialCondition = Me.Adapter.Fill(dataTable)
-
-            ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Try
+                FillByMaterialClass_MaterialCondition = Me.Adapter.Fill(dataTable)
+            Finally
+                ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
         End Function
 
@@ -141,10 +143,12 @@ Namespace DataSets.SpeedFeeds
             End If
 
             ' fill the table with the selected rows
-            FillByGroupId = Me.Adapter.Fill(dataTable)
-
-            ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Try
+                FillByGroupId = Me.Adapter.Fill(dataTable)
+            Finally
+                ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
         End Function
 
