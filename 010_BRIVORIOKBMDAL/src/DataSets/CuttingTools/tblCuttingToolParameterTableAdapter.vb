@@ -125,8 +125,11 @@ Public Class tblCuttingToolParameterTableAdapter
             .CommandText = SQLProcedures.CuttingToolParameters.GetByCuttingToolId
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Fill = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal CuttingToolName As String) As Integer
@@ -142,8 +145,11 @@ Public Class tblCuttingToolParameterTableAdapter
             .CommandText = SQLProcedures.CuttingToolParameters.GetCuttingToolNames
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Fill = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
 End Class
