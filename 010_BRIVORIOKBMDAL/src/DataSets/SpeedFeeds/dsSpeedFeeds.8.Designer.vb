@@ -221,8 +221,12 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
@@ -244,8 +248,12 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
@@ -270,8 +278,12 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
