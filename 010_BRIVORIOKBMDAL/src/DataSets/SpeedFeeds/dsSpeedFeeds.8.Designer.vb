@@ -338,6 +338,8 @@ Public Class tblProcessMaterialClassIndexTableAdapter
             .Connection = m_Connection
             .CommandType = CommandType.Text
             .CommandText = SQLProcedures.Process.MaterialClassIndexUpdate()
+            .Parameters.Add(New SqlClient.SqlParameter("@ProcessIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Original, Nothing))
+            .Parameters.Add(New SqlClient.SqlParameter("@MaterialClassIdOriginal", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Original, Nothing))
             .Parameters.Add(New SqlClient.SqlParameter("@ProcessId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ProcessId", DataRowVersion.Current, Nothing))
             .Parameters.Add(New SqlClient.SqlParameter("@MaterialClassId", SqlDbType.UniqueIdentifier, 16, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "MaterialClassId", DataRowVersion.Current, Nothing))
             .UpdatedRowSource = UpdateRowSource.None
