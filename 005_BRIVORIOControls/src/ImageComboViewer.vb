@@ -70,4 +70,10 @@ Public Class ImageComboViewer
         ' EventArgs is Nothing, so handlers must not read e.
         RaiseEvent CancelViewing(Me, Nothing)
     End Sub
+    ''' <summary>
+    ''' The tooltip is released together with the viewer.
+    ''' </summary>
+    Private Sub ImageComboViewer_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        m_TT.Dispose()
+    End Sub
 End Class
