@@ -147,6 +147,27 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
+    Public Sub MultiItemControlTakesItsOwnHighlightsAwayWhenObjectsLeaveOrSelectionEnds()
+        Dim p = Doc.HostPoints.Add(0, 0, 0)
+        Dim q = Doc.HostPoints.Add(1, 0, 0)
+        Dim first As MultiItemDigitizeControl = Place(New MultiItemDigitizeControl With {.EnsureObjectsExclusive = True})
+        Dim second As MultiItemDigitizeControl = Place(New MultiItemDigitizeControl With {.EnsureObjectsExclusive = True, .ClearVisualAttributesOnDocSSChange = True})
+        first.InitializeControl(Doc, PointMask)
+        second.InitializeControl(Doc, PointMask)
+
+        first.BeginSelection()
+        Pick(p)
+        second.BeginSelection()
+        Pick(p)
+        Pick(q)
+
+        ' p left the first list, and with it the first control's highlight.
+        Assert.Single(Doc.HostVisualAttributes.ToArray().Where(Function(a) a.Object Is p))
+        second.EndSelection()
+        Assert.Empty(Doc.HostVisualAttributes.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub MultiItemMenuLetsItsOwnerAddItemsBeforeItOpens()
         Dim c As MultiItemDigitizeControl = Place(New MultiItemDigitizeControl())
         c.InitializeControl(Doc, PointMask)
@@ -223,6 +244,29 @@ Public Class ControlsTests
 
         Assert.Equal(2, combo.SelectedIndex)
         Assert.Equal("Zigzag", combo.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ImageComboSelectsTheClickedTileAmongOtherEntries()
+        Dim combo As ImageComboBox = Place(New ImageComboBox With {.ShowIcons = True})
+        combo.Items.Add("(none)")
+        combo.Items.Add(New ImageComboItem("Climb", 10, New Bitmap(16, 16)))
+        Dim down As Message = Message.Create(combo.Handle, &H201, IntPtr.Zero, IntPtr.Zero)
+        GetType(ImageComboBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(combo, {down})
+        Dim host = CType(GetType(ImageComboBox).GetField("m_PopupControlHost", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(combo), ImageComboToolStripHost)
+        Dim tile = CType(host.Control, ImageComboViewer).FlowLayoutPanel1.Controls.Cast(Of Panel)().Single()
+
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tile, {EventArgs.Empty})
+
+        Assert.Equal(1, combo.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub ToolpathPanelShowsAPositionFarAlongALongToolpath()
+        Using f As New ToolpathAnalysisForm With {.DataSource = New PlaybackState With {.Position = 40, .MaxPosition = 100}}
+            Assert.Equal(100, f.TrackBarPosition.MaxValue)
+            Assert.Equal(40, f.TrackBarPosition.Value)
+        End Using
     End Sub
 
     <Fact>
