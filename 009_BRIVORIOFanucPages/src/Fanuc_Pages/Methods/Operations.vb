@@ -310,12 +310,13 @@ Public Class Operations
                 Case "Standard Cuts"
                     CutsKeyG = ds.Tables(MainTableName)
                     myKeyG = CutsKeyG
+                Case Else
+                    Return Nothing
             End Select
         Catch ex As System.Exception
             Return Nothing
         End Try
-        ' After an unlisted table name, this returns the view from the previous call, if there
-        ' was one.
+        ' A failed load or an unlisted table name returns Nothing above.
         If Not myKeyG Is Nothing Then Return myKeyG.DefaultView Else Return Nothing
 
     End Function
