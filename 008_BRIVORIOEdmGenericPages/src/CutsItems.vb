@@ -382,13 +382,14 @@ Public Class CutsItems
 
     ''' <summary>
     ''' Handling this event stops the grid from showing its own error dialog for input it cannot
-    ''' convert.
+    ''' convert; the error is shown in a message instead.
     ''' </summary>
     Private Sub dataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
 
         Dim thisException As Exception
 
         thisException = e.Exception
+        MessageBox.Show(thisException.Message, mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Exit Sub
 
