@@ -276,12 +276,13 @@ Public Class CutsItems
   End Sub
   ''' <summary>
   ''' Handling this event stops the grid's default error dialog, for example on non-numeric text in
-  ''' a Double cell.
+  ''' a Double cell; the error is shown in a message instead.
   ''' </summary>
   Private Sub dataGridView1_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
 
     Dim f As Exception
     f = e.Exception
+    MessageBox.Show(f.Message, mGlobalRes.SeylSpecRes("SelvotroDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
   End Sub
   Private Sub DBnullTreatment()
 
