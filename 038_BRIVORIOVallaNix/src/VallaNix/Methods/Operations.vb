@@ -278,9 +278,8 @@ Namespace VallaNix.Methods
         End Sub
 
         ''' <summary>
-        ''' Loads a whole table into mainDs and sets the matching Key field. For names outside the
-        ''' Select Case, myKey is left as it was, so the returned view belongs to the last table
-        ''' assigned to it.
+        ''' Loads a whole table into mainDs and sets the matching Key field. A name outside the
+        ''' tables of InitDataset, or a failed load, returns Nothing.
         ''' </summary>
         Public Function LoadAllByName(ByVal MainTableName As String) As DataView
             Try
@@ -318,6 +317,7 @@ Namespace VallaNix.Methods
                         myKey = CutsKey
                 End Select
             Catch
+                Return Nothing
             End Try
 
             Return myKey.DefaultView
@@ -354,8 +354,7 @@ Namespace VallaNix.Methods
 
         ''' <summary>
         ''' Reads only the distinct values of one column into a new DataSet. For table names outside
-        ''' the Select Case, myKeyG is not updated, and Nothing is returned only while it has never
-        ''' been set.
+        ''' the Select Case, or a failed load, Nothing is returned.
         ''' </summary>
         Public Function LoadByName(ByVal MainTableName As String, ByVal DescColomnName As String) As DataView
             Try
@@ -392,8 +391,11 @@ Namespace VallaNix.Methods
                     Case "Standard Cuts"
                         CutsKeyG = ds.Tables(MainTableName)
                         myKeyG = CutsKeyG
+                    Case Else
+                        Return Nothing
                 End Select
             Catch
+                Return Nothing
             End Try
 
             If myKeyG IsNot Nothing Then
@@ -771,6 +773,7 @@ Namespace VallaNix.Methods
                 index += 1
             Next
 
+            setPart = setPart.TrimEnd(" "c, ","c)
             sql = sql & setPart & " WHERE " & where
             Return sql
         End Function
@@ -813,6 +816,7 @@ Namespace VallaNix.Methods
                 ' Select returns an array. AcceptChanges on a deleted row removes it from the
                 ' table without disturbing this loop.
                 For Each row In dtSource.Select("", "", rowState)
+                    rowsAffected = 0
                     Select Case row.RowState
                         Case DataRowState.Added
                             ' An added row without an id value is not inserted and gets a row
