@@ -150,9 +150,9 @@ Namespace RenviTix.Methods
                         myKey = CutsKey
                 End Select
             Catch ex As Exception
+                Return Nothing
             End Try
-            ' If loading fails or the name matches no Case, myKey is left unchanged and the view
-            ' of the last table loaded is returned.
+            ' A failed load, or a name not added by InitDataset, returns Nothing above.
             Return myKey.DefaultView
         End Function
         Public Shared Function LoadAllByNameEdit(ByVal MainTableName As String) As DataView
@@ -219,12 +219,13 @@ Namespace RenviTix.Methods
                     Case "Cuts"
                         CutsKeyG = TmpDS.Tables(MainTableName)
                         myKeyG = CutsKeyG
+                    Case Else
+                        Return Nothing
                 End Select
             Catch ex As Exception
-
+                Return Nothing
             End Try
-            ' myKeyG is never cleared, so a failed load or an unmatched name returns the previous
-            ' distinct list. It is Nothing only before any load has succeeded.
+            ' A failed load or an unmatched name returns Nothing above.
             If Not myKeyG Is Nothing Then
                 Return myKeyG.DefaultView
             Else
@@ -517,6 +518,7 @@ Namespace RenviTix.Methods
                 End If
                 intCols = intCols + 1
             Next
+            StrUpdateClause = StrUpdateClause.TrimEnd(" "c, ","c)
             StrUpdateCommand &= StrUpdateClause & " WHERE " & StrWhereClause
             Return StrUpdateCommand
         End Function
@@ -568,6 +570,7 @@ Namespace RenviTix.Methods
                 ' Select returns an array, not a live view, so AcceptChanges removing a deleted
                 ' row does not disturb this loop.
                 For Each dr In dtSource.Select("", "", drv)
+                    intRowsAffected = 0
 
                     'Get the row state to determine type of update operation needed
                     Select Case dr.RowState
