@@ -139,5 +139,6 @@ Public Class RenneNexTests
         End Using
         Assert.True(stillOpen)
         Assert.Equal(0, manager.GetValueLength())
+        Assert.Equal(0.0, manager.GetValues(0))
     End Sub
 End Class
