@@ -105,6 +105,22 @@ Public Class EdmGenericPagesTests
     End Sub
 
     <Fact>
+    Public Sub ABlankAddedCutDoesNotCancelTheEdits()
+        Dim table As DataTable = New CutsItems().TableCreator()
+        table.Rows.Add("C1", "TL1", "0", 110, 4.0, DBNull.Value, 0, 0, 1)
+        table.AcceptChanges()
+        Dim form As New CutsItems(table.DefaultView, "TL1")
+        Using d As New Dialogs(DialogResult.OK, Steps(Sub(f)
+                                                           table.Rows(0)("Feedrate") = 4.5
+                                                           table.Rows.Add()
+                                                           form.ButtonOk.PerformClick()
+                                                       End Sub))
+            Assert.Equal(DialogResult.OK, form.ShowDialog())
+        End Using
+        Assert.Equal(4.5, form.CurrentDt.Select("CutID = 'C1'")(0)("Feedrate"))
+    End Sub
+
+    <Fact>
     Public Sub OperationsOpensTheUserCopyAndLoadsTheGenericTables()
         Dim op As New Operations(EdmGenericEnums.Unit.Metric, EdmGenericEnums.DatabaseType.UserDefinedDatabase)
         Assert.True(File.Exists(UserDb))
