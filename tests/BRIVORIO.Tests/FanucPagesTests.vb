@@ -84,6 +84,7 @@ Public Class FanucPagesTests
                                                            enough.ButtonOk.PerformClick()
                                                        End Sub))
             Assert.Equal(DialogResult.OK, enough.ShowDialog())
+            Assert.Empty(d.Shown)
         End Using
         Assert.Equal({"0:201:CC9", "1:251:CC9"}, enough.CurrentDt.Rows.Cast(Of DataRow).Select(Function(r) r("CutNumber").ToString() & ":" & r("EPAC").ToString() & ":" & r("CuttingConditionsID").ToString()))
         Assert.Equal({"Rough", "Skim 1"}, enough.CurrentDt.Rows.Cast(Of DataRow).Select(Function(r) CStr(enough.TolHt(r("CutID")))))
