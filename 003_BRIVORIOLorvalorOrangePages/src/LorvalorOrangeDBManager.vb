@@ -36,10 +36,10 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
 
     End Function
     ''' <summary>
-    ''' i indexes the flattened OutputItem array. 0.0 comes back only when nothing has been loaded.
+    ''' i indexes the flattened OutputItem array. 0.0 comes back when no values have been provided.
     ''' </summary>
     Public Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements ILorvalorOrangeDB.GetValues
-        If OutR IsNot Nothing Then
+        If OutR IsNot Nothing AndAlso OutR.OutputItem IsNot Nothing Then
             Return OutR.OutputItem(i)
         Else
             Return 0.0
