@@ -5,8 +5,8 @@ Imports System.Windows.Forms
 Namespace Collections.PartsFeaturesProcesses
     ''' <summary>
     ''' Exports the parts/features/processes dataset to XML and imports such files back into the
-    ''' database. Each public method stores its arguments in the m_ThreadParm fields. It then runs
-    ''' the worker on the calling thread, or on a new thread when Asynchronous is set.
+    ''' database. Each public method runs the worker on the calling thread, or on a new thread when
+    ''' Asynchronous is set; the worker's thread stores the arguments in the m_ThreadParm fields.
     ''' </summary>
     Public Class ImportExport
         Public Event BeforeExportXML(ByVal Sender As Object, ByVal e As EventArgs)
@@ -16,11 +16,12 @@ Namespace Collections.PartsFeaturesProcesses
 
         ''' <summary>
         ''' A ThreadStart delegate takes no arguments, so the workers read their input from these
-        ''' fields. Every public call overwrites them before its worker starts.
+        ''' fields. They are set and read under the lock, so one run at a time uses them.
         ''' </summary>
         Private m_ThreadParm_Filename As String
         Private m_ThreadParm_PreserveChanges As Boolean
         Private m_ThreadParm_PartTypeId As Guid
+        Private ReadOnly m_ThreadParm_Lock As New Object
         ''' <summary>
         ''' False by default, so work runs on the caller's thread. When True, the Before/After
         ''' events are raised on the new thread, not on the caller's.
@@ -130,28 +131,41 @@ Namespace Collections.PartsFeaturesProcesses
 
         ' -- Alle Daten exportieren
         Public Sub ExportToXML(ByVal Filename As String)
-            m_ThreadParm_Filename = Filename
-
             If Asynchronous Then
                 ' The thread is started and not joined, so this returns before the file is
                 ' written. AfterExportXML signals the end.
-                Dim ExportThread As Threading.Thread = New Threading.Thread(AddressOf Internal_ExportAllToXML)
+                Dim ExportThread As Threading.Thread = New Threading.Thread(Sub()
+                                                                                SyncLock m_ThreadParm_Lock
+                                                                                    m_ThreadParm_Filename = Filename
+                                                                                    Internal_ExportAllToXML()
+                                                                                End SyncLock
+                                                                            End Sub)
                 ExportThread.Start()
             Else
-                Internal_ExportAllToXML()
+                SyncLock m_ThreadParm_Lock
+                    m_ThreadParm_Filename = Filename
+                    Internal_ExportAllToXML()
+                End SyncLock
             End If
         End Sub
 
         ' -- nur Daten eines bestimmten Teileobjekts (typ) exportieren
         Public Sub ExportToXML(ByVal oPartTypeId As Guid, ByVal Filename As String)
-            m_ThreadParm_PartTypeId = oPartTypeId
-            m_ThreadParm_Filename = Filename
-
             If Asynchronous Then
-                Dim ExportThread As Threading.Thread = New Threading.Thread(AddressOf Internal_ExportToXMLPartType)
+                Dim ExportThread As Threading.Thread = New Threading.Thread(Sub()
+                                                                                SyncLock m_ThreadParm_Lock
+                                                                                    m_ThreadParm_PartTypeId = oPartTypeId
+                                                                                    m_ThreadParm_Filename = Filename
+                                                                                    Internal_ExportToXMLPartType()
+                                                                                End SyncLock
+                                                                            End Sub)
                 ExportThread.Start()
             Else
-                Internal_ExportToXMLPartType()
+                SyncLock m_ThreadParm_Lock
+                    m_ThreadParm_PartTypeId = oPartTypeId
+                    m_ThreadParm_Filename = Filename
+                    Internal_ExportToXMLPartType()
+                End SyncLock
             End If
         End Sub
 
@@ -223,14 +237,21 @@ Namespace Collections.PartsFeaturesProcesses
         ''' same rows.
         ''' </summary>
         Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
-            m_ThreadParm_PreserveChanges = PreserveChanges
-            m_ThreadParm_Filename = FileName
-
             If Asynchronous Then
-                Dim ImportThread As Threading.Thread = New Threading.Thread(AddressOf Internal_ImportXML)
+                Dim ImportThread As Threading.Thread = New Threading.Thread(Sub()
+                                                                                SyncLock m_ThreadParm_Lock
+                                                                                    m_ThreadParm_PreserveChanges = PreserveChanges
+                                                                                    m_ThreadParm_Filename = FileName
+                                                                                    Internal_ImportXML()
+                                                                                End SyncLock
+                                                                            End Sub)
                 ImportThread.Start()
             Else
-                Internal_ImportXML()
+                SyncLock m_ThreadParm_Lock
+                    m_ThreadParm_PreserveChanges = PreserveChanges
+                    m_ThreadParm_Filename = FileName
+                    Internal_ImportXML()
+                End SyncLock
             End If
         End Sub
 
