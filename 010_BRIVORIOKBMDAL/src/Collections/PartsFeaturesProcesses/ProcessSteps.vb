@@ -35,6 +35,7 @@ Namespace Collections.PartsFeaturesProcesses
     Public Sub FillByProcessId(ByVal ProcessId As Guid)
       '-----------------------------------------------------------------------------------------
 
+      WaitForFill()
       Clear()
 
       Dim Params(0) As SqlClient.SqlParameter
@@ -52,6 +53,7 @@ Namespace Collections.PartsFeaturesProcesses
     Public Overloads Sub Fill(ByVal Id As Guid)
       '-----------------------------------------------------------------------------------------
 
+      WaitForFill()
       Clear()
 
       Dim Params(0) As SqlClient.SqlParameter
@@ -68,6 +70,7 @@ Namespace Collections.PartsFeaturesProcesses
     Public Overrides Sub Fill()
       '-----------------------------------------------------------------------------------------
 
+      WaitForFill()
       Clear()
 
       Dim Table As Object = Database.DataBaseUtilities.ExecuteSql(BRIVORIO.KBMDAL.SQLProcedures.ProcessStep.GetAll, CommandType.Text, Database.DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
@@ -438,11 +441,21 @@ Namespace Collections.PartsFeaturesProcesses
       ' right after a Fill call.
       If Asynchronous Then
         Dim Thread As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+        m_FillThread = Thread
         Thread.Start()
       Else
         Internal_FillFromTable()
       End If
 
+    End Sub
+
+    Private m_FillThread As System.Threading.Thread
+
+    ' A fill first waits for the thread of the previous one, so the list and the table field are
+    ' not changed while that thread loads.
+    Private Sub WaitForFill()
+      Dim Previous As System.Threading.Thread = m_FillThread
+      If Previous IsNot Nothing AndAlso Previous IsNot System.Threading.Thread.CurrentThread Then Previous.Join()
     End Sub
 
 #End Region
