@@ -46,6 +46,7 @@ Namespace Collections.PartsFeaturesProcesses
         ''' query, so a failing query leaves it empty.
         ''' </summary>
         Public Overloads Sub FillById(ByVal KeyId As System.Guid, ByVal ValueId As System.Guid, ByVal VariableName As String)
+            Me.WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -67,6 +68,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overrides Sub Fill()
+            Me.WaitForFill()
             Me.Clear()
 
             ' No parameters are passed, so every variable row is loaded.
@@ -79,6 +81,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overloads Sub FillByKeyId(ByVal KeyId As System.Guid)
+            Me.WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -99,6 +102,7 @@ Namespace Collections.PartsFeaturesProcesses
         ''' Narrower than FillByKeyId or FillByValueId alone: a row must match both ids.
         ''' </summary>
         Public Sub FillByKeyId_ValueId(ByVal KeyId As System.Guid, ByVal ValueId As System.Guid)
+            Me.WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -117,6 +121,7 @@ Namespace Collections.PartsFeaturesProcesses
         End Sub
 
         Public Overloads Sub FillByValueId(ByVal ValueId As System.Guid)
+            Me.WaitForFill()
             Me.Clear()
 
             Dim tmpTable As Object
@@ -259,9 +264,21 @@ Namespace Collections.PartsFeaturesProcesses
             RaiseEvent_OnFillComplete()
         End Sub
 
+        Private m_FillThread As Thread
+
         ''' <summary>
-        ''' Each call overwrites the shared table field. With Asynchronous set, the thread is
-        ''' started and not waited on.
+        ''' Blocks until the worker of an earlier asynchronous fill has finished.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim tmpThread As Thread = m_FillThread
+            If tmpThread IsNot Nothing AndAlso tmpThread IsNot Thread.CurrentThread Then
+                tmpThread.Join()
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' The Fill methods call WaitForFill first, so no earlier worker still reads the table field
+        ''' this sets. With Asynchronous set, the thread is started and not waited on.
         ''' </summary>
         Private Sub FillFromTable(ByVal Table As Object)
             '## Set the Thread's UseParam.
@@ -271,6 +288,7 @@ Namespace Collections.PartsFeaturesProcesses
             If Asynchronous Then
                 '## Create a new Thread using the internal worker Function.
                 Dim tmpThread As New Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = tmpThread
                 tmpThread.Start()
             Else
                 '## Synchronous Processing.
