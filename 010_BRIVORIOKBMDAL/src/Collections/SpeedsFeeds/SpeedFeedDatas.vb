@@ -47,6 +47,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = MaterialGroupId
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -68,6 +69,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -90,6 +92,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = MaterialGroupId
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -117,6 +120,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = ConditionId
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -141,6 +145,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = ConditionId
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -163,6 +168,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -185,6 +191,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -205,6 +212,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -225,6 +233,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -245,6 +254,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -263,6 +273,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -281,6 +292,7 @@ Namespace Collections.SpeedsFeeds
             Me.m_MaterialConditionId = New Guid()
             Me.m_MaterialGroupId = New Guid()
 
+            Me.WaitForFill()
             Me.Clear()
 
             Dim dummy As Object
@@ -516,11 +528,21 @@ Namespace Collections.SpeedsFeeds
                 ' m_ThreadParamTable. In asynchronous mode this returns before any row is loaded,
                 ' and callers must wait for OnFillComplete before reading the collection.
                 Dim thread As New Threading.Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = thread
                 thread.Start()
                 Exit Sub
             Else
                 Me.Internal_FillFromTable()
             End If
+        End Sub
+        Private m_FillThread As Threading.Thread
+        ''' <summary>
+        ''' A fill first waits for the thread of the previous one, so the list and the table field
+        ''' are not changed while that thread loads.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim thread As Threading.Thread = m_FillThread
+            If thread IsNot Nothing AndAlso thread IsNot Threading.Thread.CurrentThread Then thread.Join()
         End Sub
         ''' <summary>
         ''' Returns the closest match for the current input
