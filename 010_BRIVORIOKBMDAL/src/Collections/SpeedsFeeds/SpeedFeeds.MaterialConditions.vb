@@ -30,6 +30,7 @@ Namespace Collections.SpeedsFeeds
             ' The class id is stored before the query runs. DatabaseAddItem and DatabaseDeleteItem
             ' read it later to find or create the group link for this class.
             m_MaterialClassId = MaterialClassId
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -48,6 +49,7 @@ Namespace Collections.SpeedsFeeds
 
         Public Sub FillByClass_Standard(ByVal MaterialClassId As Guid, ByVal StandardId As Guid)
             m_MaterialClassId = MaterialClassId
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -64,6 +66,7 @@ Namespace Collections.SpeedsFeeds
 
         Public Sub FillByClass(ByVal MaterialClassId As Guid)
             m_MaterialClassId = MaterialClassId
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -81,6 +84,7 @@ Namespace Collections.SpeedsFeeds
             ' Filling without a class resets the id to Guid.Empty. Adds saved after this fill then
             ' write only the condition row and create no group link.
             m_MaterialClassId = Nothing
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -96,6 +100,7 @@ Namespace Collections.SpeedsFeeds
 
         Public Overloads Sub Fill(ByVal PartMaterialConditionId As Guid)
             m_MaterialClassId = Nothing
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -111,6 +116,7 @@ Namespace Collections.SpeedsFeeds
 
         Public Overrides Sub Fill()
             m_MaterialClassId = Nothing
+            Me.WaitForFill()
             Me.Clear()
 
             Dim l_Table As Object
@@ -287,11 +293,22 @@ Namespace Collections.SpeedsFeeds
 
             If Me.Asynchronous = True Then
                 Dim thDemo As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = thDemo
                 thDemo.Start()
             Else
                 Internal_FillFromTable()
             End If
 
+        End Sub
+
+        Private m_FillThread As System.Threading.Thread
+
+        ''' <summary>
+        ''' Waits for a running asynchronous fill before the list is cleared again.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim l_Thread As System.Threading.Thread = m_FillThread
+            If l_Thread IsNot Nothing AndAlso l_Thread IsNot System.Threading.Thread.CurrentThread Then l_Thread.Join()
         End Sub
 
 #End Region
