@@ -44,6 +44,7 @@ Public Class Standards
         Return (True)
     End Function
     Public Overloads Sub Fill(ByVal StandardId As Guid)
+        WaitForFill()
         Clear()
         ' Without the CutData licence, asking for the CutDataId standard leaves the collection
         ' empty, because Clear has already run.
@@ -56,6 +57,7 @@ Public Class Standards
         FillFromTable(ds)
     End Sub
     Public Overrides Sub Fill()
+        WaitForFill()
         Clear()
         ' Any exception from the licence check or the full query is swallowed, and the code falls
         ' through to the list without cut data. A failed licensed load still gives the reduced
@@ -76,6 +78,7 @@ Public Class Standards
     ''' Only the caller's flag decides here whether cut data is loaded; the licence is not checked.
     ''' </summary>
     Public Overloads Sub Fill(ByVal CutdataEnabled As Boolean)
+        WaitForFill()
         Clear()
         Try
             If CutdataEnabled Then
@@ -159,10 +162,20 @@ Public Class Standards
         ' OnFillComplete.
         If Asynchronous Then
             Dim cd As New Threading.Thread(AddressOf Internal_FillFromTable)
+            m_FillThread = cd
             cd.Start()
         Else
             Internal_FillFromTable()
         End If
+    End Sub
+    Private m_FillThread As Thread
+    ''' <summary>
+    ''' A fill first waits for the thread of the previous one, so the list and the table field are
+    ''' not changed while that thread loads.
+    ''' </summary>
+    Private Sub WaitForFill()
+        Dim cd As Thread = m_FillThread
+        If cd IsNot Nothing AndAlso cd IsNot Thread.CurrentThread Then cd.Join()
     End Sub
 #End Region
 #Region " Collection Interface"
