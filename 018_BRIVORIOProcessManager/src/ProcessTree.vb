@@ -1149,7 +1149,7 @@ Friend Class ProcessTree
                         ' CRLF, B becomes the expression "A" & vbCrLf & "B".
                         Case 7
                             'multi-line
-                            P.Expression = """" & Replace(P.Value, vbCrLf, """ & vbCrLf & """) & """"
+                            P.Expression = """" & Replace(Replace(P.Value, """", """"""), vbCrLf, """ & vbCrLf & """) & """"
                             TechProcessor.SetColors(P)
                         Case Else
                             Try
