@@ -951,7 +951,7 @@ Public Class VisionPresenter
             If UpperTaperSettings.IsEnabled Then
                 _model.LowerQualityTargets = New BindingList(Of QualityTargetData)((From q In _model.UpperQualityTargets Where q.WorkpieceName.Equals(data.Workpiece) AndAlso q.WireMaterial.Equals(data.WireMaterial)).ToList)
             ElseIf CylindricalSettings.IsEnabled Then
-                _model.LowerQualityTargets = New BindingList(Of QualityTargetData)((From q In _model.UpperQualityTargets Where q.WorkpieceName.Equals(data.Workpiece) AndAlso q.WireMaterial.Equals(data.WireMaterial)).ToList)
+                _model.LowerQualityTargets = New BindingList(Of QualityTargetData)((From q In _model.CylindricalQualityTargets Where q.WorkpieceName.Equals(data.Workpiece) AndAlso q.WireMaterial.Equals(data.WireMaterial)).ToList)
             Else
                 _model.LowerQualityTargets = _model.QualityTargets
             End If
