@@ -1344,15 +1344,18 @@ Partial Public Class Vision5Presenter
             ' saved-target branch. This lets MachineChanged and the view setter below rebuild rows
             ' without re-entering this handler.
             _loadindQualityTarget = True
-            ' MachineChanged is replayed only online and only when this row drove a refilter.
-            If result AndAlso _online Then
-                MachineChanged()
-            End If
-            ' The cascade is triggered from the view while _loadindQualityTarget is still True, so
-            ' nested handlers take the saved-target paths.
-            View.SetCurrentQualityTarget(rowIndex, GetSettingInfoByIndex(rowIndex).QualityTarget, Nothing)
+            Try
+                ' MachineChanged is replayed only online and only when this row drove a refilter.
+                If result AndAlso _online Then
+                    MachineChanged()
+                End If
+                ' The cascade is triggered from the view while _loadindQualityTarget is still True, so
+                ' nested handlers take the saved-target paths.
+                View.SetCurrentQualityTarget(rowIndex, GetSettingInfoByIndex(rowIndex).QualityTarget, Nothing)
 
-            _loadindQualityTarget = False
+            Finally
+                _loadindQualityTarget = False
+            End Try
         End If
 
 
