@@ -462,6 +462,58 @@ Public Class TalriNixTests
         Assert.Equal({"2.0"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
     End Sub
 
+#Region "Saved quality targets and settings passed in (issue 45)"
+    <Fact>
+    Public Sub DeletingAQualityTargetKeepsTheCustomCutsOfTheOthers()
+        Dim file As String = Path.Combine(Users, "UQualityTargetData.xml")
+        Dim entry As Func(Of String, String, String) = Function(name, cuts) "<QualityTargetNameData name=""" & name & """ CutSettingsId="""" Source=""0"" QtId=""" & name & "-id"" Mode=""RequestMode"">" &
+            "<Control>VISION-5</Control><MachineName>VERTEX 2/3;16384</MachineName><WorkpieceName>Cold Die Steel</WorkpieceName>" &
+            "<WireMaterial>Br-H;</WireMaterial><WireDiameter>0.25;0</WireDiameter><WireName2 /><PieceHeight>50</PieceHeight><Tolerance>0.5</Tolerance>" &
+            "<TechnologyPriority>STANDARD</TechnologyPriority><TaperAngle>0</TaperAngle><Variocut>Variocut1</Variocut><SandBlast>No</SandBlast>" &
+            "<NozzleType>Touching at 4mm</NozzleType><FormTolerance>5</FormTolerance><Strategy>1</Strategy><SandBlastOutput>0</SandBlastOutput>" &
+            "<OptionOutput>1</OptionOutput>" & cuts & "</QualityTargetNameData>"
+        IO.File.WriteAllText(file, "<QualityTargets><OldVision /><NewVision>" & entry("a plain", "") &
+            entry("b custom", "<Cuts count=""2""><Cut Spool=""1"" Speed=""3.5"" Offset=""0.21"">0.21</Cut><Cut Spool=""2"" Speed=""7.1"" Offset=""0.15"">0.15</Cut></Cuts>") &
+            "</NewVision></QualityTargets>")
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbMachines.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using New Dialogs(DialogResult.OK, Sub(window)
+                                                        Dim editor = DirectCast(window, EditQualityTarget)
+                                                        editor.lbQtdItems.SelectedIndex = 0
+                                                        editor.btnDelete.PerformClick()
+                                                        editor.btnOk.PerformClick()
+                                                    End Sub)
+                    main.btnEditQuality.PerformClick()
+                End Using
+            End Sub)
+        Dim kept = VisionDataManager.LoadQualityTargetData(False)
+        Assert.Equal({"b custom"}, kept.Select(Function(q) q.Name))
+        Assert.True(kept(0).isCustomCut)
+        Assert.Equal({"1|3.5|0.21", "2|7.1|0.15"}, kept(0).Cuts.Select(Function(c) c.Spool & "|" & c.Speed & "|" & c.Offset))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsPassedInWithFewerCutsThanTheSettingGetTheMismatchWarning()
+        Dim warning As String = Nothing
+        TalriNixSetup.OnUiThread(
+            Sub()
+                Dim manager As IDalvoViaDB = CType(TalriNixSetup.CreateByProgId("TalriNix.DalvoViaDBManager"), IDalvoViaDB)
+                ' The R module setting has four cuts; the settings passed in hold the speeds of three.
+                Dim cylindrical As DBParams = TalriNixSetup.Vision5Settings("0.25;0")
+                cylindrical.Feedrates = New Double() {3.667, 7.753, 6.208}
+                Using New Dialogs(DialogResult.OK, Sub(window) TalriNixSetup.Confirm(DirectCast(window, TalvevioExpertMain), warning))
+                    manager.LoadExpertTracking(DalvoViaEnums.ExpertSystemLoadType.Pocket, DalvoViaEnums.ExpertSystemCutType.Cylindrical, DalvoViaEnums.Unit.Metric,
+                                               DalvoViaEnums.DatabaseType.DalvoViaDefaultDatabase, TalriNixSetup.Vision5Settings("0.25;0"), cylindrical, New DBParams())
+                End Using
+            End Sub)
+        Assert.Equal("The cut data differ from the data passed in.", warning)
+    End Sub
+#End Region
+
 #Region "Help"
     <Fact>
     Public Sub HelpOpensTheDalvoViaTopicOfTheHostsHelpFileInTheHelpViewer()
