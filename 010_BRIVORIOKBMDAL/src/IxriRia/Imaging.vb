@@ -49,8 +49,11 @@ Namespace IxriRia
             Try
                 Dim mungo As IntPtr = New IntPtr(Ipic.Handle)
                 Dim bm As Bitmap = Bitmap.FromHbitmap(mungo)
-                bm.Save(Filename)
-                bm.Dispose()
+                Try
+                    bm.Save(Filename, ImageFormat.Bmp)
+                Finally
+                    bm.Dispose()
+                End Try
             Catch ex As Exception
                 Throw ex
             End Try
