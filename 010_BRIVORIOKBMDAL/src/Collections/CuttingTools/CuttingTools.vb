@@ -68,6 +68,7 @@ Namespace Collections.CuttingTools
         End Function
 
         Public Overloads Sub Fill(ByVal ToolId As String)
+            WaitForFill()
             RaiseEvent_OnBeginFill()
             Clear()
             ' An empty group id means tools added by a later save are not linked to any group.
@@ -96,6 +97,7 @@ Namespace Collections.CuttingTools
             Dim params(0) As SqlParameter
             Dim mreader As Object
 
+            WaitForFill()
             RaiseEvent_OnBeginFill()
             Clear()
 
@@ -119,6 +121,7 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Overrides Sub Fill()
+            WaitForFill()
             RaiseEvent_OnBeginFill()
             Clear()
             m_GroupID = System.Guid.Empty
@@ -134,6 +137,7 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Overloads Sub Fill(ByVal Id As System.Guid)
+            WaitForFill()
             RaiseEvent_OnBeginFill()
             Clear()
             m_GroupID = Guid.Empty
@@ -611,6 +615,7 @@ Namespace Collections.CuttingTools
         End Function
 
         Public Sub FillOrphansonly()
+            WaitForFill()
             m_GroupID = System.Guid.Empty
             Clear()
             ' Orphans are tools that belong to no group, such as those left behind when a tool is
@@ -991,10 +996,22 @@ Namespace Collections.CuttingTools
             Me.m_ThreadParamTable = Table
             If Me.Asynchronous Then
                 Dim Thread As New Threading.Thread(New System.Threading.ThreadStart(AddressOf Internal_FillFromTable))
+                m_FillThread = Thread
                 Thread.Start()
             Else
                 Internal_FillFromTable()
             End If
+        End Sub
+
+        Private m_FillThread As Threading.Thread
+
+        ''' <summary>
+        ''' A new fill waits for the thread of the previous one before it clears the list or sets the
+        ''' table field.
+        ''' </summary>
+        Private Sub WaitForFill()
+            Dim Previous As Threading.Thread = m_FillThread
+            If Previous IsNot Nothing AndAlso Previous IsNot Threading.Thread.CurrentThread Then Previous.Join()
         End Sub
 
 
