@@ -462,7 +462,7 @@ Public Class TalriNixTests
         Assert.Equal({"2.0"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
     End Sub
 
-#Region "Saved quality targets and settings passed in (issue 45)"
+#Region "Saved quality targets and settings passed in"
     <Fact>
     Public Sub DeletingAQualityTargetKeepsTheCustomCutsOfTheOthers()
         Dim file As String = Path.Combine(Users, "UQualityTargetData.xml")
@@ -513,6 +513,60 @@ Public Class TalriNixTests
         Assert.Equal("The cut data differ from the data passed in.", warning)
     End Sub
 #End Region
+
+    <Fact>
+    Public Sub MachineImportRefusedOnceWritesTheWholeMachineWhenRepeated()
+        Dim database As String = Path.Combine(Users, "UDalvoVia-EDM.mdb")
+        Dim existing As String = Path.Combine(Users, "cut1000.dat")
+        File.WriteAllLines(existing, {"MACH=512,2.1",
+            "MAT=1,HEI=10,MAF=20,DIF=0.2,RUG_RA=1.5,TF=5,PRIOR=2001,CONIC=0,VARIO=1,PALL=0,HEAD=1008,NBS=1,RUG_RA=1.5,TF=5,TKM=12,SPD=3.5,PALL=0,OPTION=1,TINFO=0,NS=1;TOOL=W1;SPD_ALL=3.5;OFS=2000"})
+        TalriNixSetup.WithMain(
+            Sub(main)
+                main.cbDatabases.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                main.cbControl.SelectedIndex = 1
+                TalriNixSetup.Pump(800)
+                Using New Dialogs(DialogResult.No, Sub(window)
+                                                        Dim import = DirectCast(window, ImportData)
+                                                        import.txtMachineFile.Text = existing
+                                                        ' No to overwriting, then the same import again with Yes.
+                                                        import.btnImport.PerformClick()
+                                                        Assert.True(SetupFixture.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.No) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                        TalriNixSetup.Pump(300)
+                                                        import.btnImport.PerformClick()
+                                                        Assert.True(SetupFixture.WaitFor(Function() TalriNixSetup.AnswerOtherThreads(DialogResult.Yes) AndAlso Not import.BackgroundWorkerImportData.IsBusy))
+                                                        TalriNixSetup.Pump(300)
+                                                        import.btnCancel.PerformClick()
+                                                    End Sub)
+                    main.btnAddMachines.PerformClick()
+                End Using
+            End Sub)
+        Assert.Equal({"2.1"}, TalriNixSetup.Rows(database, "SELECT Version FROM Machines WHERE Description = 'CUT 1000'"))
+        Assert.Equal({"Cold Die Steel"}, TalriNixSetup.Rows(database, "SELECT Description FROM Workpiece WHERE MachineId IN (SELECT Id FROM Machines WHERE Description = 'CUT 1000')"))
+        Assert.Equal({"3.5"}, TalriNixSetup.Rows(database, "SELECT StepSpeed FROM Cuts WHERE SpoolNumber = 'W1' AND StepSpeed = 3.5"))
+    End Sub
+
+    <Fact>
+    Public Sub HostThatPassesNoSettingsGetsTheChosenOnesAndOneWithoutTheFirstIsRefused()
+        TalriNixSetup.OnUiThread(
+            Sub()
+                Dim manager As IDalvoViaDB = CType(TalriNixSetup.CreateByProgId("TalriNix.DalvoViaDBManager"), IDalvoViaDB)
+                ' This call takes unit and database from the first settings, so it cannot start without them.
+                Assert.False(manager.LoadExpertTracking(Nothing, New DBParams(), New DBParams()))
+                Using New Dialogs(DialogResult.OK, Sub(window)
+                                                        Dim main = DirectCast(window, TalvevioExpertMain)
+                                                        TalriNixSetup.WaitLoaded(main)
+                                                        main.cbControl.SelectedIndex = 1
+                                                        TalriNixSetup.Pump(1500)
+                                                        main.btnOK.PerformClick()
+                                                        main.FileSystemWatcherAV.Dispose()
+                                                    End Sub)
+                    Assert.True(manager.LoadExpertTracking(DalvoViaEnums.ExpertSystemLoadType.Pocket, DalvoViaEnums.ExpertSystemCutType.Cylindrical, DalvoViaEnums.Unit.Metric))
+                End Using
+                Assert.Equal("CUT 1000;512", manager.GetParams(1).GetParamsHashTable()(1))
+                Assert.Equal(3, manager.GetValueLength(1))
+            End Sub)
+    End Sub
 
 #Region "Help"
     <Fact>
