@@ -34,6 +34,10 @@ Namespace Collections
         Protected m_type As Type
         Private m_Asynchronous As Boolean = False
         Private m_InUpdate As Boolean
+        ''' <summary>
+        ''' The thread of the last asynchronous fill; a collection that starts one sets it.
+        ''' </summary>
+        Protected m_FillThread As System.Threading.Thread
 
 #End Region
 
@@ -42,6 +46,15 @@ Namespace Collections
         Public Sub New(ByVal ObjectType As Type)
             MyBase.New()
             Me.m_type = ObjectType
+        End Sub
+
+        ''' <summary>
+        ''' A fill first waits for the thread of the previous one, so the list and the table field
+        ''' are not changed while that thread loads.
+        ''' </summary>
+        Protected Sub WaitForFill()
+            Dim Previous As System.Threading.Thread = m_FillThread
+            If Previous IsNot Nothing AndAlso Previous IsNot System.Threading.Thread.CurrentThread Then Previous.Join()
         End Sub
 
         Public ReadOnly Property InUpdate() As Boolean

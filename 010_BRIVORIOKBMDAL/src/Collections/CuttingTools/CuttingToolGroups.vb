@@ -181,17 +181,6 @@ Namespace Collections.CuttingTools
             End If
         End Sub
 
-        Private m_FillThread As Thread
-
-        ''' <summary>
-        ''' A new fill waits for the thread of the previous one before it clears the list or sets the
-        ''' table field.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim Previous As Thread = m_FillThread
-            If Previous IsNot Nothing AndAlso Previous IsNot Thread.CurrentThread Then Previous.Join()
-        End Sub
-
 #End Region
 
 #Region " copy paste "

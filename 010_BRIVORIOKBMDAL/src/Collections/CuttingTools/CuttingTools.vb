@@ -1003,18 +1003,6 @@ Namespace Collections.CuttingTools
             End If
         End Sub
 
-        Private m_FillThread As Threading.Thread
-
-        ''' <summary>
-        ''' A new fill waits for the thread of the previous one before it clears the list or sets the
-        ''' table field.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim Previous As Threading.Thread = m_FillThread
-            If Previous IsNot Nothing AndAlso Previous IsNot Threading.Thread.CurrentThread Then Previous.Join()
-        End Sub
-
-
         Private m_GroupID As Guid
         Public ReadOnly Property GroupID() As Guid
             Get

@@ -223,15 +223,6 @@ Public Class DefaultTechGroups
             Me.Internal_FillFromTable()
         End If
     End Sub
-    Private m_FillThread As Threading.Thread
-    ''' <summary>
-    ''' Waits for the thread of the previous fill, so only one thread loads the list at a time and
-    ''' the list and the table field are not changed under it.
-    ''' </summary>
-    Private Sub WaitForFill()
-        Dim g As Threading.Thread = m_FillThread
-        If g IsNot Nothing AndAlso g IsNot Threading.Thread.CurrentThread Then g.Join()
-    End Sub
 #End Region
 
 #Region "Clipboard functions"

@@ -411,15 +411,6 @@ Namespace Collections.DefaultTechnology
             End If
 
         End Sub
-        Private m_FillThread As Thread
-        ''' <summary>
-        ''' A fill first waits for the thread of the previous one, so the list and the table field
-        ''' are not changed while that thread loads.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim t As Thread = m_FillThread
-            If t IsNot Nothing AndAlso t IsNot Thread.CurrentThread Then t.Join()
-        End Sub
 #End Region
 
 #End Region

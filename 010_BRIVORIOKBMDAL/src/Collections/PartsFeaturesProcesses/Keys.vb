@@ -10,8 +10,6 @@ Namespace Collections.PartsFeaturesProcesses
 	Public Class Keys
 		Inherits DataObjectCollectionBase
 
-        Private m_FillThread As System.Threading.Thread
-
         Public Sub New()
             MyBase.New(GetType(Key))
             Name = "Keys"
@@ -271,13 +269,6 @@ Namespace Collections.PartsFeaturesProcesses
                 t.Start()
             Else
                 Internal_FillFromTable()
-            End If
-        End Sub
-
-        Private Sub WaitForFill()
-            Dim t As System.Threading.Thread = m_FillThread
-            If t IsNot Nothing AndAlso t IsNot System.Threading.Thread.CurrentThread Then
-                t.Join()
             End If
         End Sub
 

@@ -9,8 +9,6 @@ Namespace Collections.PartsFeaturesProcesses
 	Public Class PartTypes
 		Inherits DataObjectCollectionBase
 
-        Private m_FillThread As System.Threading.Thread
-
         Public Sub New()
             MyBase.New(GetType(PartType))
             Name = "PartTypes"
@@ -164,13 +162,6 @@ Namespace Collections.PartsFeaturesProcesses
                 t.Start()
             Else
                 Internal_FillFromTable()
-            End If
-        End Sub
-
-        Private Sub WaitForFill()
-            Dim t As System.Threading.Thread = m_FillThread
-            If t IsNot Nothing AndAlso t IsNot System.Threading.Thread.CurrentThread Then
-                t.Join()
             End If
         End Sub
 

@@ -449,15 +449,6 @@ Namespace Collections.PartsFeaturesProcesses
 
     End Sub
 
-    Private m_FillThread As System.Threading.Thread
-
-    ' A fill first waits for the thread of the previous one, so the list and the table field are
-    ' not changed while that thread loads.
-    Private Sub WaitForFill()
-      Dim Previous As System.Threading.Thread = m_FillThread
-      If Previous IsNot Nothing AndAlso Previous IsNot System.Threading.Thread.CurrentThread Then Previous.Join()
-    End Sub
-
 #End Region
 
 #Region "custom Methods"

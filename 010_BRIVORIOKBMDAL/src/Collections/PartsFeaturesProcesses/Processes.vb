@@ -20,7 +20,6 @@ Public Class Processes
     Private m_UnitFilter As Integer
     Private m_AddAsExactMatch As Boolean
     Private m_MaximumItemCount As Integer
-    Private m_FillThread As System.Threading.Thread
 
 #End Region
 
@@ -552,15 +551,6 @@ Public Class Processes
         Else
             Internal_FillFromTable()
         End If
-    End Sub
-
-    ''' <summary>
-    ''' Waits for the thread of the previous fill, so the list, the table and the fill settings
-    ''' are not changed while it loads.
-    ''' </summary>
-    Private Sub WaitForFill()
-        Dim oThread As System.Threading.Thread = m_FillThread
-        If oThread IsNot Nothing AndAlso oThread IsNot System.Threading.Thread.CurrentThread Then oThread.Join()
     End Sub
 
 #End Region

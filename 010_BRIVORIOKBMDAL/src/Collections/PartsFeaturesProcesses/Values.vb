@@ -226,18 +226,6 @@ Namespace Collections.PartsFeaturesProcesses
             RaiseEvent_OnFillComplete()
         End Sub
 
-        Private m_FillThread As Thread
-
-        ''' <summary>
-        ''' Blocks until the worker of an earlier asynchronous fill has finished.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim tmpThread As Thread = m_FillThread
-            If tmpThread IsNot Nothing AndAlso tmpThread IsNot Thread.CurrentThread Then
-                tmpThread.Join()
-            End If
-        End Sub
-
         ''' <summary>
         ''' The Fill methods call WaitForFill first, so no earlier worker still reads the table field
         ''' this sets. With Asynchronous set, the thread is started and not waited on.

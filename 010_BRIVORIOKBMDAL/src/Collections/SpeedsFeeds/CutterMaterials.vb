@@ -149,14 +149,6 @@ Namespace Collections.SpeedsFeeds
       RaiseEvent_OnFillComplete()
     End Sub
 
-    Private m_FillThread As Threading.Thread
-
-    Private Sub WaitForFill()
-      ' A new fill waits for the previous worker thread, so only one thread loads the list at a time.
-      Dim Previous As Threading.Thread = m_FillThread
-      If Previous IsNot Nothing AndAlso Previous IsNot Threading.Thread.CurrentThread Then Previous.Join()
-    End Sub
-
     Private Sub FillFromTable(ByVal Table As Object)
       ' The thread start delegate takes no argument, so the table is passed through this field.
       m_ThreadParamTable = Table

@@ -210,13 +210,6 @@ Namespace Collections.SpeedsFeeds
       End If
     End Sub
 
-    Private m_FillThread As Threading.Thread
-
-    Private Sub WaitForFill()
-      Dim thd As Threading.Thread = m_FillThread
-      If thd IsNot Nothing AndAlso thd IsNot Threading.Thread.CurrentThread Then thd.Join()
-    End Sub
-
     Public Overloads Sub Add(ByVal MaterialClass As MaterialClass)
       ' Parent is set before the item joins the list; the index setter below stores the value as
       ' given and sets no Parent.

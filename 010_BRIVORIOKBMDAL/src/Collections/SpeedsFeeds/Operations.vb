@@ -216,16 +216,6 @@ Public Class Operations
 
    End Sub
 
-   Private m_FillThread As System.Threading.Thread
-
-   Private Sub WaitForFill()
-
-      Dim FillThread As System.Threading.Thread = m_FillThread
-
-      If FillThread IsNot Nothing AndAlso FillThread IsNot System.Threading.Thread.CurrentThread Then FillThread.Join()
-
-   End Sub
-
 #End Region
 
 #Region "Public Functions"

@@ -535,15 +535,6 @@ Namespace Collections.SpeedsFeeds
                 Me.Internal_FillFromTable()
             End If
         End Sub
-        Private m_FillThread As Threading.Thread
-        ''' <summary>
-        ''' A fill first waits for the thread of the previous one, so the list and the table field
-        ''' are not changed while that thread loads.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim thread As Threading.Thread = m_FillThread
-            If thread IsNot Nothing AndAlso thread IsNot Threading.Thread.CurrentThread Then thread.Join()
-        End Sub
         ''' <summary>
         ''' Returns the closest match for the current input
         ''' </summary>

@@ -318,17 +318,6 @@ Namespace Collections.SpeedsFeeds
 
         End Sub
 
-        Private m_FillThread As System.Threading.Thread
-
-        ''' <summary>
-        ''' Waits for a running asynchronous fill before the list is cleared again.
-        ''' </summary>
-        Private Sub WaitForFill()
-            Dim l_Thread As System.Threading.Thread = m_FillThread
-            If l_Thread IsNot Nothing AndAlso l_Thread IsNot System.Threading.Thread.CurrentThread Then l_Thread.Join()
-        End Sub
-
-
         ''' <summary>
         ''' The state is set to Removed before the item leaves the list. DatabaseDeleteItem then
         ''' drops only the group index entry.

@@ -168,15 +168,6 @@ Public Class Standards
             Internal_FillFromTable()
         End If
     End Sub
-    Private m_FillThread As Thread
-    ''' <summary>
-    ''' A fill first waits for the thread of the previous one, so the list and the table field are
-    ''' not changed while that thread loads.
-    ''' </summary>
-    Private Sub WaitForFill()
-        Dim cd As Thread = m_FillThread
-        If cd IsNot Nothing AndAlso cd IsNot Thread.CurrentThread Then cd.Join()
-    End Sub
 #End Region
 #Region " Collection Interface"
     Public Overloads Sub Add(ByVal SpeedFeedStandard As Standard)
