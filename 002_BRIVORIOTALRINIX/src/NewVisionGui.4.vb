@@ -31,12 +31,17 @@ Partial Public Class NewVisionGui
                 ' Clear existing row collection 
                 Me.settingsDatagrid.Rows.Clear()
 
+                ' Only a Pocket load keeps the flag, for the labels below and the Pocket case.
+                If eLoadType <> ExpertSystemLoadType.Pocket Then
+                    Me._presenter.UseFinishQuality = False
+                End If
+
                 Dim drw_UFQ As New DataGridViewRow
                 drw_UFQ.CreateCells(Me.settingsDatagrid)
                 ' IIf evaluates all of its arguments, so UseFinishQuality and both resource
                 ' strings are read even for a disabled section, whose label stays blank.
                 drw_UFQ.Cells(0).Value = IIf(Not _presenter.UpperTaperSettings.IsEnabled, "", _
-                                             IIf(_presenter.UseFinishQuality AndAlso eLoadType = ExpertSystemLoadType.Pocket, My.Resources.Resources.Finish, My.Resources.Resources.Upper))
+                                             IIf(_presenter.UseFinishQuality, My.Resources.Resources.Finish, My.Resources.Resources.Upper))
                 ' The selection colour matches the grid background, so selecting a label cell
                 ' shows no highlight.
                 drw_UFQ.Cells(0).Style.SelectionBackColor = Me.settingsDatagrid.DefaultCellStyle.BackColor
@@ -45,24 +50,19 @@ Partial Public Class NewVisionGui
                 Dim drw_Cyl As New DataGridViewRow
                 drw_Cyl.CreateCells(Me.settingsDatagrid)
                 drw_Cyl.Cells(0).Value = IIf(Not _presenter.CylindricalSettings.IsEnabled, "", _
-                                             IIf(_presenter.UseFinishQuality AndAlso eLoadType = ExpertSystemLoadType.Pocket, My.Resources.Resources.Rough, My.Resources.Resources.Vertical))
+                                             IIf(_presenter.UseFinishQuality, My.Resources.Resources.Rough, My.Resources.Resources.Vertical))
                 drw_Cyl.Cells(0).Style.SelectionBackColor = Me.settingsDatagrid.DefaultCellStyle.BackColor
 
                 Dim drw_LFQ As New DataGridViewRow
                 drw_LFQ.CreateCells(Me.settingsDatagrid)
                 drw_LFQ.Cells(0).Value = IIf(Not _presenter.LowerTaperSettings.IsEnabled, "", _
-                                             IIf(_presenter.UseFinishQuality AndAlso eLoadType = ExpertSystemLoadType.Pocket, My.Resources.Resources.Finish, My.Resources.Resources.Lower))
+                                             IIf(_presenter.UseFinishQuality, My.Resources.Resources.Finish, My.Resources.Resources.Lower))
                 drw_LFQ.Cells(0).Style.SelectionBackColor = Me.settingsDatagrid.DefaultCellStyle.BackColor
 
                 ' Rows are added in a fixed order: 0 upper, 1 vertical/cylindrical, 2 lower. Every
                 ' ...ByIndex helper and presenter call relies on this order.
                 Me.settingsDatagrid.Rows.AddRange(New DataGridViewRow() {drw_UFQ, drw_Cyl, drw_LFQ})
 
-                ' Only a Pocket load keeps the flag for the Pocket case below. The three labels
-                ' above already treat finish quality as off for the other load types.
-                If eLoadType <> ExpertSystemLoadType.Pocket Then
-                    Me._presenter.UseFinishQuality = False
-                End If
                 ' This switch reads the presenter's DefaultData.LoadType, not the eLoadType
                 ' argument. The two can differ when a caller passes another value.
                 Select Case _presenter.DefaultData.LoadType
