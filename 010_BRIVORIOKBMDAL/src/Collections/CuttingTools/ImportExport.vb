@@ -30,17 +30,23 @@ Namespace Collections.CuttingTools
         Private ReadOnly m_ThreadParmLock As New Object
 
         ''' <summary>
-        ''' Worker entry point: sets the parameter fields and runs the given method while holding
-        ''' the lock, so concurrent workers do not overwrite each other's arguments.
+        ''' Runs work, which sets the fields above and calls a worker, under the lock, so concurrent
+        ''' runs do not overwrite each other's arguments. With Asynchronous set it runs on a new
+        ''' thread that is not joined, so the call returns at once and only the After events signal
+        ''' that the work is done.
         ''' </summary>
-        Private Sub Internal_RunThread(ByVal state As Object)
-            Dim parms() As Object = DirectCast(state, Object())
-            SyncLock m_ThreadParmLock
-                m_ThreadParm_Filename = DirectCast(parms(0), String)
-                m_ThreadParm_ToolGroupIds = DirectCast(parms(1), List(Of Guid))
-                m_ThreadParm_PreserveChanges = DirectCast(parms(2), Boolean)
-                DirectCast(parms(3), Threading.ThreadStart).Invoke()
-            End SyncLock
+        Private Sub RunWorker(ByVal work As Threading.ThreadStart)
+            Dim locked As Threading.ThreadStart = Sub()
+                                                      SyncLock m_ThreadParmLock
+                                                          work()
+                                                      End SyncLock
+                                                  End Sub
+            If Asynchronous = True Then
+                Dim _thread As New Threading.Thread(locked)
+                _thread.Start()
+            Else
+                locked()
+            End If
         End Sub
 
 
@@ -108,16 +114,11 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
-            If Asynchronous = True Then
-                ' The thread is not joined. ImportXML returns at once, and only AfterImportXML
-                ' signals that the import is done.
-                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
-                _thread.Start(New Object() {FileName, Nothing, PreserveChanges, New Threading.ThreadStart(AddressOf Internal_ImportXML)})
-            Else
-                m_ThreadParm_PreserveChanges = PreserveChanges
-                m_ThreadParm_Filename = FileName
-                Internal_ImportXML()
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_PreserveChanges = PreserveChanges
+                          m_ThreadParm_Filename = FileName
+                          Internal_ImportXML()
+                      End Sub)
 
         End Sub
 #End Region
@@ -197,13 +198,10 @@ Namespace Collections.CuttingTools
         End Sub
 
         Public Sub ExportToXML(ByVal Filename As String)
-            If Asynchronous = True Then
-                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
-                _thread.Start(New Object() {Filename, Nothing, False, New Threading.ThreadStart(AddressOf Internal_ExportAllToXML)})
-            Else
-                m_ThreadParm_Filename = Filename
-                Internal_ExportAllToXML()
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_Filename = Filename
+                          Internal_ExportAllToXML()
+                      End Sub)
         End Sub
 
 
@@ -211,14 +209,11 @@ Namespace Collections.CuttingTools
         ''' Exports only the listed groups, the tools linked to them, and those links.
         ''' </summary>
         Public Sub ExportToXML(ByVal ToolGroupIds As List(Of Guid), ByVal Filename As String)
-            If Asynchronous = True Then
-                Dim _thread As New Threading.Thread(AddressOf Internal_RunThread)
-                _thread.Start(New Object() {Filename, ToolGroupIds, False, New Threading.ThreadStart(AddressOf Internal_ExportToXML)})
-            Else
-                m_ThreadParm_ToolGroupIds = ToolGroupIds
-                m_ThreadParm_Filename = Filename
-                Internal_ExportToXML()
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_ToolGroupIds = ToolGroupIds
+                          m_ThreadParm_Filename = Filename
+                          Internal_ExportToXML()
+                      End Sub)
         End Sub
 #End Region
     End Class

@@ -29,6 +29,25 @@ Public Class ImportExport
     ' Held while the fields above are set and read, so one run at a time uses them.
     Private ReadOnly m_ThreadParm_Lock As New Object
 
+    ''' <summary>
+    ''' Runs work, which sets the fields above and calls a worker, under the lock. With
+    ''' Asynchronous set it runs on a new thread that is not joined, so the call returns at once
+    ''' and the outcome shows only through events and message boxes.
+    ''' </summary>
+    Private Sub RunWorker(ByVal work As ThreadStart)
+        Dim locked As ThreadStart = Sub()
+                                        SyncLock m_ThreadParm_Lock
+                                            work()
+                                        End SyncLock
+                                    End Sub
+        If Asynchronous Then
+            Dim workerThread As New Thread(locked)
+            workerThread.Start()
+        Else
+            locked()
+        End If
+    End Sub
+
     Private m_Asynchronous As Boolean = False
     Public Property Asynchronous() As Boolean
         Get
@@ -108,24 +127,11 @@ Public Class ImportExport
 
     Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
 
-        If Asynchronous Then
-            ' The thread is not joined, so the call returns at once and the outcome shows only
-            ' through events and message boxes.
-            Dim m_ImportThread = New Thread(Sub()
-                                                SyncLock m_ThreadParm_Lock
-                                                    m_ThreadParm_PreserveChanges = PreserveChanges
-                                                    m_ThreadParm_Filename = FileName
-                                                    Internal_ImportXML()
-                                                End SyncLock
-                                            End Sub)
-            m_ImportThread.Start()
-        Else
-            SyncLock m_ThreadParm_Lock
-                m_ThreadParm_PreserveChanges = PreserveChanges
-                m_ThreadParm_Filename = FileName
-                Call Internal_ImportXML()
-            End SyncLock
-        End If
+        RunWorker(Sub()
+                      m_ThreadParm_PreserveChanges = PreserveChanges
+                      m_ThreadParm_Filename = FileName
+                      Internal_ImportXML()
+                  End Sub)
 
     End Sub
 
@@ -190,20 +196,10 @@ Public Class ImportExport
 
     Public Sub ExportToXML(ByVal Filename As String)
 
-        If Asynchronous Then
-            Dim m_ImportThread = New Thread(Sub()
-                                                SyncLock m_ThreadParm_Lock
-                                                    m_ThreadParm_Filename = Filename
-                                                    Internal_ExportAllToXML()
-                                                End SyncLock
-                                            End Sub)
-            m_ImportThread.Start()
-        Else
-            SyncLock m_ThreadParm_Lock
-                m_ThreadParm_Filename = Filename
-                Call Internal_ExportAllToXML()
-            End SyncLock
-        End If
+        RunWorker(Sub()
+                      m_ThreadParm_Filename = Filename
+                      Internal_ExportAllToXML()
+                  End Sub)
 
     End Sub
 
@@ -212,22 +208,11 @@ Public Class ImportExport
     ''' </summary>
     Public Sub ExportToXML(ByVal DefaultGroupIds As List(Of Guid), ByVal Filename As String)
 
-        If Asynchronous Then
-            Dim m_ImportThread = New Thread(Sub()
-                                                SyncLock m_ThreadParm_Lock
-                                                    m_ThreadParm_DefaultGroupIds = DefaultGroupIds
-                                                    m_ThreadParm_Filename = Filename
-                                                    Internal_ExportToXML()
-                                                End SyncLock
-                                            End Sub)
-            m_ImportThread.Start()
-        Else
-            SyncLock m_ThreadParm_Lock
-                m_ThreadParm_DefaultGroupIds = DefaultGroupIds
-                m_ThreadParm_Filename = Filename
-                Call Internal_ExportToXML()
-            End SyncLock
-        End If
+        RunWorker(Sub()
+                      m_ThreadParm_DefaultGroupIds = DefaultGroupIds
+                      m_ThreadParm_Filename = Filename
+                      Internal_ExportToXML()
+                  End Sub)
 
     End Sub
 

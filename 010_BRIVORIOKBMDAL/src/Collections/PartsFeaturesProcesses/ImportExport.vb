@@ -22,6 +22,26 @@ Namespace Collections.PartsFeaturesProcesses
         Private m_ThreadParm_PreserveChanges As Boolean
         Private m_ThreadParm_PartTypeId As Guid
         Private ReadOnly m_ThreadParm_Lock As New Object
+
+        ''' <summary>
+        ''' Runs work, which sets the fields above and calls a worker, under the lock. With
+        ''' Asynchronous set it runs on a new thread that is not joined, so the call returns before
+        ''' the work is done; the After events signal the end.
+        ''' </summary>
+        Private Sub RunWorker(ByVal work As Threading.ThreadStart)
+            Dim locked As Threading.ThreadStart = Sub()
+                                                      SyncLock m_ThreadParm_Lock
+                                                          work()
+                                                      End SyncLock
+                                                  End Sub
+            If Asynchronous Then
+                Dim workerThread As New Threading.Thread(locked)
+                workerThread.Start()
+            Else
+                locked()
+            End If
+        End Sub
+
         ''' <summary>
         ''' False by default, so work runs on the caller's thread. When True, the Before/After
         ''' events are raised on the new thread, not on the caller's.
@@ -131,42 +151,19 @@ Namespace Collections.PartsFeaturesProcesses
 
         ' -- Alle Daten exportieren
         Public Sub ExportToXML(ByVal Filename As String)
-            If Asynchronous Then
-                ' The thread is started and not joined, so this returns before the file is
-                ' written. AfterExportXML signals the end.
-                Dim ExportThread As Threading.Thread = New Threading.Thread(Sub()
-                                                                                SyncLock m_ThreadParm_Lock
-                                                                                    m_ThreadParm_Filename = Filename
-                                                                                    Internal_ExportAllToXML()
-                                                                                End SyncLock
-                                                                            End Sub)
-                ExportThread.Start()
-            Else
-                SyncLock m_ThreadParm_Lock
-                    m_ThreadParm_Filename = Filename
-                    Internal_ExportAllToXML()
-                End SyncLock
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_Filename = Filename
+                          Internal_ExportAllToXML()
+                      End Sub)
         End Sub
 
         ' -- nur Daten eines bestimmten Teileobjekts (typ) exportieren
         Public Sub ExportToXML(ByVal oPartTypeId As Guid, ByVal Filename As String)
-            If Asynchronous Then
-                Dim ExportThread As Threading.Thread = New Threading.Thread(Sub()
-                                                                                SyncLock m_ThreadParm_Lock
-                                                                                    m_ThreadParm_PartTypeId = oPartTypeId
-                                                                                    m_ThreadParm_Filename = Filename
-                                                                                    Internal_ExportToXMLPartType()
-                                                                                End SyncLock
-                                                                            End Sub)
-                ExportThread.Start()
-            Else
-                SyncLock m_ThreadParm_Lock
-                    m_ThreadParm_PartTypeId = oPartTypeId
-                    m_ThreadParm_Filename = Filename
-                    Internal_ExportToXMLPartType()
-                End SyncLock
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_PartTypeId = oPartTypeId
+                          m_ThreadParm_Filename = Filename
+                          Internal_ExportToXMLPartType()
+                      End Sub)
         End Sub
 
         ''' <summary>
@@ -237,22 +234,11 @@ Namespace Collections.PartsFeaturesProcesses
         ''' same rows.
         ''' </summary>
         Public Sub ImportXML(ByVal FileName As String, ByVal PreserveChanges As Boolean)
-            If Asynchronous Then
-                Dim ImportThread As Threading.Thread = New Threading.Thread(Sub()
-                                                                                SyncLock m_ThreadParm_Lock
-                                                                                    m_ThreadParm_PreserveChanges = PreserveChanges
-                                                                                    m_ThreadParm_Filename = FileName
-                                                                                    Internal_ImportXML()
-                                                                                End SyncLock
-                                                                            End Sub)
-                ImportThread.Start()
-            Else
-                SyncLock m_ThreadParm_Lock
-                    m_ThreadParm_PreserveChanges = PreserveChanges
-                    m_ThreadParm_Filename = FileName
-                    Internal_ImportXML()
-                End SyncLock
-            End If
+            RunWorker(Sub()
+                          m_ThreadParm_PreserveChanges = PreserveChanges
+                          m_ThreadParm_Filename = FileName
+                          Internal_ImportXML()
+                      End Sub)
         End Sub
 
     End Class
