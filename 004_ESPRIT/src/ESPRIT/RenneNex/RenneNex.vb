@@ -98,15 +98,12 @@ Namespace ESPRIT.RenneNex
     End Function
 
     ''' <summary>
-    ''' Returns 0 when the DBParams overload was never used.
+    ''' Returns 0 when no values have been provided: the DBParams overload was never used or its
+    ''' dialog gave none.
     ''' </summary>
     Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements IRenneNex.GetValues
-      If Not outR Is Nothing Then
-        Try
-          Return outR.OutputItem(i)
-        Catch ex As NullReferenceException
-          Return 0
-        End Try
+      If Not outR Is Nothing AndAlso Not outR.OutputItem Is Nothing Then
+        Return outR.OutputItem(i)
       End If
       Return 0
     End Function
