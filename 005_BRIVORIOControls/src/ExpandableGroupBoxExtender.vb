@@ -41,11 +41,7 @@ Public Class ExpandableGroupBoxExtender
       If m_ArrowDown Is Nothing Then
         ' Loaded from the embedded resource on first use and cached for the lifetime of the
         ' extender. The resource name must match namespace plus file name.
-        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDown.ico")
-          Using ico As New System.Drawing.Icon(s)
-            m_ArrowDown = ico.ToBitmap
-          End Using
-        End Using
+        m_ArrowDown = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.ArrowDown.ico")
       End If
       Return m_ArrowDown
     End Get
@@ -54,11 +50,7 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowDownHot() As Image
     Get
       If m_ArrowDownHot Is Nothing Then
-        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowDownHot.ico")
-          Using ico As New System.Drawing.Icon(s)
-            m_ArrowDownHot = ico.ToBitmap
-          End Using
-        End Using
+        m_ArrowDownHot = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.ArrowDownHot.ico")
       End If
       Return m_ArrowDownHot
     End Get
@@ -67,11 +59,7 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowUp() As Image
     Get
       If m_ArrowUp Is Nothing Then
-        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUp.ico")
-          Using ico As New System.Drawing.Icon(s)
-            m_ArrowUp = ico.ToBitmap
-          End Using
-        End Using
+        m_ArrowUp = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.ArrowUp.ico")
       End If
       Return m_ArrowUp
     End Get
@@ -80,11 +68,7 @@ Public Class ExpandableGroupBoxExtender
   Private ReadOnly Property ArrowUpHot() As Image
     Get
       If m_ArrowUpHot Is Nothing Then
-        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.Controls.ArrowUpHot.ico")
-          Using ico As New System.Drawing.Icon(s)
-            m_ArrowUpHot = ico.ToBitmap
-          End Using
-        End Using
+        m_ArrowUpHot = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.ArrowUpHot.ico")
       End If
       Return m_ArrowUpHot
     End Get

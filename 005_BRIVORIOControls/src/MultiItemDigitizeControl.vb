@@ -54,9 +54,7 @@ Partial Public Class MultiItemDigitizeControl
         ' ShowSelectionArrow is set.
         PanelSelectionArrow.Visible = ShowSelectionArrow
         ' The resource name must match the embedded icon's full manifest name, namespace included.
-        Using iconStream As System.IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico"), arrowIcon As New Icon(iconStream)
-            ButtonDigitize.Image = arrowIcon.ToBitmap
-        End Using
+        ButtonDigitize.Image = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.SelectionArrow.ico")
     End Sub
 #End Region
 

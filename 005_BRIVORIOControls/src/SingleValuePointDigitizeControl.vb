@@ -26,11 +26,7 @@ Public Class SingleValuePointDigitizeControl
         InitializeComponent()
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.Controls.SelectionArrow.ico")
-            Using ico As New Icon(s)
-                ButtonDigitize.Image = ico.ToBitmap
-            End Using
-        End Using
+        ButtonDigitize.Image = Utilities.EmbeddedIconBitmap("ESPRIT.Controls.SelectionArrow.ico")
     End Sub
 
 #Region "inits all stuff for several infragistic comtrols like combos etc"

@@ -15,6 +15,18 @@ Imports System.Drawing.Imaging
 Public Class Utilities
 
     ''' <summary>
+    ''' The bitmap of an icon embedded in this assembly; the resource stream and the icon are
+    ''' released once it is made.
+    ''' </summary>
+    Friend Shared Function EmbeddedIconBitmap(ByVal ResourceName As String) As Bitmap
+        Using s As Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(ResourceName)
+            Using ico As New Icon(s)
+                Return ico.ToBitmap
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
     ''' Return True if res key exists in Resources
     ''' </summary>
     ''' <param name="Id"></param>
