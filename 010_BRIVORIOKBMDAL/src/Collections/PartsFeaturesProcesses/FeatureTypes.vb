@@ -23,7 +23,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          ' Fills that are not scoped to a part type reset PartTypeID to Guid.Empty, so saves from
          ' this collection write no part-type links.
@@ -41,7 +41,7 @@ Namespace Collections.PartsFeaturesProcesses
       Public Overloads Overrides Sub Fill()
          Dim rows As Object
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -54,7 +54,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -69,7 +69,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          ' Remembering the part type lets saves add or remove link rows for it.
          m_PartTypeID = PartTypeId
@@ -86,7 +86,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -102,7 +102,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = PartTypeId
          Me.Clear()
@@ -118,7 +118,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = PartTypeId
          Me.Clear()
@@ -135,7 +135,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = PartTypeId
          Me.Clear()
@@ -152,7 +152,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -168,7 +168,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          m_PartTypeID = Nothing
          Me.Clear()
@@ -185,7 +185,7 @@ Namespace Collections.PartsFeaturesProcesses
       Public Sub FillByOrphansOnly()
          Dim rows As Object
 
-         WaitForPendingFill()
+         WaitForFill()
 
          ' Orphan fills leave PartTypeID as it was.
          Me.Clear()
@@ -197,7 +197,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          Me.Clear()
 
@@ -211,7 +211,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          Me.Clear()
 
@@ -226,7 +226,7 @@ Namespace Collections.PartsFeaturesProcesses
          Dim rows As Object
          Dim paramArr As SqlClient.SqlParameter()
 
-         WaitForPendingFill()
+         WaitForFill()
 
          Me.Clear()
 
@@ -434,16 +434,8 @@ Namespace Collections.PartsFeaturesProcesses
          RaiseEvent_OnFillComplete()
       End Sub
 
-      Private m_FillThread As Threading.Thread
-
-      Private Sub WaitForPendingFill()
-         Dim pending As Threading.Thread = m_FillThread
-
-         If pending IsNot Nothing AndAlso pending IsNot Threading.Thread.CurrentThread Then pending.Join()
-      End Sub
-
       Private Sub FillFromTable(ByVal Table As Object)
-         WaitForPendingFill()
+         WaitForFill()
          m_ThreadParamTable = Table
 
          ' When Asynchronous is true this method returns before any item is loaded; callers must
