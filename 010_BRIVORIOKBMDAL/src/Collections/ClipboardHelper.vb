@@ -106,10 +106,9 @@ Public Class ClipboardHelper
         ' A leading dot is stripped, so ".etl" and "etl" give the same result.
         If Mid$(Extension, 1, 1) = "." Then Extension = Mid$(Extension, 2)
 
-        File.Delete(Path.GetTempFileName())
-        ' GetTempFileName creates an empty .tmp file, which is deleted again. Only its generated name is reused, with the
-        ' new extension. For example, tmp1A2B.tmp with prefix "T" and extension "etl" becomes
-        ' T_tmp1A2B.etl.
+        ' GetTempFileName creates an empty .tmp file, which is deleted again. Only its generated
+        ' name is reused, with the new extension. For example, tmp1A2B.tmp with prefix "T" and
+        ' extension "etl" becomes T_tmp1A2B.etl.
         Dim UniquePath As String = Path.GetTempFileName()
         File.Delete(UniquePath)
         Dim TempDir As String = Path.GetDirectoryName(UniquePath)
