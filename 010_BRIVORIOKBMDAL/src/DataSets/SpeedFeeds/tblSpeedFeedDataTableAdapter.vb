@@ -171,10 +171,14 @@ Namespace DataSets.SpeedFeeds
             ' new ones.
             If ClearBeforeFill Then dataTable.Clear()
             ' The return value is the number of rows added to the table.
-            Dim result As Integer = Adapter.Fill(dataTable)
-            ' Restored so later calls on this adapter use select-all again, not the filtered
-            ' query.
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                ' Restored so later calls on this adapter use select-all again, not the filtered
+                ' query.
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -191,8 +195,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetAllByStandard
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -210,8 +218,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByMatGrpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -229,8 +241,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
         ''' <summary>
@@ -248,8 +264,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId_MatGrpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -268,8 +288,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId_ToolMatId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -293,8 +317,12 @@ Namespace DataSets.SpeedFeeds
 				.CommandText = SpeedFeedData.GetByOpId_ToolMatId_ClassId_CondId()
 			End With
 			If ClearBeforeFill Then dataTable.Clear()
-			Dim result As Integer = Adapter.Fill(dataTable)
-			Adapter.SelectCommand = m_SelectAllCommand
+			Dim result As Integer
+			Try
+				result = Adapter.Fill(dataTable)
+			Finally
+				Adapter.SelectCommand = m_SelectAllCommand
+			End Try
 			Return result
 		End Function
 
@@ -315,8 +343,12 @@ Namespace DataSets.SpeedFeeds
 				.CommandText = SpeedFeedData.GetByOpId_ToolMatId_MatGrpId()
 			End With
 			If ClearBeforeFill Then dataTable.Clear()
-			Dim result As Integer = Adapter.Fill(dataTable)
-			Adapter.SelectCommand = m_SelectAllCommand
+			Dim result As Integer
+			Try
+				result = Adapter.Fill(dataTable)
+			Finally
+				Adapter.SelectCommand = m_SelectAllCommand
+			End Try
 			Return result
 		End Function
 
@@ -334,8 +366,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByToolMatId()
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 
@@ -355,8 +391,12 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByToolMatId_MatGrpId()
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim result As Integer
+            Try
+                result = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return result
         End Function
 #End Region
