@@ -104,7 +104,7 @@ Namespace Database
 
         Public Shared Sub SaveDatasettoBinary(ByVal Filename As String, ByVal oDataSet As DataSet)
             oDataSet.RemotingFormat = System.Data.SerializationFormat.Binary
-            Using FileStream As New FileStream(Filename, FileMode.CreateNew)
+            Using FileStream As New FileStream(Filename, FileMode.Create)
                 oDataSet.WriteXml(FileStream, XmlWriteMode.WriteSchema)
                 FileStream.Close()
             End Using
@@ -144,6 +144,7 @@ Namespace Database
                     End If
 
                 Catch ex As Exception
+                    If Not fs Is Nothing Then fs.Close()
                     Throw (ex)
                 End Try
 
