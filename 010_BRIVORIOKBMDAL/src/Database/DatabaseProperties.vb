@@ -19,7 +19,7 @@ Namespace Database
                 Return BuildInfo
 
             Catch ex As Exception
-
+                Throw
             End Try
 
         End Function
