@@ -72,7 +72,7 @@ Namespace Database
                 Data = DataBaseUtilities.ExecuteSql(SQLProcedures.Security.GetStatus, CommandType.Text, DataBaseUtilities.SQLType.ExecuteScaler, Nothing)
                 SecurityStatus = CBool(Data)
             Catch ex As Exception
-                Return False
+                Return True
             End Try
             Return SecurityStatus
         End Function
@@ -83,6 +83,7 @@ Namespace Database
                 Params(0) = New SqlClient.SqlParameter("@Security", bEnabled)
                 DataBaseUtilities.ExecuteSql(SQLProcedures.Security.SetStatus, CommandType.Text, DataBaseUtilities.SQLType.ExecuteScaler, Params)
             Catch ex As Exception
+                Throw
             End Try
         End Sub
 
