@@ -3,7 +3,7 @@ Imports CallaNia.SecurityGUI
 Namespace IxriRia
     ''' <summary>
     ''' Holds database connection settings stored under the same Setup key as EspritSetupInfo.
-    ''' Getters keep the first non-empty value in shared fields and then return it without reading
+    ''' Getters keep the first non-empty value (or, for username and server, the value last set) in shared fields and then return it without reading
     ''' the registry again.
     ''' </summary>
     Public Class CYBERIODefaults
@@ -34,6 +34,7 @@ Namespace IxriRia
                     ' This writes under HKEY_LOCAL_MACHINE, which normally needs administrative
                     ' rights.
                     Registry.SetRegValue(Registry.RootNode.LocalMachine, "SOFTWARE\D.P.Technology\ESPRIT\Setup", "DBUsername", value)
+                    CYBERIODefaults.m_ServerUsername = value
                 Catch ex As Exception
                     Throw New System.Exception("Error setting current DB username in registry")
                 End Try
@@ -84,6 +85,7 @@ Namespace IxriRia
             Set(ByVal value As String)
                 Try
                     Registry.SetRegValue(Registry.RootNode.LocalMachine, "SOFTWARE\D.P.Technology\ESPRIT\Setup", "DBServer", value)
+                    CYBERIODefaults.m_CurrentServer = value
                 Catch ex As Exception
                     Throw New System.Exception("Error setting current server in registry")
                 End Try
