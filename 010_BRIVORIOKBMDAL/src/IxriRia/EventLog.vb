@@ -9,9 +9,12 @@ Namespace IxriRia
 
             ' Writing under a source that is not yet registered makes the framework create it,
             ' which needs administrative rights.
-            log.Source = Source
-            log.WriteEntry(Message, MsgType)
-            log.Dispose()
+            Try
+                log.Source = Source
+                log.WriteEntry(Message, MsgType)
+            Finally
+                log.Dispose()
+            End Try
         End Sub
         Public Shared Sub WriteError(ByVal Source As String, ByVal Message As String)
             EventLog.Write(Source, Message, System.Diagnostics.EventLogEntryType.Error)
