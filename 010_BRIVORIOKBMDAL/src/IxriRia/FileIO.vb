@@ -50,6 +50,7 @@ Namespace IxriRia
                 ' kept. GetTextFile and GetTextFileArray read with the same encoding.
                 sr = New System.IO.StreamWriter(Filename, append, System.Text.Encoding.Default)
             Catch ex As Exception
+                Throw
             End Try
 
             sr.Write(sContents)
@@ -177,9 +178,9 @@ Namespace IxriRia
 
             If result = DialogResult.OK Then
                 If fBrowser.FileName <> "" Then
-                    ' This opens in append mode, so choosing an existing file adds the text to its
-                    ' end rather than replacing it.
-                    FileIO.WriteTextFile(fBrowser.FileName, mText, True)
+                    ' This does not append, so choosing an existing file replaces its content, as
+                    ' the dialog's overwrite prompt states.
+                    FileIO.WriteTextFile(fBrowser.FileName, mText, False)
                 End If
             End If
         End Sub
@@ -266,9 +267,8 @@ Namespace IxriRia
                 Extension = Mid(Extension, 2)
             End If
 
-            IO.Path.GetTempFileName()
-
             sFile = IO.Path.GetTempFileName()
+            IO.File.Delete(sFile)
             sPath = IO.Path.GetDirectoryName(sFile)
             sFile = IO.Path.GetFileName(sFile)
 
@@ -294,9 +294,8 @@ Namespace IxriRia
                 Extension = Mid(Extension, 2)
             End If
 
-            IO.Path.GetTempFileName()
-
             sFile = IO.Path.GetTempFileName()
+            IO.File.Delete(sFile)
             ' Only the name is kept; the result is placed in Path, not in the system temp folder.
             sFile = IO.Path.GetFileName(sFile)
 
