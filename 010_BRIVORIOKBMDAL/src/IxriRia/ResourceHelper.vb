@@ -34,16 +34,16 @@ Public Class Registry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             Return True
@@ -105,7 +105,7 @@ Public Class Registry
     End Function
 
     Public Shared Function GetRegKeys(ByVal Root As RootNode, ByVal KeyName As String) As List(Of String)
-        FixKey(KeyName)
+        KeyName = FixKey(KeyName)
 
         Dim rKey As RegistryKey = Nothing
         Dim rv As New List(Of String)
@@ -126,6 +126,7 @@ Public Class Registry
         For Each item As String In rKey.GetSubKeyNames
             rv.Add(item)
         Next
+        rKey.Close()
 
         Return rv
     End Function
@@ -156,6 +157,7 @@ Public Class Registry
             Catch ex As Exception
                 'Value didn't exist
             Finally
+                rKey.Close()
                 rKey = Nothing
             End Try
         End If
@@ -181,6 +183,7 @@ Public Class Registry
                 Catch ex As Exception
                     'Value didn't exist
                 Finally
+                    rKey.Close()
                     rKey = Nothing
                 End Try
             End If
@@ -233,6 +236,7 @@ Public Class Registry
                 rKey.SetValue(ValueName, Value)
             Catch ex As Exception
             Finally
+                rKey.Close()
                 rKey = Nothing
             End Try
         End If
@@ -281,6 +285,7 @@ Public Class Registry
                 rKey.DeleteValue(ValueName)
             Catch ex As Exception
             Finally
+                rKey.Close()
                 rKey = Nothing
             End Try
         End If
@@ -616,6 +621,8 @@ Friend Class ResourceHelper
                 r = GetCultureFromEspritRegistrySetting(Lang)
             Catch ex As Exception
                 Return New CultureInfo(&H409)
+            Finally
+                rk.Close()
             End Try
         Else
             ' Without a user config key, the install language from HKLM is used instead.
@@ -644,10 +651,12 @@ Friend Class ResourceHelper
         If rk IsNot Nothing Then
             Try
                 ' LanguageID is treated as an LCID and passed straight to CultureInfo. The default
-                ' &H409 (en-US) applies only when neither Setup key exists or the read throws.
-                Lang = CType(rk.GetValue("LanguageID"), Integer)
+                ' &H409 (en-US) applies when neither Setup key exists, the value is missing, or the read throws.
+                Lang = CType(rk.GetValue("LanguageID", &H409), Integer)
             Catch ex As Exception
                 Lang = &H409 'English
+            Finally
+                rk.Close()
             End Try
         End If
 
@@ -728,8 +737,11 @@ Friend Class ResourceHelper
         ' Encoding.Default is the system ANSI code page. With append False an existing file is
         ' overwritten.
         Dim r As New StreamWriter(Filename, append, System.Text.Encoding.Default)
-        r.Write(sContents)
-        r.Close()
+        Try
+            r.Write(sContents)
+        Finally
+            r.Close()
+        End Try
         r = Nothing
     End Sub
 
@@ -789,8 +801,11 @@ Friend Class ResourceHelper
         Try
             strFName = OutputFolder & "\" & EmbbeddedFileName
             fs = New FileStream(strFName, FileMode.Create)
-            fs.Write(bytBuff, 0, bytBuff.Length)
-            fs.Close()
+            Try
+                fs.Write(bytBuff, 0, bytBuff.Length)
+            Finally
+                fs.Close()
+            End Try
         Catch ex As Exception
             Throw ex
         End Try
