@@ -105,6 +105,7 @@ Namespace PropertyGridSupport
             If Not img Is Nothing Then
                 ' Unlike the feature icon, this image is scaled to fill the cell bounds.
                 e.Graphics.DrawImage(img, e.Bounds)
+                img.Dispose()
             End If
 
             tu = Nothing
