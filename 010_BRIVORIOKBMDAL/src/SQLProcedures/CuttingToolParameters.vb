@@ -178,7 +178,8 @@ Namespace SQLProcedures
       sql.AppendLine("     WHEN 420 THEN convert(nvarchar(250),tblCuttingToolParameter.fldValue_tblCuttingToolParameter)")
       sql.AppendLine("     else '' END) AS CL420, /*Tool Material*/")
       sql.AppendLine("Max(CASE tblcuttingtoolparameter.fldclfilecode_tblcuttingtoolparameter")
-      ' Float columns default to 0. A stored negative value loses to 0 under MAX and reads as 0.
+      ' Float columns default to 0. Except in CL843, a stored negative value loses to 0 under MAX
+      ' and reads as 0.
       ' convert(float, ...) fails on text with a decimal comma such as '50,8'. FixCommas rewrites
       ' such values to '50.8' for the codes it lists.
       sql.AppendLine("     WHEN 105 THEN convert(float,tblCuttingToolParameter.fldValue_tblCuttingToolParameter)")
@@ -243,9 +244,9 @@ Namespace SQLProcedures
       sql.AppendLine("Max(CASE tblcuttingtoolparameter.fldclfilecode_tblcuttingtoolparameter")
       sql.AppendLine("     WHEN 842 THEN convert(int,tblCuttingToolParameter.fldValue_tblCuttingToolParameter)")
       sql.AppendLine("     else -100 END) AS CL842, /*Tool Orientation - espMillToolOrientation*/")
-      sql.AppendLine("Max(CASE tblcuttingtoolparameter.fldclfilecode_tblcuttingtoolparameter")
+      sql.AppendLine("COALESCE(Max(CASE tblcuttingtoolparameter.fldclfilecode_tblcuttingtoolparameter")
       sql.AppendLine("     WHEN 843 THEN convert(float,tblCuttingToolParameter.fldValue_tblCuttingToolParameter)")
-      sql.AppendLine("     else 0 END) AS CL843, /*Tool Orientation Angle*/")
+      sql.AppendLine("     else NULL END), 0) AS CL843, /*Tool Orientation Angle*/")
       sql.AppendLine("Max(CASE tblcuttingtoolparameter.fldclfilecode_tblcuttingtoolparameter")
       sql.AppendLine("     WHEN 852 THEN convert(float,tblCuttingToolParameter.fldValue_tblCuttingToolParameter)")
       sql.AppendLine("     else 0 END) AS CL852, /*Overall Length*/")
@@ -910,6 +911,8 @@ Namespace SQLProcedures
       sql.AppendLine("SET fldValue_tblCuttingToolParameter = REPLACE(fldValue_tblCuttingToolParameter, ',', '.')")
       ' Only the codes in this list are changed. Values under any other code keep their commas.
       sql.AppendLine("Where (fldCLFileCode_tblCuttingToolParameter = 106) or")
+      sql.AppendLine("		(fldCLFileCode_tblCuttingToolParameter = 843) or")
+      sql.AppendLine("		(fldCLFileCode_tblCuttingToolParameter = 816) or")
       sql.AppendLine("		(fldCLFileCode_tblCuttingToolParameter = 105) or")
       sql.AppendLine("		(fldCLFileCode_tblCuttingToolParameter = 853) or")
       sql.AppendLine("		(fldCLFileCode_tblCuttingToolParameter = 852) or")
