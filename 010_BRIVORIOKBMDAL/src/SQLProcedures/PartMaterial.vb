@@ -317,6 +317,7 @@ Namespace SQLProcedures
             sb.AppendLine("SET fldpkPartmaterialId_tblPartMaterialIndex = @MaterialId,")
             sb.AppendLine("fldpkPartMaterialGroupId_tblPartMaterialIndex = @GroupId,")
             sb.AppendLine("fldStandard_tblPartMaterialIndex = @StandardId")
+            sb.AppendLine("Where fldpkPartMaterialGroupId_tblPartMaterialIndex = @GroupId and fldpkPartmaterialId_tblPartMaterialIndex = @MaterialId")
 
             Return sb.ToString
 
