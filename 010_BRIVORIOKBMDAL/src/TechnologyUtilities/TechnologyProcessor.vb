@@ -654,11 +654,11 @@ SkipThisParam:
     ''' otherwise nothing changes.
     ''' </summary>
     Sub ResetTechnologyItem(ByRef Tech As ValvaFen.Technology, ByRef OriginalTech As ValvaFen.Technology, ByVal CLCode As Integer)
-        ' Skip internally locked parameters
-        If Tech(CStr(CLCode)).InternalLocked Then Exit Sub
-
         ' Skip this part if the technology being reset doesn't have this parameter
         If Tech.HasClCode(CLCode) = False Then Exit Sub
+
+        ' Skip internally locked parameters
+        If Tech(CStr(CLCode)).InternalLocked Then Exit Sub
 
         ' Skip this part if the original technology does not have this parameter
         If OriginalTech.HasClCode(CLCode) = False Then Exit Sub
@@ -1333,6 +1333,7 @@ SkipThisParam:
                     techParam = CDbl(Tech.Item("502").Value)
                 End If
                 ret_CutDepth = techParam
+                If Tech.HasClCode(269) = False Then Exit Sub
                 techParam = CDbl(Tech.Item("268").Value)
                 If CDbl(Tech.Item("268").Value) >= CDbl(Tech.Item("269").Value) Then
                     techParam = CDbl(Tech.Item("268").Value)
