@@ -24,7 +24,9 @@ Friend Class Utilities
             Try
                 ' Any failure gives Nothing, including a missing resource, because the Icon
                 ' constructor then gets a Nothing stream.
-                RetVal = New Icon(Utilities.ResourceUtilities.ExtractResourceStream(ResourceFileName))
+                Using IconStream As Stream = Utilities.ResourceUtilities.ExtractResourceStream(ResourceFileName)
+                    RetVal = New Icon(IconStream)
+                End Using
             Catch ex As Exception
             End Try
             Return RetVal
