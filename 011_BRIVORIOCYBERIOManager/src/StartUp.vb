@@ -306,8 +306,14 @@ Module StartUp
         ' above 1.
         If System.Diagnostics.Process.GetProcessesByName(onlyName).Length > 1 Then
 
-            P = System.Diagnostics.Process.GetProcessesByName(onlyName)(0)
-            Dim H As IntPtr = P.MainWindowHandle
+            Dim currentId As Integer = System.Diagnostics.Process.GetCurrentProcess.Id
+            Dim H As IntPtr = IntPtr.Zero
+            For Each P In System.Diagnostics.Process.GetProcessesByName(onlyName)
+                If P.Id <> currentId Then
+                    H = P.MainWindowHandle
+                    Exit For
+                End If
+            Next
             If Not IntPtr.Zero.Equals(H) Then
                 SetForegroundWindow(H)
             End If
@@ -333,9 +339,12 @@ Module StartUp
         Dim values() As String
         values = Split(strFullname, ",")
         strName = values(0)
-        ' args.Name must have at least four comma-separated fields, or this index throws. In a
-        ' full assembly display name the fourth field is the PublicKeyToken.
-        strArchitecture = values(3)
+        ' When args.Name has fewer than four comma-separated fields the fourth field is left empty.
+        ' In a full assembly display name the fourth field is the PublicKeyToken.
+        strArchitecture = ""
+        If values.Length > 3 Then
+            strArchitecture = values(3)
+        End If
 
         Select Case LCase(strName)
             Case LCase("CallaNia.SecSystem")
@@ -357,10 +366,10 @@ Module StartUp
                     Dim strAssemblyName As String
                     strAssemblyName = objAssembly.FullName
                     values = Split(strAssemblyName, ",")
-                    ' The loaded file must match the requested fourth field, compared without
-                    ' case, or resolution fails by returning Nothing. The file remains loaded in
+                    ' When one was requested, the loaded file must match the fourth field, compared
+                    ' without case, or resolution fails by returning Nothing. The file remains loaded in
                     ' the domain either way.
-                    If String.Compare(strArchitecture, values(3), True) <> 0 Then
+                    If strArchitecture <> "" AndAlso String.Compare(strArchitecture, values(3), True) <> 0 Then
                         Return Nothing
                     End If
                     Return objAssembly
