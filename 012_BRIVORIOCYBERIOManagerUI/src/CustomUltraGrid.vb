@@ -46,6 +46,7 @@ Friend Class CustomUltraGrid
         Grid.DisplayLayout.Bands(0).SortedColumns.Clear()
 
         Dim Col As UltraGridColumn
+        ColumnData.Clear()
         For Each Col In Grid.DisplayLayout.Bands(0).Columns
             Dim DR As DataRow
             DR = ColumnData.NewRow()
@@ -392,6 +393,8 @@ Friend Class CustomUltraGrid
         If pd.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             GridPrintDocument.Print()
         End If
+        pd.Dispose()
+        GridPrintDocument.Dispose()
     End Sub
 
     Private Sub PageSetup()
