@@ -109,7 +109,7 @@ Friend Class CuttingToolsTechHandler
         Else
             'from properties dialog  -  manual entry
             If Len(NewExpr) > 250 Then
-                MessageBox.Show(My.Resources.String6, UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Stop)
+                MessageBox.Show(My.Resources.String6, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 ' Manual input longer than 250 characters is rejected.
                 bCancel = True
             End If
@@ -217,9 +217,9 @@ Friend Class CuttingToolsTechHandler
             Case EspritConstants.cyberioItemMenuCommand.espCYBERIOItemMenuCmdClear
                 Dim utech As New ValvaFen.TechnologyUtility
                 Dim CYBERIOUserTech As New BRIVORIO.KBMDAL.CYBERIOSettings.UserTechnology
-                ' A fresh technology of the same type is built in the user's default unit for
-                ' new technologies. Its value for this parameter becomes the cleared value.
-                t = utech.CreateTechnology(m_Tech.TechnologyType, CType(CYBERIOUserTech.DefaultNewTechnologyUnit, EspritConstants.espUnit))
+                ' A fresh technology of the same type is built in the remembered unit of the
+                ' edited technology. Its value for this parameter becomes the cleared value.
+                t = utech.CreateTechnology(m_Tech.TechnologyType, CType(m_Unit, EspritConstants.espUnit))
                 m_TechProcessor.ResetTechnologyItem(m_Tech, t, ClCode)
                 t = Nothing
                 utech = Nothing
@@ -250,7 +250,7 @@ Friend Class CuttingToolsTechHandler
                 Dim CYBERIOUserTech As New BRIVORIO.KBMDAL.CYBERIOSettings.UserTechnology
 
                 Dim utech As New ValvaFen.TechnologyUtility
-                t = utech.CreateTechnology(m_Tech.TechnologyType, CType(CYBERIOUserTech.DefaultNewTechnologyUnit, EspritConstants.espUnit))
+                t = utech.CreateTechnology(m_Tech.TechnologyType, CType(m_Unit, EspritConstants.espUnit))
                 ' After the whole page is reset, every parameter is marked Manual before
                 ' recolouring, so all of them take the same colour.
                 m_TechProcessor.ResetTechnology(m_Tech, t)
