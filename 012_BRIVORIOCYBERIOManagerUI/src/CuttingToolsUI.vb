@@ -80,13 +80,13 @@ Public Class CuttingToolsUI
         'We call this here in case we need to do some last minute modifications of the technology.
         TechUtils.FireTechnologyDefaults(Tech)
 
-        ' If Edit throws, the exception is swallowed. result stays 0 and the method returns
+        ' If Edit throws, the exception is logged. result stays 0 and the method returns
         ' False.
         Try
             TechUtils.TechPageShowCustomTab = True
             result = TechUtils.Edit(Tech, hwnd, EspritConstants.espTechEditType.espTechEditNormal)
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError("Technology edit failed: " & ex.ToString())
         End Try
         ' The handler is disposed after Edit returns, so it stops receiving events once the
         ' editor has closed.
