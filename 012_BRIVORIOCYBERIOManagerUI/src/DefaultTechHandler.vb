@@ -42,10 +42,11 @@ Public Class DefaultTechHandler
 
     ' Every modified item is marked as a knowledge-base default and recoloured. ToWin32 gives a
     ' COLORREF integer that the editor takes as UInt32.
+    Dim wasCuttingToolData As Boolean = (EditTechnology.Item(ClCode).Source = espTechItemSourceType.eTechSourceCuttingToolData)
     EditTechnology.Item(ClCode).Source = espTechItemSourceType.eTechSourceKBDefault
     EditTechnology.Item(ClCode).Background = CType(ColorTranslator.ToWin32(CYBERIOSettings.Colors.TechSourceKBDefaultsBackColor), UInt32)
     EditTechnology.Item(ClCode).Foreground = CType(ColorTranslator.ToWin32(CYBERIOSettings.Colors.TechSourceKBDefaultsForeColor), UInt32)
-    If byUser = True AndAlso EditTechnology.Item(ClCode).Source = espTechItemSourceType.eTechSourceCuttingToolData Then
+    If byUser = True AndAlso wasCuttingToolData Then
       UTechnoProvider.DoModify(ClCode)
     End If
 
