@@ -35,10 +35,10 @@ Friend Class GridElementCreationFilter
                     aButtonUIElement.ButtonState = CType(aHeader.Tag, UIElementButtonState)
                 End If
 
+                RemoveHandler aButtonUIElement.ElementClick, AddressOf Me.aButtonUIElement_ElementClick
                 AddHandler aButtonUIElement.ElementClick, AddressOf Me.aButtonUIElement_ElementClick
 
                 aButtonUIElement.ButtonType = CType(0, Infragistics.Win.UIElementButtonType)
-                Dim aIcon As New Icon(CYBERIOManagerUI.Utilities.ExtractResourceStream("Delete.ico"))
                 parent.ChildElements.Add(aButtonUIElement)
                 ' The button is square, sized to the header height minus 10. For example, a
                 ' header at X=100, Y=0, height 24 gives a 14x14 button at (103,5). The text
