@@ -51,10 +51,10 @@ Friend Class GridUtilities
 
         delimiter = ","
 
-        ' columnCount is the band's column count minus one, and columnIndex counts every column,
-        ' whether written or skipped. With 5 columns columnCount is 4, so the comma is left out
-        ' only after the fourth column in band order.
-        columnCount = Grid.DisplayLayout.Bands(band).Columns.Count - 1
+        ' columnCount is the band's column count, and columnIndex counts every column,
+        ' whether written or skipped. With 5 columns columnCount is 5, so the comma is left out
+        ' only after the fifth column in band order.
+        columnCount = Grid.DisplayLayout.Bands(band).Columns.Count
         gridRows = Grid.Rows.GetEnumerator()
         Do While gridRows.MoveNext
             gridRow = gridRows.Current
@@ -81,9 +81,9 @@ Friend Class GridUtilities
                 ' band position, not on how many fields have been written.
                 columnIndex = columnIndex + 1
                 If delimited = True Then
-                    ' Values are written as CStr gives them, with no quoting. A cell holding
-                    ' Nothing becomes an empty field, and a DBNull cell makes CStr throw.
-                    sbData.Append(CStr(gridRow.Cells.Item(gridColumn.Key).Value))
+                    ' Values are written as Convert.ToString gives them, with no quoting. A cell
+                    ' holding Nothing or DBNull becomes an empty field.
+                    sbData.Append(Convert.ToString(gridRow.Cells.Item(gridColumn.Key).Value))
                     If Not columnIndex = columnCount Then
                         sbData.Append(delimiter)
                     End If
@@ -160,7 +160,7 @@ Friend Class GridUtilities
                                  UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
         If Result = Windows.Forms.DialogResult.Yes Then
-            ' Any exception from deleting or reselecting is ignored, and the user sees no message.
+            ' Any exception from deleting or reselecting is shown to the user in a message.
             Try
                 ' The row index is read before deleting, because the selection is gone afterwards.
                 ' It is the row above the first row in the selection collection. For example, if
@@ -178,7 +178,7 @@ Friend Class GridUtilities
                 ' delete, including an empty grid, leaves nothing selected.
                 GridUtilities.SelectRow(Grid, rowIndex)
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
@@ -753,8 +753,9 @@ Friend Class GridUtilities
         ' Settings chosen in the dialog are written into printDocument, which is then passed to
         ' grid.Print.
         printDlg.Document = printDocument
-        printDlg.ShowDialog(grid)
-        grid.Print(Nothing, printDlg.Document)
+        If printDlg.ShowDialog(grid) = Windows.Forms.DialogResult.OK Then
+            grid.Print(Nothing, printDlg.Document)
+        End If
     End Sub
 
     ''' <summary>
