@@ -44,7 +44,7 @@ Friend Partial Class MultiSelectTreeView
         Try
             Me.SelectedNode = aiList(0)
         Catch ex As Exception
-            Me.SelectedNode = Me.Nodes(0)
+            If Me.Nodes.Count > 0 Then Me.SelectedNode = Me.Nodes(0)
         End Try
 
         ' The setter then replaces whatever selection the SelectedNode assignment above
