@@ -102,7 +102,7 @@ Partial Friend Class PartsFeatures
                     End If
             End Select
         Catch ex As Exception
-            EndProcessing()
+            MessageBox.Show(ex.Message, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         EndProcessing()
     End Sub
@@ -127,12 +127,13 @@ Partial Friend Class PartsFeatures
                         cpVars.Add(NewVar)
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
             Next
             Try
                 cpVars.SaveChanges()
             Catch ex As Exception
-
+                Throw
             End Try
         Next
         Me.ParentForm.Activate()
