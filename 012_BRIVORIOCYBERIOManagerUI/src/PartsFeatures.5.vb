@@ -27,6 +27,8 @@ Partial Class PartsFeatures
                 ' so the user can choose the type.
                 ToolStripMenuItemFT_AddFeatureType.Visible = (Me.FeatureTypeFilter <> TypeFilter.Any)
                 ToolStripMenuItemFT_AddFeatureTypeFlyout.Visible = (Me.FeatureTypeFilter = TypeFilter.Any)
+                ToolStripMenuItemFT_AddFeatureType.Enabled = True
+                ToolStripMenuItemFT_AddFeatureTypeFlyout.Enabled = True
             Else
                 ToolStripMenuItemFT_AddFeatureType.Visible = True
                 ToolStripMenuItemFT_AddFeatureTypeFlyout.Visible = True
@@ -37,6 +39,8 @@ Partial Class PartsFeatures
             ToolStripMenuItemFT_FeatureTypeRemoveFromPartType.Visible = False
             ToolStripMenuItemFT_AddFeatureType.Visible = (Me.FeatureTypeFilter <> TypeFilter.Any)
             ToolStripMenuItemFT_AddFeatureTypeFlyout.Visible = (Me.FeatureTypeFilter = TypeFilter.Any)
+            ToolStripMenuItemFT_AddFeatureType.Enabled = True
+            ToolStripMenuItemFT_AddFeatureTypeFlyout.Enabled = True
         End If
 
         ToolStripMenuItemFT_KeyRemoveFromFeatureType.Visible = Selection_GetKeyNodes.Count > 0
@@ -269,9 +273,10 @@ Partial Class PartsFeatures
                 Next
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
             Me.EndUpdate()
         End Try
-        Me.EndUpdate()
 
         If MultiSelectTreeView1.Nodes.Count > 0 Then
             ' The multi-select control keeps SelectedNode and SelectedNodes apart, so both are
