@@ -432,15 +432,19 @@ Partial Friend Class PartsFeatures
 
             Case Keys.C
 
-                Copy()
-                e.Handled = True
-                e.SuppressKeyPress = True
+                If ctrl Then
+                    Copy()
+                    e.Handled = True
+                    e.SuppressKeyPress = True
+                End If
 
             Case Keys.V
 
-                Paste()
-                e.Handled = True
-                e.SuppressKeyPress = True
+                If ctrl Then
+                    Paste()
+                    e.Handled = True
+                    e.SuppressKeyPress = True
+                End If
 
             Case Keys.Delete
 
