@@ -374,7 +374,7 @@ Partial Friend Class PartsFeatures
         Me.ParentForm.Activate()
         ' Moves the currency position to the new part type by matching Id, so it becomes the
         ' current item.
-        For i As Integer = 0 To m_CMPartTypes.List.Count
+        For i As Integer = 0 To m_CMPartTypes.List.Count - 1
             If CType(m_CMPartTypes.List(i), PartType).Id.Equals(p.Id) Then
                 m_CMPartTypes.Position = i
                 Exit For
