@@ -33,7 +33,7 @@ Public Class ProcessTechHandler
         ' This limit applies after leading spaces are trimmed. A longer expression is not stored
         ' at all.
         If Len(NewExpr) > 250 Then
-            MessageBox.Show(My.Resources.String71, UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+            MessageBox.Show(My.Resources.String71, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
         EditTechnology(CStr(ClCode)).Expression = NewExpr
