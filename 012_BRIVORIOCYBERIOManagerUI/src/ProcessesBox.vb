@@ -234,16 +234,20 @@ Friend Class ProcessesBox
                     e.Handled = True
                     e.SuppressKeyPress = True
                 End If
-            ' C, V and Delete act without checking modifiers.
+            ' Delete acts without checking modifiers.
             Case Keys.C
-                Selection_Copy()
-                e.Handled = True
-                e.SuppressKeyPress = True
+                If bCTRL Then
+                    Selection_Copy()
+                    e.Handled = True
+                    e.SuppressKeyPress = True
+                End If
 
             Case Keys.V
-                Selection_Paste()
-                e.Handled = True
-                e.SuppressKeyPress = True
+                If bCTRL Then
+                    Selection_Paste()
+                    e.Handled = True
+                    e.SuppressKeyPress = True
+                End If
             Case Keys.Delete
                 Seletion_Delete()
                 e.Handled = True
@@ -827,7 +831,8 @@ Friend Class ProcessesBox
                 .Title = My.Resources.String86
                 .AddExtension = True
             End With
-            If sd.ShowDialog = DialogResult.OK Then FileName = sd.FileName : sd.Dispose()
+            If sd.ShowDialog = DialogResult.OK Then FileName = sd.FileName
+            sd.Dispose()
         End If
 
         ' A cancelled save dialog leaves FileName empty and skips the export.
@@ -1391,6 +1396,7 @@ Friend Class ProcessesBox
         If oDlg.ShowDialog(Me) = DialogResult.OK Then
             InitilizeProcessesTree()
         End If
+        oDlg.Dispose()
 
     End Sub
 
