@@ -74,6 +74,7 @@ Public Class UIManager
     Dim frmTech As New frmDefaultTechnology()
     frmTech.Initialize()
     frmTech.ShowDialog()
+    frmTech.Dispose()
   End Sub
 
   ''' <summary>
@@ -89,6 +90,7 @@ Public Class UIManager
     Frm.ToolStripDropDownButtonAddToolsToEsprit.Visible = False
     Frm.Initialize()
     Frm.ShowDialog()
+    Frm.Dispose()
   End Sub
 
   ''' <summary>
@@ -192,7 +194,7 @@ Public Class UIManager
     End If
     Dim frmSettings As New frmSettingsManager
     frmSettings.StartPosition = FormStartPosition.CenterScreen
-    frmSettings.ShowDialog()
+    frmSettings.ShowDialog(Owner)
     frmSettings.Dispose()
   End Sub
   ''' <summary>
@@ -255,6 +257,7 @@ Public Class UIManager
     frmGroup.StartPosition = FormStartPosition.CenterScreen
     frmGroup.ShowDialog()
     ReturnTools = frmGroup.NewTools
+    frmGroup.Dispose()
   End Sub
   Public Sub ShowAddToolsToGroup(ByVal ToolLibraryFile As String)
     If Not (KBMDAL.Database.DataConnection.IsValidConnection) Then
@@ -302,6 +305,7 @@ Public Class UIManager
     ' Opens the main manager with 0, "" and -1 for ActivationId, Server and Port.
     Dim frm As New frmMain(0, "", -1)
     frm.ShowDialog()
+    frm.Dispose()
     ' My.Settings is saved only after the main dialog closes.
     My.Settings.Save()
   End Sub
@@ -312,6 +316,7 @@ Public Class UIManager
     End If
     Dim frm As New frmMain(ActivationId, Server, Port)
     frm.ShowDialog()
+    frm.Dispose()
     My.Settings.Save()
   End Sub
 
