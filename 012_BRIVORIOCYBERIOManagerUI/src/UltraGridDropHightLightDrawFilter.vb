@@ -197,7 +197,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                 ' draw insertion lines for 
                 If TypeOf element Is Infragistics.Win.UltraWinGrid.UltraGridUIElement Then
 
-                    Dim pen As New Pen(Me.DropLineColor, CType(Me.DropLineWidth, Single))
+                    Using pen As New Pen(Me.DropLineColor, CType(Me.DropLineWidth, Single))
                     Dim gr As Graphics
                     gr = drawParams.Graphics
 
@@ -206,6 +206,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                     ' The left end of the line comes from the highlighted row's row selector.
                     rowSelector = CType(drawParams.Element.GetDescendant(GetType(Infragistics.Win.UltraWinGrid.RowSelectorUIElement), _
                                                                 DropHighLightRow), Infragistics.Win.UltraWinGrid.RowSelectorUIElement)
+                    If rowSelector Is Nothing Then Return False
 
 
                     Dim Left As Integer
@@ -266,6 +267,7 @@ Friend Class UltraGridDropHightLightDrawFilter
 
                     End Select
 
+                    End Using
                 End If
 
         End Select
