@@ -34,7 +34,7 @@ Friend Class Utilities
   End Sub
   Friend Function EndProfile() As TimeSpan
     Dim dtCurrentTime As TimeSpan = DateTime.Now.TimeOfDay
-    Return m_StartTime.Subtract(dtCurrentTime)
+    Return dtCurrentTime.Subtract(m_StartTime)
   End Function
 
 #End Region
@@ -103,13 +103,16 @@ Friend Class Utilities
     End Get
   End Property
   ''' <summary>
-  ''' Keeps the text up to and including the last period. For example, "00:01:23.4560000" becomes
+  ''' Keeps the text up to and including the period before the fractional seconds, or the whole
+  ''' text when there is no fraction. For example, "00:01:23.4560000" becomes
   ''' "00:01:23.".
   ''' </summary>
   Friend Shared Function GetFormatedTime(ByVal T As TimeSpan) As String
     Try
       Dim StrTime As String
-      StrTime = Mid(T.ToString, 1, InStrRev(T.ToString, "."))
+      Dim P As Integer = InStrRev(T.ToString, ".")
+      If P <= InStrRev(T.ToString, ":") Then Return T.ToString
+      StrTime = Mid(T.ToString, 1, P)
       Return StrTime
     Catch ex As Exception
     End Try
