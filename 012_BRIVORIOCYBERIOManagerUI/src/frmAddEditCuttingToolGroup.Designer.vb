@@ -77,7 +77,7 @@ Partial Class frmAddEditCuttingToolGroup
         'ButtonHelp
         '
         resources.ApplyResources(Me.ButtonHelp, "ButtonHelp")
-        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonHelp.Name = "ButtonHelp"
         '
         'frmAddEditCuttingToolGroup
