@@ -13,15 +13,16 @@ Friend Class frmAddEditCuttingToolGroup
         UIManager.HTMLHelp.OpenHelpTopic(Me, "10508")
     End Sub
 
-    Private Sub frmAddEditCuttingToolGroup_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' Only OK is checked. Cancel and Help, whose DialogResult is also Cancel, close without
-        ' checks.
+    Private Sub frmAddEditCuttingToolGroup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only OK is checked, and a failed check keeps the dialog open. Cancel closes without
+        ' checks; Help leaves the dialog open.
         If DialogResult = Windows.Forms.DialogResult.OK Then
             ' The checks run in this order, and only the first failing one shows its warning.
             If (TextBoxName.Text = "") Then
                 MessageBox.Show(My.Resources.String9, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 TextBoxName.SelectAll()
                 DialogResult = Windows.Forms.DialogResult.None
+                e.Cancel = True
                 Exit Sub
             End If
             ' A name of 500 characters or more is rejected, so 499 is the longest allowed.
@@ -29,6 +30,7 @@ Friend Class frmAddEditCuttingToolGroup
                 MessageBox.Show(My.Resources.String10, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 TextBoxName.SelectAll()
                 DialogResult = Windows.Forms.DialogResult.None
+                e.Cancel = True
                 Exit Sub
             End If
             ' A description of 1000 characters or more is rejected, so 999 is the longest allowed.
@@ -36,6 +38,7 @@ Friend Class frmAddEditCuttingToolGroup
                 MessageBox.Show(My.Resources.String11, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 TextBoxDescription.SelectAll()
                 DialogResult = Windows.Forms.DialogResult.None
+                e.Cancel = True
                 Exit Sub
             End If
             DialogResult = Windows.Forms.DialogResult.OK
