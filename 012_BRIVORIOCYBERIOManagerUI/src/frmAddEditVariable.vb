@@ -64,7 +64,7 @@ Friend Class frmAddEditVariable
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             End If
-            If TextBoxName.Text = "" Then
+            If TextBoxName.Text.Trim = "" Then
                 MessageBox.Show(My.Resources.String9, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
@@ -91,7 +91,7 @@ Friend Class frmAddEditVariable
             End If
             ' When editing, the lookup runs only if the name changed other than in letter case, so
             ' renaming "Depth" to "depth" skips it.
-            If EditMode AndAlso LCase(VariableName).Equals(LCase(TextBoxName.Text)) = False Then
+            If EditMode AndAlso LCase(VariableName.Trim).Equals(LCase(TextBoxName.Text.Trim)) = False Then
                 Dim Vars As New KBMDAL.Collections.PartsFeaturesProcesses.Variables
                 Vars.FillByKeyId(m_key.Id)
                 Dim Var As KBMDAL.Collections.PartsFeaturesProcesses.Variable
