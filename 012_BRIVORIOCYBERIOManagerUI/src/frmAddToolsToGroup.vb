@@ -56,6 +56,7 @@ Friend Class frmAddToolsToGroup
     End Sub
 
     Private Sub ToolGroups_Delete()
+        If Not KBMDAL.Database.SecurityUtilities.CheckPermission(Database.SecurityUtilities.DBApplication.CuttingToolKBManager, Database.SecurityUtilities.DBOperation.Delete) Then Exit Sub
 
         Dim currentToolGroup As Collections.CuttingTools.CuttingToolGroup = ToolGroups_GetCurrent()
         If Not currentToolGroup Is Nothing Then
@@ -101,10 +102,11 @@ Friend Class frmAddToolsToGroup
             Try
                 cuttingToolsUI.EditCuttingToolGroup(toolgroup, Me)
             Catch ex As Exception
+                MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' Runs even when no group is selected or the edit threw, because edit errors are swallowed
-        ' above.
+        ' Runs even when no group is selected; a failed edit is reported and exits before saving.
         m_ToolGroups.SaveChanges()
     End Sub
     Private Function ToolGroups_GetCurrent() As Collections.CuttingTools.CuttingToolGroup
