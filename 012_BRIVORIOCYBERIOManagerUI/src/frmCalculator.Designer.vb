@@ -432,7 +432,7 @@ Partial Class frmCalculator
         '
         'frmCalculator
         '
-        Me.AcceptButton = Me.ButtonExit
+        Me.AcceptButton = Me.ButtonCalculate
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.ButtonExit
