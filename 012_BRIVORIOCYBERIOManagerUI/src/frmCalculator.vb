@@ -121,7 +121,7 @@ Friend Class frmCalculator
         m_ToolTip.SetToolTip(ButtonPrint, My.Resources.String361)
         m_ToolTip.SetToolTip(ButtonSave, My.Resources.String362)
 
-        UltraExpandableGroupBox1.Expanded = m_CYBERIOSettings.ShowFilters  'User preference for fliter visibility
+        UltraExpandableGroupBox1.Expanded = m_CYBERIOSettings.CalculatorShowFilters  'User preference for fliter visibility
 
         ' fill the CalculationStyle Combobox
         m_CalculationStyleItems = New CalculationStyleItems
@@ -1349,6 +1349,7 @@ Friend Class frmCalculator
                 If .ShowDialog(OwnerForm) = DialogResult.OK Then
                     ' prepare text document
                     mPrintTextReader = New StringReader(mText)
+                    If Not PrintFont Is Nothing Then PrintFont.Dispose()
                     PrintFont = New Font("Arial", 10)
 
                     ' The counters are form fields that persist between prints, so they are reset
@@ -1444,7 +1445,7 @@ Friend Class frmCalculator
         YCoor = (e.MarginBounds.Bottom - (PrintFont.GetHeight(e.Graphics) * 2))
 
         ' draw a separator line above the footer
-        e.Graphics.DrawLine(New Pen(Color.Black), e.MarginBounds.Left, YCoor, e.MarginBounds.Right, YCoor)
+        e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, YCoor, e.MarginBounds.Right, YCoor)
 
         ' add the "Page xx of yy"
         With sb
