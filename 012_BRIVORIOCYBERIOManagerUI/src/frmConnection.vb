@@ -123,6 +123,14 @@ Public Class FRMConnection
 
     Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         Me.ComboBox1.Items.Clear()
+        If e.Error IsNot Nothing Then
+            Me.ComboBox1.Items.Add(CYBERIODefaults.CurrentServer)
+            Me.ComboBox1.Items.Add(My.Resources.ShowAllServers)
+            Me.ComboBox1.SelectedIndex = 0
+            Me.EndProcessing()
+            MessageBox.Show(e.Error.Message, My.Resources.DatabaseConnection, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
         For Each server As ServerInstance In Me.m_Servers
             Me.ComboBox1.Items.Add(server.Name)
         Next
