@@ -202,6 +202,8 @@ Friend Class frmCuttingTools
             Try
                 objMeasUI.EditCuttingToolGroup(TG, Me)
             Catch ex As Exception
+                MessageBox.Show(ex.Message, AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
         SaveChanges()
@@ -715,8 +717,8 @@ Friend Class frmCuttingTools
             End With
             If FileDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 FileName = FileDlg.FileName
-                FileDlg.Dispose()
             End If
+            FileDlg.Dispose()
         End If
 
         If FileName = "" Then Exit Sub
@@ -813,7 +815,7 @@ Friend Class frmCuttingTools
     End Sub
 
     Private Sub m_Tools_BeforeImportPRC(ByVal Sender As Object, ByVal e As KBMDAL.Collections.CuttingTools.CuttingToolsImportEventArgs) Handles m_Tools.BeforeImportPRC
-        Dim bWasProcessing As Boolean = m_IsProcessing
+        Dim bWasProcessing As Boolean = Me.Processing
         If bWasProcessing Then
             EndProcessing()
         End If
@@ -1592,7 +1594,11 @@ Friend Class frmCuttingTools
             Dim File As String
             While Enu.MoveNext
                 File = Enu.Current
-                m_Tools.ImportPrc(File, TG.Id)
+                Try
+                    m_Tools.ImportPrc(File, TG.Id)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End While
             SaveChanges()
         End If
