@@ -130,6 +130,9 @@ Public Class frmDBSetUp
 
     Private Sub BackgroundWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerDBSetup.RunWorkerCompleted
         Me.StopProcess()
+        If Not e.Error Is Nothing Then
+            MessageBox.Show(e.Error.Message, My.Resources.String482, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
         Dim StopTime As DateTime = DateTime.Now
         Dim strTime As String = StopTime.Subtract(m_StartTime).ToString
     End Sub
@@ -212,6 +215,7 @@ Public Class frmDBSetUp
     End Sub
 
     Private Sub ButtonExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonExit.Click
+        Me.m_toolTip.Dispose()
         Me.Dispose()
     End Sub
 
