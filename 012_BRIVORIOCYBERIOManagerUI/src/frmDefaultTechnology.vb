@@ -484,6 +484,11 @@ Friend Class frmDefaultTechnology
             Try
                 m_DefaultTechImportExport.ImportXML(FileName, m_ImportPreserveChanges)
             Catch ex As Exception
+                Me.EndProcessing()
+                MessageBox.Show(ex.Message, _
+                    UIManager.AppName, _
+                    MessageBoxButtons.OK, _
+                    MessageBoxIcon.Error)
             End Try
 
         End If
@@ -1332,6 +1337,8 @@ Friend Class frmDefaultTechnology
 
         'remove the event handler first
         RemoveHandler m_techpage.OnTechPageExit, AddressOf m_techpageEdit_OnTechPageExit
+        Me.PanelTechPage.Controls.Remove(m_techpage)
+        m_techpage.Dispose()
 
         Me.m_techpage = Nothing
 
@@ -1380,6 +1387,8 @@ Friend Class frmDefaultTechnology
 
         'remove the event handler first
         RemoveHandler m_techpage.OnTechPageExit, AddressOf m_techpageAdd_OnTechPageExit
+        Me.PanelTechPage.Controls.Remove(m_techpage)
+        m_techpage.Dispose()
 
         Me.m_techpage = Nothing
         ' The flag is cleared again even when the add was cancelled.
@@ -1607,8 +1616,8 @@ Friend Class frmDefaultTechnology
 
             If SaveFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 FileName = SaveFileDialog.FileName
-                SaveFileDialog.Dispose()
             End If
+            SaveFileDialog.Dispose()
         End If
 
         ' A cancelled dialog leaves the name empty, so nothing is exported.
@@ -1772,6 +1781,10 @@ Friend Class frmDefaultTechnology
         dObj.SetText("fromstepgrid")
         'begin the drag drop operation
         m_StepGrid.DoDragDrop(dObj, Windows.Forms.DragDropEffects.Copy)
+        Try
+            System.IO.File.Delete(filename)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub m_StepGrid_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles m_StepGrid.DragOver
@@ -2206,7 +2219,7 @@ Friend Class frmDefaultTechnology
     End Sub
 
     Private Sub MenuItemExportAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportAll.Click
-        DefaultGroups_ExportToXML()
+        DefaultGroups_ExportAllToXML()
     End Sub
 
     Private Sub m_DefaultTechSteps_OnBeginPaste(ByVal Sender As Object, ByVal e As System.EventArgs) Handles m_DefaultTechSteps.OnBeginPaste
