@@ -104,7 +104,7 @@ Partial Friend Class frmEditPartMatGroupRelations
         'ButtonHelp
         '
         resources.ApplyResources(Me.ButtonHelp, "ButtonHelp")
-        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonHelp.Name = "ButtonHelp"
         '
         'OK_Button
