@@ -197,8 +197,10 @@ Friend Class frmEditPartMatGroupRelations
             If Not cellUI Is Nothing AndAlso cellUI.Row.Selected Then
                 If cellUI.Cell.Column.Key = "Member" Then
                     ' While the selected rows are updated, any selection change raised is
-                    ' cancelled, so the multi-row selection driving the loop survives. The flag is
-                    ' cleared again after the loop.
+                    ' cancelled, so the multi-row selection driving the loop survives. With more
+                    ' than one row selected the flag stays set after the loop, so the click's own
+                    ' change, which would collapse the selection to the clicked row, is cancelled
+                    ' too.
                     m_CancelSelection = True
                     Dim row As UltraGridRow
                     Dim bVal As Boolean
@@ -209,7 +211,7 @@ Friend Class frmEditPartMatGroupRelations
                     For Each row In m_Grid.Selected.Rows
                         row.Cells("Member").Value = bVal
                     Next
-                    m_CancelSelection = False
+                    m_CancelSelection = m_Grid.Selected.Rows.Count > 1
                 End If
             End If
         End If
@@ -277,7 +279,7 @@ Friend Class frmEditPartMatGroupRelations
             Dim Material, ExistingMaterial As Material
             Dim bIsSelected As Boolean
             Dim row As UltraGridRow
-            For Each row In m_Grid.Rows
+            For Each row In m_Grid.Rows.GetAllNonGroupByRows()
                 ' The bound Material from the full standard list, not the member instance.
                 Material = CType(row.ListObject, Material)
 
