@@ -63,7 +63,7 @@ Partial Class frmEditPartmatClassRelations
         'ButtonHelp
         '
         resources.ApplyResources(Me.ButtonHelp, "ButtonHelp")
-        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonHelp.Name = "ButtonHelp"
         '
         'GroupByMemberNonMemberToolStripMenuItem
