@@ -116,7 +116,9 @@ Partial Friend Class frmEditRelationshipBase
 					For Each Row In m_Grid.Selected.Rows
 						Row.Cells("Member").Value = NewValue
 					Next
-					m_CancelSelection = False
+					' With more than one row selected the flag stays set, so the click's own
+					' change, which would collapse the selection to the clicked row, is cancelled.
+					m_CancelSelection = m_Grid.Selected.Rows.Count > 1
 				End If
 			End With
 		End If
