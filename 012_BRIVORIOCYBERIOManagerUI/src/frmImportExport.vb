@@ -164,6 +164,11 @@ Partial Friend Class frmImportExport
 
         End Select
 
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(statusText & e.Error.Message, BRIVORIO.CYBERIOManagerUI.UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
         If m_ImportExport.HasErrors AndAlso m_ImportExport.HasWarnings Then
             Exit Sub
 
