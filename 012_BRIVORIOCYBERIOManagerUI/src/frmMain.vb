@@ -115,10 +115,10 @@ Friend Class frmMain
             .SetCustomizedString("RowFilterDropDownGreaterThanOrEqualTo", My.Resources.RowFilterDropDownGreaterThanOrEqualTo)
             .SetCustomizedString("RowFilterDropDownLessThan", My.Resources.RowFilterDropDownLessThan)
             .SetCustomizedString("RowFilterDropDownLessThanOrEqualTo", My.Resources.RowFilterDropDownLessThanOrEqualTo)
-            .SetCustomizedString("RowFilterDropDownLike" & vbTab, My.Resources.RowFilterDropDownLike)
+            .SetCustomizedString("RowFilterDropDownLike", My.Resources.RowFilterDropDownLike)
             .SetCustomizedString("RowFilterDropDownMatch", My.Resources.RowFilterDropDownMatch)
             .SetCustomizedString("RowFilterDropDownNonBlanksItem", My.Resources.RowFilterDropDownNonBlanksItem)
-            .SetCustomizedString("RowFilterDropDownNotEquals" & vbTab, My.Resources.RowFilterDropDownNotEquals)
+            .SetCustomizedString("RowFilterDropDownNotEquals", My.Resources.RowFilterDropDownNotEquals)
             .SetCustomizedString("RowFilterLogicalOperator_And", My.Resources.RowFilterLogicalOperator_And)
             .SetCustomizedString("RowFilterLogicalOperator_Or", My.Resources.RowFilterLogicalOperator_Or)
         End With
@@ -422,6 +422,10 @@ Friend Class frmMain
     End Sub
 
     Public Sub CheckStatus(ByVal stateInfo As Object)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New System.Threading.TimerCallback(AddressOf CheckStatus), stateInfo)
+            Exit Sub
+        End If
         ' The bar wraps back to Minimum once it reaches Maximum, so PerformStep keeps cycling for
         ' as long as loading lasts.
         If ToolStripProgressBar1.Value = ToolStripProgressBar1.Maximum Then
@@ -435,7 +439,7 @@ Friend Class frmMain
 
 #Region " Top Menu "
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExit.Click
-        Me.Dispose(True)
+        Me.Close()
     End Sub
 
     Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemIndex.Click
