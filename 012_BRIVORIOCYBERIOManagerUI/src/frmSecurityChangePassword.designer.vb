@@ -80,7 +80,7 @@ Partial Class frmSecurityChangePassword
         'ButtonHelp
         '
         resources.ApplyResources(Me.ButtonHelp, "ButtonHelp")
-        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonHelp.Name = "ButtonHelp"
         '
         'frmSecurityChangePassword
