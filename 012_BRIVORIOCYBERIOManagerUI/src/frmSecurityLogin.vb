@@ -6,8 +6,8 @@ Friend Class frmSecurityLogIn
 
     Private Sub frmSecurityLogIn_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
-            ' Compared exactly as typed, untrimmed and case-sensitive.
-            If String.Compare(Me.m_AdminPassword, Me.TextBoxPassword.Text) = 0 Then 'OK
+            ' Compared trimmed, as the stored value is, and case-sensitive.
+            If String.Compare(Me.m_AdminPassword, Me.TextBoxPassword.Text.Trim()) = 0 Then 'OK
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else 'password was wrong
                 MessageBox.Show(My.Resources.String140, Me.Text, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation)
