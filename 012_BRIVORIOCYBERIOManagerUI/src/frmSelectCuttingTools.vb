@@ -244,6 +244,7 @@ Friend Class frmSelectCuttingTools
     Private Sub BeginProcessing()
         m_RunningThreads += 1
         If m_RunningThreads > 1 Then Exit Sub
+        m_Processing = True
 
         Me.Cursor = Cursors.WaitCursor
         m_ToolGrid.BeginUpdate()
@@ -325,7 +326,7 @@ Friend Class frmSelectCuttingTools
 
     End Function
     ''' <summary>
-    ''' This returns True as soon as a saved id exists, even when no loaded group has that id.
+    ''' This returns True only when a saved id exists and a loaded group with that id was selected.
     ''' </summary>
     Private Function SetSavedPosition() As Boolean
         Dim g As Guid
@@ -333,7 +334,8 @@ Friend Class frmSelectCuttingTools
         g = m_CYBERIOSettings.ToolGroupId
         If g.Equals(Nothing) = False AndAlso g.Equals(Guid.Empty) = False Then
             SelectToolGroupById(g)
-            Return True
+            Dim cur As CuttingTools.CuttingToolGroup = ToolGroups_GetCurrent()
+            Return Not cur Is Nothing AndAlso cur.Id.Equals(g)
         End If
         Return False
     End Function
@@ -390,7 +392,7 @@ Friend Class frmSelectCuttingTools
             ' if the close is not cancelled.
             m_CYBERIOSettings.ToolGroupId = grp.Id
 
-            If DialogResult = Windows.Forms.DialogResult.OK Then
+            If DialogResult = Windows.Forms.DialogResult.OK AndAlso Not tool Is Nothing Then
                 'Check if workpiece material is null
 
                 m_SelectedTool = CType(tool.GetTechnology(), ValvaFen.Technology)
@@ -461,11 +463,14 @@ Friend Class frmSelectCuttingTools
 
         m_Initializing = False
 
-        ' The saved group drives the first tool fill. Without a saved group, FillByGroupId is not
-        ' called here.
+        ' The saved group drives the first tool fill. Without a matching saved group, the current
+        ' group is filled here.
         success = SetSavedPosition()
         If success = False Then
             grp = ToolGroups_GetCurrent()
+            If Not grp Is Nothing Then
+                m_Tools.FillByGroupId(grp.Id)
+            End If
         End If
     End Sub
 
