@@ -150,7 +150,7 @@ Friend Class frmSpeedFeedDatagraph
     Dim ValueName As String = "", StrSpeedText As String = ""
     Dim UseToolDiameter As Boolean = False
 
-    If (ComboBoxPlottype.SelectedIndex = 1) Then
+    If (ComboBoxPlottype.SelectedIndex = 1 OrElse m_CutDepthCaption = "") Then
       UseToolDiameter = True
     End If
 
@@ -372,7 +372,7 @@ Friend Class frmSpeedFeedDatagraph
       UseInch = True
     End If
     Dim UseToolDiameter As Boolean = False
-    If (ComboBoxPlottype.SelectedIndex = 1) Then
+    If (ComboBoxPlottype.SelectedIndex = 1 OrElse m_CutDepthCaption = "") Then
       UseToolDiameter = True
     End If
 
