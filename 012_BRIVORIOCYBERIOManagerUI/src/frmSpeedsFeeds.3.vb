@@ -208,6 +208,8 @@ Partial Friend Class frmSpeedsFeeds
             Select Case Unit
                 Case UIManager.InputUnit.Inch
                     ToolStripDropDownButtonDefaultUnit.Text = My.Resources.Inch
+
+                Case UIManager.InputUnit.Metric
                     ToolStripDropDownButtonDefaultUnit.Text = My.Resources.Metric
 
                 Case UIManager.InputUnit.Neutral
@@ -378,9 +380,9 @@ Partial Friend Class frmSpeedsFeeds
         ' dialog.
         If frmAddEditStandard.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             name = frmAddEditStandard.TextBoxName.Text
-            frmAddEditStandard.Dispose()
             Me.Favorites.AddNewRow(name, standardid, materialclassid, materialconditionid, operationid, cuttermaterialid)
         End If
+        frmAddEditStandard.Dispose()
 
         Exit Sub
 
@@ -524,10 +526,10 @@ Partial Friend Class frmSpeedsFeeds
         GroupBoxMaterials.Visible = bVisible
         ButtonMaterialFilter.Visible = bVisible
         If bVisible Then
-            ' This branch adds to the current width instead of setting it, so each call with
-            ' ShowMaterials on widens the box again. For example, 400 + 200 + 5 = 605 on the first
-            ' call, and 805 + 5 = 810 on the second. The hidden branch sets an absolute width.
-            UltraExpandableGroupBoxFilters.Width = UltraExpandableGroupBoxFilters.Width + GroupBoxMaterials.Width + 5
+            ' This branch sets an absolute width that reaches just past the materials box, so
+            ' repeated calls with ShowMaterials on give the same width. The hidden branch also
+            ' sets an absolute width.
+            UltraExpandableGroupBoxFilters.Width = GroupBoxMaterials.Left + GroupBoxMaterials.Width - UltraExpandableGroupBoxFilters.Left + 5
         Else
             UltraExpandableGroupBoxFilters.Width = GroupBoxMaterials.Left - UltraExpandableGroupBoxFilters.Left + 5
         End If
