@@ -489,7 +489,7 @@ Partial Friend Class frmSpeedsFeeds
             m_MaterialConditions.Add(NewMaterialCondition)
             SaveChanges()
             'Position on new record
-            For i As Integer = 0 To m_CMMaterialConditions.List.Count
+            For i As Integer = 0 To m_CMMaterialConditions.List.Count - 1
                 If CType(m_CMMaterialConditions.List(i), Collections.SpeedsFeeds.MaterialCondition).Id.Equals(NewMaterialCondition.Id) Then
                     m_CMMaterialConditions.Position = i
                     Exit For
