@@ -382,6 +382,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Function GetEditCell() As Infragistics.Win.UltraWinGrid.UltraGridCell
         If Not m_CYBERIOSettings.AllowInlineEditing Then Return Nothing
+        If m_SpeedFeedGrid.ActiveRow Is Nothing Then Return Nothing
 
         Dim xColumn As Infragistics.Win.UltraWinGrid.UltraGridColumn
         For Each xColumn In m_SpeedFeedGrid.DisplayLayout.Bands(0).Columns
@@ -398,6 +399,7 @@ Partial Friend Class frmSpeedsFeeds
     ''' </summary>
     Private Function GridInEditMode() As Boolean
         If Not m_CYBERIOSettings.AllowInlineEditing Then Return False
+        If m_SpeedFeedGrid.ActiveRow Is Nothing Then Return False
 
         Dim xColumn As Infragistics.Win.UltraWinGrid.UltraGridColumn
         For Each xColumn In m_SpeedFeedGrid.DisplayLayout.Bands(0).Columns
