@@ -44,11 +44,11 @@ Partial Class frmSpeedsFeeds
         ' From here on all five selections exist. Edit needs a current row, which can exist
         ' without any row being selected.
         MenuItemSpeedFeedEdit.Enabled = CurrentSpeedFeedData IsNot Nothing
-        ' Delete, Select all and Invert selection need at least one selected row. With 0
-        ' selected rows all three stay disabled.
+        ' Delete and Invert selection need at least one selected row. With 0 selected rows
+        ' both stay disabled. Select all needs at least one row in the grid.
         MenuItemSpeedFeedDelete.Enabled = m_SpeedFeedGrid.Selected.Rows.Count > 0
         MenuItemSpeedFeedPaste.Enabled = SpeedFeedData_CanPaste()
-        MenuItemSpeedFeedSelectAll.Enabled = m_SpeedFeedGrid.Selected.Rows.Count > 0
+        MenuItemSpeedFeedSelectAll.Enabled = m_SpeedFeedGrid.Rows.Count > 0
         MenuItemSpeedFeedInvertSelection.Enabled = m_SpeedFeedGrid.Selected.Rows.Count > 0
         ' The graph needs more than one row in the grid. With exactly one row it stays
         ' disabled.
