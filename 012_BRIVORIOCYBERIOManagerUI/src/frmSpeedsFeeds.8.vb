@@ -218,8 +218,8 @@ Partial Friend Class frmSpeedsFeeds
 
         Dim CopyStandard As BRIVORIO.KBMDAL.Collections.SpeedsFeeds.Standard = Me.Standards_GetCurrent
         Dim CopyDs As BRIVORIO.KBMDAL.DataSets.SpeedFeeds.dsSpeedFeeds
-        CopyDs = New BRIVORIO.KBMDAL.DataSets.SpeedFeeds.dsSpeedFeeds
         For Each Filename As String In m_XMLImportFiles
+            CopyDs = New BRIVORIO.KBMDAL.DataSets.SpeedFeeds.dsSpeedFeeds
             Try
                 ' Constraints are off so rows whose related rows are absent from the file still
                 ' load.
@@ -227,9 +227,10 @@ Partial Friend Class frmSpeedsFeeds
                 CopyDs.ReadXml(Filename)
             Catch ex As System.Exception
                 ' A file that fails to read stops the whole paste; files already processed in this
-                ' loop stay saved and the lists are not refreshed.
+                ' loop stay saved and the lists are refreshed below.
+                System.Windows.Forms.MessageBox.Show(ex.Message)
                 CopyDs = Nothing
-                Exit Sub
+                Exit For
             End Try
 
             ' A file with no standard is pasted into the current standard; with neither, nothing
@@ -391,8 +392,8 @@ with1:
         ' Returns an empty string when the dialog is cancelled.
         If saveFile.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             SaveFileName = saveFile.FileName
-            saveFile.Dispose()
         End If
+        saveFile.Dispose()
 
         Return SaveFileName
     End Function
