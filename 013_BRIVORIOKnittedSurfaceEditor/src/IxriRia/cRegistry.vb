@@ -39,19 +39,19 @@ Namespace IxriRia
                 ' so the result is False.
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         ' Clean up since we are testing
                         Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         ' Clean up since we are testing
                         Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentUser
-                        Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         ' Clean up since we are testing
                         Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                     Case RootNode.LocalMachine
-                        Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         ' Clean up since we are testing
                         Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
@@ -306,7 +306,7 @@ Namespace IxriRia
             ElseIf RetDefault.GetType.Equals(GetType(Long)) = True Then
                 GetRegValue = CLng(RetVal)
             ElseIf RetDefault.GetType.Equals(GetType(Decimal)) = True Then
-                GetRegValue = CLng(RetVal)
+                GetRegValue = CDec(RetVal)
             End If
         End Function
 
@@ -378,10 +378,10 @@ Namespace IxriRia
                     RegKey = Registry.LocalMachine.CreateSubKey(KeyName)
             End Select
             '
-            If Not RegKey Is Nothing AndAlso Not Value Is Nothing Then
+            If Not RegKey Is Nothing Then
                 Try
                     ' Write failures, including denied access, are swallowed.
-                    RegKey.SetValue(ValueName, Value)
+                    If Not Value Is Nothing Then RegKey.SetValue(ValueName, Value)
                 Catch ex As Exception
 
                 Finally
@@ -432,20 +432,20 @@ Namespace IxriRia
         ''' </param>
         ''' <remarks></remarks>
         Public Sub DeleteValue(ByVal Root As RootNode, ByVal KeyName As String, ByVal ValueName As String)
-            ' CreateSubKey means a missing key is created just to attempt the delete. A missing
+            ' A missing key is left alone and nothing is deleted. A missing
             ' value makes DeleteValue throw, and that is swallowed.
             KeyName = FixKey(KeyName)
             Dim RegKey As RegistryKey = Nothing
             If Not KeyName Is Nothing Then
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        RegKey = Registry.ClassesRoot.CreateSubKey(KeyName)
+                        RegKey = Registry.ClassesRoot.OpenSubKey(KeyName, True)
                     Case RootNode.CurrentConfig
-                        RegKey = Registry.CurrentConfig.CreateSubKey(KeyName)
+                        RegKey = Registry.CurrentConfig.OpenSubKey(KeyName, True)
                     Case RootNode.CurrentUser
-                        RegKey = Registry.CurrentUser.CreateSubKey(KeyName)
+                        RegKey = Registry.CurrentUser.OpenSubKey(KeyName, True)
                     Case RootNode.LocalMachine
-                        RegKey = Registry.LocalMachine.CreateSubKey(KeyName)
+                        RegKey = Registry.LocalMachine.OpenSubKey(KeyName, True)
                 End Select
 
                 If (Not (RegKey Is Nothing)) Then
