@@ -379,7 +379,7 @@ Public Class KnittedSurfaceEditor
         Dim oResult As GraphicObject
         Select Case m_KCCreationType
             Case CreationType.KS_4Borders
-                If oVertices.Count < 2 Then
+                If oVertices.Count < 4 Then
                     Utilities.ShowInformation(My.Resources.Resources.IncorrectInput4Corners)
                     Exit Sub
                 End If
