@@ -41,7 +41,9 @@ Friend Class frmEditTab
         assembly = Reflection.Assembly.GetExecutingAssembly
         ' The icon file must be embedded under the root namespace with exactly this name.
         stream = assembly.GetManifestResourceStream("ESPRIT.KnittedSurfaceEditor." & icon)
-        m_TabIcon = New System.Drawing.Icon(stream)
+        Using stream
+            m_TabIcon = New System.Drawing.Icon(stream)
+        End Using
 
 
         m_espProjectManager = Commands.AddInApp.espApplication.ProjectManager
