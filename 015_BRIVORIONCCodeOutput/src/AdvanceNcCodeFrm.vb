@@ -150,11 +150,11 @@ Public Class AdvanceNcCodeFrm
     End Sub
 
     Private Sub txtNcFileFolder_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtNcFileFolderRule.TextChanged
-        _ncoi.NcFileFolder = txtNcFileFolderRule.Text
+        If _ncoi IsNot Nothing Then _ncoi.NcFileFolder = txtNcFileFolderRule.Text
     End Sub
 
     Private Sub txtNcFileNameRule_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtNcFileNameRule.TextChanged
-        _ncoi.NcFileName = txtNcFileNameRule.Text
+        If _ncoi IsNot Nothing Then _ncoi.NcFileName = txtNcFileNameRule.Text
     End Sub
 
 #End Region
@@ -278,7 +278,8 @@ Public Class AdvanceNcCodeFrm
                 UpdateOKButtonState()
             End If 'FileDialog.ShowDialog = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-
+            UpdateOKButtonState()
+            DataManager.Message(ex.Message, Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
