@@ -10,7 +10,7 @@ Friend Module ComboboxExtensions
         End If
         Dim val(sender.Items.Count - 1) As Object
         sender.Items.CopyTo(val, 0)
-        Using g As Object = sender.CreateGraphics
+        Using g As System.Drawing.Graphics = sender.CreateGraphics
             ' Starting from the current width guarantees the result is never narrower than before.
             Dim iWidth As Integer = sender.DropDownWidth
             For Each o As Object In val
