@@ -54,6 +54,6 @@ Public Class DBConnectionObject
         End Get
     End Property
     Private Sub BuilConnectionString()
-        _connString = String.Format("Provider={0};Datasource={1}", Me.Provider, Me.Datasource)
+        _connString = String.Format("{0}Data Source={1}", Me.Provider, Me.Datasource)
     End Sub
 End Class
