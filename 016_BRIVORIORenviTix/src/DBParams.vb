@@ -134,9 +134,14 @@ Public Class DBParams
 
             Dim i As Integer
 
-            ' Reads keys 0 to Count-1, i.e. Table values in enum order; with Machines, Wires and
+            ' Reads the keys in ascending order, i.e. Table values in enum order; with Machines, Wires and
             ' Materials set the list is their names in that order.
-            For i = 0 To ht.Count - 1
+            Dim keys As New List(Of Integer)
+            For Each k As Integer In ht.Keys
+                keys.Add(k)
+            Next
+            keys.Sort()
+            For Each i In keys
 
                 lString.Add(CStr(ht(i)))
 
