@@ -96,6 +96,14 @@ Public Class DatabaseCreator
 
     End Sub
 
+    Private Sub BackgroundWorkerResetProc_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerResetProc.RunWorkerCompleted
+
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, SeylSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+
+    End Sub
+
 #End Region
 
 End Class
