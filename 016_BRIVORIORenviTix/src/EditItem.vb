@@ -176,7 +176,12 @@ Public Class EditItem
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ButtonUpdate.Enabled = False
+            ButtonCancel.Enabled = False
+            ButtonApply.Enabled = True
+            textBoxNewName.Enabled = True
+            Panel1.Enabled = True
         End Try
 
     End Sub
@@ -214,7 +219,11 @@ Public Class EditItem
                 ' SelectedItemText holds a String, Integer or Double depending on eType, so each
                 ' cell is compared as that type rather than as the formatted text.
                 If edititem(ht(CurrentGlobalDv.Table.TableName).ToString) = SelectedItemText Then
-                    edititem(ht(CurrentGlobalDv.Table.TableName).ToString) = ItemNewName
+                    If eType = SelnoLia.EntityType.eInteger Then
+                        edititem(ht(CurrentGlobalDv.Table.TableName).ToString) = Integer.Parse(ItemNewName, System.Globalization.NumberStyles.Number)
+                    Else
+                        edititem(ht(CurrentGlobalDv.Table.TableName).ToString) = ItemNewName
+                    End If
                 End If
             Next
             ListBox1.DataSource = Nothing
@@ -222,7 +231,7 @@ Public Class EditItem
             ' changing. The caller reloads the view and rebinds it afterwards.
             CurrentGlobalDv.DataViewManager.DataSet.Tables(CurrentGlobalDv.Table.TableName).Merge(newdv.Table)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -254,7 +263,7 @@ Public Class EditItem
             CurrentGlobalDv.DataViewManager.DataSet.Tables(CurrentGlobalDv.Table.TableName).Merge(itemstodelete.Table)
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
