@@ -26,16 +26,16 @@ Namespace IxriRia
 			Try
 				Select Case Root
 					Case RootNode.ClassesRoot
-						Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+						Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
 						Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
 					Case RootNode.CurrentConfig
-						Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+						Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
 						Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
 					Case RootNode.CurrentUser
-						Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+						Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
 						Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
 					Case RootNode.LocalMachine
-						Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+						Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
 						Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
 				End Select
 
@@ -94,7 +94,7 @@ Namespace IxriRia
 
 				' A path already containing wow6432node is returned unchanged, so the prefix is
 				' never added twice.
-				If InStr(KeyName, "wow6432node") = 0 Then
+				If InStr(KeyName, "wow6432node", CompareMethod.Text) = 0 Then
 
 					KeyName = Mid(KeyName, 10)
 					KeyName = "software\wow6432node\" & KeyName
@@ -111,7 +111,7 @@ Namespace IxriRia
 		''' </summary>
 		Public Shared Function GetRegKeys(Root As RootNode, KeyName As String) As List(Of String)
 
-			FixKey(KeyName)
+			KeyName = FixKey(KeyName)
 
 			Dim MyKey As RegistryKey = Nothing
 
@@ -133,6 +133,8 @@ Namespace IxriRia
 			For Each s As String In MyKey.GetSubKeyNames
 				GetRegKeys.Add(s)
 			Next s
+
+			MyKey.Close()
 
 		End Function
 
@@ -163,6 +165,7 @@ Namespace IxriRia
 				Catch ex As Exception
 
 				Finally
+					MyKey.Close()
 					MyKey = Nothing
 				End Try
 			End If
@@ -189,6 +192,7 @@ Namespace IxriRia
 					Catch ex As Exception
 
 					Finally
+						MyKey.Close()
 						MyKey = Nothing
 					End Try
 				End If
@@ -244,6 +248,7 @@ Namespace IxriRia
 				Catch ex As Exception
 
 				Finally
+					MyKey.Close()
 					MyKey = Nothing
 				End Try
 			End If
@@ -301,6 +306,7 @@ Namespace IxriRia
 				Catch ex As Exception
 
 				Finally
+					MyKey.Close()
 					MyKey = Nothing
 				End Try
 			End If
