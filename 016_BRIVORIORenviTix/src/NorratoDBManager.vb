@@ -61,7 +61,7 @@ Public Class NorratoDBManager
                 outval = False
             End If
         Catch ex As Exception
-            outval = True
+            outval = False
         End Try
         Return outval
 
@@ -93,7 +93,7 @@ Public Class NorratoDBManager
                 outval = False
             End If
         Catch ex As System.Exception
-            outval = True
+            outval = False
         End Try
         Return outval
     End Function
@@ -115,7 +115,7 @@ Public Class NorratoDBManager
                 outval = False
             End If
         Catch ex As Exception
-            outval = True
+            outval = False
         End Try
         Return outval
     End Function
