@@ -312,8 +312,8 @@ Public Class DBOperations
     End Function
 
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
-        ' There is one ? per column, in table order. Middle columns also accept a NULL cell, e.g.
-        ' ([a]= ?) AND(([b]=?) OR ([b] IS NULL)) AND ([c]= ?).
+        ' There is one ? per column, in table order. Every column also accepts a NULL cell, e.g.
+        ' (([a]=?) OR ([a] IS NULL)) AND (([b]=?) OR ([b] IS NULL)) AND (([c]=?) OR ([c] IS NULL)).
         Dim DeleteString As String = "DELETE FROM [" & dt.TableName & "] WHERE ("
         Dim SBColumns As String = ""
         Dim SBWhereClause As String = ""
@@ -322,10 +322,10 @@ Public Class DBOperations
 
         For Each dc As DataColumn In dt.Columns
             If ColIX = (ColCount - 1) Then
-                SBColumns &= "([" & dc.ColumnName & "]= ?)"
+                SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL))"
             Else
                 If ColIX = 0 Then
-                    SBColumns &= "([" & dc.ColumnName & "]= ?) AND"
+                    SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL)) AND "
                 Else
                     SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL)) AND "
                 End If
@@ -373,8 +373,8 @@ Public Class DBOperations
         For Each dc As DataColumn In dt.Columns
             ' SubmitUpdate must skip exactly the same columns, or the positional parameters shift.
             If dc.ColumnName <> htCr.Item(dt.TableName) And dc.ColumnName <> htRk.Item(dt.TableName) Then
-                If ColIX < (ColCount - 1) Then
-                    SBColumns &= "[" & dc.ColumnName & "] = ?, "
+                If SBColumns <> "" Then
+                    SBColumns &= ", [" & dc.ColumnName & "] = ?"
                 Else
                     SBColumns &= "[" & dc.ColumnName & "] = ?"
                 End If
@@ -447,6 +447,8 @@ Public Class DBOperations
                             ' inserted.
                             If dr(dr.Table.Columns(0).ColumnName).ToString <> "[----- blank -----]" Then
                                 i = Operations.SubmitInsert(dtSource, dr, da.InsertCommand)
+                            Else
+                                i = 0
                             End If
                         Else
                             i = 0
