@@ -80,8 +80,8 @@ Public Class TechnologyType
 #Region "Validation Procedures"
 
     ''' <summary>
-    ''' An empty text box only shows a warning and leaves the dialog open. Any exception sets
-    ''' DialogResult to Cancel, which closes the dialog.
+    ''' An empty text box only shows a warning and leaves the dialog open. Any exception is shown
+    ''' to the user and sets DialogResult to Abort, which closes the dialog.
     ''' </summary>
     Private Sub ValidateEntries()
         Try
@@ -152,7 +152,8 @@ Public Class TechnologyType
             End If
 
         Catch ex As Exception
-            DialogResult = DialogResult.Cancel
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("NorratoDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DialogResult = DialogResult.Abort
         End Try
     End Sub
 #End Region
