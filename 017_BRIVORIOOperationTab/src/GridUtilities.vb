@@ -15,7 +15,7 @@ Class GridUtilities
     Friend Shared Sub ExportGrid(ByVal Grid As UltraGrid, ByVal band As Integer, ByVal ExportHiddenColumns As Boolean, ByVal Parent As System.Windows.Forms.Form)
         Dim sb As New System.Text.StringBuilder
         Dim separator As String = ","
-        Dim columncount As Integer = Grid.DisplayLayout.Bands.Item(band).Columns.Count - 1
+        Dim columncount As Integer = Grid.DisplayLayout.Bands.Item(band).Columns.Count
         For Each r As UltraGridRow In Grid.Rows
             Dim index As Integer = 0
             For Each c As UltraGridColumn In Grid.DisplayLayout.Bands(band).Columns
@@ -85,7 +85,7 @@ Class GridUtilities
         Dim doc As New System.Drawing.Printing.PrintDocument()
         Dim d As New System.Windows.Forms.PrintDialog()
         d.Document = doc
-        d.ShowDialog(grid)
+        If d.ShowDialog(grid) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         grid.Print(Nothing, d.Document)
     End Sub
 
