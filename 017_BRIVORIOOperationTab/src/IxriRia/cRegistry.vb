@@ -25,16 +25,16 @@ Friend Class cRegistry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             CanWriteKeys = True
@@ -264,12 +264,12 @@ Friend Class cRegistry
         ' Handle colors special
         If (Not Value Is Nothing) AndAlso (Value.GetType.Equals(GetType(Color))) Then
             Dim MyColor As Color = CType(Value, Color)
-            ' Color.Empty is not written, which matches GetRegValue reading "0,0,0,0" back as
+            ' Color.Empty is written as "0,0,0,0", which GetRegValue reads back as
             ' Color.Empty.
             If Not MyColor.Equals(System.Drawing.Color.Empty) Then
                 Value = MyColor.R.ToString & "," & MyColor.G.ToString & "," & MyColor.B.ToString & "," & MyColor.A.ToString
             Else
-                Value = Nothing
+                Value = "0,0,0,0"
             End If
         End If
         If (Not Value Is Nothing) AndAlso (Value.GetType.Equals(GetType(Boolean))) Then
@@ -289,9 +289,9 @@ Friend Class cRegistry
         ' CreateSubKey has already run, so the key exists even when nothing is written. SetValue
         ' stores other types such as Size or Point as their ToString text, which GetRegValue
         ' parses.
-        If (Not RegKey Is Nothing) AndAlso (Not Value Is Nothing) Then
+        If (Not RegKey Is Nothing) Then
             Try
-                RegKey.SetValue(ValueName, Value)
+                If (Not Value Is Nothing) Then RegKey.SetValue(ValueName, Value)
             Catch ex As Exception
                 ' Ignore
             Finally
