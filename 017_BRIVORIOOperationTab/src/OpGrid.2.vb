@@ -1,4 +1,5 @@
 Imports System.Runtime.InteropServices
+Imports System.Linq
 Imports System.ComponentModel
 Imports System.IO
 
@@ -36,8 +37,8 @@ Partial Friend Class OpGrid
             If Dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 FileName = Dlg.FileName
                 InitialDirectory = IO.Path.GetDirectoryName(FileName)
-                Dlg.Dispose()
             End If
+            Dlg.Dispose()
         End If
 
         ' Still empty if the dialog was cancelled, and then nothing is saved.
@@ -239,7 +240,9 @@ Partial Friend Class OpGrid
         ' GetTempFileName creates an empty file in the system temp folder. Only its name is reused
         ' here.
         Dim FName As String = Path.GetTempFileName()
+        File.Delete(FName)
         FName = Path.GetTempFileName() 'Generate extra to improve randomization
+        File.Delete(FName)
         FName = Path.GetFileName(FName)
         ' For example, "tmp1A2B.tmp" becomes "tmp1A2B.prc".
         FName = Path.ChangeExtension(FName, Extension)
@@ -261,6 +264,7 @@ Partial Friend Class OpGrid
         Dim FName As String = ""
         Dim Dlg As New SaveFileDialog
         With Dlg
+            .InitialDirectory = InitialDirectory
             .Filter = My.Resources.GridSaveDlgFilterCSV & " (*.csv)|*.csv|" &
                 My.Resources.GridSaveDlgFilterTab & " (*.txt)|*.txt"
             .RestoreDirectory = True
@@ -316,7 +320,7 @@ Partial Friend Class OpGrid
                             TextData.Append(""""c)
                             ' An empty cell converts to Nothing, which appends nothing, so it is
                             ' written as "".
-                            TextData.Append(CType(Row.Cells(C.Key).Value, String))
+                            TextData.Append(Replace(CType(Row.Cells(C.Key).Value, String), """", """"""))
                             TextData.Append(""""c)
                             ColCount += 1
                         End If
@@ -410,7 +414,7 @@ Partial Friend Class OpGrid
         ' is kept.
         If SelOps.Count > 0 Then
             m_IngnoreSelectionChange = True
-            For Each Row As UltraGridRow In Grid.Selected.Rows
+            For Each Row As UltraGridRow In Grid.Selected.Rows.Cast(Of UltraGridRow)().ToList()
                 If CType(Row.Cells("IsTool").Value, Boolean) Then
                     Row.Selected = False
                 End If
