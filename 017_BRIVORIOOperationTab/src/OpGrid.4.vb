@@ -267,10 +267,10 @@ Partial Friend Class OpGrid
 
     'Rename will open a cell for editing
     Private Sub Rename()
-        InRename = True
         ' Renaming works on exactly one selected row; with none or several, nothing is opened for
         ' editing.
         If UltraGrid1.Selected.Rows.Count <> 1 Then Exit Sub
+        InRename = True
 
         'Get row for editing
         Dim URow As UltraGridRow = UltraGrid1.Selected.Rows(0)
