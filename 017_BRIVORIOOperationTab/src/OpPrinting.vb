@@ -1,8 +1,8 @@
 Imports System.Drawing.Printing
 
 ''' <summary>
-''' Prints plain text through a PrintDocument. The page handler draws the whole text on a single
-''' page.
+''' Prints plain text through a PrintDocument. The page handler draws the text line by line and
+''' continues on further pages when it does not fit on one.
 ''' </summary>
 Friend Class OpPrinting
 
@@ -15,6 +15,7 @@ Friend Class OpPrinting
     Dim m_Header As String
     Dim m_UserName As String
     Dim m_Font As Font
+    Dim m_Reader As System.IO.StringReader
 
     Friend Sub New()
 
@@ -34,6 +35,7 @@ Friend Class OpPrinting
         m_text = Text
         ' A new document is created on each call. WithEvents attaches the PrintPage handler to it.
         m_PrintDocument = New Printing.PrintDocument()
+        m_Reader = Nothing
         m_PrintDocument.Print()
 
     End Sub
@@ -49,6 +51,7 @@ Friend Class OpPrinting
         Dim PrintDialog As New System.Windows.Forms.PrintDialog()
         m_PrintDocument = New Printing.PrintDocument()
         PrintDialog.Document = m_PrintDocument
+        m_Reader = Nothing
         Dim result As System.Windows.Forms.DialogResult = PrintDialog.ShowDialog(PrintDialogParent)
         ' Nothing is printed when the dialog is cancelled.
         If result = System.Windows.Forms.DialogResult.OK Then
@@ -70,19 +73,26 @@ Friend Class OpPrinting
         Dim printFont As Font = Me.Font
         Dim myBrush As New SolidBrush(Color.Black)
 
-        Dim streamToPrint As New System.IO.StringReader(m_text)
+        If m_Reader Is Nothing Then m_Reader = New System.IO.StringReader(m_text)
+        Dim streamToPrint As System.IO.StringReader = m_Reader
 
         '''''' Calculate the number of lines per page.
         linesPerPage = e.MarginBounds.Height / printFont.GetHeight(e.Graphics)
 
-        line = streamToPrint.ReadLine()
+        While count < linesPerPage
+            line = streamToPrint.ReadLine()
+            If line Is Nothing Then Exit While
+            yPos = topMargin + count * printFont.GetHeight(e.Graphics)
+            e.Graphics.DrawString(line, printFont, myBrush, leftMargin, yPos, New StringFormat())
+            count += 1
+        End While
 
-
-        e.Graphics.DrawString(m_text, printFont, myBrush, leftMargin, yPos, New StringFormat())
-
-        e.HasMorePages = True
-
-        e.HasMorePages = False
+        If streamToPrint.Peek() <> -1 Then
+            e.HasMorePages = True
+        Else
+            e.HasMorePages = False
+            m_Reader = Nothing
+        End If
 
         myBrush.Dispose()
 
