@@ -223,7 +223,7 @@ Partial Friend Class OperationItem
 
         With Me
 
-            .Key = TOOL_PREFIX & ToolId
+            .Key = TOOL_PREFIX & CStr(ToolTech.ParameterByClCode("498").Value)
 
             'Get the image
             .Image = Utilities.IcontoImage(ToolTech.Icon(False, 16))
