@@ -128,7 +128,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                 Case Infragistics.Win.DrawPhase.AfterDrawElement
                     ' AfterDrawElement phase is after the item is drawn.
                     If TypeOf (e) Is UltraGridUIElement Then
-                        Dim pen As New Pen(Me.DropLineColor, Me.DropLineWidth)
+                        Using pen As New Pen(Me.DropLineColor, Me.DropLineWidth)
                         Dim buttonRowUIElement As Infragistics.Win.UIElement = drawParams.Element.GetDescendant(GetType(RowUIElement), Me.DropHighLightRow)
                         Dim g As System.Drawing.Graphics = drawParams.Graphics
                         ' If the target row is scrolled out of view it has no element, and nothing
@@ -171,6 +171,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                                     y = Me.DropHighLightRow.GetUIElement.Rect.Bottom
                                     ' draw line.
                                     g.DrawLine(pen, begX, y, j, y)
+                                    pen.Width = 1
                                     ' draw left edge of drop line.
                                     g.DrawLine(pen, begX, y - 3, begX, y + 2)
                                     g.DrawLine(pen, begX + 1, y - 2, begX + 1, y + 1)
@@ -184,6 +185,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                                 ' draw rectangle.
                                 g.DrawRectangle(pen, Me.DropHighLightRow.GetUIElement.Rect)
                         End Select
+                        End Using
                     End If
             End Select
         End If
@@ -251,6 +253,8 @@ Friend Class UltraGridDropHightLightDrawFilter
                 Else
                     PositionChanged = True
                 End If
+            Else
+                PositionChanged = Not Row Is Nothing
             End If
         Catch ex As Exception
             If Me.DropHighLightRow Is Nothing Then
