@@ -59,7 +59,7 @@ Friend Class UltraGridRowDrawFilter
                     Dim m_UltraGrid As UltraGrid
                     Dim iRightOffset As Integer
                     Dim iTotalOffset As Integer
-                    Dim pn As New Pen(BorderColor, BorderWidth)
+                    Dim pn As Pen
                     Dim g As Graphics = drawParams.Graphics
                     Dim rowele As RowUIElement = CType(drawParams.Element.GetDescendant(GetType(RowUIElement), HighlightRow), RowUIElement)
                     ' A row that is scrolled out of view has no element, so no border is
@@ -78,7 +78,10 @@ Friend Class UltraGridRowDrawFilter
                     If Not HighlightRow.GetUIElement(m_UltraGrid.ActiveRowScrollRegion) Is Nothing Then
                         ' The pen is centred on the rectangle edge, so part of the border
                         ' falls outside the row.
-                        g.DrawRectangle(pn, HighlightRow.GetUIElement(m_UltraGrid.ActiveRowScrollRegion).Rect)
+                        pn = New Pen(BorderColor, BorderWidth)
+                        Using pn
+                            g.DrawRectangle(pn, HighlightRow.GetUIElement(m_UltraGrid.ActiveRowScrollRegion).Rect)
+                        End Using
                     End If
                 End If
         End Select
