@@ -40,9 +40,11 @@ Class Utilities
             ' Any failure, such as an image that Graphics.FromImage cannot draw on, returns
             ' Nothing.
             G = Drawing.Graphics.FromImage(Img)
-            G.GetHdc()
+            G.Dispose()
             Dim ic As Icon
-            ic = Drawing.Icon.FromHandle(G.GetHdc())
+            Dim bmp As New Bitmap(Img)
+            ic = Drawing.Icon.FromHandle(bmp.GetHicon())
+            bmp.Dispose()
             ImageToIcon = ic
         Catch ex As Exception
             Return Nothing
