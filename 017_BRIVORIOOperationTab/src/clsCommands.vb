@@ -167,9 +167,9 @@ Class TextPrint
 
         ' Let MeasureString estimate how many characters
         ' will fit on the page
-        ev.Graphics.MeasureString(Mid(m_Text, UpgradeZeros(i)), Font, New SizeF(printableWidth, printableHeight), strFmt, charactersOnPage, linesFilled)
+        ev.Graphics.MeasureString(Mid(m_Text, i + 1), Font, New SizeF(printableWidth, printableHeight), strFmt, charactersOnPage, linesFilled)
         ' Print the text
-        ev.Graphics.DrawString(Mid(m_Text, UpgradeZeros(i)), Font, Brushes.Black, layoutRect, strFmt)
+        ev.Graphics.DrawString(Mid(m_Text, i + 1), Font, Brushes.Black, layoutRect, strFmt)
 
         ' Adjust continuation point
         i += charactersOnPage
