@@ -231,6 +231,7 @@ Partial MustInherit Class DataObjectCollectionBase
         For i = 0 To Me.List.Count - 1
 
             CurrentKey = [property].GetValue(List(i))
+            If CurrentKey Is Nothing Then Continue For
 
             If CurrentKey.Equals(key) Then
                 returnValue = i
