@@ -109,6 +109,7 @@ Partial Friend Class espAppDocEvents
             ' handler; the remaining objects are not processed.
             If pGraphicObject.GraphicObjectType = EspritConstants.espGraphicObjectType.espTechnology Then
                 Commands.AddInApp.PMOpTab.OpGrid.RefreshOps()
+                Commands.AddInApp.PMOpTab.OpGrid.Grid.EndUpdate()
                 Exit Sub
             End If
             If pGraphicObject.GraphicObjectType = EspritConstants.espGraphicObjectType.espOperation Then
