@@ -50,6 +50,7 @@ Friend Class CustomGrid
         ' its sort too.
         Me.DisplayLayout.Bands(0).SortedColumns.Clear()
 
+        ColumnData.Rows.Clear()
         For Each obColumn In Me.DisplayLayout.Bands(0).Columns
             obRow = ColumnData.NewRow
             With obRow
@@ -736,6 +737,8 @@ Friend Class CustomGrid
         Catch ex As Exception
 
         End Try
+        InDragDrop = False
+        DragDropInitiatedFromGrid = False
 
     End Sub
     Private InDragDrop As Boolean = False
