@@ -136,7 +136,10 @@ Public Class DataObjectComparer
         End If
 
         Try
-            If x Is Nothing Then
+            If x Is Nothing AndAlso y Is Nothing Then
+                ReturnValue = 0
+
+            ElseIf x Is Nothing Then
                 ReturnValue = -1 * ReverseOrder
 
             ElseIf y Is Nothing Then
@@ -153,7 +156,7 @@ Public Class DataObjectComparer
 
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         Return ReturnValue
     End Function
