@@ -174,7 +174,7 @@ Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionB
         For i = 0 To List.Count - 1
 
             TempObject = [property].GetValue(List.Item(i))
-            If TempObject.Equals(key) Then
+            If Object.Equals(TempObject, key) Then
                 iCount = i
             End If
 
@@ -297,6 +297,7 @@ Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionB
         MyBase.OnInsertComplete(index, value)
         ' Exceptions thrown by ListChanged handlers are swallowed here, so an insert always
         ' completes.
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Add(value)
         Try
             RaiseEvent ListChanged(Me, New ListChangedEventArgs _
                 (ListChangedType.ItemAdded, index))
@@ -306,6 +307,7 @@ Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionB
 
     Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
         MyBase.OnRemoveComplete(index, value)
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Remove(value)
         ' This call is not wrapped, so exceptions from handlers after a removal reach the
         ' caller.
         RaiseEvent ListChanged(Me, New ListChangedEventArgs _
@@ -322,6 +324,7 @@ Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionB
 
     Protected Overrides Sub OnClearComplete()
         MyBase.OnClearComplete()
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Clear()
         ' After a clear there is no item to point at, so a Reset with index 0 tells bound
         ' controls to reload.
         RaiseEvent ListChanged(Me, New ListChangedEventArgs _
@@ -424,7 +427,9 @@ Partial Public MustInherit Class DataObjectCollectionBase : Inherits CollectionB
         If Not IsSorted Then Return
 
         'restore original position
-        ResetList(m_OriginalList)
+        Dim Restore As ArrayList = m_OriginalList
+        m_OriginalList = Nothing
+        ResetList(Restore)
         'set flags to no sort state
         m_SortDirection = System.ComponentModel.ListSortDirection.Ascending
         ' Clearing this makes IsSorted False.
