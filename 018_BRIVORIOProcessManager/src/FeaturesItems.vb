@@ -381,6 +381,9 @@ Partial Public Class FeaturesItems
                 Else
                     err = ex.Message
                 End If
+            Finally
+                If TechHandler IsNot Nothing Then TechHandler.Dispose()
+                TechHandler = Nothing
             End Try
             ' op is Nothing when Operations.Add failed or something before it threw. A rule error
             ' with a created operation is reported as created with errors instead.
@@ -398,6 +401,9 @@ Partial Public Class FeaturesItems
                 End If
             End If
         Catch ex As Exception
+            ErrMsg.AppendLine()
+            ErrMsg.AppendLine(My.Resources.ErrorCreatingOperation & " " & PSI.Name & " " & My.Resources.OnFT & " " & GetFeatureName(Espfeature))
+            ErrMsg.AppendLine(ex.Message)
         End Try
     End Sub
 
