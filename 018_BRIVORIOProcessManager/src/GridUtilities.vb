@@ -51,7 +51,7 @@ Friend Class GridUtilities
                 SelectRow(Grid, i2Select)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Grid.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
@@ -119,12 +119,14 @@ Friend Class GridUtilities
 
     Friend Shared Sub PrintGrid(ByVal grid As UltraGrid)
 
-        Dim printDocument As System.Drawing.Printing.PrintDocument = New System.Drawing.Printing.PrintDocument
-        Dim dialog As New PrintDialog
-        dialog.Document = printDocument
-        If dialog.ShowDialog(grid) = Windows.Forms.DialogResult.OK Then
-            grid.Print(Nothing, dialog.Document)
-        End If
+        Using printDocument As System.Drawing.Printing.PrintDocument = New System.Drawing.Printing.PrintDocument
+            Using dialog As New PrintDialog
+                dialog.Document = printDocument
+                If dialog.ShowDialog(grid) = Windows.Forms.DialogResult.OK Then
+                    grid.Print(Nothing, dialog.Document)
+                End If
+            End Using
+        End Using
 
     End Sub
 
@@ -184,7 +186,7 @@ Friend Class GridUtilities
 
         End Try
         If gridCol Is Nothing Then Return result
-        For Each gridRow In Grid.DisplayLayout.Rows
+        For Each gridRow In Grid.Rows.GetRowEnumerator(GridRowType.DataRow, gridCol.Band, Nothing)
             ' The comparison uses the Equals of the given value, so it must have the cell's exact
             ' type. A boxed Integer 1 does not equal a Long 1.
             If value.Equals(gridRow.GetCellValue(gridCol)) Then
