@@ -355,6 +355,8 @@ Namespace IxriRia
                     Return GetCultureFromEspritRegistrySetting(LanguageOption)
                 Catch ex As Exception
                     Return New CultureInfo(1033)
+                Finally
+                    RegKey.Close()
                 End Try
             End If
             Return GetEspritInstallLangauge()
@@ -383,6 +385,8 @@ Namespace IxriRia
                     LanguageId = CInt(RegKey.GetValue("LanguageID"))
                 Catch ex As Exception
                     LanguageId = 1033
+                Finally
+                    RegKey.Close()
                 End Try
             End If
             ' This is outside any Try, so an LCID the system does not know throws
@@ -455,8 +459,11 @@ Namespace IxriRia
         Private Sub WriteTextFile(ByVal Filename As String, ByVal sContents As String, ByVal append As Boolean)
             Dim oFileWriter As StreamWriter
             oFileWriter = New StreamWriter(Filename, append, System.Text.Encoding.Default)
-            oFileWriter.Write(sContents)
-            oFileWriter.Close()
+            Try
+                oFileWriter.Write(sContents)
+            Finally
+                oFileWriter.Close()
+            End Try
             oFileWriter = Nothing
         End Sub
 
@@ -512,6 +519,7 @@ Namespace IxriRia
                 OutStm.Write(buffer, 0, buffer.Length)
                 OutStm.Close()
             Catch ex As Exception
+                If OutStm IsNot Nothing Then OutStm.Close()
                 Throw ex
             End Try
         End Sub
@@ -522,9 +530,9 @@ Namespace IxriRia
         ''' afterwards.
         ''' </summary>
         Public Sub Dispose() Implements System.IDisposable.Dispose
-            Me.m_ResourceManager.ReleaseAllResources()
+            If Me.m_ResourceManager IsNot Nothing Then Me.m_ResourceManager.ReleaseAllResources()
             Me.m_ResourceManager = Nothing
-            Me.m_EmbeddedResourceManager.ReleaseAllResources()
+            If Me.m_EmbeddedResourceManager IsNot Nothing Then Me.m_EmbeddedResourceManager.ReleaseAllResources()
             Me.m_EmbeddedResourceManager = Nothing
             Me.m_Assembly = Nothing
             Me.m_CultureInfo = Nothing
