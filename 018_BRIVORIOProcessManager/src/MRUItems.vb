@@ -9,10 +9,14 @@ Friend Class MRUItems
     Private Const MAXITEMS As Integer = 10
 
     Public Sub New(ByRef S As Settings)
+        Dim Names As New List(Of String)
         For Each Filename As String In S.GetMRUList
             If File.Exists(Filename) Then
-                Me.Add(Filename)
+                Names.Insert(0, Filename)
             End If
+        Next
+        For Each Filename As String In Names
+            Me.Add(Filename)
         Next
     End Sub
 
