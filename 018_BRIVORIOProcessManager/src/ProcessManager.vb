@@ -174,14 +174,15 @@ Partial Public Class FeatureItem
         End If
         If DoSave Then
             Try
-                ' Dirty is cleared before SaveChanges runs, and the Catch below does not set
-                ' it back.
-                Dirty = False
+                ' Dirty is cleared only after SaveChanges returns, so a save that throws
+                ' leaves the item dirty and it can be saved again.
                 oFeatureTypes.SaveChanges()
+                Dirty = False
                 Success = True
             Catch ex As Exception
                 ' Only the inner message is kept in the new exception. The custom property
                 ' update below runs only when the save succeeded.
+                oFeatureTypes.Dispose()
                 Throw New Exception(My.Resources.Resources.DBSaveError & vbNewLine & vbNewLine & ex.Message)
             End Try
             UpdateFeatureTypeCustomProperty(Me)
@@ -205,6 +206,7 @@ Partial Public Class FeatureItem
         If oFeatureTypes.Count > 0 Then
             retval = True
         End If
+        oFeatureTypes.Dispose()
         Return retval
     End Function
     Public ReadOnly Property Image() As Image
@@ -264,22 +266,26 @@ Partial Public Class FeatureItem
                 For Each oProcessStep As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.ProcessStep In oProcessSteps
                     Dim tech As ValvaFen.Technology = oProcessStep.GetTechnology
 
+                    Dim TechHandler As TechEditor.DefaultTechHandler = Nothing
                     Try
                         ' ProcessManagerEdit is set before SetDefaults so that applying
                         ' defaults does not prompt. Any failure here still lets the step be
                         ' added below.
-                        Dim TechHandler As New TechEditor.DefaultTechHandler(tech, False)
+                        TechHandler = New TechEditor.DefaultTechHandler(tech, False)
                         TechHandler.ProcessManagerEdit = True 'So the TechHandler doesn't prompt for default settings save.
                         TechHandler.espDocument = Commands.AddInApp.espApplication.Document
                         TechHandler.SetDefaults(False, False)
-                        TechHandler.Dispose()
-                        TechHandler = Nothing
                     Catch ex As System.IO.FileNotFoundException
                         ' A missing file is reported in the output window as an obsolete
                         ' technology. Other errors are ignored.
                         Commands.AddInApp.espApplication.OutputWindow.Text(ex.Message & vbNewLine & vbNewLine & My.Resources.Resources.CauseObsoleteTechnology)
                     Catch ex As Exception
                         'This may fail if the tech isn't in the database.
+                    Finally
+                        If Not TechHandler Is Nothing Then
+                            TechHandler.Dispose()
+                            TechHandler = Nothing
+                        End If
                     End Try
                     Dim PSI As New ProcessStepItem(oProcessStep)
                     ' The technology, with any defaults applied above, is written back to the
@@ -293,8 +299,10 @@ Partial Public Class FeatureItem
                 Next
             Catch ex As Exception
             End Try
+            oProcessSteps.Dispose()
 
         Next
+        oProcesses.Dispose()
 
     End Sub
 
@@ -729,6 +737,7 @@ Partial Public Class ProcessItem
                 Dirty = False
                 Success = True
             Catch ex As Exception
+                oProcesses.Dispose()
                 Throw New Exception(My.Resources.Resources.DBSaveError & vbNewLine & vbNewLine & ex.Message)
             End Try
         End If
