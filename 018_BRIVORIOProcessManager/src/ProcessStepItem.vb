@@ -258,6 +258,7 @@ Public Class ProcessStepItem
                 Dirty = False
                 Success = True
             Catch ex As Exception
+                ProcSteps.Dispose()
                 Throw New Exception(My.Resources.DBSaveError & vbNewLine & vbNewLine & ex.Message)
             End Try
         End If
