@@ -19,7 +19,7 @@ Partial Class ProcessTree
                 Me.DestroyNode(xnode)
                 For Each tmpnode In xnode.Nodes
                     Me.DestroyNode(tmpnode)
-                    For Each tmpnode2 As LidorSystems.IntegralUI.Lists.TreeNode In xnode.Nodes
+                    For Each tmpnode2 As LidorSystems.IntegralUI.Lists.TreeNode In tmpnode.Nodes
                         Me.DestroyNode(tmpnode2)
                     Next
                 Next
