@@ -136,7 +136,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                         ' Lines are drawn once, after the whole grid element has painted, so they
                         ' lie on top of every row.
                         If TypeOf (Element) Is UltraGridUIElement Then
-                            Dim DropLinePen As New Pen(Me.DropLineColor, DropLineWidth)
+                            Using DropLinePen As New Pen(Me.DropLineColor, DropLineWidth)
 
                             ' get the graphics object to use for drawing 
                             '
@@ -201,6 +201,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                                 Case DropStyle.OnRow
                                     g.DrawRectangle(DropLinePen, DropHighLightRow.GetUIElement().Rect)
                             End Select
+                            End Using
 
                         End If
                 End Select
