@@ -81,7 +81,7 @@ Friend Class UltraGridRowDrawFilter
         Select Case drawPhase
             Case DrawPhase.AfterDrawElement
                 If TypeOf (Element) Is UltraGridUIElement Then
-                    Dim BorderPen As New Pen(Me.BorderColor, BorderWidth)
+                    Using BorderPen As New Pen(Me.BorderColor, BorderWidth)
 
                     ' get the graphics object to use for drawing 
                     '
@@ -112,6 +112,7 @@ Friend Class UltraGridRowDrawFilter
                     If Not HighlightRow.GetUIElement(Grid.ActiveRowScrollRegion) Is Nothing Then
                         g.DrawRectangle(BorderPen, HighlightRow.GetUIElement(Grid.ActiveRowScrollRegion).Rect)
                     End If
+                    End Using
                 End If
         End Select
     End Function
