@@ -47,16 +47,19 @@ Partial Friend Class Utilities
 
     ''' <summary>
     ''' Builds a name in the TEMP folder with the given extension, e.g. tmpA1B2.tmp becomes
-    ''' tmpA1B2.xml. Path.GetTempFileName creates an empty .tmp file. Only its name is reused here,
-    ''' with the extension swapped.
+    ''' tmpA1B2.xml. Path.GetTempFileName creates an empty .tmp file, which is deleted again. Only
+    ''' its name is reused here, with the extension swapped.
     ''' </summary>
     Public Shared Function GetUniqueCopyFileName(ByVal Extension As String) As String
         Dim fileName As String
-        fileName = Path.GetTempFileName
-        fileName = Path.GetFileName(fileName)
-        ' Extension may be passed with or without the leading dot.
-        fileName = Path.ChangeExtension(fileName, Extension)
-        fileName = Environment.GetEnvironmentVariable("TEMP") & "\" & fileName
+        Do
+            fileName = Path.GetTempFileName
+            File.Delete(fileName)
+            fileName = Path.GetFileName(fileName)
+            ' Extension may be passed with or without the leading dot.
+            fileName = Path.ChangeExtension(fileName, Extension)
+            fileName = Environment.GetEnvironmentVariable("TEMP") & "\" & fileName
+        Loop While File.Exists(fileName)
         Return fileName
     End Function
 
@@ -171,8 +174,8 @@ Partial Friend Class Utilities
             End Try
             If CP Is Nothing = False Then
                 ' Matches names that start with cyberio_key in any case, e.g. CYBERIO_Key1. Names shorter
-                ' than seven characters never match.
-                If LCase(Left(CP.Name, 7)) = "cyberio_key" Then
+                ' than eleven characters never match.
+                If LCase(Left(CP.Name, 11)) = "cyberio_key" Then
                     VID = Guid.Empty
                     ' Text that is not a Guid leaves VID empty, and the property is skipped.
                     Try
@@ -301,7 +304,7 @@ Partial Friend Class Utilities
     ''' <summary>
     ''' If the property's current value already has a list entry, only that entry's caption is
     ''' renamed to the feature type name. Otherwise a new entry is added with the type id as its
-    ''' value, and the property is set to the first entry.
+    ''' value, and the property is set to the new entry.
     ''' </summary>
     Public Shared Sub UpdateFeatureTypeCustomProperty(ByRef FI As FeatureItem)
 
@@ -334,8 +337,8 @@ Partial Friend Class Utilities
         End With
         CL.Add(LI)
         CP.List = CL
-        ' Selects the first entry. That entry is the new one only when the list was empty before.
-        CP.Value = CP.List(1).Value
+        ' Selects the new entry.
+        CP.Value = LI.Value
     End Sub
 
     ''' <summary>
@@ -565,12 +568,16 @@ Partial Friend Class Utilities
                 Dim gid As Guid
                 gid = New Guid(partid)
                 Dim ct As New PartsFeaturesProcesses.PartTypes
-                ct.Fill(gid)
-                If ct.Count > 0 Then
-                    Return gid
-                Else
-                    Return Guid.Empty
-                End If
+                Try
+                    ct.Fill(gid)
+                    If ct.Count > 0 Then
+                        Return gid
+                    Else
+                        Return Guid.Empty
+                    End If
+                Finally
+                    ct.Dispose()
+                End Try
             Catch ex As Exception
                 Return Guid.Empty
 
@@ -689,11 +696,11 @@ Partial Friend Class Utilities
 
     Friend Shared Function ImageToIcon(ByRef Img As System.Drawing.Image) As System.Drawing.Icon
         Try
-            Dim m As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Img)
-            m.GetHdc()
-            Dim p1 As System.Drawing.Icon
-            p1 = System.Drawing.Icon.FromHandle(m.GetHdc)
-            Return p1
+            Using bm As New System.Drawing.Bitmap(Img)
+                Dim p1 As System.Drawing.Icon
+                p1 = System.Drawing.Icon.FromHandle(bm.GetHicon)
+                Return p1
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
