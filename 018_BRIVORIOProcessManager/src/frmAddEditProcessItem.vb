@@ -193,8 +193,8 @@ Friend Class frmAddEditProcessItem
         End With
         If saveFileDialog1.ShowDialog() = DialogResult.OK Then
             FileName = saveFileDialog1.FileName
-            saveFileDialog1.Dispose()
         End If
+        saveFileDialog1.Dispose()
 
         Return FileName
 
@@ -231,13 +231,20 @@ Friend Class frmAddEditProcessItem
 
         If FileName <> "" Then
             ' Append is False, so an existing file is overwritten.
-            WriteTextFile(FileName, TextBoxExpression.Text, False)
+            Try
+                WriteTextFile(FileName, TextBoxExpression.Text, False)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
         End If
     End Sub
     Private Sub WriteTextFile(ByVal Filename As String, ByVal sContents As String, ByVal append As Boolean)
         Dim sw As New System.IO.StreamWriter(Filename, append)
-        sw.Write(sContents)
-        sw.Close()
+        Try
+            sw.Write(sContents)
+        Finally
+            sw.Close()
+        End Try
         sw = Nothing
     End Sub
 
