@@ -176,8 +176,8 @@ Friend Class frmEditFeatureType
 
         If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FileName = ofd.FileName
-            ofd.Dispose()
         End If
+        ofd.Dispose()
 
         Return FileName
     End Function
@@ -207,15 +207,22 @@ Friend Class frmEditFeatureType
         If FileName <> "" Then
             ' append False creates the file or overwrites it; the text is written without a
             ' trailing line break.
-            WriteTextFile(FileName, TextBoxExpression.Text, False)
+            Try
+                WriteTextFile(FileName, TextBoxExpression.Text, False)
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
+            End Try
         End If
     End Sub
 
     Private Sub WriteTextFile(ByVal Filename As String, ByVal sContents As String, ByVal append As Boolean)
         Dim objWriter As New StreamWriter(Filename, append)
-        'Write the string to text file
-        objWriter.Write(sContents)
-        objWriter.Close()
+        Try
+            'Write the string to text file
+            objWriter.Write(sContents)
+        Finally
+            objWriter.Close()
+        End Try
         objWriter = Nothing
     End Sub
 
