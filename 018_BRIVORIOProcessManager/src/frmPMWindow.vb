@@ -553,7 +553,7 @@ Partial Friend Class frmPMWindow
 
                 'Solid Wire Platinum
                 If AddInApp.espApplication.OptionIsValid(4) Then
-                    TechNums = New Integer() {353, 594, 597, -1, 623, 607}
+                    TechNums = New Integer() {353, 594, 579, -1, 623, 607}
 
                     TechSubMenu = ToolStripMenuItemSolidWirePlatinum
                     AddTechMenu(TechNums, TechSubMenu)
