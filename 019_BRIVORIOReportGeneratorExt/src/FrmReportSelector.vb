@@ -139,17 +139,18 @@ Friend Class FrmReportSelector
         ' The caller has already checked that an item is selected; with no selection this line
         ' would throw.
         Dim SelectedReport As String = CType(Me.ListBoxReports.SelectedItem, ReportItem).Path
-        Dim rpxtParesent As Reports
+        Dim rpxtParesent As Reports = Nothing
 
         Try
             rpxtParesent = New Reports(SelectedReport, AddInApp.espApplication.Document.MachiningType)
             rpxtParesent.CreateUserToolFiles()
-            rpxtParesent.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, AddInApp.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             AddInApp.espApplication.CommandProcessingState = False
             StopProcessing()
             Exit Sub
+        Finally
+            If rpxtParesent IsNot Nothing Then rpxtParesent.Dispose()
         End Try
         StopProcessing()
     End Sub
@@ -164,17 +165,18 @@ Friend Class FrmReportSelector
             Dim ReportPath As ReportItem = CType(Me.ListBoxReports.SelectedItem, ReportItem)
             Dim SelectedReport As String = ReportPath.Path
 
-            Dim rpxtParesent As Reports
+            Dim rpxtParesent As Reports = Nothing
             Try
                 AddInApp.espApplication.Document.Group.Clear()
                 rpxtParesent = New Reports(SelectedReport, AddInApp.espApplication.Document.MachiningType)
                 rpxtParesent.CreateReports()
-                rpxtParesent.Dispose()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, AddInApp.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 AddInApp.espApplication.CommandProcessingState = False
                 StopProcessing()
                 Exit Sub
+            Finally
+                If rpxtParesent IsNot Nothing Then rpxtParesent.Dispose()
             End Try
 
             StopProcessing()
