@@ -302,6 +302,8 @@ Friend Class ResourceHelper
                 LanguageId = CType(regkey.GetValue("LanguageOption"), Integer)
                 Return GetCultureFromEspritRegistrySetting(LanguageId)
             Catch ex As Exception
+            Finally
+                regkey.Close()
             End Try
         Else
             ' When neither per-user key opens, the machine-wide install language is used instead.
@@ -342,6 +344,8 @@ Friend Class ResourceHelper
                 iLangCode = CType(reg.GetValue("LanguageID"), Integer)
             Catch ex As Exception
                 iLangCode = 1033
+            Finally
+                reg.Close()
             End Try
         End If
         ' Unlike LanguageOption, LanguageID is passed straight through as a Windows LCID, not
@@ -436,8 +440,11 @@ Friend Class ResourceHelper
         ' Encoding.Default is the system ANSI code page. With append set, text is added to an
         ' existing file instead of replacing it.
         Dim _writer As New StreamWriter(Filename, append, System.Text.Encoding.Default)
-        _writer.Write(sContents)
-        _writer.Close()
+        Try
+            _writer.Write(sContents)
+        Finally
+            _writer.Close()
+        End Try
         _writer = Nothing
     End Sub
 #End Region
@@ -456,7 +463,7 @@ Friend Class ResourceHelper
 
     Friend Sub ExtractEmbeddedFile(ByVal EmbbeddedFileName As String, ByVal OutputFolder As String)
         Dim rStream As Stream
-        Dim file As FileStream
+        Dim file As FileStream = Nothing
         Dim buffer() As Byte
         Dim fileLength As Long
         'Read and write filestream
@@ -500,6 +507,7 @@ Friend Class ResourceHelper
             file.Close()
         Catch x As Exception
             'log error for file serialization, disk full etc
+            If file IsNot Nothing Then file.Close()
             Throw (x)
         End Try
     End Sub
