@@ -31,6 +31,7 @@ Public MustInherit Class UserSettingsBase
 
         ' If no state is stored, the current state is used, so a partly saved form still loads.
         ws = CType(GetRegValue(mForm.Name & "WindowState", mForm.WindowState), FormWindowState)
+        If ws = FormWindowState.Minimized Then ws = FormWindowState.Normal
         '----------------------------------------------------------------------- 
         mForm.SuspendLayout()
         ' The stored state is applied first. Bounds are restored only when that state is Normal,
@@ -238,7 +239,7 @@ Public MustInherit Class UserSettingsBase
                                     ' Rebuilds the colour from the ARGB integer written by Save.
                                     Case "system.drawing.color" : f.SetValue(Me, Color.FromArgb(CInt(v)))
                                 End Select
-                            Case Else : f.SetValue(Me, v)
+                            Case Else : f.SetValue(Me, Convert.ChangeType(v, f.FieldType))
                         End Select
                     End If
                 Catch ex As Exception
@@ -318,6 +319,7 @@ Public MustInherit Class UserSettingsBase
                 ' will not convert.
                 Return New Object
             Finally
+                rkTemp.Close()
                 rkTemp = Nothing
             End Try
             If o Is Nothing Then
@@ -338,6 +340,7 @@ Public MustInherit Class UserSettingsBase
                 rkTemp.SetValue(ValueName, Value)
             Catch ex As Exception
             Finally
+                rkTemp.Close()
                 rkTemp = Nothing
             End Try
         End If
