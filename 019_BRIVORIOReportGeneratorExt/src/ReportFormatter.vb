@@ -111,6 +111,7 @@ Friend Class ReportFormatter
 			Next
 		End If
 
+		If ToolTechDRV Is Nothing Then Return FormattedToolSection
 		'Get Technology Values and replace
 		DVITech = mvarDataSets.dsTools.tblTechnology.DefaultView
 		TechID = CInt(ToolTechDRV("Tech_ID"))
@@ -220,6 +221,7 @@ Friend Class ReportFormatter
 
 		End Try
 
+		If OpDRV Is Nothing Then Return FormattedOPSection
 		'Get Technology Values and replace
 		DVITech = mvarDataSets.dsOperations.tblTechnology.DefaultView
 		' The operation's technology row is found by using OP_ID as Tech_ID. DVITech(0) needs a
@@ -400,9 +402,9 @@ Friend Class ReportFormatter
 		End If
 
 		RegexOpt = System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Multiline
-		' ReplaceString goes through Regex substitution, so "$" sequences in a field value are
-		' read as substitution tokens, not literal text.
-		NewStr = System.Text.RegularExpressions.Regex.Replace(Source, MatchString, ReplaceString, RegexOpt)
+		' ReplaceString goes through Regex substitution, so "$" is doubled to keep field values
+		' as literal text.
+		NewStr = System.Text.RegularExpressions.Regex.Replace(Source, MatchString, ReplaceString.Replace("$", "$$"), RegexOpt)
 
 		Return NewStr
 	End Function
