@@ -50,6 +50,7 @@ Friend Class ReportPictures
             ' collection.
             TechnologyName = CStr(CurrentToolRow(TechnologyNameColumn))
 
+            If Technology IsNot Nothing Then Utilities.KillComObject(Technology)
             Technology = EspToolCollection.Item(TechnologyName)
             'get the tools picture from ESPRIT
             If Template.CreateToolingPictures Then
