@@ -333,8 +333,9 @@ Imports Esprit
     Friend Shared Function FormatCycleTime(ByVal Seconds As Double) As String
         Dim Min As Long, Hour As Long, Sec As Long
         If Seconds > 59 Then
-            ' Assigning the Double remainder to a Long rounds any fractional seconds to a whole
-            ' number.
+            ' Fractional seconds are rounded to a whole number before the parts are split, so
+            ' they carry into the minutes and hours.
+            Seconds = Math.Round(Seconds)
             Sec = Seconds Mod 60
             If Seconds > 3599 Then
                 ' For 3725 seconds, Hour = 1, Min = 62 - 60 = 2 and Sec = 5, which gives
