@@ -38,7 +38,7 @@ Class dsGeneral
             .Gen_PartMaterialClass = BRIVORIO.ReportGeneratorExt.Utilities.GetDocCYBERIOProperty("CYBERIO_PartMaterialClassName")
             .Gen_PartMaterialCondition = BRIVORIO.ReportGeneratorExt.Utilities.GetDocCYBERIOProperty("CYBERIO_PartMaterialConditionName")
             .Gen_DefaultTechnology = BRIVORIO.ReportGeneratorExt.Utilities.GetDocCYBERIOProperty("CYBERIO_TechDefaultName")
-            .Gen_Path = System.IO.Path.GetFullPath(FrmReportSelector.AddInApp.espApplication.Document.Name)
+            .Gen_Path = System.IO.Path.GetFullPath(If(String.IsNullOrEmpty(FrmReportSelector.AddInApp.espApplication.Document.FileName), FrmReportSelector.AddInApp.espApplication.Document.Name, FrmReportSelector.AddInApp.espApplication.Document.FileName))
             .Gen_Unit = espStr.StringFromEnumValue("espUnitType", FrmReportSelector.AddInApp.espApplication.Configuration.SystemUnit, Language)
             .Gen_CycleTime = BRIVORIO.ReportGeneratorExt.Utilities.FormatCycleTime(FrmReportSelector.AddInApp.espApplication.Document.Operations.TotalCycleTime)
             .EndEdit()
