@@ -304,6 +304,7 @@ Friend Class dsOperations
         For i = 0 To HighestNumber
             For Each op In FrmReportSelector.AddInApp.espApplication.Document.Operations
                 tmpTech = CType(op.Technology, ValvaFen.Technology)
+                If Not tmpTech.HasClCode(CLCode.ToString) Then Continue For
                 CurrentNumber = CInt(tmpTech.Parameter(CLCode.ToString).Value)
                 If CurrentNumber = NumberList(i) Then
                     Try
