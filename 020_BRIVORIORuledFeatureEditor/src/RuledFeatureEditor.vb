@@ -164,6 +164,7 @@ Public Class RuledFeatureEditor
                 Dim facesColor As Color = AddInApp.Settings.FacesColor
                 Dim FacesMask() As EspritConstants.espDigitizeType = {EspritSolids.SolidEntityType.espFaceEntity}
                 m_FacesExpBox = New ExpandableGroupBox()
+                m_FacesSplitter = New Splitter()
                 m_FacesDigitizeCtrl = New MultiItemDigitizeControl()
                 m_FacesColorPanel = New Panel()
                 m_FacesColorPanel.BackColor = facesColor
@@ -199,6 +200,7 @@ Public Class RuledFeatureEditor
                 Dim matchLinescolor As Color = AddInApp.Settings.MatchLinesColor
                 Dim matchLinesDigitizeMask() As EspritConstants.espDigitizeType = {EspritConstants.espDigitizeType.espLine, EspritConstants.espDigitizeType.espSpline, EspritConstants.espDigitizeType.espArc, EspritConstants.espDigitizeType.espBore}
                 m_MatchLinesExpBox = New ExpandableGroupBox()
+                m_MatchLinesSplitter = New Splitter()
                 m_MatchLinesDigitizeCtrl = New MultiItemDigitizeControl()
                 m_MatchLinesColorPanel = New Panel()
                 m_MatchLinesColorPanel.BackColor = matchLinescolor
