@@ -165,7 +165,11 @@ Friend Class CustomizeAddin
                                     MyToolBar = LoadToolBar.EspritApp.ToolBars(i)
                                 Catch ex As Exception
                                 End Try
-                                If Not MyToolBar Is Nothing Then mAddinCollectChild.Add(MyToolBar.Name)
+                            End If
+                            If Not MyToolBar Is Nothing Then
+                                mAddinCollectChild.Add(MyToolBar.Name)
+                            Else
+                                mAddinCollectChild.Add("None")
                             End If
 
                         Else
@@ -275,6 +279,9 @@ Friend Class CustomizeAddin
         Try
             If mCollect Is Nothing Then Exit Sub
             If mCollect.Count = 0 Then Exit Sub
+            Dim oldImage As Drawing.Image = Me.BmpPicture.Image
+            Me.BmpPicture.Image = Nothing
+            If Not oldImage Is Nothing Then oldImage.Dispose()
             If Index = 0 Then
 
                 Me.ComboMachineMode.Text = LoadToolBar.Strings("IDS_2")
@@ -715,6 +722,7 @@ Friend Class CustomizeAddin
                 '"Ouvir un fichier Bitmap" = Open a Bmp file
                 .Filter = LoadToolBar.Strings("IDS_14") & " (*.bmp)|*.bmp"
                 .Title = LoadToolBar.Strings("IDS_15")
+                .FileName = ""
                 .ShowDialog()
                 BmpName = .FileName
             End With
@@ -740,6 +748,7 @@ Friend Class CustomizeAddin
             File.Copy(BmpName, mAppPath & "\Images\" & FileNameSave & "_Large.bmp", True)
             ' Field 3 is then pointed at the new file, and FillProperty reloads the preview.
             Call UpdateCollection(mCollecTBTemp, AddinToolBar.SelectedIndex + 1, 3, "\Images\" & FileNameSave & ".bmp")
+            NeedtoRestartTB = True
 
             Call FillProperty(mAddinCollect, AddinToolBar.SelectedIndex + 1, False)
 
@@ -791,11 +800,11 @@ Friend Class CustomizeAddin
             If AddinToolBar.Items.Count = 0 Then Exit Sub
             If AddinToolBar.SelectedIndex = -1 Then Exit Sub
             NeedtoRestartTB = True
-            ' Only the five mode strings loaded into the combo are stored. The localized text goes
-            ' into field 4.
+            ' Only the five mode strings loaded into the combo are stored. The matching English name
+            ' goes into field 4.
             If Not ComboMachineMode.Text = LoadToolBar.Strings("IDS_4") And Not ComboMachineMode.Text = LoadToolBar.Strings("IDS_5") And Not ComboMachineMode.Text = LoadToolBar.Strings("IDS_2") And Not ComboMachineMode.Text = LoadToolBar.Strings("IDS_3") And Not ComboMachineMode.Text = LoadToolBar.Strings("IDS_6") Then Exit Sub
             If AddinToolBar.Items.Item(AddinToolBar.SelectedIndex) = SeparatorString Then Exit Sub
-            Call UpdateCollection(mCollecTBTemp, AddinToolBar.SelectedIndex + 1, 4, ComboMachineMode.Text)
+            Call UpdateCollection(mCollecTBTemp, AddinToolBar.SelectedIndex + 1, 4, GetEnglishName(ComboMachineMode.Text))
             Call FillProperty(mAddinCollect, AddinToolBar.SelectedIndex + 1, False)
         Catch ex As Exception
         End Try
