@@ -254,6 +254,7 @@ Module GeneralModule
 
                 ' Item(4) is the MachineMode value. Any value not listed here shows the entry in
                 ' every mode.
+                If EspritApp.Document IsNot Nothing Then
                 Select Case CStr(mCollecTB.Item(I).Item(4))
                     Case "SolidMill"
                         If EspritApp.Document.MachiningType <> espMachiningType.espMill Then
@@ -272,6 +273,7 @@ Module GeneralModule
                             CreateThisTB = False
                         End If
                 End Select
+                End If
 
                 If CreateThisTB = True Then
                     If Val(mCollecTB.Item(I).Item(1)) = -1 Then
@@ -627,7 +629,7 @@ Module GeneralModule
                 If (RestoreToolBar) Then
                     ' One stored position is shared by all three types, so a restore returns the
                     ' position of the last toolbar parked.
-                    EspritApp.ToolBars.Item(21).Float(PreviousInfiniteLeft, PreviousInfiniteTop)
+                    EspritApp.ToolBars.Item(21).Float(PreviousInfiniteTop, PreviousInfiniteLeft)
                 Else
                     PreviousInfiniteLeft = (EspritApp.ToolBars.Item(21)).Left
                     PreviousInfiniteTop = (EspritApp.ToolBars.Item(21)).Top
@@ -642,7 +644,7 @@ Module GeneralModule
                 EspritApp.ToolBars.Item(18).Visible = False
 
                 If RestoreToolBar Then
-                    EspritApp.ToolBars.Item(18).Float(PreviousInfiniteLeft, PreviousInfiniteTop)
+                    EspritApp.ToolBars.Item(18).Float(PreviousInfiniteTop, PreviousInfiniteLeft)
                 Else
                     PreviousInfiniteLeft = EspritApp.ToolBars.Item(18).Left
                     PreviousInfiniteTop = EspritApp.ToolBars.Item(18).Top
@@ -657,7 +659,7 @@ Module GeneralModule
                 EspritApp.ToolBars.Item(15).Visible = False
 
                 If (RestoreToolBar) Then
-                    EspritApp.ToolBars.Item(15).Float(PreviousInfiniteLeft, PreviousInfiniteTop)
+                    EspritApp.ToolBars.Item(15).Float(PreviousInfiniteTop, PreviousInfiniteLeft)
                 Else
                     PreviousInfiniteLeft = (EspritApp.ToolBars.Item(15)).Left
                     PreviousInfiniteTop = (EspritApp.ToolBars.Item(15)).Top
@@ -693,7 +695,7 @@ Module GeneralModule
                 End Try
 
                 If tempo IsNot Nothing Then
-                    If CInt(TB.Item(TB.Count).Type) <> -1 Then
+                    If CInt(TB.Item(I).Type) <> -1 Then
                         If TB.Item(I).Command <> 0 And TB.Item(I).Command <> 6377 Then
                             Dim localString As String = ""
 
@@ -773,9 +775,15 @@ Module GeneralModule
                             tempIndexChild = mCollecTB.Item(I).Item(5)
                             If tempIndexChild <> -1 And tempIndexChild <> 0 Then
                                 tempChild = Nothing
-                                tempChild = EspritApp.ToolBars.Item(tempIndexChild)
+                                Try
+                                    tempChild = EspritApp.ToolBars.Item(tempIndexChild)
+                                Catch ex As Exception
+                                    'nothing
+                                End Try
                                 If tempChild IsNot Nothing Then
                                     ToolbarItem(I) = temp.Name & " - " & tempChild.Name
+                                Else
+                                    ToolbarItem(I) = temp.Name
                                 End If
                             Else
                                 ToolbarItem(I) = temp.Name
@@ -820,12 +828,13 @@ Module GeneralModule
         Dim MyCollecChild As Collection = Nothing
         Dim tempString As String
         Dim curLine As String
+        Dim MySReader As System.IO.StreamReader = Nothing
 
         Try
             ' Stays 5 when the file is missing or has no [ReferenceToolBar] section.
             TBreference = 5 'Empty Configuration
             If Not System.IO.File.Exists(FileName) Then Exit Sub
-            Dim MySReader As System.IO.StreamReader = System.IO.File.OpenText(FileName)
+            MySReader = System.IO.File.OpenText(FileName)
             If MySReader Is Nothing Then Exit Sub
 
             Dim mReferenceToolBar As Boolean = False
@@ -871,7 +880,7 @@ Module GeneralModule
                         '_____________________________________________________________________________
                         'test if index is empty from the beginning, if yes protect the infinite loop,
                         'stop TestFirstCommand, search toolbarname
-                        If InStr(1, UCase(tempMyArray(0)), UCase("index")) Then
+                        If UCase(Replace(tempMyArray(0), " ", "")) = UCase("index") Then
                             ' A non-numeric index is used as a key into LoadToolBar.Strings, and
                             ' the resulting text is looked up as a toolbar name.
                             If Val(tempMyArray(1)) = 0 Then
@@ -917,6 +926,8 @@ Module GeneralModule
 
         Catch ex As Exception
             'Nothing
+        Finally
+            If MySReader IsNot Nothing Then MySReader.Close()
         End Try
 
     End Sub
