@@ -35,7 +35,7 @@ Public Class Utilities
         ' To do this we must know the namespace of our project and the name
         ' of the Resource File.
         Dim intLength As Long
-        Dim fsOutFile As FileStream
+        Dim fsOutFile As FileStream = Nothing
         Dim fsSource As Stream
         Try
             ' Get the file from the Resources.
@@ -75,6 +75,7 @@ Public Class Utilities
             fsOutFile.Write(bytArray, 0, CInt(intLength))
             fsOutFile.Close()
         Catch ex As Exception
+            If fsOutFile IsNot Nothing Then fsOutFile.Close()
             Throw ex
         End Try
     End Sub
