@@ -758,7 +758,7 @@ Public Class AddItem
 
 						' CurrentAicTable and CurrentCutSettingsTable are set only when a cuts
 						' dialog returns OK. If either is still Nothing here, the exception is
-						' swallowed by the outer Catch.
+						' reported by the outer Catch.
 						Dim cs As New CutsItems(L_CurrentLocalDv, CurrentAicTable.DefaultView, CurrentCutSettingsTable.DefaultView, L_CurrentItemID, "")
 
 						If cs.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -832,7 +832,7 @@ Public Class AddItem
 						Dim ParentStr As String = GetChildNodeString(TreeView1.SelectedNode.Parent.Parent) & "_" & TreeView1.SelectedNode.Parent.Text
 
 						' CInt requires the node text to be an integer. If it is not, the
-						' exception is swallowed by the outer Catch and nothing is loaded.
+						' exception is reported by the outer Catch and nothing is loaded.
 						Dim cp As New CutsItems(CType(Me.htiID(ParentStr), String), CInt(TreeView1.SelectedNode.Text))	' Cuts table Being Loaded
 						If cp.ShowDialog = Windows.Forms.DialogResult.OK Then
 							' The children are replaced by the single XOX placeholder, so the node
@@ -896,13 +896,14 @@ Public Class AddItem
 			End If
 
 		Catch ex As Exception
+			MessageBox.Show(ex.ToString)
 		End Try
 	End Sub
 
 	''' <summary>
 	''' Each stored level is merged into the global DataSet, or added if no table has its name.
 	''' Empty views are skipped. A first row equal to the blank placeholder blocks the merge unless
-	''' that row is deleted, so deletions still carry over. Errors are dropped.
+	''' that row is deleted, so deletions still carry over. Errors are passed to the caller.
 	''' </summary>
 	Private Sub MergeCreatedTable()
 		Try
@@ -931,7 +932,7 @@ Public Class AddItem
 				End If
 			Next
 		Catch ex As Exception
-
+			Throw
 		End Try
 	End Sub
 
@@ -1079,11 +1080,12 @@ Public Class AddItem
 						' Finally Modify the ListBox
 						listBoxCurrentEntry.SuspendLayout()
 						listBoxCurrentEntry.BeginUpdate()
+						Dim Drv As DataRowView = Nothing
 						Try
 							Dim ID As String = ""
 							Dim Str As String = ""
 
-							Dim Drv As DataRowView = CurrentLocalDv.AddNew
+							Drv = CurrentLocalDv.AddNew
 							Drv(CurrentColID) = (Guid.NewGuid.ToString)
 							ID = CStr(Drv(CurrentColID))
 
@@ -1167,6 +1169,11 @@ Public Class AddItem
 								htiID.Add(GetChildNodeString(CurrentSelectedNode) & "_" & Str, ID)
 							End If
 						Catch ex As Exception
+							If Drv IsNot Nothing Then
+								Drv.CancelEdit()
+								If Drv.Row.RowState <> DataRowState.Detached Then Drv.Row.Delete()
+							End If
+							MessageBox.Show(ex.ToString)
 						Finally
 							listBoxCurrentEntry.ResumeLayout()
 							listBoxCurrentEntry.EndUpdate()
@@ -1205,11 +1212,17 @@ Public Class AddItem
 
 
 						If Not TreeView1.Nodes.Count = 0 Then
-							htIA.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & drv.Row(CurrentColDescription).ToString)
-							htiID.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & drv.Row(CurrentColDescription).ToString)
+							Dim NodeText As String = drv.Row(CurrentColDescription).ToString
+							If CurrentTableName = "WireDiameter" Or CurrentTableName = "Thickness" Then
+								Dim WmatToInt As Double = Double.Parse(NodeText.Trim, mGlobalRes.mCi)
+								WmatToInt = Math.Round(WmatToInt * ExpertSystem.UnitFactor, 6)
+								NodeText = WmatToInt.ToString
+							End If
+							htIA.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & NodeText)
+							htiID.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & NodeText)
 
 							Dim tempTn As New TreeNode(CStr(drv(CurrentColDescription.ToString)))
-							ClearNode(CurrentSelectedNode, drv(CurrentColDescription.ToString).ToString)
+							ClearNode(CurrentSelectedNode, NodeText)
 						End If
 
 						UnableDisable()
