@@ -15,7 +15,7 @@ Module ComboboxExtensions
         Dim items As Object = New Object(sender.Items.Count - 1) {}
         sender.Items.CopyTo(items, 0)
 
-        Using grf As Object = sender.CreateGraphics
+        Using grf As Graphics = sender.CreateGraphics
             ' Starting from the current DropDownWidth means the list only ever grows here, never
             ' shrinks.
             Dim maxWidth As Integer = sender.DropDownWidth
