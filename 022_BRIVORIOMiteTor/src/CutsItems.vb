@@ -663,7 +663,7 @@ Public Class CutsItems
                     Dim myCutSettings = CurrentCutSettings.NewRow()
                     CurrentCutSettingsId = Guid.NewGuid().ToString()
                     myCutSettings("Id") = CurrentCutSettingsId
-                    myCutSettings("CutsCount") = DataGridViewCuts.Rows.Count
+                    myCutSettings("CutsCount") = DataGridViewCuts.Rows.Count - 1
                     myCutSettings("Ry") = CellValue(DataGridViewCutSettings.Rows(0).Cells("Ry").Value)
                     myCutSettings("Precision") = CellValue(DataGridViewCutSettings.Rows(0).Cells("Precision").Value)
                     myCutSettings("SFCCDigit") = CellValue(DataGridViewCutSettings.Rows(0).Cells("SFCCDigit").Value)
@@ -695,7 +695,7 @@ Public Class CutsItems
                     CurrentCutSettingsId = Guid.NewGuid().ToString()
                     myCutSettings("Id") = CurrentCutSettingsId
                     myCutSettings("Ry") = 0
-                    myCutSettings("CutsCount") = DataGridViewCuts.Rows.Count
+                    myCutSettings("CutsCount") = DataGridViewCuts.Rows.Count - 1
                     myCutSettings("Precision") = 0
                     myCutSettings("SFCCDigit") = 0
                     myCutSettings("UpperDice") = 0
@@ -811,7 +811,7 @@ Public Class CutsItems
                                         row("DataSourceId") = 2
                                         CurrentId = CStr(row("Id"))
                                         TolHt.Add(row("Id"), mySkim(startI))
-                                        Ry = Double.Parse(CStr(row("Ry")), mGlobalRes.mCi)
+                                        Ry = CDbl(row("Ry"))
                                         precision = CInt(row("Precision"))
                                         startI = startI + 1
                                     End If
