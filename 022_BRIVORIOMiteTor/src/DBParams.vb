@@ -21,14 +21,20 @@ Public Class DBParams
     Public myUnit As DordatraEnums.Unit = New DordatraEnums.Unit
     Public myDatabase As DordatraEnums.DatabaseType = New DordatraEnums.DatabaseType
 
+    ''' <summary>
+    ''' The dialog stores the database and the unit as their numbers' text (Add with a name); the
+    ''' enum Add overloads store the same text. Without an entry, the constructor's default stands.
+    ''' </summary>
     ReadOnly Property DatabaseType() As DordatraEnums.DatabaseType Implements IDBParams.DatabaseType
         Get
-            Return Me.ItemsName(DordatraEnums.Table.Database)
+            If Me.ItemsName(DordatraEnums.Table.Database) Is Nothing Then Return myDatabase
+            Return CType(CInt(Me.ItemsName(DordatraEnums.Table.Database)), DordatraEnums.DatabaseType)
         End Get
     End Property
     ReadOnly Property UnitType() As DordatraEnums.Unit Implements IDBParams.UnitType
         Get
-            Return Me.ItemsName(DordatraEnums.Table.Unit)
+            If Me.ItemsName(DordatraEnums.Table.Unit) Is Nothing Then Return myUnit
+            Return CType(CInt(Me.ItemsName(DordatraEnums.Table.Unit)), DordatraEnums.Unit)
         End Get
     End Property
 
@@ -93,15 +99,17 @@ Public Class DBParams
     End Sub
 
     ''' <summary>
-    ''' Only myUnit changes. pType is ignored and ht and htID are untouched.
+    ''' pType is ignored: the unit is stored under Table.Unit, as its number's text like the dialog's.
     ''' </summary>
     Public Sub Add(ByVal pType As DordatraEnums.Table, ByVal pType2 As DordatraEnums.Unit) Implements IDBParams.Add
         myUnit = pType2
+        Me.Add(DordatraEnums.Table.Unit, CInt(pType2).ToString())
     End Sub
 
 
     Public Sub Add(ByVal pType As DordatraEnums.Table, ByVal pType2 As DordatraEnums.DatabaseType) Implements IDBParams.Add
         myDatabase = pType2
+        Me.Add(DordatraEnums.Table.Database, CInt(pType2).ToString())
     End Sub
 
 
@@ -126,8 +134,13 @@ Public Class DBParams
         Dim l As List(Of String) = New List(Of String)
 
         If Not ht.Count = 0 Then
-            For i As Integer = 0 To ht.Count - 1
-                l.Add(ht.Item(i))
+            Dim keys As List(Of Integer) = New List(Of Integer)
+            For Each k As Integer In ht.Keys
+                keys.Add(k)
+            Next
+            keys.Sort()
+            For Each k As Integer In keys
+                l.Add(ht.Item(k))
             Next
         End If
         Return l
