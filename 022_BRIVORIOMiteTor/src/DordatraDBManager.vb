@@ -65,7 +65,7 @@ Public Class DordatraDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -92,7 +92,7 @@ Public Class DordatraDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -113,7 +113,7 @@ Public Class DordatraDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
