@@ -77,6 +77,7 @@ Public Class DatabaseTools
             If ImportExportEntities.MainDataset.HasChanges = True Then
                 ' The column changes run before Conn is opened here, because ChangeTableDataType
                 ' closes Conn when it finishes.
+                If String.IsNullOrEmpty(Conn.ConnectionString) Then Conn.ConnectionString = mSdConnStr.ConnectionString
                 Dim BDataTypeChange As Boolean = ChangeTableDataType("Cuts", "SV", "Double")
                 Dim BDataTypeChange2 As Boolean = ChangeTableDataType("Cuts", "V", "Double")
                 If Conn.State = ConnectionState.Closed Then Conn.Open()
@@ -123,8 +124,8 @@ Public Class DatabaseTools
     ' Comment to disable updating parent Keys since parent non recordsets are readonly do not update them
     Public Shared Function InitRKHashtable() As Hashtable
         ' Maps table name to parent-key columns, which are also left out of SET.
-        ' BuildUpdateCommandString and SubmitUpdate need an entry for the table, because AddRange
-        ' throws on the Nothing returned for a missing key.
+        ' A table without an entry in BuildUpdateCommandString and SubmitUpdate has no parent-key
+        ' columns left out.
         Dim MyHashtable As New Hashtable
         With MyHashtable
             .Add("Machine", New String() {"ControlId"})
@@ -193,7 +194,7 @@ Public Class DatabaseTools
         Return sqlstr
     End Function
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
-        ' The first and last columns must match exactly, while middle columns also match a NULL in
+        ' The first column must match exactly, while the other columns also match a NULL in
         ' the database. The placeholders are positional, so SubmitDelete adds exactly one value
         ' per column in column order.
         Dim sqlstr As String = "DELETE FROM [" & dt.TableName & "] WHERE ("
@@ -204,7 +205,7 @@ Public Class DatabaseTools
 
         For Each dc As DataColumn In dt.Columns
             If counter = cntr - 1 Then
-                whereStr &= "([" & dc.ColumnName & "]= ?)"
+                whereStr &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL))"
             Else
                 If counter = 0 Then
                     whereStr &= "([" & dc.ColumnName & "]= ?) AND"
@@ -255,7 +256,7 @@ Public Class DatabaseTools
         Dim mHashTable As Hashtable = DatabaseTools.InitRKHashtable()
         Dim parentsList As List(Of String) = New List(Of String)
 
-        parentsList.AddRange(mHashTable(dt.TableName))
+        If mHashTable.ContainsKey(dt.TableName) Then parentsList.AddRange(mHashTable(dt.TableName))
 
         For Each dc As DataColumn In dt.Columns
             If (dc.ColumnName <> ht(dt.TableName) And Not parentsList.Contains(dc.ColumnName)) Then
@@ -304,7 +305,9 @@ Public Class DatabaseTools
             Dim dstConnection As String
 
             ' Get a temporary filename
-            tempFilePath = Path.GetTempFileName() & "FOO"
+            tempFilePath = Path.GetTempFileName()
+            IO.File.Delete(tempFilePath)
+            tempFilePath = tempFilePath & "FOO"
             Dim properties As Object() = New Object() {
                 String.Format("Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0};Jet OLEDB:Engine Type=5", filePath),
                 String.Format("Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0};Jet OLEDB:Engine Type=5", tempFilePath)
@@ -365,6 +368,8 @@ Public Class DatabaseTools
                         ' accept only if it is not the last row in the table
                         If Not dr(dr.Table.Columns(0).ColumnName).ToString = "[----- blank -----]" Then
                             myRetvalue = SubmitInsert(dtSource, dr, ad.InsertCommand)
+                        Else
+                            myRetvalue = 0
                         End If
                     Else
                         myRetvalue = 0
@@ -442,7 +447,7 @@ Public Class DatabaseTools
         Dim parameterSetter As OleDbParameterCollection = cmd.Parameters
         Dim parentsList As List(Of String) = New List(Of String)
 
-        parentsList.AddRange(mHashTable(dt.TableName))
+        If mHashTable.ContainsKey(dt.TableName) Then parentsList.AddRange(mHashTable(dt.TableName))
 
         For Each dc As DataColumn In dt.Columns
             If (dc.ColumnName <> ht(dt.TableName) And Not parentsList.Contains(dc.ColumnName)) Then
