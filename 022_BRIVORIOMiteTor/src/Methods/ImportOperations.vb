@@ -99,63 +99,63 @@ Public Class ImportOperations
     End Sub
 
     Public Shared Sub GetAicData(ByVal fName As String)
-        Dim sr As New IO.StreamReader(fName)
+        Using sr As New IO.StreamReader(fName)
 
-        ImportExportEntities.MainAicHT = New Hashtable
-        While Not sr.EndOfStream
-            Dim line As String = sr.ReadLine
-            Dim ss As String
-            Dim i As Integer
+            ImportExportEntities.MainAicHT = New Hashtable
+            While Not sr.EndOfStream
+                Dim line As String = sr.ReadLine
+                Dim ss As String
+                Dim i As Integer
 
-            If Not String.IsNullOrEmpty(line) Then
-                ' The key is the text before the first space and the whole line is stored under
-                ' it. The first line for a key wins.
-                i = line.IndexOf(" ")
-                ss = line.Substring(0, i)
-                If Not ImportExportEntities.MainAicHT.Contains(ss) Then
-                    ImportExportEntities.MainAicHT.Add(ss, line)
+                If Not String.IsNullOrEmpty(line) Then
+                    ' The key is the text before the first space and the whole line is stored under
+                    ' it. The first line for a key wins.
+                    i = line.IndexOf(" ")
+                    ss = line.Substring(0, i)
+                    If Not ImportExportEntities.MainAicHT.Contains(ss) Then
+                        ImportExportEntities.MainAicHT.Add(ss, line)
+                    End If
+
                 End If
-
-            End If
-        End While
-        sr.Close()
+            End While
+        End Using
     End Sub
 
     Public Shared Sub GetMemoData(ByVal fName As String)
-        Dim sr As New IO.StreamReader(fName)
+        Using sr As New IO.StreamReader(fName)
 
-        ImportExportEntities.MainMemoHT = New Hashtable
-        ImportExportEntities.MainMemoCaptionHT = New Hashtable
-        While Not sr.EndOfStream
-            Dim line As String = sr.ReadLine
-            If Not String.IsNullOrEmpty(line) Then
+            ImportExportEntities.MainMemoHT = New Hashtable
+            ImportExportEntities.MainMemoCaptionHT = New Hashtable
+            While Not sr.EndOfStream
+                Dim line As String = sr.ReadLine
+                If Not String.IsNullOrEmpty(line) Then
 
-                Dim s As String = line
-                Dim a() As String = s.Split(" ")
+                    Dim s As String = line
+                    Dim a() As String = s.Split(" ")
 
-                ' The first eight characters are the name captions are keyed by. The first six are
-                ' the condition key matched against condtype in ImportData, so lines must be at
-                ' least eight characters long.
-                Dim name As String = line.Substring(0, 8) 'machineName
-                Dim keyname As String = name.Substring(0, 6)
-                If Not String.IsNullOrEmpty(keyname) Then
-                    ' Only the first line for each six-character key counts. A later line with the
-                    ' same key adds neither values nor a caption.
-                    If Not ImportExportEntities.MainMemoHT.Contains(keyname) Then
+                    ' The first eight characters are the name captions are keyed by. The first six
+                    ' are the condition key matched against condtype in ImportData, so lines must be
+                    ' at least eight characters long.
+                    Dim name As String = line.Substring(0, 8) 'machineName
+                    Dim keyname As String = name.Substring(0, 6)
+                    If Not String.IsNullOrEmpty(keyname) Then
+                        ' Only the first line for each six-character key counts. A later line with
+                        ' the same key adds neither values nor a caption.
+                        If Not ImportExportEntities.MainMemoHT.Contains(keyname) Then
 
-                        ImportExportEntities.MainMemoHT.Add(keyname, New Integer() {ImportExportEntities.getPrecisionValue(name), ImportExportEntities.getSFCCFirstDigitValue(name)})
-                        ' The caption is the second space-separated field only. Words after a
-                        ' further space are not kept.
-                        If a.Length > 1 Then
-                            ImportExportEntities.MainMemoCaptionHT.Add(name, a(1))
+                            ImportExportEntities.MainMemoHT.Add(keyname, New Integer() {ImportExportEntities.getPrecisionValue(name), ImportExportEntities.getSFCCFirstDigitValue(name)})
+                            ' The caption is the second space-separated field only. Words after a
+                            ' further space are not kept.
+                            If a.Length > 1 Then
+                                ImportExportEntities.MainMemoCaptionHT.Add(name, a(1))
+                            End If
+
                         End If
-
                     End If
-                End If
 
-            End If
-        End While
-        sr.Close()
+                End If
+            End While
+        End Using
     End Sub
 
     Public Shared Sub GetCondCondData(ByVal fName As String)
@@ -208,10 +208,10 @@ Public Class ImportOperations
                 End If
             End While
         Catch ex As Exception
-
+            Throw
+        Finally
+            sr.Close()
         End Try
-
-        sr.Close()
 
     End Sub
 
@@ -223,8 +223,10 @@ Public Class ImportOperations
         GetMenuCondData(ImportExportEntities.MenuFileName)
         GetCondCondData(ImportExportEntities.ConditionFileName)
         ' Adaptive and memo files are optional, and ImportData checks their tables for Nothing.
-        ' When a file is not read, its shared table is not reset here and keeps whatever an
-        ' earlier call stored.
+        ' When a file is not read, its shared table is reset to Nothing here, so nothing an
+        ' earlier call stored is used.
+        ImportExportEntities.MainAicHT = Nothing
+        ImportExportEntities.MainMemoHT = Nothing
         If (Not String.IsNullOrEmpty(ImportExportEntities.AicFileName)) Then
             GetAicData(ImportExportEntities.AicFileName)
         End If
@@ -243,7 +245,7 @@ Public Class ImportOperations
             Operations.conn.Close()
         End If
         DatabaseTools.CompactDatabase(ImportExportEntities.MainDatabaseFilePath)
-
+        Return True
     End Function
 
     Sub ImportData()
@@ -601,7 +603,7 @@ Public Class ImportOperations
                 MenuCondCount += 1
             Next
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
