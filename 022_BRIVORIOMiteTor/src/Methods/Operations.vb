@@ -248,11 +248,12 @@ Public Class Operations
                     CutsKeyData = mainDs.Tables(MainTableName).Copy
                     myKey = CutsKey
                 Case Else
+                    myKey = mainDs.Tables(MainTableName)
             End Select
         Catch
+            Return Nothing
         End Try
-        ' Errors are swallowed. On failure, or for a name not in the Select Case, myKey still
-        ' holds the table from the previous successful call.
+        ' Errors are swallowed. On failure the function returns Nothing.
         Return myKey.DefaultView
     End Function
 
@@ -293,8 +294,8 @@ Public Class Operations
                     MachiningFluidKeyG = ds.Tables(MainTableName)
                     myKeyG = MachiningFluidKeyG
                 Case "WireDiameter"
-                    WireKeyG = ds.Tables(MainTableName)
-                    myKeyG = WireKeyG
+                    WireDiameterKeyG = ds.Tables(MainTableName)
+                    myKeyG = WireDiameterKeyG
                 Case "Wire"
                     WireKeyG = ds.Tables(MainTableName)
                     myKeyG = WireKeyG
@@ -784,6 +785,8 @@ Public Class Operations
                             If dr(dr.Table.Columns(0).ColumnName).ToString() <> "[----- blank -----]" Then
                                 retCode = Operations.SubmitInsert(dtSource, dr, dopAdapter.InsertCommand)
 
+                            Else
+                                retCode = 0
                             End If
                         Else
                             retCode = 0
@@ -911,7 +914,7 @@ Public Class Operations
                 End If
                 mainDs.Dispose()
             End If
-            conn.Dispose()
+            If conn IsNot Nothing Then conn.Dispose()
         End If
         Me.disposedValue = True
     End Sub
