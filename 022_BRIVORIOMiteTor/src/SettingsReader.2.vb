@@ -194,7 +194,7 @@ Partial Public Class SettingsReader
                     QaicString += Me.DataGridViewAic.Rows(0).Cells("Param" + k.ToString).FormattedValue.ToString + ","
                 Next
             Else
-                For k As Integer = 0 To 9
+                For k As Integer = 1 To 9
                     QaicString += "0,"
                 Next
             End If
@@ -237,10 +237,8 @@ Partial Public Class SettingsReader
 
             For Each dvColumn As DataGridViewColumn In Me.DataGridViewCutsSettings.Columns
 
-                ' Whether a comma is added depends on how many columns are currently displayed on
-                ' screen, not on Columns.Count. Grid width and scrolling therefore affect the
-                ' result.
-                If colIdx < DataGridViewCutsSettings.DisplayedColumnCount(False) - 1 Then
+                ' A comma is added after every column except the last one in Columns.Count.
+                If colIdx < DataGridViewCutsSettings.Columns.Count - 1 Then
                     ' A cell with no value throws here.
                     CutSettingsString = CutSettingsString & Me.DataGridViewCutsSettings.Rows(0).Cells(dvColumn.Index).Value.ToString + ","
                 Else
