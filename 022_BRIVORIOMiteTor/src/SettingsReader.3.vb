@@ -60,6 +60,7 @@ Partial Public Class SettingsReader : Inherits Form
                 cbWire_SelectedIndexChanged(sender, e)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -136,10 +137,10 @@ Partial Public Class SettingsReader : Inherits Form
             mDr = mDataManager.ShowDialog
             If mDr = Windows.Forms.DialogResult.OK Then
                 If mDataManager.LocalDataManagerDv.Table.Rows.Count = 0 Then
-                    cbMachiningType.DataSource = CreateBlankTable(Op.MachiningTypeKey, ht).DefaultView
-                    cbMachiningType.DisplayMember = "Description"
+                    cbNozzlePosition.DataSource = CreateBlankTable(Op.NozzlePositionKey, ht).DefaultView
+                    cbNozzlePosition.DisplayMember = "Description"
                 End If
-                cbThickness_SelectedIndexChanged(sender, e)
+                cbMachiningType_SelectedIndexChanged(sender, e)
             End If
         Catch ex As Exception
         End Try
@@ -239,6 +240,7 @@ Partial Public Class SettingsReader : Inherits Form
                 MessageBox.Show(My.Resources.Resources.SettingsReaderCutMess, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
