@@ -98,9 +98,9 @@ Partial Public Class SettingsReader
                     End If
                 Next
                 Dim dv As DataView
-                dv = Op.AicKey.DefaultView
-                ' Deleting rows through the view marks them deleted in Op.AicKey itself, so every
-                ' other user of that table also loses them. The view drops deleted rows, so index
+                dv = New DataView(Op.AicKey.Copy())
+                ' The view is built on a copy of Op.AicKey, so deleting rows through it leaves the
+                ' shared table untouched. The view drops deleted rows, so index
                 ' 1 is always the next row to remove, leaving only the first row.
                 If dv.Count > 1 Then
                     Do
@@ -464,28 +464,28 @@ Partial Public Class SettingsReader
             ' must list rows in the same order. An index of -1 raises, and the tables after that
             ' point are not built.
             MachinetDt = Op.MachineKey.Clone()
-            MachinetDt.Rows.Add(dvMachine.Item(cbMachine.SelectedIndex))
+            MachinetDt.Rows.Add(dvMachine.Item(cbMachine.SelectedIndex).Row.ItemArray)
 
             MachiningFluidDt = Op.MachiningFluidKey.Clone()
-            MachiningFluidDt.Rows.Add(dvMachiningFluid.Item(cbMachiningFluid.SelectedIndex))
+            MachiningFluidDt.Rows.Add(dvMachiningFluid.Item(cbMachiningFluid.SelectedIndex).Row.ItemArray)
 
             WireDiameterDt = Op.WireDiameterKey.Clone()
-            WireDiameterDt.Rows.Add(dvWireDiameter.Item(cbWireDiameter.SelectedIndex))
+            WireDiameterDt.Rows.Add(dvWireDiameter.Item(cbWireDiameter.SelectedIndex).Row.ItemArray)
 
             WireDt = Op.WireKey.Clone()
-            WireDt.Rows.Add(dvWire.Item(cbWire.SelectedIndex))
+            WireDt.Rows.Add(dvWire.Item(cbWire.SelectedIndex).Row.ItemArray)
 
             WorkpieceDt = Op.WorkpieceKey.Clone()
-            WorkpieceDt.Rows.Add(dvWorkpiece.Item(cbWorkpieceMaterial.SelectedIndex))
+            WorkpieceDt.Rows.Add(dvWorkpiece.Item(cbWorkpieceMaterial.SelectedIndex).Row.ItemArray)
 
             MaterialThicknessDt = Op.ThicknessKey.Clone()
-            MaterialThicknessDt.Rows.Add(dvThickness.Item(cbMaterialThickness.SelectedIndex))
+            MaterialThicknessDt.Rows.Add(dvThickness.Item(cbMaterialThickness.SelectedIndex).Row.ItemArray)
 
             MachiningTypeDt = Op.MachiningTypeKey.Clone()
-            MachiningTypeDt.Rows.Add(dvMachiningType.Item(cbMachiningType.SelectedIndex))
+            MachiningTypeDt.Rows.Add(dvMachiningType.Item(cbMachiningType.SelectedIndex).Row.ItemArray)
 
             NozzlePositionDt = Op.NozzlePositionKey.Clone()
-            NozzlePositionDt.Rows.Add(dvNozzlePosition.Item(cbNozzlePosition.SelectedIndex))
+            NozzlePositionDt.Rows.Add(dvNozzlePosition.Item(cbNozzlePosition.SelectedIndex).Row.ItemArray)
 
         Catch ex As Exception
         End Try
