@@ -163,7 +163,9 @@ Partial Public Class SettingsReader
 
     ''' <summary>
     ''' Only rows from index 1 onward are averaged, and row 0 is left out. With fewer than two rows,
-    ''' EAFeedrate and the result are both 0.
+    ''' EAFeedrate and the result are both 0. The result is the average divided by the row count
+    ''' once more, as DordatraAverageFeedrate gives the harmonic mean divided by it: the caller
+    ''' scales each cut by their ratio only.
     ''' </summary>
     Private Function BrivorioAverageFeedrate(dv As DataView) _
         As Double
@@ -238,13 +240,13 @@ Partial Public Class SettingsReader
     ''' <summary>
     ''' Returns 1 / sum(1 / midpoint) over rows 1 onward, which is the speed that covers one length
     ''' in the summed time of all those rows. Example: midpoints 2 and 4 give 1 / (0.5 + 0.25) =
-    ''' 1.33333. A missing or empty view gives 0.
+    ''' 1.33333. A missing view or one without rows after row 0 gives 0.
     ''' </summary>
     Private Function DordatraAverageFeedrate(dv As DataView) _
         As Double
         Dim InverseSum As Double = 0
 
-        If dv Is Nothing OrElse dv.Count = 0 Then Return 0
+        If dv Is Nothing OrElse dv.Count <= 1 Then Return 0
         For i As Integer = 1 To dv.Count - 1
             InverseSum += 2 /
                                      (Double.Parse(dv(i)("VMin").ToString(), mCi) +
@@ -363,9 +365,12 @@ Partial Public Class SettingsReader
 
     Private Sub txtFeedrate_Validating(
         sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtFeedrate.Validating
-        ' Parsing uses mCi, so text that is not a number in that culture throws. Rewriting Text
-        ' raises txtFeedrate_TextChanged again whenever the result differs.
-        txtFeedrate.Text = Format(Double.Parse(txtFeedrate.Text, mCi), "#0.00000")
+        ' Parsing uses mCi, so text that is not a number in that culture is left as typed.
+        ' Rewriting Text raises txtFeedrate_TextChanged again whenever the result differs.
+        Dim value As Double
+        If Double.TryParse(txtFeedrate.Text, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, mCi, value) Then
+            txtFeedrate.Text = Format(value, "#0.00000")
+        End If
     End Sub
 
     Private Sub txtFeedrate_TextChanged(
