@@ -46,10 +46,11 @@ Public Class AlphNumComparer
             Dim str1 As String = New String(chunk1)
             Dim str2 As String = New String(chunk2)
             If Char.IsDigit(chunk1(0)) AndAlso Char.IsDigit(chunk2(0)) Then
-                Dim num2 As Integer
-                Dim num1 As Integer = Integer.Parse(str1)
-                num2 = Integer.Parse(str2)
-                result = num1.CompareTo(num2)
+                Dim num2 As String
+                Dim num1 As String = New String(chunk1, 0, count1).TrimStart("0"c)
+                num2 = New String(chunk2, 0, count2).TrimStart("0"c)
+                result = num1.Length.CompareTo(num2.Length)
+                If result = 0 Then result = String.CompareOrdinal(num1, num2)
             Else
                 result = str1.CompareTo(str2)
             End If
