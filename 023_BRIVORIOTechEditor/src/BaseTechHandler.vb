@@ -235,7 +235,7 @@ Partial Public MustInherit Class BaseTechHandler
     Public Overridable Sub ProcessExpression(ByVal CLCode As Integer, ByVal bFromPropertiesDlg As Boolean, ByVal CurrentValue As Object, ByVal CurrentExpr As String, ByVal NewExpr As String, ByRef bCancel As Boolean)
         If m_InInitialize Then Exit Sub
         If Me.espDocument Is Nothing Then Exit Sub
-        ProcessExpression(CLCode, bFromPropertiesDlg, CurrentValue, CurrentExpr, NewExpr, bCancel)
+        OnExpression(CLCode, bFromPropertiesDlg, CurrentValue, CurrentExpr, NewExpr)
 
     End Sub
     Public Overridable Function GetCulture() As Globalization.CultureInfo
