@@ -392,7 +392,7 @@ Partial Class CutSettingsGrid : Inherits UltraGrid
             m_InAfterCellUpdate = True
             Dim CLCode As Integer = CType(e.Cell.Tag, Integer)
             If CType(m_Tech, ITechnology).HasClCode(CLCode) Then
-                If e.Cell.Value.Equals(VariantType.Null) Then
+                If String.IsNullOrEmpty(Convert.ToString(e.Cell.Value)) Then
                     CType(CType(m_Tech, ITechnology).Item(CLCode.ToString), IParameter).Value = 0
                 Else
                     Try
@@ -480,7 +480,7 @@ Partial Class CutSettingsGrid : Inherits UltraGrid
             ' row. It goes to row 0 after the last row or when the next row is hidden. On any
             ' other cell the grid's default handling applies.
             Case System.Windows.Forms.Keys.Tab, System.Windows.Forms.Keys.Enter
-                If IsLastEditableCell(Me.ActiveCell) Then
+                If Me.ActiveRow Is Nothing OrElse IsLastEditableCell(Me.ActiveCell) Then
                     Dim NextRow As UltraGridRow = Nothing
                     NextRow = Me.ActiveRow
                     ' With no active row, the exception is swallowed, NextRow stays Nothing, and
@@ -577,6 +577,10 @@ Partial Class CutSettingsGrid : Inherits UltraGrid
         ' Assigning a new timer to the WithEvents field detaches the tick handler from the
         ' previous one. A burst of resizes therefore raises LevelViewChanged only once, about 5 ms
         ' after the last resize.
+        If Not m_Timer Is Nothing Then
+            m_Timer.Stop()
+            m_Timer.Dispose()
+        End If
         m_Timer = New System.Windows.Forms.Timer
         m_Timer.Interval = 5
         m_Timer.Start()
