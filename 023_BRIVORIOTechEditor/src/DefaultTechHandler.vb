@@ -59,7 +59,10 @@ Public Class DefaultTechHandler
                 TechCYBERIO.CYBERIOTechProcessor.SetColors(EditTechnology(ClCode))
             End If
         End If
-        If EditTechnology(ClCode).InternalLocked Then Exit Sub
+        If EditTechnology(ClCode).InternalLocked Then
+            InExpressionEvaluate = False
+            Exit Sub
+        End If
 
         ' Without expression processing, the text is stored as a plain value. The expression is
         ' kept only when the edit came from the properties dialog.
@@ -154,8 +157,11 @@ Public Class DefaultTechHandler
                                 End If
                             End If
                         Catch ex As Exception
+                            CurrentUserModifyClCode = -1
                             EditTechnology(ClCode).Value = CurrentValue
                             EditTechnology(ClCode).Expression = CurrentExpr
+                            InExpressionEvaluate = False
+                            Utilities.ShowError(ex.Message)
                             Exit Sub
                         End Try
                     End If
@@ -292,37 +298,41 @@ Public Class DefaultTechHandler
         If InExpressionEvaluate Then Exit Sub
         If byUser Then
             TechPage.TechPageControl.BeginUpdate()
-            ' User edits become formula source in process manager edit and value source otherwise.
-            If ProcessManagerEdit Then
-                EditTechnology(ClCode).Source = espTechItemSourceType.espTechFormulaSource
-            Else
-                EditTechnology(ClCode).Source = espTechItemSourceType.espTechValueSource
-            End If
-            WinApi.SuspendPainting(TechPage)
-            Select Case ClCode
-                Case 498, 711, 1707
-                    ' Tool technology types re-evaluate nothing when these codes change.
-                    If TechUtils.IsTool(EditTechnology.TechnologyType) Then
-                    Else
-                        If EditTechnology.ProcessExpressionOnEdit Then
-                            If Not espDocument Is Nothing Then
-                                If ProcessManagerEdit Then
-                                    ' This always passes 498, whichever of the three codes
-                                    ' changed.
-                                    SetExpressionToValueItem(498)
+            Try
+                ' User edits become formula source in process manager edit and value source
+                ' otherwise.
+                If ProcessManagerEdit Then
+                    EditTechnology(ClCode).Source = espTechItemSourceType.espTechFormulaSource
+                Else
+                    EditTechnology(ClCode).Source = espTechItemSourceType.espTechValueSource
+                End If
+                WinApi.SuspendPainting(TechPage)
+                Select Case ClCode
+                    Case 498, 711, 1707
+                        ' Tool technology types re-evaluate nothing when these codes change.
+                        If TechUtils.IsTool(EditTechnology.TechnologyType) Then
+                        Else
+                            If EditTechnology.ProcessExpressionOnEdit Then
+                                If Not espDocument Is Nothing Then
+                                    If ProcessManagerEdit Then
+                                        ' This always passes 498, whichever of the three codes
+                                        ' changed.
+                                        SetExpressionToValueItem(498)
+                                    End If
+                                    ExpressionEvaluator.ProcessTechExpressions(EditTechnology, Nothing, ClCode)
                                 End If
-                                ExpressionEvaluator.ProcessTechExpressions(EditTechnology, Nothing, ClCode)
                             End If
                         End If
-                    End If
-                ' A change to any of these codes triggers speed/feed recalculation.
-                Case 194, 418, 191, 416, 192, 417, 540, 541, 538, 539, _
-                     542, 543, 1709, 1713, 1708, 1712, 1710, 1714
-                    TechSpeedsFeeds.SetSpeedFeedCalculation(EditTechnology)
-            End Select
-            UTechnoProvider.DoModify(ClCode)
-            WinApi.ResumePainting(TechPage)
-            TechPage.TechPageControl.EndUpdate()
+                    ' A change to any of these codes triggers speed/feed recalculation.
+                    Case 194, 418, 191, 416, 192, 417, 540, 541, 538, 539, _
+                         542, 543, 1709, 1713, 1708, 1712, 1710, 1714
+                        TechSpeedsFeeds.SetSpeedFeedCalculation(EditTechnology)
+                End Select
+                UTechnoProvider.DoModify(ClCode)
+            Finally
+                WinApi.ResumePainting(TechPage)
+                TechPage.TechPageControl.EndUpdate()
+            End Try
         End If
         ' Colours are refreshed for every modification, whether or not it came from the user.
         TechCYBERIO.CYBERIOTechProcessor.SetColors(EditTechnology(ClCode))
@@ -410,7 +420,7 @@ Public Class DefaultTechHandler
                                         Case 7
                                             ' Line breaks become string joins, for example A,
                                             ' CrLf, B gives "A" & vbCrLf & "B".
-                                            EditTechnology(ProcessParam.ClCode).Expression = ControlChars.Quote & Replace(CStr(ProcessParam.Value), vbCrLf, ControlChars.Quote & " & vbCrLf & " & ControlChars.Quote) & ControlChars.Quote
+                                            EditTechnology(ProcessParam.ClCode).Expression = ControlChars.Quote & Replace(Replace(CStr(ProcessParam.Value), ControlChars.Quote, ControlChars.Quote & ControlChars.Quote), vbCrLf, ControlChars.Quote & " & vbCrLf & " & ControlChars.Quote) & ControlChars.Quote
                                         Case Else
                                             ' ****************************************************************
                                             ' THIS WAS ADDED FOR DEFECT 5757
