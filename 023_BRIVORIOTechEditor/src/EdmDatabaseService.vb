@@ -70,6 +70,7 @@ Public Class EdmDatabaseService
             dlgOpenFile.Dispose()
             Return True
         Else
+            dlgOpenFile.Dispose()
             Return False
         End If
 
