@@ -305,11 +305,11 @@ Imports Esprit
 
     Public Shared Function ReplaceAll(ByVal Source As String, ByVal FindString As String, ByVal ReplaceString As String) As String
         ' FindString goes into the pattern as given, so any regex metacharacters in it keep their
-        ' regex meaning. It matches only whole words and ignores case. "$" sequences in
-        ' ReplaceString are read as substitutions.
+        ' regex meaning. It matches only whole words and ignores case. "$" in ReplaceString is
+        ' doubled so that the value stays literal text.
         Dim RegstrMatch As String = "\b" & FindString & "\b"
         Dim Options As System.Text.RegularExpressions.RegexOptions = Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Multiline
-        Dim sReturn As String = Text.RegularExpressions.Regex.Replace(Source, RegstrMatch, ReplaceString, Options)
+        Dim sReturn As String = Text.RegularExpressions.Regex.Replace(Source, RegstrMatch, ReplaceString.Replace("$", "$$"), Options)
         Return sReturn
     End Function
 
