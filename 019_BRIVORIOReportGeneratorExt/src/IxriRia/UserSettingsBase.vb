@@ -291,7 +291,7 @@ Public MustInherit Class UserSettingsBase
                                             End If
                                         End If
                                 End Select
-                            Case Else : p.SetValue(Me, v, Nothing)
+                            Case Else : p.SetValue(Me, Convert.ChangeType(v, p.PropertyType), Nothing)
                         End Select
                     End If
 
