@@ -207,8 +207,11 @@ Imports Esprit
             ' Encoding.UTF8 writes a byte order mark when it starts a new file. It does not write
             ' one when appending to existing content.
             Dim sw As New StreamWriter(Filename, append, System.Text.Encoding.UTF8)
-            sw.Write(sContents)
-            sw.Close()
+            Try
+                sw.Write(sContents)
+            Finally
+                sw.Close()
+            End Try
             sw = Nothing
         Catch ee As Exception
             Throw ee
