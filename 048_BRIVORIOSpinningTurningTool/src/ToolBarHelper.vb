@@ -81,7 +81,7 @@ Friend Class ToolBarHelper
         ' Where we get the data
 
         Dim DLLLen As Long
-        Dim FStrm As System.IO.FileStream
+        Dim FStrm As System.IO.FileStream = Nothing
         Dim DLLStream As System.IO.Stream
         Try
             ' Manifest resource names have the form "<AssemblyName>.<FileName>", so a bitmap
@@ -113,6 +113,7 @@ Friend Class ToolBarHelper
             FStrm.Close()
         Catch ByE As Exception
             'Error - Writing file has failed.
+            If FStrm IsNot Nothing Then FStrm.Close()
             Throw ByE
         End Try
     End Sub
