@@ -122,7 +122,7 @@ Friend Class ESPRITResouceUtility
         Dim ResourceStream As Stream
         Dim Buffer() As Byte
         Dim FileSize As Long
-        Dim FileStream As FileStream
+        Dim FileStream As FileStream = Nothing
 
         Dim oFolder As New System.IO.DirectoryInfo(OutputFolder)
 
@@ -159,6 +159,7 @@ Friend Class ESPRITResouceUtility
             FileStream.Write(Buffer, 0, Buffer.Length)
             FileStream.Close()
         Catch ex As Exception
+            If FileStream IsNot Nothing Then FileStream.Close()
             Throw ex
         End Try
     End Sub
