@@ -124,7 +124,7 @@ namespace SoftSyncingRes
             long FileLength;
             // get the embedded file and write it to disk
 
-            System.IO.FileStream output;
+            System.IO.FileStream output = null;
             System.IO.Stream input;
 
             try
@@ -165,6 +165,7 @@ namespace SoftSyncingRes
             }
             catch (Exception ex)
             {
+                if (output != null) output.Close();
                 throw ex;
             }
         }
