@@ -99,7 +99,7 @@ namespace BackplotRes
             //place to store byte[] reading the embedded file
             byte[] FileBytes;
             //file streams one for the embedded file and one the new output file
-            FileStream FS;
+            FileStream FS = null;
             System.IO.Stream ComltFileStream;
             //get the embedded resource
             try
@@ -141,6 +141,7 @@ namespace BackplotRes
             }
             catch (Exception ex)
             {
+                if (FS != null) FS.Close();
                 throw ex;
             }
 
