@@ -116,13 +116,15 @@ namespace MacroRecorderRes {
                 throw ex;
             }
 
+            FileStream writeStream = null;
             try {
                 // Now write the file 
-                FileStream writeStream = new FileStream(OutputFolder + "\\" + EmbbeddedFileName, FileMode.Create);
+                writeStream = new FileStream(OutputFolder + "\\" + EmbbeddedFileName, FileMode.Create);
 
                 writeStream.Write(resourceBuffer, 0, resourceBuffer.Length);
                 writeStream.Close();
             } catch (Exception ex) {
+                if (writeStream != null) writeStream.Close();
 
                 throw ex;
             }
