@@ -112,7 +112,7 @@ namespace GroupManagerRes
             }
 
             long l;
-            System.IO.FileStream s;
+            System.IO.FileStream s = null;
             System.IO.Stream S;
             try
             {
@@ -154,6 +154,7 @@ namespace GroupManagerRes
             }
             catch (Exception ex)
             {
+                if (s != null) s.Close();
                 System.Exception E = ex;
                 throw E;
             }
