@@ -177,6 +177,20 @@ Public Class SmartToolBarTests
     End Sub
 
     <Fact>
+    Public Sub AnEntryWhoseChildToolbarIsNotFoundKeepsItsToolbar()
+        ' Index2=0 is what Customize writes for a child it does not find; 99 names no host toolbar.
+        For Each child In {"0", "99"}
+            AddIn.OnDisconnection(AddInDesignerObjects.ext_DisconnectMode.ext_dm_UserClosed, Custom)
+            File.WriteAllText(IniFile, Ini.Replace("Index2=14" & vbLf, "Index2=" & child & vbLf))
+            Dim again As New LoadToolBar()
+            again.OnConnection(App, AddInDesignerObjects.ext_ConnectMode.ext_cm_AfterStartup, App.AddIn, Custom)
+            Assert.Equal({"Milling", "Turning", "Wire EDM", "Common", "Geometry", "SolidMill", "Simulation"}, Buttons())
+            again.OnDisconnection(AddInDesignerObjects.ext_DisconnectMode.ext_dm_UserClosed, Custom)
+            AddIn.OnConnection(App, AddInDesignerObjects.ext_ConnectMode.ext_cm_AfterStartup, App.AddIn, Custom)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub OpeningAnotherDocumentRebuildsAndQuittingSavesThePlace()
         App.Open(Sample("smarttoolbar-lathe.xml"), Type.Missing)
         Assert.Contains("SolidTurn", Buttons())
