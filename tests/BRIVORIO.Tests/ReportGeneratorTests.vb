@@ -154,6 +154,14 @@ Public Class ReportGeneratorTests
     End Sub
 
     <Fact>
+    Public Sub ACycleTimeRoundedToTheNextMinuteCarriesIntoTheMinutes()
+        App.Document.Operations.Cast(Of CamHost.HostOperation)().First(Function(o) o.Name = "Turn outside").CycleTime = 119.6
+        Dim f As FrmReportSelector = Open("LatheSetupSheet")
+        Assert.Empty(Click(f.ButtonOK))
+        Assert.Contains("<td>Rough and finish</td><td>00:02:00</td></tr>", Report("LatheSetupSheet", "opsummary.htm"))
+    End Sub
+
+    <Fact>
     Public Sub ToolListHasTheToolsInUseUnlessAllAreAsked()
         Dim f As FrmReportSelector = Open("ToolList")
         Assert.Empty(Click(f.ButtonOK))
