@@ -101,8 +101,8 @@ Partial Friend Class OpGrid
             If Dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 FileName = Dlg.FileName
                 InitialDirectory = IO.Path.GetDirectoryName(FileName)
-                Dlg.Dispose()
             End If
+            Dlg.Dispose()
         End If
 
         If FileName <> "" Then
@@ -274,8 +274,8 @@ Partial Friend Class OpGrid
         If Dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             FName = Dlg.FileName
             InitialDirectory = IO.Path.GetDirectoryName(FName)
-            Dlg.Dispose()
         End If
+        Dlg.Dispose()
 
         Dim ColCount As Integer = 0
         If FName <> "" Then
