@@ -313,6 +313,26 @@ Public Class OperationTabTests
     End Sub
 
     <Fact>
+    Public Sub ExportDoublesTheQuotesInAValue()
+        Dim op As Esprit.Operation = Operation("Rough contour")
+        op.Name = "Rough 1/2"" contour"
+        op.Rebuild()
+        Dim csv As String = Path.Combine(Path.GetTempPath(), "p07-quotes.csv")
+        RightClickHeader("Name")
+        Click(Ops.ContextMenuHeader, Ops.MenuItemExportGrid, onWindow:=Sub(f) NCEditApp.AnswerFileDialog(f, csv))
+        Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(csv) With {.HasFieldsEnclosedInQuotes = True}
+            parser.SetDelimiters(",")
+            Dim header As String() = parser.ReadFields()
+            For i As Integer = 1 To 3
+                parser.ReadFields()
+            Next
+            Dim fields As String() = parser.ReadFields()
+            Assert.Equal(header.Length, fields.Length)
+            Assert.Equal("Rough 1/2"" contour", fields(Array.IndexOf(header, "Name")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SelectingRowsGroupsTheirOperations()
         Ops.Grid.Selected.Rows.AddRange({Row("Face top"), Ops.Grid.Rows(2), Row("Pocket")})
         ' Tool rows leave a selection of operations; the group holds the operations.
