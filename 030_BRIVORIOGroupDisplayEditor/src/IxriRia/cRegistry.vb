@@ -23,16 +23,16 @@ Namespace IxriRia
             Try
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentUser
-                        Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                     Case RootNode.LocalMachine
-                        Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
                 Return True
@@ -212,8 +212,7 @@ Namespace IxriRia
                             Catch ex As Exception
 
                             End Try
-                            ' "0,0,0,0" maps back to Color.Empty. SetRegValue never writes Empty,
-                            ' so it only appears from hand-made values.
+                            ' "0,0,0,0" maps back to Color.Empty, which SetRegValue writes so.
                             If r = 0 And g = 0 And b = 0 And a = 0 Then
                                 RetVal = Drawing.Color.Empty
                             Else
@@ -266,12 +265,12 @@ Namespace IxriRia
             If Value IsNot Nothing AndAlso Value.GetType.Equals(GetType(Drawing.Color)) = True Then
                 Dim cTemp As Color = CType(Value, Drawing.Color)
                 If Not cTemp.Equals(Drawing.Color.Empty) Then
-                    ' Example: Color.Red is stored as "255,0,0,255". Color.Empty becomes Nothing,
-                    ' so no value is written.
+                    ' Example: Color.Red is stored as "255,0,0,255". Color.Empty is stored as
+                    ' "0,0,0,0", which GetRegValue reads back as Color.Empty.
                     Dim sTemp As String = cTemp.R.ToString & "," & cTemp.G.ToString & "," & cTemp.B.ToString & "," & cTemp.A.ToString
                     Value = sTemp
                 Else
-                    Value = Nothing
+                    Value = "0,0,0,0"
                 End If
             End If
             'Fix for boolean
@@ -290,8 +289,6 @@ Namespace IxriRia
                 Case RootNode.LocalMachine
                     reg = Registry.LocalMachine.CreateSubKey(KeyName)
             End Select
-            ' The key has already been created at this point, even if an Empty colour left nothing
-            ' to write.
             If reg IsNot Nothing AndAlso Value IsNot Nothing Then
                 Try
                     ' A failed write is swallowed, and the caller gets no signal.
