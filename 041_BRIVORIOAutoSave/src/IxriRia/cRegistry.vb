@@ -21,16 +21,16 @@ Namespace IxriRia
             Try
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentUser
-                        Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                     Case RootNode.LocalMachine
-                        Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
                 'OK
@@ -252,13 +252,13 @@ Namespace IxriRia
             If Not Value Is Nothing Then
                 If Value.GetType.Equals(GetType(Color)) Then
                     C = Value
-                    ' Colors are stored as "R,G,B,A" text. Color.Empty leaves Value as Nothing, so
-                    ' the key below is still created but no value is written.
+                    ' Colors are stored as "R,G,B,A" text. Color.Empty is stored as "0,0,0,0",
+                    ' which GetRegValue reads back as Color.Empty.
                     If Not C.Equals(Color.Empty) Then
                         RetStr = C.R.ToString & "," & C.G.ToString & "," & C.B.ToString & "," & C.A.ToString
                         Value = RetStr
                     Else
-                        Value = Nothing
+                        Value = "0,0,0,0"
                     End If
                 End If
             End If
