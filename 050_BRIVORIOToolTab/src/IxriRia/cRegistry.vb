@@ -38,16 +38,16 @@ Friend Class cRegistry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             Return True
@@ -366,14 +366,13 @@ Friend Class cRegistry
         End If
         If Not Value Is Nothing Then
             ' A color is stored as "R,G,B,A" text, for example "255,0,0,255" for opaque red, which
-            ' GetRegValue parses back. Color.Empty is not written at all.
+            ' GetRegValue parses back. Color.Empty is written as "0,0,0,0", which it reads as Empty.
             If Value.GetType.Equals(GetType(System.Drawing.Color)) Then
                 Dim c As System.Drawing.Color = CType(Value, System.Drawing.Color)
                 If Not c.Equals(System.Drawing.Color.Empty) Then
                     Value = c.R.ToString & "," & c.G.ToString & "," & c.B.ToString & "," & c.A.ToString
                 Else
-                    'empty colors removed
-                    Value = Nothing
+                    Value = "0,0,0,0"
                 End If
             End If
         End If
