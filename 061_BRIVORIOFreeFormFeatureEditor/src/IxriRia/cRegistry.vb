@@ -22,16 +22,16 @@ Friend Class cRegistry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             Return True
@@ -290,12 +290,12 @@ Friend Class cRegistry
                 Dim c As Color = CType(Value, Color)
 
                 ' A color is stored as "R,G,B,A", for example Color.Red as "255,0,0,255".
-                ' Color.Empty becomes Nothing, so the key is created but no value is written.
+                ' Color.Empty is written as "0,0,0,0", which GetRegValue reads back as Color.Empty.
                 If c.Equals(Color.Empty) = False Then
                     strRet = c.R.ToString & "," & c.G.ToString & "," & c.B.ToString & "," & c.A.ToString
                     Value = strRet
                 Else
-                    Value = Nothing
+                    Value = "0,0,0,0"
                 End If
             End If
         End If
