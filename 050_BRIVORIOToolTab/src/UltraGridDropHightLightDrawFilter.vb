@@ -106,7 +106,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                 ' Lines are drawn once, after the whole grid element has painted, so they sit
                 ' on top of the rows.
                 If TypeOf drawParams.Element Is Infragistics.Win.UltraWinGrid.UltraGridUIElement Then
-                    Dim pen As New System.Drawing.Pen(DropLineColor, DropLineWidth)
+                    Using pen As New System.Drawing.Pen(DropLineColor, DropLineWidth)
                     Dim g As Graphics = drawParams.Graphics
                     Dim R As Rectangle
                     Dim rowElem As Infragistics.Win.UltraWinGrid.RowUIElement = _
@@ -152,6 +152,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                                 y1 = R.Bottom
 
                                 g.DrawLine(pen, x1, y1, x2, y1) 'draw drag line
+                                pen.Width = 1
                                 g.DrawLine(pen, x1, y1 - 3, x1, y1 + 2)
                                 g.DrawLine(pen, x1 + 1, y1 - 2, x1 + 1, y1 + 1)
                                 g.DrawLine(pen, x2, y1 - 3, x2, y1 + 2)
@@ -163,6 +164,7 @@ Friend Class UltraGridDropHightLightDrawFilter
                             ' drop position.
                             g.DrawRectangle(pen, R)
                     End Select
+                    End Using
                 End If
 
         End Select

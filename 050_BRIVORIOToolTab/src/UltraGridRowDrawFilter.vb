@@ -81,7 +81,7 @@ Friend Class UltraGridRowDrawFilter
                 ' rectangle per paint.
                 If TypeOf element Is Infragistics.Win.UltraWinGrid.UltraGridUIElement Then
 
-                    Dim myPen As New Pen(Me.BorderColor, Me.BorderWidth)
+                    Using myPen As New Pen(Me.BorderColor, Me.BorderWidth)
                     Dim g As System.Drawing.Graphics = drawParams.Graphics
                     Dim control As UltraGrid
 
@@ -105,6 +105,7 @@ Friend Class UltraGridRowDrawFilter
                     ' DrawRectangle centres the pen on the rectangle edge, so half of BorderWidth
                     ' falls outside the row's bounds.
                     g.DrawRectangle(myPen, HighlightRow.GetUIElement.Rect())
+                    End Using
                 End If
         End Select
 
