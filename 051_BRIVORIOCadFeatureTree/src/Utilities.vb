@@ -207,10 +207,12 @@ Friend Class Utilities
             Dim g As Graphics
             g = Graphics.FromImage(Img)
 
-            g.GetHdc()
+            g.Dispose()
 
             Dim ic As Icon
-            ic = System.Drawing.Icon.FromHandle(g.GetHdc)
+            Dim bmp As New Bitmap(Img)
+            ic = System.Drawing.Icon.FromHandle(bmp.GetHicon())
+            bmp.Dispose()
 
             Return ic
 
