@@ -34,6 +34,7 @@ namespace Infragistics.Win.UltraWinGrid
     public enum RowSelectorHeaderStyle { Default = 0, None = 1, SeparateElement = 2, ExtendFirstColumn = 3, ColumnChooserButton = 4 }
     public enum Nullable { Automatic = 0, Null = 1, EmptyString = 2, Nothing = 3, Disallow = 4 }
     public enum ButtonDisplayStyle { Default = 0, OnMouseEnter = 1, Always = 2, OnCellActivate = 3, OnRowActivate = 4 }
+    [Flags] public enum GridRowType { DataRow = 1, GroupByRow = 2 }
     public enum RefreshRow { RefreshDisplay = 0, FireInitializeRow = 1, ReloadData = 2 }
     public enum ColumnStyle { Default = 0, Edit = 1, EditButton = 2, CheckBox = 3, DropDown = 4, DropDownList = 5, DropDownValidate = 6, Button = 7, DropDownCalendar = 8, Date = 9, Image = 10 }
     public enum FilterComparisionOperator { Equals = 0, NotEquals = 1, LessThan = 2, LessThanOrEqualTo = 3, GreaterThan = 4, GreaterThanOrEqualTo = 5, Like = 6, Match = 7, NotLike = 8, DoesNotMatch = 9, StartsWith = 10, Contains = 11, EndsWith = 12, DoesNotStartWith = 13, DoesNotContain = 14, DoesNotEndWith = 15 }

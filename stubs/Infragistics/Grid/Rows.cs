@@ -329,6 +329,25 @@ namespace Infragistics.Win.UltraWinGrid
         public bool Contains(UltraGridRow row) { return view.Contains(row); }
         public IEnumerator GetEnumerator() { return new RowEnumerator(view); }
         RowEnumerator GetRowEnumerator() { return new RowEnumerator(view); }
+        /// <summary>The rows of these kinds below this collection (all levels down to lowestLevelBand), only of band unless it is null.</summary>
+        public IEnumerable GetRowEnumerator(GridRowType rowTypes, UltraGridBand band, UltraGridBand lowestLevelBand)
+        {
+            var res = new List<UltraGridRow>();
+            CollectOf(res, rowTypes, band, lowestLevelBand);
+            return res;
+        }
+        private void CollectOf(List<UltraGridRow> res, GridRowType rowTypes, UltraGridBand band, UltraGridBand lowestLevelBand)
+        {
+            foreach (var r in view)
+            {
+                var type = r.IsGroupByRow ? GridRowType.GroupByRow : GridRowType.DataRow;
+                if ((rowTypes & type) != 0 && (band == null || r.Band == band)) res.Add(r);
+                if (r.IsGroupByRow) { ((UltraGridGroupByRow)r).Rows.CollectOf(res, rowTypes, band, lowestLevelBand); continue; }
+                if (r.Band == lowestLevelBand) continue;
+                var cb = r.ChildBands;
+                if (cb != null) foreach (UltraGridChildBand b in cb) b.Rows.CollectOf(res, rowTypes, band, lowestLevelBand);
+            }
+        }
         internal List<UltraGridRow> View { get { return view; } }
 
         /// <summary>Number of data rows below (counted through group-by rows).</summary>
