@@ -338,13 +338,15 @@ Friend Class CustomGrid
     End Property
 
     Friend Sub PrintGrid()
-        Dim pd As New Infragistics.Win.UltraWinGrid.UltraGridPrintDocument
-        pd.Grid = Me
-        Dim pdg As New PrintDialog
-        pdg.Document = pd
-        If pdg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            pd.Print()
-        End If
+        Using pd As New Infragistics.Win.UltraWinGrid.UltraGridPrintDocument
+            pd.Grid = Me
+            Using pdg As New PrintDialog
+                pdg.Document = pd
+                If pdg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    pd.Print()
+                End If
+            End Using
+        End Using
     End Sub
 
     Private Sub PageSetup()
