@@ -272,8 +272,11 @@ Friend Class frmAddEditProcessItem
 
         ' StreamReader picks the encoding from a byte order mark and falls back to UTF-8.
         Dim sr As New System.IO.StreamReader(Filename)
-        sText = sr.ReadToEnd()
-        sr.Close()
+        Try
+            sText = sr.ReadToEnd()
+        Finally
+            sr.Close()
+        End Try
         sr = Nothing
 
         Return sText

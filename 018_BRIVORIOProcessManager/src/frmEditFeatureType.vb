@@ -245,10 +245,13 @@ Friend Class frmEditFeatureType
         GetTextFile = ""
         'Define a reader to get the text file
         Dim objReader As New StreamReader(Filename)
-        'Read the text file content into a string variable
-        GetTextFile = objReader.ReadToEnd()
-        'Clean up the reader
-        objReader.Close()
+        Try
+            'Read the text file content into a string variable
+            GetTextFile = objReader.ReadToEnd()
+        Finally
+            'Clean up the reader
+            objReader.Close()
+        End Try
         objReader = Nothing
     End Function
 
