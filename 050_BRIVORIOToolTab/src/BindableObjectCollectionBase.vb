@@ -383,6 +383,7 @@ Public MustInherit Class BindableObjectCollectionBase
 #Region " OnComplete Events "
     Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
         MyBase.OnInsertComplete(index, value)
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Add(value)
         ' Exceptions thrown by ListChanged handlers are swallowed here, so an insert is never
         ' undone by a failing view. Removals do not get this protection.
         Try
@@ -394,6 +395,7 @@ Public MustInherit Class BindableObjectCollectionBase
     End Sub
     Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
         MyBase.OnRemoveComplete(index, value)
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Remove(value)
         RaiseEvent ListChanged(Me, New ListChangedEventArgs(ListChangedType.ItemDeleted, index))
     End Sub
     Public Overloads Sub OnEditComplete(ByVal index As Integer, ByVal value As Object)
@@ -401,6 +403,7 @@ Public MustInherit Class BindableObjectCollectionBase
     End Sub
     Protected Overrides Sub OnClearComplete()
         MyBase.OnClearComplete()
+        If m_OriginalList IsNot Nothing AndAlso IsSorted Then m_OriginalList.Clear()
         RaiseEvent ListChanged(Me, New ListChangedEventArgs(ListChangedType.Reset, 0))
     End Sub
 #End Region
@@ -472,7 +475,9 @@ Public MustInherit Class BindableObjectCollectionBase
     Friend Sub RemoveSort()
         ' An unsorted list has no saved order to restore, so the call returns early.
         If Not Me.IsSorted Then Exit Sub
-        ResetList(m_OriginalList)
+        Dim Restore As ArrayList = m_OriginalList
+        m_OriginalList = Nothing
+        ResetList(Restore)
         m_SortDirection = ListSortDirection.Ascending
         m_SortProperty = Nothing
         RaiseEvent ListChanged(Me, New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.Reset, 0))

@@ -32,6 +32,10 @@ Public Class DataObjectComparer
         ' Test for object nothingness (note that there are other methods in the framework for dealing with this)
         Try
             ' Nothing sorts first when ascending and last when descending.
+            If x Is Nothing AndAlso y Is Nothing Then
+                returnValue = 0
+                Exit Try
+            End If
             If x Is Nothing Then
                 returnValue = -1 * sortMultiplier
                 Exit Try
@@ -56,6 +60,7 @@ Public Class DataObjectComparer
             ' if neither condition was true, x equals y so return zero
             returnValue = 0
         Catch ex As Exception
+            Throw
         End Try
         Return returnValue
     End Function
