@@ -319,7 +319,8 @@ Friend Class ResourceHelper
 
                 Return New CultureInfo(1033)
 
-
+            Finally
+                espritKey.Close()
             End Try
 
         End If
@@ -358,6 +359,8 @@ Friend Class ResourceHelper
                 espritSetting = CInt(espritKey.GetValue("LanguageID"))
             Catch ex As Exception
                 espritSetting = 1033
+            Finally
+                espritKey.Close()
             End Try
 
         End If
@@ -440,8 +443,11 @@ Friend Class ResourceHelper
     Private Sub WriteTextFile(ByVal Filename As String, ByVal sContents As String, ByVal append As Boolean)
         Dim SW As StreamWriter
         SW = New StreamWriter(Filename, append, System.Text.Encoding.Default)
-        SW.Write(sContents)
-        SW.Close()
+        Try
+            SW.Write(sContents)
+        Finally
+            SW.Close()
+        End Try
         SW = Nothing
     End Sub
 
@@ -452,12 +458,11 @@ Friend Class ResourceHelper
     ' Implement IDisposable.
     Public Sub Dispose() Implements IDisposable.Dispose
 
-        ' Both managers are created only by Initialize, so this requires one of the constructors
-        ' that calls it.
-        m_ResourceManager.ReleaseAllResources()
+        ' Both managers are created only by Initialize; without it they are Nothing and skipped.
+        If m_ResourceManager IsNot Nothing Then m_ResourceManager.ReleaseAllResources()
         m_ResourceManager = Nothing
 
-        m_EmbeddedResourceManager.ReleaseAllResources()
+        If m_EmbeddedResourceManager IsNot Nothing Then m_EmbeddedResourceManager.ReleaseAllResources()
         m_EmbeddedResourceManager = Nothing
 
         m_Assembly = Nothing
@@ -520,6 +525,7 @@ Friend Class ResourceHelper
             writeStream.Close()
 
         Catch ex As System.Exception
+            If writeStream IsNot Nothing Then writeStream.Close()
             Throw ex
         End Try
 
