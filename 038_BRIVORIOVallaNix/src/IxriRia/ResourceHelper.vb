@@ -688,6 +688,8 @@ Friend Class ResourceHelper
                 Return GetCultureFromEspritRegistrySetting(ret)
             Catch
                 Return New CultureInfo(1033)
+            Finally
+                RegistryUser.Close()
             End Try
 
         Else
@@ -722,6 +724,8 @@ Friend Class ResourceHelper
                 ret = RegistryMachine.GetValue("LanguageID")
             Catch ex As Exception
                 ret = 1033
+            Finally
+                RegistryMachine.Close()
             End Try
         End If
         Return New CultureInfo(ret)
@@ -786,10 +790,10 @@ Friend Class ResourceHelper
 #Region "IDisposable Support"
 
     Public Sub Dispose() Implements System.IDisposable.Dispose
-        ' Releases both resource managers. This requires a constructor that ran Initialize.
-        m_ResourceManager.ReleaseAllResources()
+        ' Releases both resource managers, which exist only when a constructor ran Initialize.
+        If m_ResourceManager IsNot Nothing Then m_ResourceManager.ReleaseAllResources()
         m_ResourceManager = Nothing
-        m_EmbeddedResourceManager.ReleaseAllResources()
+        If m_EmbeddedResourceManager IsNot Nothing Then m_EmbeddedResourceManager.ReleaseAllResources()
         m_EmbeddedResourceManager = Nothing
         m_Assembly = Nothing
         m_CultureInfo = Nothing
@@ -800,8 +804,11 @@ Friend Class ResourceHelper
         Dim sw As StreamWriter
         ' Encoding.Default writes in the system ANSI code page, not UTF-8.
         sw = New StreamWriter(Filename, append, System.Text.Encoding.Default)
-        sw.Write(sContents)
-        sw.Close()
+        Try
+            sw.Write(sContents)
+        Finally
+            sw.Close()
+        End Try
         sw = Nothing
 
     End Sub
@@ -849,8 +856,11 @@ Friend Class ResourceHelper
         Try
             ' FileMode.Create overwrites an existing file of the same name.
             Dim b As New System.IO.FileStream(OutputFolder & "\" & EmbbeddedFileName, IO.FileMode.Create)
-            b.Write(Bytes, 0, Bytes.Length)
-            b.Close()
+            Try
+                b.Write(Bytes, 0, Bytes.Length)
+            Finally
+                b.Close()
+            End Try
         Catch ex As Exception
             Throw ex
         End Try
