@@ -302,6 +302,8 @@ Namespace IxriRia
 					Return GetCultureFromBrivorioRegistrySetting(LanguageId)
 				Catch ex As Exception
 					Return New System.Globalization.CultureInfo(1033)
+				Finally
+					reg.Close()
 				End Try
 			Else
 				Return GetBrivorioInstallLangauge()
@@ -332,6 +334,8 @@ Namespace IxriRia
 					NewLangId = CInt(reg.GetValue("LanguageID"))
 				Catch ex As Exception
 					NewLangId = 1033
+				Finally
+					reg.Close()
 				End Try
 			End If
 			Return New System.Globalization.CultureInfo(NewLangId)
@@ -401,13 +405,13 @@ Namespace IxriRia
 #Region "IDisposable Support"
 
 		''' <summary>
-		''' Needs the managers built by a culture constructor. After it runs, the indexer returns
-		''' each Id unchanged.
+		''' Releases the managers built by a culture constructor, if any. After it runs, the indexer
+		''' returns each Id unchanged.
 		''' </summary>
 		Public Sub Dispose() Implements IDisposable.Dispose
-			m_ResourceManager.ReleaseAllResources()
+			If m_ResourceManager IsNot Nothing Then m_ResourceManager.ReleaseAllResources()
 			m_ResourceManager = Nothing
-			m_EmbeddedResourceManager.ReleaseAllResources()
+			If m_EmbeddedResourceManager IsNot Nothing Then m_EmbeddedResourceManager.ReleaseAllResources()
 			m_EmbeddedResourceManager = Nothing
 			m_Assembly = Nothing
 			m_CultureInfo = Nothing
@@ -417,8 +421,11 @@ Namespace IxriRia
 		Private Sub WriteTextFile(ByVal Filename As String, ByVal sContents As String, ByVal append As Boolean)
 			Dim sWriter As StreamWriter
 			sWriter = New StreamWriter(Filename, append, System.Text.Encoding.Default)
-			sWriter.Write(sContents)
-			sWriter.Close()
+			Try
+				sWriter.Write(sContents)
+			Finally
+				sWriter.Close()
+			End Try
 			sWriter = Nothing
 		End Sub
 
@@ -465,6 +472,7 @@ Namespace IxriRia
 				Out.Write(retArray, 0, retArray.Length)
 				Out.Close()
 			Catch ex As Exception
+				If Out IsNot Nothing Then Out.Close()
 				Throw ex
 			End Try
 		End Sub
