@@ -372,6 +372,36 @@ Public Class ProcessManagerTests
     End Sub
 
     <Fact>
+    Public Sub RecentProcessFilesKeepTheirOrderFromOneSessionToTheNext()
+        Dim newest As String = Path.Combine(Path.GetTempPath(), "pm-test-" & Guid.NewGuid().ToString("N") & ".prc")
+        Dim older As String = Path.Combine(Path.GetTempPath(), "pm-test-" & Guid.NewGuid().ToString("N") & ".prc")
+        Try
+            IO.File.WriteAllText(newest, "")
+            IO.File.WriteAllText(older, "")
+            Registry.CurrentUser.CreateSubKey(SettingsKey).SetValue("MRU", newest & "|" & older)
+            ShowProcessManager()
+            Assert.Equal({newest, older}, Window.Proc_ToolStrip_Open.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToArray())
+            Cmds.Dispose()
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(SettingsKey)
+                Assert.Equal(newest & "|" & older, CStr(key.GetValue("MRU")))
+            End Using
+        Finally
+            IO.File.Delete(newest)
+            IO.File.Delete(older)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheKeyValuesUnderTheKnowledgeBasePropertyAreTheFeaturesValues()
+        ' As the knowledge-base extension (058) writes them: CYBERIO_Key{key id} holding the value's id.
+        Dim kb As EspritProperties.CustomProperties = CType(Doc.FeatureChains("13").CustomProperties.ItemByEnumeration(EspritProperties.espReservedCustomPropertyType.espCPFreeForm1), EspritProperties.CustomProperties)
+        kb.Add("CYBERIO_Key{5a1c0d3e-0000-4000-8000-0000000000f1}", "Material", EspritConstants.espPropertyType.espPropertyTypeString, "5a1c0d3e-0000-4000-8000-0000000000f2")
+        ShowProcessManager()
+        Dim contour As FeatureItem = Window.Features.Cast(Of FeatureItem)().First(Function(f) f.Name = "Outside contour")
+        Assert.Equal({New Guid("5a1c0d3e-0000-4000-8000-0000000000f2")}, contour.GetValueIds())
+    End Sub
+
+    <Fact>
     Public Sub ApplyToAllPutsTheProcessOnEveryFeatureOfTheSameKind()
         ShowProcessManager()
         ActivateFeature("Outside contour")
