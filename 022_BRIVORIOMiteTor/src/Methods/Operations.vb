@@ -582,9 +582,8 @@ Public Class Operations
     End Function
 
     ''' <summary>
-    ''' The first and last columns must match exactly. Every column between them also matches when
-    ''' the stored value is null. There is one placeholder per column, so SubmitDelete supplies one
-    ''' value each.
+    ''' The first column must match exactly. Every other column also matches when the stored value
+    ''' is null. There is one placeholder per column, so SubmitDelete supplies one value each.
     ''' </summary>
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
         Dim del As String = "DELETE FROM [" + dt.TableName + "] WHERE ("
@@ -594,7 +593,7 @@ Public Class Operations
         Dim idxCtr As Integer = dt.Columns.Count
         For Each col As DataColumn In dt.Columns
             If i = idxCtr - 1 Then
-                colNames += "([" + col.ColumnName + "]= ?)"
+                colNames += "(([" + col.ColumnName + "]=?) OR ([" + col.ColumnName + "] IS NULL))"
             ElseIf i = 0 Then
                 colNames += "([" + col.ColumnName + "]= ?) AND"
             Else
