@@ -318,11 +318,11 @@ Public Class Operations
                     CutsKeyG = ds.Tables(MainTableName)
                     myKeyG = CutsKeyG
                 Case Else
+                    myKeyG = ds.Tables(MainTableName)
             End Select
         Catch
+            Return Nothing
         End Try
-        ' myKeyG is kept across calls, so a failed load returns the view from the last successful
-        ' one.
         If myKeyG IsNot Nothing Then
             Return myKeyG.DefaultView
         End If
