@@ -88,6 +88,7 @@ Partial Public Class SettingsReader : Inherits Form
                 cbWorkpiece_SelectedIndexChanged(sender, e)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -116,6 +117,7 @@ Partial Public Class SettingsReader : Inherits Form
                 cbThickness_SelectedIndexChanged(sender, e)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -143,6 +145,7 @@ Partial Public Class SettingsReader : Inherits Form
                 cbMachiningType_SelectedIndexChanged(sender, e)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
