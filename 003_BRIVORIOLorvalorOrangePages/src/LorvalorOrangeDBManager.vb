@@ -49,8 +49,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
 
 
     ''' <summary>
-    ''' Any exception also returns True, the same as OK. False means only that the dialog was
-    ''' cancelled.
+    ''' True only when the dialog closes with OK; a cancel or an exception returns False.
     ''' </summary>
     Public Function LoadExpertSystem(Optional ByVal en As Unit = Unit.Inch) As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements ILorvalorOrangeDB.LoadExpertSystem
         Try
@@ -67,7 +66,7 @@ Imports BRIVORIO.LorvalorOrange_Pages.Methods.LorvalorOrangeEnums
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     Public Function RefreshExpertSystem() As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements ILorvalorOrangeDB.RefreshExpertSystem
