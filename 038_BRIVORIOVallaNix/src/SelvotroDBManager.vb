@@ -122,7 +122,7 @@ Public Class SelvotroDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     Public Function RefreshExpertSystem() As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements BRIVORIO.VallaNix.ISelvotroDB.RefreshExpertSystem
@@ -144,7 +144,7 @@ Public Class SelvotroDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     Function LoadExpertTracking(<[In](), Out()> ByVal dbp As DBParams) As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements BRIVORIO.VallaNix.ISelvotroDB.LoadExpertTracking
@@ -160,7 +160,7 @@ Public Class SelvotroDBManager
                 Return False
             End If
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     Function GetDouble(ByVal i As Integer) As Double() Implements BRIVORIO.VallaNix.ISelvotroDB.GetDouble
