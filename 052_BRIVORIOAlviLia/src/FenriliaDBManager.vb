@@ -77,7 +77,7 @@ Imports System.Runtime.InteropServices
             End If
             Return False ' During loading something went wrond
         Catch ex As Exception	' if an exception ocurres
-            Return True
+            Return False
         End Try
     End Function
     ''' <summary>
@@ -109,7 +109,7 @@ Imports System.Runtime.InteropServices
                 Return False    ' During loading something went wrond
             End If
         Catch ex As Exception		    ' if an exception ocurres
-            Return True
+            Return False
         End Try
     End Function
     ''' <summary>
@@ -131,7 +131,7 @@ Imports System.Runtime.InteropServices
                 Return False    ' During loading something went wrond
             End If
         Catch ex As Exception		    ' if an exception ocours
-            Return True
+            Return False
         End Try
     End Function
 
