@@ -56,7 +56,7 @@ Imports System.Runtime.InteropServices
             End If
             Return False
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -79,7 +79,7 @@ Imports System.Runtime.InteropServices
             End If
             Return False
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
@@ -94,7 +94,7 @@ Imports System.Runtime.InteropServices
             End If
             Return False
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
 
