@@ -132,9 +132,13 @@ Public Class DBParams
   Public Function GetParams() As System.Collections.Generic.List(Of String)
     Dim l As New List(Of String) 'Empty list
     If ht.Count <> 0 Then 'Hashtable contains parameters
-      ' Keys 0 to Count-1 are looked up, so the list follows Table order only when the stored keys
-      ' are exactly those. A gap adds Nothing entries.
-      For x As Integer = 0 To ht.Count - 1 'Parse through hashtable to add parameters
+      ' The stored keys are read in ascending order, i.e. Table order.
+      Dim keys As New List(Of Integer)
+      For Each k As Integer In ht.Keys
+        keys.Add(k)
+      Next
+      keys.Sort()
+      For Each x As Integer In keys 'Parse through hashtable to add parameters
 
         l.Add(ht.Item(x)) 'Add parameter to list
 
