@@ -221,9 +221,13 @@ Public Class DBParams
         If ht.Count = 0 Then
             'user did not select any input
         Else
-            ' Reads keys 0 to Count-1, so the list follows Table order only while those keys are
-            ' all present; an absent key gives a Nothing entry.
-            For i As Integer = 0 To ht.Count - 1
+            ' The stored keys are read in ascending order, i.e. Table order.
+            Dim keys As New System.Collections.Generic.List(Of Integer)
+            For Each k As Integer In ht.Keys
+                keys.Add(k)
+            Next
+            keys.Sort()
+            For Each i As Integer In keys
                 param.Add(ht.Item(i))
             Next
         End If
