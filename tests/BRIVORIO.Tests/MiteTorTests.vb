@@ -225,6 +225,31 @@ Public Class MiteTorTests
     End Sub
 
     <Fact>
+    Public Sub SavingEditedCutsKeepsTheOtherAicRowsOfTheCutSettings()
+        Using d As New Dialogs(DialogResult.Yes, MiteTorFixture.OnReader(
+            Sub(r)
+                Dim databases As ComboBox = MiteTorFixture.Find(Of ComboBox)(r, "cbDatabases")
+                databases.SelectedIndex = 1
+                MiteTorFixture.Query(UserData, "INSERT INTO Aic VALUES ('aic-cs-oil-3.5-2-1-b', '1', '2', '30', '60', '0', '0', '5', '0', '1', 2, 'cs-oil-3.5-2-1')")
+                databases.SelectedIndex = 0
+                databases.SelectedIndex = 1
+                r.ButtonAddCuts.PerformClick()
+                r.buttonCancel.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim editor As CutsItems = CType(f, CutsItems)
+                editor.DataGridViewCuts.Rows(1).Cells("ON").Value = 7
+                editor.ButtonOk.PerformClick()
+            End Sub))
+            MiteTorFixture.Host().LoadExpertSystem(DordatraEnums.Unit.Metric)
+        End Using
+        MiteTorFixture.Rethrow()
+
+        Assert.Equal("7", MiteTorFixture.Query(UserData, "SELECT [ON] FROM Cuts WHERE Id = 'cs-oil-3.5-2-1-c1'"))
+        Assert.Equal("2", MiteTorFixture.Query(UserData, "SELECT COUNT(*) FROM Aic WHERE CutSettingsId = 'cs-oil-3.5-2-1'"))
+    End Sub
+
+    <Fact>
     Public Sub ResetCopiesTheMasterOverTheUserDatabase()
         Using d As New Dialogs(DialogResult.Yes, MiteTorFixture.OnReader(
             Sub(r)
