@@ -77,13 +77,13 @@ Public Class KnittedSurfaceEditorTests
         Assert.Empty(Surfaces())
         Assert.False(Cmds.InAddEdit(Host.App))
 
-        ' Four borders: the editor lets 2 vertices through, the host wants the 4 corners.
+        ' Four borders: the editor wants the 4 corners before the host is called.
         Cmds.CreateKnittedSurface4Borders(Host.App)
         Host.Pick(Patch.Entities(0))
         Editor.MultiItemDigitizeControlVertices.BeginSelection()
         Host.Pick(Corners.Entities(0), Corners.Entities(1))
         Press("ToolStripButton1")
-        Assert.Equal("Knitted surface editor|Error - A surface of 4 borders needs 4 corner vertices, not 2." & vbCrLf & vbCrLf, Host.Shown(1).Replace(vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf))
+        Assert.Equal("Knitted surface editor|Pick the 4 corner vertices.", Host.Shown(1))
         Assert.Empty(Surfaces())
         Assert.True(Cmds.InAddEdit(Host.App))
     End Sub
