@@ -43,7 +43,9 @@ Friend Class frmEditTab
         My.Resources.Culture = ESPRITResouceUtility.GetCultureFromEspLangauge(Commands.AddInApp.espApplication.Configuration.Language)
 
         'Create project manager tab for this dialog
-        m_TabIcon = New System.Drawing.Icon(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.FreeFormFeatureEditor.tab.ico"))
+        Using stream As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.FreeFormFeatureEditor.tab.ico")
+            m_TabIcon = New System.Drawing.Icon(stream)
+        End Using
 
         m_espProjectManager = Commands.AddInApp.espApplication.ProjectManager
 
