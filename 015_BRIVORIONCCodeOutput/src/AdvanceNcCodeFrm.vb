@@ -90,12 +90,12 @@ Public Class AdvanceNcCodeFrm
 
     Private Sub DocumentDirectoryToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DocumentDirectoryToolStripMenuItem.Click
         txtNcFileFolderRule.Text = DataManager.DocumentDirectoryKey
-        _ncoi.NcFileFolder = txtNcFileFolderRule.Text
+        If _ncoi IsNot Nothing Then _ncoi.NcFileFolder = txtNcFileFolderRule.Text
     End Sub
 
     Private Sub NcCodeDirectoryToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles NCCodeDirectoryToolStripMenuItem.Click
         txtNcFileFolderRule.Text = DataManager.NcCodeDirectoryKey
-        _ncoi.NcFileFolder = txtNcFileFolderRule.Text
+        If _ncoi IsNot Nothing Then _ncoi.NcFileFolder = txtNcFileFolderRule.Text
     End Sub
 
 #End Region
@@ -162,7 +162,7 @@ Public Class AdvanceNcCodeFrm
 #Region " Ncfile extension events "
 
     Private Sub txtNcFileExtension_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtNcFileExtension.TextChanged
-        _ncoi.NcFileExtension = txtNcFileExtension.Text
+        If _ncoi IsNot Nothing Then _ncoi.NcFileExtension = txtNcFileExtension.Text
     End Sub
 
 #End Region
