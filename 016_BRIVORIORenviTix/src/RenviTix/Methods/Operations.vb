@@ -438,14 +438,12 @@ Namespace RenviTix.Methods
             Dim intCols As Integer = 0
             Dim intCnt As Integer = dt.Columns.Count
 
-            ' The first and last columns must match exactly, while a middle column also matches a
-            ' stored NULL whatever value is passed. Columns A, B and C give WHERE (([A]= ?)
-            ' AND(([B]=?) OR ([B] IS NULL)) AND ([C]= ?)), with one parameter per column.
+            ' Every column also matches a stored NULL whatever value is passed. Columns A, B and C
+            ' give WHERE ((([A]=?) OR ([A] IS NULL)) AND (([B]=?) OR ([B] IS NULL)) AND (([C]=?) OR
+            ' ([C] IS NULL))), with one parameter per column.
             For Each col As DataColumn In dt.Columns
                 If intCols = intCnt - 1 Then
-                    StrWhereClause &= "([" & col.ColumnName & "]= ?)"
-                ElseIf intCols = 0 Then
-                    StrWhereClause &= "([" & col.ColumnName & "]= ?) AND"
+                    StrWhereClause &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL))"
                 Else : StrWhereClause &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL)) AND "
                 End If
                 System.Math.Min(System.Threading.Interlocked.Increment(intCols), intCols - 1)
