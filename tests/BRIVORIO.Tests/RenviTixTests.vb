@@ -230,4 +230,17 @@ Public Class RenviTixTests
         Assert.Equal("Arion 600", EdmFixture.Query(UserDb, "SELECT MachineDescription FROM [Machine Type] WHERE MachineID = 'M4'"))
     End Sub
 
+    <Fact>
+    Public Sub DeletingARowWhoseLastColumnIsEmptyRemovesIt()
+        Dim op As New Operations(SelnoLia.DatabaseType.UserDefinedDatabase)
+        EdmFixture.Query(UserDb, "INSERT INTO [Machine Type] VALUES ('M5','Arion 800','C1',NULL)")
+        Operations.conn.Open()
+        SettingsReader.Op = op
+        Dim machines As DataTable = Operations.LoadAllByNameEdit("Machine Type").Table
+        machines.Select("MachineID = 'M5'")(0).Delete()
+        Operations.UpdateDatabase(machines)
+        Operations.conn.Close()
+        Assert.Equal("0", EdmFixture.Query(UserDb, "SELECT COUNT(*) FROM [Machine Type] WHERE MachineID = 'M5'"))
+    End Sub
+
 End Class
