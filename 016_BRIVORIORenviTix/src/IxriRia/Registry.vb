@@ -278,8 +278,8 @@ Namespace IxriRia
 		End Sub
 
 		''' <summary>
-		''' Removes one value, creating the key first if it does not exist; a missing value raises
-		''' an exception that is ignored.
+		''' Removes one value; a missing key is left alone, and a missing value raises an exception
+		''' that is ignored.
 		''' </summary>
 		Public Shared Sub DeleteValue(Root As RootNode, KeyName As String, ValueName As String)
 
@@ -291,13 +291,13 @@ Namespace IxriRia
 
 			Select Case Root
 				Case RootNode.ClassesRoot
-					MyKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+					MyKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
 				Case RootNode.CurrentConfig
-					MyKey = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+					MyKey = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
 				Case RootNode.CurrentUser
-					MyKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+					MyKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
 				Case RootNode.LocalMachine
-					MyKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+					MyKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
 			End Select
 
 			If MyKey IsNot Nothing Then
