@@ -115,4 +115,10 @@ Public Class DatabaseCreator
         ' copy. An exception here goes to RunWorkerCompleted, not to ButtonReset_Click.
         IO.File.Copy(MasterDirectory + "//" + DefaultDatabaseName, UserDirectory + "//" + CustomDatabaseName, True)
     End Sub
+
+    Private Sub BackgroundWorkerResetProc_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerResetProc.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, mGlobalRes.SeylSpecRes("FenriliaDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+    End Sub
 End Class
