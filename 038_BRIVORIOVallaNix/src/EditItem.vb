@@ -111,6 +111,12 @@ Dim tempDv As DataView = New DataView
                 Panel1.Enabled = True
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("SelvotroDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ButtonUpdate.Enabled = False
+            ButtonCancel.Enabled = False
+            ButtonApply.Enabled = True
+            textBoxNewName.Enabled = True
+            Panel1.Enabled = True
         End Try
         
     End Sub
@@ -157,6 +163,7 @@ Dim tempDv As DataView = New DataView
             ListBox1.DataSource = Nothing
             CurrentGlobalDv.DataViewManager.DataSet.Tables(CurrentGlobalDv.Table.TableName).Merge(tempdv.Table)
         Catch ex As Exception
+            Throw
         End Try
      
     End Sub
@@ -184,6 +191,7 @@ Dim tempDv As DataView = New DataView
             ListBox1.DataSource = Nothing
             CurrentGlobalDv.DataViewManager.DataSet.Tables(CurrentGlobalDv.Table.TableName).Merge(tempdv.Table)
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
