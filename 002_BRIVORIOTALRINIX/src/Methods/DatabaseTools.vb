@@ -247,9 +247,8 @@ Public Class DatabaseTools
     ''' <param name="dt">The data table.</param>
     ''' <returns>The delete command text.</returns>
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
-        ' The first and last columns must match exactly, while every column between them also
-        ' matches when the stored value is NULL. There is one ? per column, filled by SubmitDelete
-        ' with the original values in column order.
+        ' Every column also matches when the stored value is NULL. There is one ? per column,
+        ' filled by SubmitDelete with the original values in column order.
         Dim idx As Integer
         Dim columncount As Integer
         Dim sqlDelete As String = "DELETE FROM [" & dt.TableName & "] WHERE ("
@@ -260,9 +259,7 @@ Public Class DatabaseTools
         columncount = dt.Columns.Count
         For Each col As DataColumn In dt.Columns
             If idx = columncount - 1 Then
-                whereQuery &= "([" & col.ColumnName & "]= ?)"
-            ElseIf idx = 0 Then
-                whereQuery &= "([" & col.ColumnName & "]= ?) AND"
+                whereQuery &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL))"
             Else
                 whereQuery &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL)) AND "
             End If

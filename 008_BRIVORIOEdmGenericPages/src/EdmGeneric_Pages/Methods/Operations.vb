@@ -658,14 +658,10 @@ Namespace EdmGeneric_Pages.Methods
 
             colCount = dt.Columns.Count
 
-            ' The first and last columns must match exactly, while every column between them also
-            ' matches when the stored value is NULL. A single-column table gets only "([col]= ?)",
-            ' because its first column is also its last.
+            ' Every column also matches when the stored value is NULL.
             For Each col As DataColumn In dt.Columns
                 If (counter = (colCount - 1)) Then
-                    strColsAndParamsList &= "([" & col.ColumnName & "]= ?)"
-                ElseIf counter = 0 Then
-                    strColsAndParamsList &= "([" & col.ColumnName & "]= ?) AND"
+                    strColsAndParamsList &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL))"
                 Else
                     strColsAndParamsList &= "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL)) AND "
                 End If

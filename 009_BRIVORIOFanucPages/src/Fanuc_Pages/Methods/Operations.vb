@@ -562,13 +562,11 @@ Public Class Operations
         For Each col As DataColumn In dt.Columns
 
             If count = maxcols - 1 Then
-                whereclause += "([" & col.ColumnName & "]= ?)"
-            ElseIf count = 0 Then
-                whereclause += "([" & col.ColumnName & "]= ?) AND"
+                whereclause += "((" & "[" & col.ColumnName & "]=?)" & " OR (" & "[" & col.ColumnName & "]" & " IS NULL))"
             Else
-                ' The first and last columns must match exactly. Middle columns also match when
-                ' the stored value is null, whatever value is passed. Each column takes one
-                ' placeholder, so SubmitDelete supplies exactly dt.Columns.Count values.
+                ' Every column also matches when the stored value is null, whatever value is
+                ' passed. Each column takes one placeholder, so SubmitDelete supplies exactly
+                ' dt.Columns.Count values.
                 whereclause += "((" & "[" & col.ColumnName & "]=?)" & " OR (" & "[" & col.ColumnName & "]" & " IS NULL))" & " AND "
             End If
 

@@ -674,10 +674,9 @@ Namespace VallaNix.Methods
         End Function
 
         ''' <summary>
-        ''' Matches on original values bound one per column in column order. The first and last
-        ''' columns must be equal, and any middle column also matches when it is NULL in the
-        ''' database. With columns A, B, C: "DELETE FROM [T] WHERE (([A]= ?) AND(([B]=?) OR ([B] IS
-        ''' NULL)) AND ([C]= ?))". With a single column only the exact test is written.
+        ''' Matches on original values bound one per column in column order. Any column also
+        ''' matches when it is NULL in the database. With columns A, B: "DELETE FROM [T] WHERE
+        ''' ((([A]=?) OR ([A] IS NULL)) AND (([B]=?) OR ([B] IS NULL)))".
         ''' </summary>
         Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
             Dim index, colCount As Integer
@@ -689,9 +688,7 @@ Namespace VallaNix.Methods
 
             For Each col In dt.Columns
                 If index = colCount - 1 Then
-                    where = where & "([" & col.ColumnName & "]= ?)"
-                ElseIf index = 0 Then
-                    where = where & "([" & col.ColumnName & "]= ?) AND"
+                    where = where & "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL))"
                 Else
                     where = where & "(([" & col.ColumnName & "]=?) OR ([" & col.ColumnName & "] IS NULL)) AND "
                 End If
