@@ -36,18 +36,18 @@ Namespace IxriRia
             Try
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
 
                     Case RootNode.CurrentUser
-                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
 
                     Case RootNode.LocalMachine
-                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
                 Return True
@@ -111,7 +111,7 @@ Namespace IxriRia
 
             'If this is X64, running in 32 Bit Mode, and trying to save a Company Key
             '  Virtulized the Key
-            If IsCompany AndAlso IsX64 AndAlso InStr(KeyName, "wow6432node") = 0 Then
+            If IsCompany AndAlso IsX64 AndAlso InStr(KeyName, "wow6432node", CompareMethod.Text) = 0 Then
                 ' "software\" is 9 characters, so Mid from 10 keeps the rest. For example,
                 ' "SOFTWARE\CallaNia\BRIVORIO" becomes "software\wow6432node\CallaNia\BRIVORIO".
                 KeyName = Mid(KeyName, 10)
@@ -123,7 +123,7 @@ Namespace IxriRia
 
         Public Shared Function GetRegKeys(ByVal Root As RootNode, ByVal KeyName As String) As List(Of String)
             Dim Key As Microsoft.Win32.RegistryKey = Nothing
-            FixKey(KeyName)
+            KeyName = FixKey(KeyName)
             Dim retValue As New List(Of String)
 
             Select Case Root
@@ -142,6 +142,7 @@ Namespace IxriRia
             For Each name As String In Key.GetSubKeyNames
                 retValue.Add(name)
             Next
+            Key.Close()
             Return retValue
         End Function
 
@@ -167,6 +168,7 @@ Namespace IxriRia
                     ret = Key.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    Key.Close()
                     Key = Nothing
                 End Try
             End If
@@ -190,6 +192,7 @@ Namespace IxriRia
                         ret = Key.GetValue(ValueName)
                     Catch ex As Exception
                     Finally
+                        Key.Close()
                         Key = Nothing
                     End Try
                 End If
@@ -240,6 +243,7 @@ Namespace IxriRia
                     Key.SetValue(ValueName, Value)
                 Catch ex As Exception
                 Finally
+                    Key.Close()
                     Key = Nothing
                 End Try
             End If
@@ -288,6 +292,7 @@ Namespace IxriRia
                     Key.DeleteValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    Key.Close()
                     Key = Nothing
                 End Try
             End If

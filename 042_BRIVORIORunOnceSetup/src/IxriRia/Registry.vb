@@ -35,16 +35,16 @@ Namespace IxriRia
             Try
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentUser
-                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                     Case RootNode.LocalMachine
-                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
                 Return True
@@ -115,7 +115,7 @@ Namespace IxriRia
         ''' </summary>
         Public Shared Function GetRegKeys(ByVal Root As RootNode, ByVal KeyName As String) As List(Of String)
             Dim rk As RegistryKey = Nothing
-            FixKey(KeyName)
+            KeyName = FixKey(KeyName)
             Dim lst As New List(Of String)
 
             Select Case Root
@@ -136,6 +136,7 @@ Namespace IxriRia
             For Each st As String In rk.GetSubKeyNames
                 lst.Add(st)
             Next
+            rk.Close()
             Return lst
         End Function
 
@@ -163,6 +164,7 @@ Namespace IxriRia
                     o = rk.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    rk.Close()
                     rk = Nothing
                 End Try
             End If
@@ -186,6 +188,7 @@ Namespace IxriRia
                         o = rk.GetValue(ValueName)
                     Catch ex As Exception
                     Finally
+                        rk.Close()
                         rk = Nothing
                     End Try
                 End If
@@ -235,6 +238,7 @@ Namespace IxriRia
                     rk.SetValue(ValueName, Value)
                 Catch ex As Exception
                 Finally
+                    rk.Close()
                     rk = Nothing
                 End Try
             End If
@@ -282,6 +286,7 @@ Namespace IxriRia
                     rk.DeleteValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    rk.Close()
                     rk = Nothing
                 End Try
             End If

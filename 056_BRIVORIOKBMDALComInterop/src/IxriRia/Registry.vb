@@ -13,16 +13,16 @@ Public Class Registry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             CanWriteKeys = True
@@ -79,7 +79,7 @@ Public Class Registry
         End Try
         If (ValidKey) Then
             If (IsX64) Then
-                If (InStr(KeyName, "wow6432node") = 0) Then
+                If (InStr(KeyName, "wow6432node", CompareMethod.Text) = 0) Then
                     ' Drops the 9-character "software\" prefix so the lowercase redirected prefix
                     ' can replace it.
                     KeyName = Mid(KeyName, 10)
@@ -95,7 +95,7 @@ Public Class Registry
     ''' matches no case.
     ''' </summary>
     Public Shared Function GetRegKeys(ByVal Root As Registry.RootNode, ByVal KeyName As String) As List(Of String)
-        FixKey(KeyName)
+        KeyName = FixKey(KeyName)
         Dim rKey As Microsoft.Win32.RegistryKey = Nothing
         GetRegKeys = New List(Of String)
         Select Case Root
@@ -115,6 +115,7 @@ Public Class Registry
         For Each s In rKey.GetSubKeyNames
             GetRegKeys.Add(s)
         Next
+        rKey.Close()
     End Function
 
     ''' <summary>
@@ -140,6 +141,7 @@ Public Class Registry
                 RetVal = rKey.GetValue(ValueName)
             Catch ex As Exception
             Finally
+                rKey.Close()
                 rKey = Nothing
             End Try
         End If
@@ -160,6 +162,7 @@ Public Class Registry
                     RetVal = rKey.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    rKey.Close()
                     rKey = Nothing
                 End Try
             End If
@@ -201,6 +204,7 @@ Public Class Registry
             rKey.SetValue(ValueName, Value)
         Catch ex As Exception
         Finally
+            rKey.Close()
             rKey = Nothing
         End Try
     End Sub
@@ -251,6 +255,7 @@ Public Class Registry
                 rKey.DeleteValue(ValueName)
             Catch ex As Exception
             Finally
+                rKey.Close()
                 rKey = Nothing
             End Try
         End If

@@ -48,16 +48,16 @@ Public Class Registry
 
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             ' A Root outside 1 to 4 matches no case and returns True without probing.
@@ -109,9 +109,8 @@ Public Class Registry
         Catch
         End Try
 
-        ' The already-redirected check is case-sensitive, so only the lowercase spelling
-        ' "wow6432node" counts.
-        If RetVal AndAlso IsX64 AndAlso InStr(KeyName, "wow6432node", CompareMethod.Binary) = 0 Then
+        ' The already-redirected check ignores case.
+        If RetVal AndAlso IsX64 AndAlso InStr(KeyName, "wow6432node", CompareMethod.Text) = 0 Then
             KeyName = Mid(KeyName, 10)
             KeyName = "software\wow6432node\" & KeyName
         End If
@@ -130,7 +129,7 @@ Public Class Registry
         Dim Keys As New List(Of String)
         Dim Key As String
 
-        FixKey(KeyName)
+        KeyName = FixKey(KeyName)
 
         Select Case Root
             Case RootNode.ClassesRoot
@@ -151,6 +150,7 @@ Public Class Registry
         For Each Key In rk.GetSubKeyNames
             Keys.Add(Key)
         Next
+        rk.Close()
 
         Return Keys
     End Function
@@ -180,6 +180,7 @@ Public Class Registry
                 RetVal = rk.GetValue(ValueName)
             Catch ex As Exception
             Finally
+                rk.Close()
                 rk = Nothing
             End Try
         End If
@@ -202,6 +203,7 @@ Public Class Registry
                     RetVal = rk.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    rk.Close()
                     rk = Nothing
                 End Try
             End If
@@ -260,6 +262,7 @@ Public Class Registry
                 rk.SetValue(ValueName, Value)
             Catch ex As Exception
             Finally
+                rk.Close()
                 rk = Nothing
             End Try
         End If
@@ -315,6 +318,7 @@ Public Class Registry
                 rk.DeleteValue(ValueName)
             Catch ex As Exception
             Finally
+                rk.Close()
                 rk = Nothing
             End Try
         End If
