@@ -276,15 +276,14 @@ Namespace IxriRia
 
             Select Case Root
                 Case RootNode.ClassesRoot
-                    ' CreateSubKey is used so the key is writable; if the key is missing, it is
-                    ' created before the delete.
-                    Key = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                    ' The key is opened writable; a missing key is left alone.
+                    Key = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    Key = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                    Key = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                    Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                    Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
             If Key IsNot Nothing Then
                 Try

@@ -263,8 +263,7 @@ Namespace IxriRia
         End Sub
 
         ''' <summary>
-        ''' CreateSubKey makes the key if it does not exist, even though only a value is removed. A
-        ''' missing value's exception is swallowed.
+        ''' A missing key is left alone. A missing value's exception is swallowed.
         ''' </summary>
         Public Shared Sub DeleteValue(ByVal Root As RootNode, ByVal KeyName As String, ByVal ValueName As String)
             KeyName = FixKey(KeyName)
@@ -272,13 +271,13 @@ Namespace IxriRia
             If KeyName Is Nothing Then Exit Sub
             Select Case Root
                 Case RootNode.ClassesRoot
-                    rk = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    rk = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    rk = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
 
             If Not rk Is Nothing Then

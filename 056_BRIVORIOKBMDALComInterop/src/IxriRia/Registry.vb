@@ -232,8 +232,7 @@ Public Class Registry
     End Sub
 
     ''' <summary>
-    ''' Opens the key with CreateSubKey, so a missing key is created before the delete is attempted.
-    ''' Any failure is ignored.
+    ''' Opens the key writable; a missing key is left alone. Any failure is ignored.
     ''' </summary>
     Public Shared Sub DeleteValue(ByVal Root As Registry.RootNode, ByVal KeyName As String, ByVal ValueName As String)
         'Delete Value  if error, do nothing
@@ -242,13 +241,13 @@ Public Class Registry
         If KeyName Is Nothing Then Exit Sub
         Select Case Root
             Case RootNode.ClassesRoot
-                rKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                rKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
             Case RootNode.CurrentConfig
-                rKey = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                rKey = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
             Case RootNode.CurrentUser
-                rKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                rKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
             Case RootNode.LocalMachine
-                rKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                rKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
         End Select
         If rKey IsNot Nothing Then
             Try

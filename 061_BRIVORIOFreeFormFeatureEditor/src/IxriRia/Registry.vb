@@ -302,13 +302,13 @@ Public Class Registry
 
         Select Case Root
             Case RootNode.ClassesRoot
-                rk = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                rk = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
             Case RootNode.CurrentConfig
-                rk = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                rk = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
             Case RootNode.CurrentUser
-                rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
             Case RootNode.LocalMachine
-                rk = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
         End Select
 
         If rk IsNot Nothing Then
