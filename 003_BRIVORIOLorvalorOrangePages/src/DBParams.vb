@@ -109,9 +109,14 @@ Public Class DBParams
         Dim myValues As New Generic.List(Of String)
         If Not ht.Count = 0 Then
 
-            ' Reads keys 0 to Count-1, so it expects entries to start at Unit with no gaps.
-            ' Example: entries for Unit (0) and Height (3) give {Unit name, Nothing}.
-            For i As Integer = 0 To ht.Count - 1
+            ' Reads the keys in ascending order, so entries for Unit (0) and Height (3) give
+            ' {Unit name, Height name}.
+            Dim keys As New List(Of Integer)
+            For Each k As Integer In ht.Keys
+                keys.Add(k)
+            Next
+            keys.Sort()
+            For Each i As Integer In keys
                 myValues.Add(ht(i))
             Next
 

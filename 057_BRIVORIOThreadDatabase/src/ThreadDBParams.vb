@@ -85,14 +85,19 @@ Imports System.Runtime.InteropServices
     End Sub
 
     ''' <summary>
-    ''' Reads entity values 0 to Count-1 in enum order. Keys with values at or above Count are
-    ''' skipped. Example: keys 0, 1 and 5 give Count 3, so entities 0, 1 and 2 are read.
+    ''' Reads the entities that hold a value in enum order. Example: keys 0, 1 and 5 give the
+    ''' values of entities 0, 1 and 5.
     ''' </summary>
     Public Function GetParams() As List(Of String)
         Dim lst As List(Of String) = New List(Of String)
         If ht.Count <> 0 Then
-            For i As Integer = 0 To ht.Count - 1
-                lst.Add(CStr(ht(CType(i, Data.ThreadEnums.Entity))))
+            Dim keys As New List(Of Data.ThreadEnums.Entity)
+            For Each k As Data.ThreadEnums.Entity In ht.Keys
+                keys.Add(k)
+            Next
+            keys.Sort()
+            For Each i As Data.ThreadEnums.Entity In keys
+                lst.Add(CStr(ht(i)))
             Next
         End If
         Return lst
