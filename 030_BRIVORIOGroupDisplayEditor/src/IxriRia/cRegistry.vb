@@ -242,7 +242,7 @@ Namespace IxriRia
             ElseIf RetDefault.GetType.Equals(GetType(Int64)) = True Then
                 RetVal = CLng(RetVal)
             ElseIf RetDefault.GetType.Equals(GetType(Decimal)) = True Then
-                RetVal = CLng(RetVal)
+                RetVal = CDec(RetVal)
             End If
             Return RetVal
         End Function
@@ -289,10 +289,10 @@ Namespace IxriRia
                 Case RootNode.LocalMachine
                     reg = Registry.LocalMachine.CreateSubKey(KeyName)
             End Select
-            If reg IsNot Nothing AndAlso Value IsNot Nothing Then
+            If reg IsNot Nothing Then
                 Try
                     ' A failed write is swallowed, and the caller gets no signal.
-                    reg.SetValue(ValueName, Value)
+                    If Value IsNot Nothing Then reg.SetValue(ValueName, Value)
                 Catch ex As Exception
 
                 Finally
@@ -316,8 +316,7 @@ Namespace IxriRia
         End Sub
 
         ''' <summary>
-        ''' The key is created if it is missing before the delete is tried. A missing value throws
-        ''' inside the Try and is ignored.
+        ''' A missing key is left alone. A missing value throws inside the Try and is ignored.
         ''' </summary>
         Public Sub DeleteValue(ByVal Root As RootNode, ByVal KeyName As String, ByVal ValueName As String)
             KeyName = Me.FixKey(KeyName)
@@ -325,13 +324,13 @@ Namespace IxriRia
             If KeyName Is Nothing Then Exit Sub
             Select Case Root
                 Case RootNode.ClassesRoot
-                    reg = Registry.ClassesRoot.CreateSubKey(KeyName)
+                    reg = Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    reg = Registry.CurrentConfig.CreateSubKey(KeyName)
+                    reg = Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    reg = Registry.CurrentUser.CreateSubKey(KeyName)
+                    reg = Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    reg = Registry.LocalMachine.CreateSubKey(KeyName)
+                    reg = Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
             If reg IsNot Nothing Then
                 Try

@@ -229,7 +229,7 @@ Namespace IxriRia
             ElseIf RetDefault.GetType.Equals(GetType(Long)) Then
                 Ret = CLng(Ret)
             ElseIf RetDefault.GetType.Equals(GetType(Decimal)) Then
-                Ret = CLng(Ret)
+                Ret = CDec(Ret)
             End If
             Return Ret
         End Function
@@ -278,11 +278,11 @@ Namespace IxriRia
                 Case RootNode.LocalMachine
                     Key = Registry.LocalMachine.CreateSubKey(KeyName)
             End Select
-            If Not Key Is Nothing AndAlso Not Value Is Nothing Then
+            If Not Key Is Nothing Then
                 Try
                     ' Write failures are swallowed, so the caller gets no signal that nothing was
                     ' stored.
-                    Key.SetValue(ValueName, Value)
+                    If Not Value Is Nothing Then Key.SetValue(ValueName, Value)
                 Catch ex As System.Exception
                     'Typically we are not running as an administrator so we can't write the key for local machine or classes root
                     'so we just ignore this
@@ -316,15 +316,14 @@ Namespace IxriRia
             If KeyName Is Nothing Then Exit Sub
             Select Case Root
                 Case RootNode.ClassesRoot
-                    ' Opening through CreateSubKey means the key exists afterwards even if it did
-                    ' not before. A missing value is ignored.
-                    Key = Registry.ClassesRoot.CreateSubKey(KeyName)
+                    ' A missing key is left alone. A missing value is ignored.
+                    Key = Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    Key = Registry.CurrentConfig.CreateSubKey(KeyName)
+                    Key = Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    Key = Registry.CurrentUser.CreateSubKey(KeyName)
+                    Key = Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    Key = Registry.LocalMachine.CreateSubKey(KeyName)
+                    Key = Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
             If Not Key Is Nothing Then
                 Try

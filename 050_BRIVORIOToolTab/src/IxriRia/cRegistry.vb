@@ -320,7 +320,7 @@ Friend Class cRegistry
         ElseIf RetDefault.GetType.Equals(GetType(System.Int64)) Then
             RetVal = CLng(RetVal)
         ElseIf RetDefault.GetType.Equals(GetType(System.Decimal)) Then
-            RetVal = CLng(RetVal)
+            RetVal = CDec(RetVal)
         End If
 
         Return RetVal
@@ -399,18 +399,16 @@ Friend Class cRegistry
         End Select
 
         If Not rk Is Nothing Then
-            If Not Value Is Nothing Then
-                Try
-                    ' Point and Size are not converted above. SetValue stores them as their
-                    ' ToString text, such as "{X=10,Y=20}", which is the form GetRegValue parses
-                    ' back. Write failures are swallowed.
-                    rk.SetValue(ValueName, Value)
-                Catch ex As Exception
-                Finally
-                    rk.Close()
-                    rk = Nothing
-                End Try
-            End If
+            Try
+                ' Point and Size are not converted above. SetValue stores them as their
+                ' ToString text, such as "{X=10,Y=20}", which is the form GetRegValue parses
+                ' back. Write failures are swallowed.
+                If Not Value Is Nothing Then rk.SetValue(ValueName, Value)
+            Catch ex As Exception
+            Finally
+                rk.Close()
+                rk = Nothing
+            End Try
         End If
 
     End Sub
@@ -477,21 +475,21 @@ Friend Class cRegistry
 
             Select Case Root
                 Case RootNode.ClassesRoot
-                    ' A missing key is created empty before the delete is tried. A missing value
-                    ' raises an exception, which is swallowed below.
-                    rk = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                    ' A missing key is left alone. A missing value raises an exception, which is
+                    ' swallowed below.
+                    rk = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    rk = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    rk = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                    rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
         End If
 
         If Not rk Is Nothing Then
             Try
-                'Delete the value.  The CreateSubKey opens the key if it exists
+                'Delete the value.
                 rk.DeleteValue(ValueName)
             Catch ex As Exception
             Finally

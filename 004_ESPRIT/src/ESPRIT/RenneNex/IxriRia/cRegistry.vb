@@ -266,7 +266,7 @@ Friend Class cRegistry
         ElseIf RetDefault.GetType.Equals(GetType(Int64)) = True Then
             objRet = CType(objRet, Int64)
         ElseIf RetDefault.GetType.Equals(GetType(Decimal)) = True Then
-            objRet = CType(objRet, Int64)
+            objRet = CType(objRet, Decimal)
         End If
         Return objRet
     End Function
@@ -321,9 +321,9 @@ Friend Class cRegistry
                 rkResult = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
         End Select
 
-        If rkResult IsNot Nothing AndAlso Value IsNot Nothing Then
+        If rkResult IsNot Nothing Then
             Try
-                rkResult.SetValue(ValueName, Value)
+                If Value IsNot Nothing Then rkResult.SetValue(ValueName, Value)
             Catch ex As Exception
 
             Finally
@@ -352,8 +352,7 @@ Friend Class cRegistry
     End Sub
 
     ''' <summary>
-    ''' CreateSubKey is used, so a missing key is created before the delete. A missing value is
-    ''' ignored.
+    ''' A missing key is left alone. A missing value is ignored.
     ''' </summary>
     Public Sub DeleteValue(ByVal Root As RootNode, ByVal KeyName As String, ByVal ValueName As String)
         Dim rkResult As Microsoft.Win32.RegistryKey = Nothing
@@ -363,13 +362,13 @@ Friend Class cRegistry
 
         Select Case Root
             Case RootNode.ClassesRoot
-                rkResult = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                rkResult = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
             Case RootNode.CurrentConfig
-                rkResult = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                rkResult = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
             Case RootNode.CurrentUser
-                rkResult = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                rkResult = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
             Case RootNode.LocalMachine
-                rkResult = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                rkResult = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
         End Select
 
         If rkResult IsNot Nothing Then
