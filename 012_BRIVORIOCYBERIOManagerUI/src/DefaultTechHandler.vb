@@ -29,7 +29,7 @@ Public Class DefaultTechHandler
       EditTechnology.Item(ClCode).Value = NewExpr
     Else
       If Len(NewExpr) > 250 Then
-        MessageBox.Show(My.Resources.String71, UIManager.AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+        MessageBox.Show(My.Resources.String71, UIManager.AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Exit Sub
       Else
         EditTechnology.Item(ClCode).Expression = NewExpr

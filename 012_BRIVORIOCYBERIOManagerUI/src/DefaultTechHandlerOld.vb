@@ -105,10 +105,9 @@ Friend Class DefaultTechHandlerOld
             m_Tech(CStr(ClCode)).Value = NewExpr
             bHandled = True
         Else
-            ' Over 250 characters after trimming, the edit is cancelled whatever button the user
-            ' chooses.
+            ' Over 250 characters after trimming, the edit is cancelled.
             If Len(NewExpr) > 250 Then
-                System.Windows.Forms.MessageBox.Show(My.Resources.String71, UIManager.AppName, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Hand)
+                System.Windows.Forms.MessageBox.Show(My.Resources.String71, UIManager.AppName, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Hand)
                 bCancel = True
             End If
         End If
