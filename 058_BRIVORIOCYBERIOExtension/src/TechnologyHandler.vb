@@ -996,7 +996,7 @@ Partial Public Class TechnologyHandler
         ' The 250-character limit matches the check in OnExpressionDebug. Longer input is always
         ' cancelled.
         If Len(NewExpr) > 250 Then
-            MessageBox.Show(My.Resources.String1, Connect.AddInApp.ApplicationName, MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+            MessageBox.Show(My.Resources.String1, Connect.AddInApp.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             bCancel = True
             Exit Sub
         End If
