@@ -132,12 +132,17 @@ Public Class CYBERIOManagerToolsTests
                                                     w.ButtonAddToolGroup.PerformClick()
                                                     w.Close()
                                                 End Sub)
-            ' The first new group is left without a name, the second is named.
+            ' The first new group is left without a name: the dialog stays open for a fix and is
+            ' cancelled. The second is named.
             driver.OnWindow("frmAddEditCuttingToolGroup", Sub(f)
                                                               Dim w As frmAddEditCuttingToolGroup = CType(f, frmAddEditCuttingToolGroup)
                                                               w.TextBoxName.Text = If(names.Count = 0, "", "New " & m_Suffix)
                                                               names.Add(w.TextBoxName.Text)
                                                               w.OK_Button.PerformClick()
+                                                              If names.Count = 1 Then
+                                                                  Assert.True(w.Visible)
+                                                                  w.Cancel_Button.PerformClick()
+                                                              End If
                                                           End Sub)
             Call New UIManager().ShowCuttingToolManager()
             driver.Check()
