@@ -177,6 +177,7 @@ Public Class UIManager
     Dim frmSecurity As New frmSecurityManager
     frmSecurity.Initialize()
     frmSecurity.ShowDialog()
+    frmSecurity.Dispose()
   End Sub
 
   Public Sub ShowCYBERIOOptions()
@@ -223,6 +224,7 @@ Public Class UIManager
   Public Sub ShowKnowledgebaseConnection()
     Dim frm As New FRMConnection
     frm.ShowDialog()
+    frm.Dispose()
   End Sub
   ''' <summary>
   ''' Differs from ShowDBSetupAutoRun only by passing False to frmDBSetUp. Neither setup entry point
@@ -231,10 +233,12 @@ Public Class UIManager
   Public Sub ShowDBSetupAutoRun_NoVersionCheck()
     Dim Frm As New frmDBSetUp(False)
     Frm.ShowDialog()
+    Frm.Dispose()
   End Sub
   Public Sub ShowDBSetupAutoRun()
     Dim Frm As New frmDBSetUp(True)
     Frm.ShowDialog()
+    Frm.Dispose()
   End Sub
   Public Sub DBSetupSilent()
     Dim DBS As New SilentDatabaseSetup
@@ -267,6 +271,7 @@ Public Class UIManager
     frmGroup.WindowState = FormWindowState.Normal
     frmGroup.StartPosition = FormStartPosition.CenterScreen
     frmGroup.ShowDialog()
+    frmGroup.Dispose()
   End Sub
   Public Sub ShowImportExport()
     If Not (KBMDAL.Database.DataConnection.IsValidConnection) Then
@@ -277,6 +282,7 @@ Public Class UIManager
     frmImport.WindowState = FormWindowState.Normal
     frmImport.StartPosition = FormStartPosition.CenterScreen
     frmImport.ShowDialog()
+    frmImport.Dispose()
 
   End Sub
 
@@ -287,6 +293,7 @@ Public Class UIManager
     Dim frmSF As New frmSpeedsFeeds
     frmSF.Initialize()
     frmSF.ShowDialog()
+    frmSF.Dispose()
   End Sub
 
   Public Sub ShowPartFeatureProcessesManager()
@@ -296,6 +303,7 @@ Public Class UIManager
     Dim frmPF As New frmProcessTechnology
     frmPF.Initialize()
     frmPF.ShowDialog()
+    frmPF.Dispose()
   End Sub
 
   Public Sub ShowManager()
