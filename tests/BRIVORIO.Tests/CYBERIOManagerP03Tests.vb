@@ -743,6 +743,25 @@ Public Class CYBERIOManagerP03Tests
         Assert.True(stayed)
     End Sub
 
+    <Fact>
+    Public Sub PastingACopiedKeyTellsThatItsSaveIsRefusedByTheLicence()
+        Dim p As SeededPart = SeedPart()
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmProcessTechnology", Sub(f)
+                                                        Dim w As frmProcessTechnology = CType(f, frmProcessTechnology)
+                                                        ShowPart(w, p)
+                                                        w.PartsFeatures1.SetSelectedNodes(p.Feature, p.Key, Nothing)
+                                                        Application.DoEvents()
+                                                        w.PartsFeatures1.ToolStripMenuItemFT_Copy.PerformClick()
+                                                        w.PartsFeatures1.Paste()
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowPartFeatureProcessesManager()
+            driver.Check()
+            Assert.Contains(driver.Messages, Function(m) m.Contains(Globals.Strings("String60")))
+        End Using
+    End Sub
+
 #End Region
 
 End Class
