@@ -3,8 +3,8 @@ Imports CallaNia.SecurityGUI
 Namespace IxriRia
     ''' <summary>
     ''' Holds database connection settings stored under the same Setup key as EspritSetupInfo.
-    ''' Getters keep the first non-empty value (or, for username and server, the value last set) in shared fields and then return it without reading
-    ''' the registry again.
+    ''' Getters keep the first non-empty value, or the value last set, in shared fields and then
+    ''' return it without reading the registry again.
     ''' </summary>
     Public Class CYBERIODefaults
 
@@ -59,6 +59,7 @@ Namespace IxriRia
             Set(ByVal value As String)
                 Try
                     Registry.SetRegValue(Registry.RootNode.LocalMachine, "SOFTWARE\D.P.Technology\ESPRIT\Setup", "DBPassword", value)
+                    CYBERIODefaults.m_ServerPassword = value
                 Catch ex As Exception
                     Throw New System.Exception("Error setting current DB password in registry")
                 End Try
@@ -110,6 +111,7 @@ Namespace IxriRia
             Set(ByVal value As String)
                 Try
                     Registry.SetRegValue(Registry.RootNode.LocalMachine, "SOFTWARE\D.P.Technology\ESPRIT\Setup", "DBDatabase", value)
+                    CYBERIODefaults.m_CurrentDataBase = value
                 Catch ex As Exception
                     Throw New System.Exception("Error setting current database in registry")
                 End Try
