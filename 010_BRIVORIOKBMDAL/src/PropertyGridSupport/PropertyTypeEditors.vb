@@ -58,6 +58,7 @@ Namespace PropertyGridSupport
                 ' cell.
                 rectangle = New Rectangle(b.Left + 2, e.Bounds.Top, e.Bounds.Width, e.Bounds.Height)
                 e.Graphics.DrawIconUnstretched(icon, rectangle)
+                icon.Dispose()
             End If
 
         End Sub
