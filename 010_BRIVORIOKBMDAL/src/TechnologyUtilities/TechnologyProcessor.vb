@@ -581,6 +581,7 @@ LoopEnd:
 
         For Each p In StepTech
             If p.InternalLocked = True Then GoTo SkipThisParam
+            If Tech.HasClCode(p.ClCode) = False Then GoTo SkipThisParam
             If p.Source = EspritConstants.espTechItemSourceType.espTechItemSourceCYBERIOStep Then
                 With Tech(CStr(p.ClCode))
                     .Hidden = p.Hidden
@@ -761,6 +762,7 @@ SkipThisParam:
             ' Internally locked entries are skipped. The function returns True once the step has a
             ' technology, even if no parameter was copied.
             If defTechParam.InternalLocked Then Continue For
+            If Tech.HasClCode(defTechParam.ClCode) = False Then Continue For
 
             With Tech(CStr(defTechParam.ClCode))
                 .Hidden = defTechParam.Hidden
