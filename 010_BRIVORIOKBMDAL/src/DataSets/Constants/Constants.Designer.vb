@@ -83,8 +83,11 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            returnValue = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
 
@@ -103,8 +106,11 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            returnValue = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class
@@ -243,8 +249,11 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            returnValue = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = m_SelectAllCommand
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class

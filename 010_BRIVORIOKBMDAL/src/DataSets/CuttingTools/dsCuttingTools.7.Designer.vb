@@ -150,8 +150,12 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Dim returnValue As Integer
+                Try
+                    returnValue = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return returnValue
             End If
         End Function
@@ -172,8 +176,12 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Dim returnValue As Integer
+                Try
+                    returnValue = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return returnValue
             End If
         End Function
@@ -292,8 +300,12 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Dim returnValue As Integer
+                Try
+                    returnValue = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return returnValue
             End If
         End Function
@@ -406,8 +418,12 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Dim returnValue As Integer
+                Try
+                    returnValue = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return returnValue
             End If
         End Function
@@ -426,8 +442,12 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Dim returnValue As Integer
+                Try
+                    returnValue = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return returnValue
             End If
         End Function

@@ -99,10 +99,13 @@ Public Class tblCuttingToolTableAdapter
         ' Clearing first makes the table reflect only this lookup. Without it, rows from earlier
         ' fills stay or are merged by primary key.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Fill = Me.Adapter.Fill(dataTable)
-        ' Putting the select-all command back keeps the adapter's default select independent of
-        ' the last lookup.
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            ' Putting the select-all command back keeps the adapter's default select independent of
+            ' the last lookup.
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal ToolId As String) As Integer
@@ -118,8 +121,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByToolId
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Fill = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     ''' <summary>
@@ -139,8 +145,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyGroupId = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyGroupId = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function FillbyGroupId_ToolType(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal ToolType As Integer) As Integer
@@ -157,8 +166,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyGroupId_ToolType = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyGroupId_ToolType = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function FillbyGroupId_Unit(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal Unit As Integer) As Integer
@@ -175,8 +187,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_Unit
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyGroupId_Unit = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyGroupId_Unit = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function FillbyGroupId_Unit_ToolType(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal Unit As Integer, ByVal ToolType As Integer) As Integer
@@ -194,8 +209,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_Unit_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyGroupId_Unit_ToolType = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyGroupId_Unit_ToolType = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     ''' <summary>
@@ -214,8 +232,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyToolType = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyToolType = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     ''' <summary>
@@ -234,8 +255,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByUnit
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyUnit = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyUnit = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     ''' <summary>
@@ -255,8 +279,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByUnit_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyUnit_ToolType = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyUnit_ToolType = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     ''' <summary>
@@ -275,8 +302,11 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetOrphans
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillbyOrphans = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillbyOrphans = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
 End Class

@@ -97,9 +97,12 @@ Public Class tblESPCuttingCycleTableAdapter
         End With
         ' Clearing first leaves only this query's rows in the table.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Fill = Me.Adapter.Fill(dataTable)
-        ' Restores the select-all command after the filtered fill.
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            Fill = Me.Adapter.Fill(dataTable)
+        Finally
+            ' Restores the select-all command after the filtered fill.
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
     Public Overloads Function FillByCycleType(ByVal dataTable As DataTable, ByVal CycleType As Integer) As Integer
@@ -117,9 +120,12 @@ Public Class tblESPCuttingCycleTableAdapter
             .CommandText = SQLProcedures.espCuttingCycle.GetByCycleType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        FillByCycleType = Me.Adapter.Fill(dataTable)
-        ' Puts the default select-all command back for the next use of the adapter.
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Try
+            FillByCycleType = Me.Adapter.Fill(dataTable)
+        Finally
+            ' Puts the default select-all command back for the next use of the adapter.
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
     End Function
 
 End Class

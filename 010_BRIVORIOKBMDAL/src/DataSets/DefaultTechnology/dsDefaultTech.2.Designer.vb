@@ -108,8 +108,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
 
@@ -138,8 +142,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class
@@ -234,8 +242,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         Public Function FillByDefaultTechId(ByVal dataTable As System.Data.DataTable, ByVal DefaultTechId As System.Guid) As Integer
@@ -254,8 +266,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class
@@ -350,8 +366,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         Public Overloads Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Unit As Integer) As Integer
@@ -370,8 +390,12 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Adapter.SelectCommand = m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Adapter.SelectCommand = m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class

@@ -88,8 +88,12 @@ Public Class tblESPCuttingCycleTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
         Return returnValue
     End Function
     
@@ -109,8 +113,12 @@ Public Class tblESPCuttingCycleTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
         Return returnValue
     End Function
 End Class
@@ -201,8 +209,12 @@ Public Class tblESPUnitTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
         Return returnValue
     End Function
 End Class

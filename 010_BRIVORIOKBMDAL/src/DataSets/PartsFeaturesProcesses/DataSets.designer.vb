@@ -89,8 +89,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -109,8 +113,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class
@@ -208,8 +216,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -228,8 +240,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -248,8 +264,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class
@@ -349,8 +369,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -369,8 +393,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -390,8 +418,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -410,8 +442,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
         
@@ -430,8 +466,12 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer = Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
             Return returnValue
         End Function
     End Class

@@ -102,8 +102,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -126,8 +129,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -149,8 +155,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -173,8 +182,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -197,8 +209,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -222,8 +237,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -248,8 +266,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -272,8 +293,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -297,8 +321,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -320,8 +347,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -427,8 +457,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -454,8 +487,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function
@@ -481,8 +517,11 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                rowCount = Me.Adapter.Fill(dataTable)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                Try
+                    rowCount = Me.Adapter.Fill(dataTable)
+                Finally
+                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+                End Try
                 Return rowCount
             End If
         End Function

@@ -123,8 +123,12 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -147,8 +151,12 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -171,8 +179,12 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -293,8 +305,12 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -317,8 +333,12 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -341,8 +361,12 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -460,8 +484,12 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -484,8 +512,12 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -508,8 +540,12 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function
@@ -620,8 +656,12 @@ Public Class tblTechnologyTypeTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        Dim returnValue As Integer
+        Try
+            returnValue = Me.Adapter.Fill(dataTable)
+        Finally
+            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+        End Try
 
         Return returnValue
     End Function

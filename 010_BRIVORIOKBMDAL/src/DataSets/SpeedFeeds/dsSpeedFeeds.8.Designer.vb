@@ -382,8 +382,12 @@ Public Class tblProcessMaterialClassIndexTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            Dim returnValue As Integer
+            Try
+                returnValue = Me.Adapter.Fill(dataTable)
+            Finally
+                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
+            End Try
 
             Return returnValue
         Else
