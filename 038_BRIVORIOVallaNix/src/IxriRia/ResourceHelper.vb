@@ -156,7 +156,7 @@ Public Class Registry
     ''' <returns>A list containing the nested Key names.</returns>
     Public Shared Function GetRegKeys(ByVal Root As RootNode, ByVal KeyName As String) As List(Of String)
 #If Not CATIA Then
-        FixKey(KeyName)
+        KeyName = FixKey(KeyName)
         Dim strValue As String
         Dim regKey As RegistryKey = Nothing
 

@@ -99,7 +99,7 @@ Namespace IxriRia
         ''' <param name="KeyName">Path of the key from root node</param>
         ''' <returns>A List of the SubKeys</returns>
         Public Overloads Shared Function GetRegKeys(ByVal Root As RootNode, ByVal KeyName As String) As List(Of String)
-            FixKey(KeyName)
+            KeyName = FixKey(KeyName)
             Dim tReg As Microsoft.Win32.RegistryKey = Nothing
             Dim retval As New List(Of String)
             Select Case Root
