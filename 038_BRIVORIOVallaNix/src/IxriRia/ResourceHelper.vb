@@ -721,7 +721,7 @@ Friend Class ResourceHelper
         End If
         If Not (RegistryMachine Is Nothing) Then
             Try
-                ret = RegistryMachine.GetValue("LanguageID")
+                ret = RegistryMachine.GetValue("LanguageID", 1033)
             Catch ex As Exception
                 ret = 1033
             Finally

@@ -331,7 +331,7 @@ Namespace IxriRia
 			End If
 			If Not reg Is Nothing Then
 				Try
-					NewLangId = CInt(reg.GetValue("LanguageID"))
+					NewLangId = CInt(reg.GetValue("LanguageID", 1033))
 				Catch ex As Exception
 					NewLangId = 1033
 				Finally

@@ -356,7 +356,7 @@ Friend Class ResourceHelper
         If espritKey Is Nothing = False Then
 
             Try
-                espritSetting = CInt(espritKey.GetValue("LanguageID"))
+                espritSetting = CInt(espritKey.GetValue("LanguageID", 1033))
             Catch ex As Exception
                 espritSetting = 1033
             Finally
