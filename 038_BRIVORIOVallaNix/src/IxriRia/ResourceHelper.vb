@@ -74,16 +74,16 @@ Public Class Registry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Global.Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                    Global.Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                     Global.Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentConfig
-                    Global.Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                    Global.Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                     Global.Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                 Case RootNode.CurrentUser
-                    Global.Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                    Global.Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                     Global.Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                 Case RootNode.LocalMachine
-                    Global.Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                    Global.Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                     Global.Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
             End Select
             CanWriteKeys = True

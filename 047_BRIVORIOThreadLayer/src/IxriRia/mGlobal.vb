@@ -24,16 +24,16 @@ Namespace IxriRia
                 ' as denied access, makes the result False.
                 Select Case Root
                     Case RootNode.ClassesRoot
-                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentConfig
-                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentConfig.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey("Software\AdminTest")
                     Case RootNode.CurrentUser
-                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
                     Case RootNode.LocalMachine
-                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+                        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
                         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
                 End Select
                 ' Reached only when both the create and the delete succeeded.

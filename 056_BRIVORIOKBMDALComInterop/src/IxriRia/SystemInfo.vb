@@ -39,11 +39,11 @@ Public Class SystemInfo
     ''' </summary>
     Public Shared Function HasRegistryAdminPriveleges() As Boolean
         Try
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest")
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
-            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest")
+            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
             Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
-            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest")
+            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
             Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
             HasRegistryAdminPriveleges = True
         Catch ex As Exception
