@@ -159,7 +159,9 @@ Friend Class frmEditPartMatCondRelations
                     For Each row As UltraGridRow In m_Grid.Selected.Rows
                         row.Cells("Member").Value = bVal
                     Next
-                    m_CancelSelection = False
+                    ' With more than one row selected the flag stays set, so the click's own
+                    ' change, which would collapse the selection to the clicked row, is cancelled.
+                    m_CancelSelection = m_Grid.Selected.Rows.Count > 1
                 End If
             End If
         End If

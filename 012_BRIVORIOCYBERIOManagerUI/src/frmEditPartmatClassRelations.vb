@@ -214,9 +214,10 @@ Friend Class frmEditPartmatClassRelations
             End Try
             If cellUI IsNot Nothing Then
                 If cellUI.Row.Selected AndAlso cellUI.Cell.Column.Key = "Member" Then
-                    ' The flag is set only while the loop below writes values, so a selection
-                    ' change raised during those writes is cancelled and the multi-row selection
-                    ' survives. It is cleared again right after the loop.
+                    ' The flag is set while the loop below writes values, so a selection change
+                    ' raised during those writes is cancelled and the multi-row selection
+                    ' survives. With more than one row selected it stays set after the loop, so
+                    ' the click's own change, which would collapse the selection, is cancelled too.
                     m_CancelSelection = True
                     ' The new value comes from the clicked cell, not from each row, so every
                     ' selected row ends up the same. Example: clicked cell False, selected rows
@@ -227,7 +228,7 @@ Friend Class frmEditPartmatClassRelations
                     For Each CurrentMatClassRow In m_Grid.Selected.Rows
                         CurrentMatClassRow.Cells("Member").Value = m_Value
                     Next
-                    m_CancelSelection = False
+                    m_CancelSelection = m_Grid.Selected.Rows.Count > 1
                 End If
             End If
         End If
