@@ -121,7 +121,7 @@ NextRow:
             Dim bMember As Boolean
             Dim oProc As PartsFeaturesProcesses.Process
             ' A row whose tick matches its current membership causes no change.
-            For Each oRow As UltraGridRow In Me.Grid.Rows
+            For Each oRow As UltraGridRow In Me.Grid.Rows.GetAllNonGroupByRows()
                 bMember = CBool(oRow.Cells("Member").Value)
                 oProc = CType(oRow.ListObject, PartsFeaturesProcesses.Process)
                 If bMember Then

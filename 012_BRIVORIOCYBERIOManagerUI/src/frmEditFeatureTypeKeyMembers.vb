@@ -149,7 +149,7 @@ NextRow:
         If DialogResult = Windows.Forms.DialogResult.OK Then
             Dim bMember As Boolean
             Dim oKey As PartsFeaturesProcesses.Key
-            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.Grid.Rows
+            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.Grid.Rows.GetAllNonGroupByRows()
                 bMember = CBool(oRow.Cells("Member").Value)
                 oKey = CType(oRow.ListObject, PartsFeaturesProcesses.Key)
                 ' A row whose tick matches its current membership causes no change.

@@ -159,7 +159,7 @@ NextRow:
         If DialogResult = Windows.Forms.DialogResult.OK Then
             Dim bMember As Boolean
             Dim oPartType As PartsFeaturesProcesses.PartType
-            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.Grid.Rows
+            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Me.Grid.Rows.GetAllNonGroupByRows()
                 bMember = CBool(oRow.Cells("Member").Value)
                 oPartType = CType(oRow.ListObject, PartsFeaturesProcesses.PartType)
                 If bMember Then

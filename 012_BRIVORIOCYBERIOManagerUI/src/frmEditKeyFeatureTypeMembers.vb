@@ -164,7 +164,7 @@ Friend Class frmEditKeyFeatureTypeMembers
 
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
 
-            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Grid.Rows
+            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Grid.Rows.GetAllNonGroupByRows()
                 Dim IsMember As Boolean = CBool(oRow.Cells("Member").Value)
                 Dim oFeatureType As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType = DirectCast(oRow.ListObject, BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType)
                 Dim oKeys As New Collections.PartsFeaturesProcesses.Keys

@@ -217,7 +217,7 @@ Friend Class frmEditPartMatCondRelations
     Private Sub frmEditPartMatCondRelations_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Membership is written back only on OK. Cancel leaves the caller's collection untouched.
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
-            For Each row As UltraGridRow In m_Grid.Rows
+            For Each row As UltraGridRow In m_Grid.Rows.GetAllNonGroupByRows()
                 Dim Condition As MaterialCondition = CType(row.ListObject, MaterialCondition)
                 Dim bIsSelected As Boolean = CBool(row.Cells("Member").Value)
                 Dim ExistingCondition As MaterialCondition = Me.MaterialConditions.Find(Condition.Id)

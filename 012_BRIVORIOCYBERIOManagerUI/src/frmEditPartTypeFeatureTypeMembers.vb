@@ -124,7 +124,7 @@ Friend Class frmEditPartTypeFeatureTypeMembers
     ''' </summary>
     Private Sub frmEditPartTypeFeatureTypeMembers_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
-            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Grid.Rows
+            For Each oRow As Infragistics.Win.UltraWinGrid.UltraGridRow In Grid.Rows.GetAllNonGroupByRows()
                 Dim IsMember As Boolean = CBool(oRow.Cells("Member").Value)
                 Dim oFeatureType As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType = DirectCast(oRow.ListObject, BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType)
                 Dim oFoundFeatureType As BRIVORIO.KBMDAL.Collections.PartsFeaturesProcesses.FeatureType = Nothing

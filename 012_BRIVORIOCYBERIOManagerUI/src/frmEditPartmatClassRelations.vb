@@ -294,7 +294,7 @@ Friend Class frmEditPartmatClassRelations
 
             Dim FindMatGroup As New BRIVORIO.KBMDAL.Collections.SpeedsFeeds.SpeedFeedUtilities
 
-            For Each Row As UltraGridRow In m_Grid.Rows
+            For Each Row As UltraGridRow In m_Grid.Rows.GetAllNonGroupByRows()
                 ' ListObject is a MaterialClass because the grid is bound to m_AllMaterialClasses.
                 Dim MatClass As BRIVORIO.KBMDAL.Collections.SpeedsFeeds.MaterialClass = Row.ListObject
                 Dim bIsMember As Boolean = CBool(Row.Cells("Member").Value)
