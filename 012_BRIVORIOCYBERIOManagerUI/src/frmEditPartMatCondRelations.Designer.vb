@@ -113,7 +113,7 @@ Partial Class frmEditPartMatCondRelations
         'ButtonHelp
         '
         resources.ApplyResources(Me.ButtonHelp, "ButtonHelp")
-        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonHelp.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonHelp.Name = "ButtonHelp"
         '
         'OK_Button
