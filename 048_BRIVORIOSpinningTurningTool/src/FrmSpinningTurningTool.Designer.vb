@@ -538,7 +538,7 @@ Partial Class FrmSpinningTurningTool
         '
         'CmdHelp
         '
-        Me.CmdHelp.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.CmdHelp.DialogResult = System.Windows.Forms.DialogResult.None
         resources.ApplyResources(Me.CmdHelp, "CmdHelp")
         Me.CmdHelp.Name = "CmdHelp"
         Me.CmdHelp.UseVisualStyleBackColor = True
