@@ -239,6 +239,36 @@ Public Class CYBERIOManagerP03Tests
         Assert.NotEqual(Guid.Empty, New SpeedFeedUtilities().GetPartMaterialGroupId(s.Aluminium, s.Annealed, s.Standard))
     End Sub
 
+    ''' <summary>
+    ''' The material group editor saves the materials checked while its list is grouped by
+    ''' membership.
+    ''' </summary>
+    <Fact>
+    Public Sub MaterialsCheckedInTheGroupedListBecomeMembers()
+        Dim s As Seeded = Seed()
+        Dim all As New Materials()
+        all.FillByStandard(s.Standard)
+        Dim c45 As New Material(Guid.NewGuid(), "C45 " & m_Suffix, 1, s.Standard)
+        all.Add(c45)
+        all.SaveChanges()
+        Dim members As New Materials()
+        Using driver As New WindowDriver()
+            driver.OnWindow("frmEditPartMatGroupRelations", Sub(f)
+                                                                Dim d As frmEditPartMatGroupRelations = CType(f, frmEditPartMatGroupRelations)
+                                                                d.GroupByMemberNonMemberToolStripMenuItem.PerformClick()
+                                                                For Each row As Infragistics.Win.UltraWinGrid.UltraGridRow In d.CustomUltraGrid1.Grid.Rows.GetAllNonGroupByRows()
+                                                                    row.Cells("Member").Value = True
+                                                                Next
+                                                                d.OK_Button.PerformClick()
+                                                            End Sub)
+            Using d As New frmEditPartMatGroupRelations(members, s.Standard)
+                d.ShowDialog()
+            End Using
+            driver.Check()
+        End Using
+        Assert.NotNull(members.Find(c45.Id))
+    End Sub
+
 #End Region
 
 #Region "Speed and feed data"
@@ -571,6 +601,41 @@ Public Class CYBERIOManagerP03Tests
             If File.Exists(xml) Then File.Delete(xml)
             If File.Exists(prc) Then File.Delete(prc)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Leaving a step's technology page takes the page out of the window and unlocks the lists.
+    ''' </summary>
+    <Fact>
+    Public Sub LeavingAStepsPageTakesItOutOfTheWindow()
+        Dim id As Guid = SeedDefaultGroup()
+        Dim shown As Integer = -1, left As Integer = -1, unlocked As Boolean
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
+        Using driver As New WindowDriver(60)
+            driver.OnWindow("frmDefaultTechnology", Sub(f)
+                                                        Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
+                                                        WaitFor(Function() GroupsFilled(w), 10000)
+                                                        SelectById(w.ComboBoxDefaultGroups, id)
+                                                        WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix), 10000)
+                                                        Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
+                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
+                                                        stepRow.Selected = True
+                                                        w.MenuItemStepsEdit.PerformClick()
+                                                        Application.DoEvents()
+                                                        shown = w.PanelTechPage.Controls.Count
+                                                        w.PanelTechPage.Controls.OfType(Of BRIVORIO.TechEditor.TechControls.TechPage)().First().ExitDialog()
+                                                        Application.DoEvents()
+                                                        left = w.PanelTechPage.Controls.Count
+                                                        unlocked = w.GroupBoxDefaultGroups.Enabled
+                                                        w.Close()
+                                                    End Sub)
+            Call New UIManager().ShowDefaultsManager()
+            driver.Check()
+        End Using
+        Assert.Equal(1, shown)
+        Assert.Equal(0, left)
+        Assert.True(unlocked)
     End Sub
 
 #End Region
