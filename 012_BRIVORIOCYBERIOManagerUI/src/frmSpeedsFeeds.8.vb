@@ -478,6 +478,8 @@ with1:
             m_SpeedFeedGrid.PerformAction(UltraGridAction.BelowCell, False, False)
             ' Marked handled so the grid does not also act on Enter itself.
             e.Handled = True
+            ' An empty grid has no active row to go on editing in.
+            If m_SpeedFeedGrid.ActiveRow Is Nothing Then Exit Sub
             Dim FirstColumn As UltraGridColumn
             FirstColumn = m_SpeedFeedGrid.DisplayLayout.Bands(0).GetFirstVisibleCol(m_SpeedFeedGrid.ActiveColScrollRegion, True)
             m_SpeedFeedGrid.ActiveRow.Cells(FirstColumn.Key).Activate()
