@@ -570,8 +570,8 @@ Friend Class frmExpressionEditor
         End With
         If SaveTextFile.ShowDialog = DialogResult.OK Then
             ReturnVal = SaveTextFile.FileName
-            SaveTextFile.Dispose()
         End If
+        SaveTextFile.Dispose()
         Return ReturnVal
     End Function
 

@@ -522,8 +522,8 @@ Partial Public Class ToolGrid
     If SaveDialog.ShowDialog(Me) = DialogResult.OK Then
       strFile = SaveDialog.FileName
       LastSaveDirectory = System.IO.Path.GetDirectoryName(strFile)
-      SaveDialog.Dispose()
     End If
+    SaveDialog.Dispose()
 
     nCols = 0
 

@@ -325,9 +325,9 @@ Partial Public Class ToolGrid
         Dim OptionDlg As New FrmOptions
 
         If OptionDlg.ShowDialog(Me) = DialogResult.OK Then
-            OptionDlg.Dispose()
             RefreshSettings()
         End If
+        OptionDlg.Dispose()
 
         If backColor.Equals(AddInApp.Settings.AlternatingTurretColorBackColor) = False Or _
         foreColor.Equals(AddInApp.Settings.AlternatingTurretColorForeColor) = False Then _

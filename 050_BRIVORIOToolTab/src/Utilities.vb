@@ -163,8 +163,8 @@ Public Class Utilities
             For Each fileName In fd.FileNames
                 FileNames.Add(fileName)
             Next
-            fd.Dispose()
         End If
+        fd.Dispose()
         ' Empty when the dialog is cancelled.
         Return FileNames
     End Function
@@ -218,8 +218,8 @@ Public Class Utilities
         If fd.ShowDialog(Owner) = System.Windows.Forms.DialogResult.OK Then
             FileName = fd.FileName
             FileDir = Path.GetDirectoryName(FileName)
-            fd.Dispose()
         End If
+        fd.Dispose()
 
         ' Empty string when the dialog is cancelled.
         Return FileName
