@@ -981,6 +981,10 @@ Friend Class frmCuttingTools
         data.SetText("fromtoolgrid")
 
         m_ToolGrid.DoDragDrop(data, DragDropEffects.Copy)
+        Try
+            System.IO.File.Delete(DragDropFileName)
+        Catch ex As Exception
+        End Try
 
     End Sub
 
