@@ -1866,7 +1866,14 @@ Friend Class frmDefaultTechnology
         ' Each file is imported into the current group. ImportPrc raises BeforeImportPRC and
         ' AfterImportPRC, and the AfterImportPRC handler already saves.
         For Each ExportFileName In files
-            m_DefaultTechSteps.ImportPrc(ExportFileName, Group.Id)
+            Try
+                m_DefaultTechSteps.ImportPrc(ExportFileName, Group.Id)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, _
+                    UIManager.AppName, _
+                    MessageBoxButtons.OK, _
+                    MessageBoxIcon.Error)
+            End Try
         Next
 
         SaveChanges()
