@@ -132,7 +132,7 @@ Partial Friend Class frmSpeedsFeeds
             m_MaterialClasses.Add(NewMaterialClass)
             SaveChanges()
             'Position on new record
-            For i As Integer = 0 To m_CMMaterialClasses.List.Count
+            For i As Integer = 0 To m_CMMaterialClasses.List.Count - 1
                 If CType(m_CMMaterialClasses.List(i), Collections.SpeedsFeeds.MaterialClass).Id.Equals(NewMaterialClass.Id) Then
                     m_CMMaterialClasses.Position = i
                     Exit For
@@ -649,7 +649,7 @@ Partial Friend Class frmSpeedsFeeds
             m_Operations.Add(NewOperation)
             SaveChanges()
             'Position on new record
-            For i As Integer = 0 To m_CMOperations.List.Count
+            For i As Integer = 0 To m_CMOperations.List.Count - 1
                 If CType(m_CMOperations.List(i), Collections.SpeedsFeeds.Operation).Id.Equals(NewOperation.Id) Then
                     m_CMOperations.Position = i
                     Exit For
