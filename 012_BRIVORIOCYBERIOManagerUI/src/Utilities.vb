@@ -142,9 +142,12 @@ Friend Class Utilities
     Dim SW As New System.IO.StreamWriter(Filename, append)
     ' Write to it.
 
-    SW.Write(sContents)
-    ' Close out log file.
-    SW.Close()
+    Try
+      SW.Write(sContents)
+    Finally
+      ' Close out log file.
+      SW.Close()
+    End Try
     SW = Nothing
 
   End Sub
