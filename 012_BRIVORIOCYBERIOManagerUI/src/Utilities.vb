@@ -279,11 +279,12 @@ Friend Class Utilities
     End If
 
 
-    System.IO.Path.GetTempFileName()
-    ' GetTempFileName creates an empty .tmp file. Only its unique stem is reused, so the returned
-    ' path itself is not created. For example, prefix "CYBERIO", extension ".xml" and temp file
-    ' "tmp3A2F.tmp" give "CYBERIO_tmp3A2F.xml". An empty prefix adds no underscore.
+    ' GetTempFileName creates an empty .tmp file, which is deleted again. Only its unique stem is
+    ' reused, so the returned path itself is not created. For example, prefix "CYBERIO", extension
+    ' ".xml" and temp file "tmp3A2F.tmp" give "CYBERIO_tmp3A2F.xml". An empty prefix adds no
+    ' underscore.
     Dim strTempFileName As String = System.IO.Path.GetTempFileName()
+    System.IO.File.Delete(strTempFileName)
     Dim strTempPath As String = System.IO.Path.GetDirectoryName(strTempFileName)
     Dim strTempFile As String
 
