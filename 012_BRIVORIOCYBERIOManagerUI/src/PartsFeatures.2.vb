@@ -305,51 +305,51 @@ Partial Friend Class PartsFeatures
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
 
         'ImportExport Buttons
-        Me.ImageList1.Images.Add("arrowdown", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.ArrowDown.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("arrowup", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.ArrowUp.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("arrowdown", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.ArrowDown.ico"))
+        Me.ImageList1.Images.Add("arrowup", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.ArrowUp.ico"))
         ' Feature Icons -----------------------------------------------------------------------------
         ' these images are for the finished/unfinished feature functionality...
-        Me.ImageList1.Images.Add("espfeaturechain", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureChain.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("espfeatureptop", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeaturePtop.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("espfeatureset", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureSet.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("espfeaturechain", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureChain.ico"))
+        Me.ImageList1.Images.Add("espfeatureptop", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeaturePtop.ico"))
+        Me.ImageList1.Images.Add("espfeatureset", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureSet.ico"))
 
         ' Feature Types Images -----------------------------------------------------------------------
-        Me.ImageList1.Images.Add("featuretype", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureType.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featuretypeshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureTypeShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featuretype", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureType.ico"))
+        Me.ImageList1.Images.Add("featuretypeshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureTypeShared.ico"))
 
         ' Keys and Values ------------------------------------------------------------------------------
-        Me.ImageList1.Images.Add("featurekey", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureKey.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("value", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.Value.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featurekey", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureKey.ico"))
+        Me.ImageList1.Images.Add("value", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.Value.ico"))
 
         ' espFeatureChain --------------------...
-        Me.ImageList1.Images.Add("featurechain", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureChain.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featurechainshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureChainShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featurechain", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureChain.ico"))
+        Me.ImageList1.Images.Add("featurechainshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureChainShared.ico"))
 
         ' espFeaturePtop --------------------...
-        Me.ImageList1.Images.Add("featureptop", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeaturePtop.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featureptopshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeaturePtopShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featureptop", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeaturePtop.ico"))
+        Me.ImageList1.Images.Add("featureptopshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeaturePtopShared.ico"))
 
         ' espFeatureSet --------------------...
-        Me.ImageList1.Images.Add("featureset", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureSet.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featuresetshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureSetShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featureset", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureSet.ico"))
+        Me.ImageList1.Images.Add("featuresetshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureSetShared.ico"))
 
         ' Processes --------------------------------------------------------------------------------------------------
-        Me.ImageList1.Images.Add("information", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.Information.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("information", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.Information.ico"))
 
         ' featureDraft
-        Me.ImageList1.Images.Add("featuredraftshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureDraftShared.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featuredraft", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureDraft.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featuredraftshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureDraftShared.ico"))
+        Me.ImageList1.Images.Add("featuredraft", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureDraft.ico"))
 
         ' featureRuled
-        Me.ImageList1.Images.Add("featureruledshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureRuledShared.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("featureruled", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureRuled.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featureruledshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureRuledShared.ico"))
+        Me.ImageList1.Images.Add("featureruled", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureRuled.ico"))
 
         ' freeForm
-        Me.ImageList1.Images.Add("freeformfeature", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FreeFormFeature.ico")).ToBitmap)
-        Me.ImageList1.Images.Add("freeformfeatureshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FreeFormFeatureShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("freeformfeature", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FreeFormFeature.ico"))
+        Me.ImageList1.Images.Add("freeformfeatureshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FreeFormFeatureShared.ico"))
 
         ' featureKey
-        Me.ImageList1.Images.Add("featurekeyshared", New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.CYBERIOManagerUI.FeatureKeyShared.ico")).ToBitmap)
+        Me.ImageList1.Images.Add("featurekeyshared", ResourceIconBitmap("ESPRIT.CYBERIOManagerUI.FeatureKeyShared.ico"))
 
         m_ImportTimer = New Timer
         m_ImportTimer.Interval = 200
@@ -371,5 +371,17 @@ Partial Friend Class PartsFeatures
         ' its position follows the combo box.
         Me.m_CMPartTypes = Me.BindingContext.Item(Me.m_PartTypes)
     End Sub
+
+    ''' <summary>
+    ''' The bitmap of an embedded icon. The resource stream and the icon are closed once the bitmap
+    ''' is made.
+    ''' </summary>
+    Private Shared Function ResourceIconBitmap(ByVal ResourceName As String) As Bitmap
+        Using IconStream As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(ResourceName)
+            Using ResourceIcon As New Icon(IconStream)
+                Return ResourceIcon.ToBitmap
+            End Using
+        End Using
+    End Function
 
 End Class
