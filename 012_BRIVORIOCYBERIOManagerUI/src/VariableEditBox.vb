@@ -451,6 +451,8 @@ Friend Class VariableEditBox
             Application.DoEvents()
 
             Me.Grid.Print(Nothing, Me.PrintDocument)
+        Else
+            pddialog.Dispose()
         End If
     End Sub
 
