@@ -53,8 +53,11 @@ Namespace IxriRia
                 Throw
             End Try
 
-            sr.Write(sContents)
-            sr.Close()
+            Try
+                sr.Write(sContents)
+            Finally
+                sr.Close()
+            End Try
             sr = Nothing
 
         End Sub
