@@ -364,7 +364,7 @@ Namespace IxriRia
 
         ''' <summary>
         ''' The LanguageID value here is used directly as an LCID (for example, 1031 gives de-DE).
-        ''' If the key is absent or the value cannot be converted, en-US (1033) is used.
+        ''' If the key or the value is absent or the value cannot be converted, en-US (1033) is used.
         ''' </summary>
         Public Function GetEspritInstallLangauge() As CultureInfo
             Dim LanguageId As Integer
@@ -382,7 +382,7 @@ Namespace IxriRia
             End If
             If RegKey IsNot Nothing Then
                 Try
-                    LanguageId = CInt(RegKey.GetValue("LanguageID"))
+                    LanguageId = CInt(RegKey.GetValue("LanguageID", 1033))
                 Catch ex As Exception
                     LanguageId = 1033
                 Finally

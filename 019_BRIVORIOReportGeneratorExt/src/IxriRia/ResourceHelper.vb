@@ -317,8 +317,8 @@ Friend Class ResourceHelper
     ' Returns Esprit Language Identifier from registry
     Public Function GetEspritInstallLangauge() As CultureInfo
         Dim reg As RegistryKey = Nothing
-        ' 1033 (en-US) is kept when neither Setup key opens or the value cannot be read as an
-        ' integer.
+        ' 1033 (en-US) is kept when neither Setup key opens, the value is missing or it cannot be
+        ' read as an integer.
         Dim iLangCode As Integer = 1033
 
         Try
@@ -341,7 +341,7 @@ Friend Class ResourceHelper
 
         If Not reg Is Nothing Then
             Try
-                iLangCode = CType(reg.GetValue("LanguageID"), Integer)
+                iLangCode = CType(reg.GetValue("LanguageID", 1033), Integer)
             Catch ex As Exception
                 iLangCode = 1033
             Finally
