@@ -747,8 +747,8 @@ Friend Class ProcessTree
             If ofd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Filename = ofd.FileName
                 initFolder = Path.GetDirectoryName(Filename)
-                ofd.Dispose()
             End If
+            ofd.Dispose()
             If ProcessName = "" Then
                 ProcessName = Path.GetFileNameWithoutExtension(Filename)
             End If
@@ -798,8 +798,8 @@ Friend Class ProcessTree
             If sfd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Filename = sfd.FileName
                 initFolder = Path.GetDirectoryName(Filename)
-                sfd.Dispose()
             End If
+            sfd.Dispose()
         End If
         If Filename <> "" Then
             Commands.AddInApp.Settings.SaveProcessFolder = Path.GetDirectoryName(Filename)
