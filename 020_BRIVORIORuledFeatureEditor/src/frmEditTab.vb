@@ -12,7 +12,9 @@ Friend Class frmEditTab
  Public Sub New()
   InitializeComponent()
   My.Resources.Culture = ESPRITResouceUtility.GetCultureFromEspLangauge(Commands.AddInApp.espApplication.Configuration.Language)
-  m_TabIcon = New Icon(Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.RuledFeatureEditor.tab.ico"))
+  Using stream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ESPRIT.RuledFeatureEditor.tab.ico")
+   m_TabIcon = New Icon(stream)
+  End Using
   m_espProjectManager = Commands.AddInApp.espApplication.ProjectManager
   ' Remember the tab that was active before ours, so KillTab can hand focus back to it.
   m_ActiveTab = m_espProjectManager.PMTabs.ActiveTab
