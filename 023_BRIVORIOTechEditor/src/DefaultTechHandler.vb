@@ -85,7 +85,7 @@ Public Class DefaultTechHandler
         ' DEFECT 10801
         ' ****************************************************************
         If Len(NewExpr) > 250 Then
-            MessageBox.Show(My.Resources.ExpressionLengthError, Utilities.AppName(), MessageBoxButtons.YesNo, MessageBoxIcon.Error)
+            MessageBox.Show(My.Resources.ExpressionLengthError, Utilities.AppName(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             InExpressionEvaluate = False
             Exit Sub
         End If
