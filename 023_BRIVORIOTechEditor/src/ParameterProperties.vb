@@ -232,10 +232,10 @@ Public Class ParameterProperties
         End With
         If fdlg.ShowDialog() = DialogResult.OK Then
             strFileName = fdlg.FileName
-            fdlg.Dispose()
 
 
         End If
+        fdlg.Dispose()
 
         Return strFileName
     End Function
