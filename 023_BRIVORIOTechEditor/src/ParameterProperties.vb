@@ -277,8 +277,11 @@ Public Class ParameterProperties
 
         ' With append False, an existing file is overwritten.
         sw = New IO.StreamWriter(Filename, append)
-        sw.Write(sContents)
-        sw.Close()
+        Try
+            sw.Write(sContents)
+        Finally
+            sw.Close()
+        End Try
         sw = Nothing
 
     End Sub
