@@ -4,7 +4,8 @@ Namespace DataSets
     ''' <summary>
     ''' The commands that the table adapters written after the generated ones share: a command on
     ''' SQL text from SQLProcedures, a parameter bound to a column, and a filtered fill that puts
-    ''' the full-table select back afterwards, as the generated adapters' FillBy methods do.
+    ''' the full-table select back afterwards through FillThenSelectAll, which the generated
+    ''' adapters' FillBy methods call too.
     ''' </summary>
     Friend Module TableAdapterCommands
 
@@ -34,10 +35,18 @@ Namespace DataSets
             If tableAdapter.ClearBeforeFill Then
                 dataTable.Clear()
             End If
+            Return FillThenSelectAll(tableAdapter.Adapter, dataTable, selectAll)
+        End Function
+
+        ''' <summary>
+        ''' Fills dataTable through the adapter's current select command, then puts selectAll back as
+        ''' its select command, also when the fill throws, so that later plain fills read all rows.
+        ''' </summary>
+        Friend Function FillThenSelectAll(ByVal adapter As SqlDataAdapter, ByVal dataTable As DataTable, ByVal selectAll As SqlCommand) As Integer
             Try
-                Return tableAdapter.Adapter.Fill(dataTable)
+                Return adapter.Fill(dataTable)
             Finally
-                tableAdapter.Adapter.SelectCommand = selectAll
+                adapter.SelectCommand = selectAll
             End Try
         End Function
 

@@ -83,11 +83,7 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            returnValue = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
 
@@ -106,11 +102,7 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            returnValue = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
     End Class
@@ -249,11 +241,7 @@ Namespace DataSets.Constants
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            returnValue = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
     End Class

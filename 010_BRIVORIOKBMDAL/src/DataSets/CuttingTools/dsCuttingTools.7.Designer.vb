@@ -150,12 +150,7 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer
-                Try
-                    returnValue = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return returnValue
             End If
         End Function
@@ -176,12 +171,7 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer
-                Try
-                    returnValue = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return returnValue
             End If
         End Function
@@ -300,12 +290,7 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer
-                Try
-                    returnValue = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return returnValue
             End If
         End Function
@@ -418,12 +403,7 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer
-                Try
-                    returnValue = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return returnValue
             End If
         End Function
@@ -442,12 +422,7 @@ Namespace DataSets.CuttingTools
                 If Me.ClearBeforeFill = True Then
                     dataTable.Clear()
                 End If
-                Dim returnValue As Integer
-                Try
-                    returnValue = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return returnValue
             End If
         End Function

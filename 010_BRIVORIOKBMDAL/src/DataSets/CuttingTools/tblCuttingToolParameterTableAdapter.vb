@@ -103,13 +103,9 @@ Public Class tblCuttingToolParameterTableAdapter
         ' rows are added alongside existing ones or merged by primary key.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
         ' Returns the number of rows added or refreshed, which is zero when nothing matches.
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            ' Restores the select-all command so the adapter's default select is unchanged for the
-            ' next caller.
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        ' Restores the select-all command so the adapter's default select is unchanged for the
+        ' next caller.
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal CuttingToolId As System.Guid) As Integer
@@ -125,11 +121,7 @@ Public Class tblCuttingToolParameterTableAdapter
             .CommandText = SQLProcedures.CuttingToolParameters.GetByCuttingToolId
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal CuttingToolName As String) As Integer
@@ -145,11 +137,7 @@ Public Class tblCuttingToolParameterTableAdapter
             .CommandText = SQLProcedures.CuttingToolParameters.GetCuttingToolNames
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
 End Class

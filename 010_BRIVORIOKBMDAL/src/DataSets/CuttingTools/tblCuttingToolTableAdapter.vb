@@ -99,13 +99,9 @@ Public Class tblCuttingToolTableAdapter
         ' Clearing first makes the table reflect only this lookup. Without it, rows from earlier
         ' fills stay or are merged by primary key.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            ' Putting the select-all command back keeps the adapter's default select independent of
-            ' the last lookup.
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        ' Putting the select-all command back keeps the adapter's default select independent of
+        ' the last lookup.
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function Fill(ByVal dataTable As DataTable, ByVal ToolId As String) As Integer
@@ -121,11 +117,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByToolId
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     ''' <summary>
@@ -145,11 +137,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyGroupId = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyGroupId = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function FillbyGroupId_ToolType(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal ToolType As Integer) As Integer
@@ -166,11 +154,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyGroupId_ToolType = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyGroupId_ToolType = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function FillbyGroupId_Unit(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal Unit As Integer) As Integer
@@ -187,11 +171,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_Unit
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyGroupId_Unit = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyGroupId_Unit = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function FillbyGroupId_Unit_ToolType(ByVal dataTable As DataTable, ByVal GroupId As System.Guid, ByVal Unit As Integer, ByVal ToolType As Integer) As Integer
@@ -209,11 +189,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByGroupID_Unit_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyGroupId_Unit_ToolType = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyGroupId_Unit_ToolType = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     ''' <summary>
@@ -232,11 +208,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyToolType = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyToolType = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     ''' <summary>
@@ -255,11 +227,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByUnit
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyUnit = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyUnit = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     ''' <summary>
@@ -279,11 +247,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetByUnit_ToolType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyUnit_ToolType = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyUnit_ToolType = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     ''' <summary>
@@ -302,11 +266,7 @@ Public Class tblCuttingToolTableAdapter
             .CommandText = SQLProcedures.CuttingTools.GetOrphans
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillbyOrphans = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        FillbyOrphans = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
 End Class

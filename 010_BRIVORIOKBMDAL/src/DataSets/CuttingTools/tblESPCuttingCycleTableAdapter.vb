@@ -97,12 +97,8 @@ Public Class tblESPCuttingCycleTableAdapter
         End With
         ' Clearing first leaves only this query's rows in the table.
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            Fill = Me.Adapter.Fill(dataTable)
-        Finally
-            ' Restores the select-all command after the filtered fill.
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        ' Restores the select-all command after the filtered fill.
+        Fill = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
     Public Overloads Function FillByCycleType(ByVal dataTable As DataTable, ByVal CycleType As Integer) As Integer
@@ -120,12 +116,8 @@ Public Class tblESPCuttingCycleTableAdapter
             .CommandText = SQLProcedures.espCuttingCycle.GetByCycleType
         End With
         If Me.ClearBeforeFill = True Then dataTable.Clear()
-        Try
-            FillByCycleType = Me.Adapter.Fill(dataTable)
-        Finally
-            ' Puts the default select-all command back for the next use of the adapter.
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        ' Puts the default select-all command back for the next use of the adapter.
+        FillByCycleType = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
     End Function
 
 End Class

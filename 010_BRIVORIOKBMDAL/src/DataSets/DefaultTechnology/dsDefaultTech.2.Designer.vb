@@ -108,12 +108,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
 
@@ -142,12 +137,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
     End Class
@@ -242,12 +232,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
         Public Function FillByDefaultTechId(ByVal dataTable As System.Data.DataTable, ByVal DefaultTechId As System.Guid) As Integer
@@ -266,12 +251,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
     End Class
@@ -366,12 +346,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
         Public Overloads Function Fill(ByVal dataTable As System.Data.DataTable, ByVal Unit As Integer) As Integer
@@ -390,12 +365,7 @@ Namespace DataSets.DefaultTechnology
             If (Me.ClearBeforeFill = True) Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return returnValue
         End Function
     End Class

@@ -88,12 +88,7 @@ Public Class tblESPCuttingCycleTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
         Return returnValue
     End Function
     
@@ -113,12 +108,7 @@ Public Class tblESPCuttingCycleTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
         Return returnValue
     End Function
 End Class
@@ -209,12 +199,7 @@ Public Class tblESPUnitTableAdapter
         If (Me.ClearBeforeFill = True) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
         Return returnValue
     End Function
 End Class

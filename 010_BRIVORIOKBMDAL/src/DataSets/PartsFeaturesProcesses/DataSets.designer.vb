@@ -89,12 +89,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -113,12 +108,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
     End Class
@@ -216,12 +206,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -240,12 +225,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -264,12 +244,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
     End Class
@@ -369,12 +344,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -393,12 +363,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -418,12 +383,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -442,12 +402,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
         
@@ -466,12 +421,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill Then
                 dataTable.Clear
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Adapter, dataTable, Me.m_SelectAllCommand)
             Return returnValue
         End Function
     End Class

@@ -102,11 +102,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -129,11 +125,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -155,11 +147,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -182,11 +170,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -209,11 +193,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -237,11 +217,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -266,11 +242,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -293,11 +265,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -321,11 +289,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -347,11 +311,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -457,11 +417,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -487,11 +443,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function
@@ -517,11 +469,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     dataTable.Clear()
                 End If
                 
-                Try
-                    rowCount = Me.Adapter.Fill(dataTable)
-                Finally
-                    Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-                End Try
+                rowCount = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
                 Return rowCount
             End If
         End Function

@@ -123,12 +123,7 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -151,12 +146,7 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -179,12 +169,7 @@ Public Class tblProcessStepParameterTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -305,12 +290,7 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -333,12 +313,7 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -361,12 +336,7 @@ Public Class tblProcessStepTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -484,12 +454,7 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -512,12 +477,7 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -540,12 +500,7 @@ Public Class tblProcessTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function
@@ -656,12 +611,7 @@ Public Class tblTechnologyTypeTableAdapter
             dataTable.Clear()
         End If
 
-        Dim returnValue As Integer
-        Try
-            returnValue = Me.Adapter.Fill(dataTable)
-        Finally
-            Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-        End Try
+        Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         Return returnValue
     End Function

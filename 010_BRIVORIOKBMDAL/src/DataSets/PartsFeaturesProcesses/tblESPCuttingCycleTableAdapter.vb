@@ -146,14 +146,10 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Try
-                ' Returns the number of rows loaded, which is 0 when no cycle has this Id.
-                rowsAffected = Me.Adapter.Fill(dataTable)
-            Finally
-                ' Putting the all-rows query back keeps the adapter's default select the same for
-                ' later plain fills.
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            ' Returns the number of rows loaded, which is 0 when no cycle has this Id.
+            ' Putting the all-rows query back keeps the adapter's default select the same for
+            ' later plain fills.
+            rowsAffected = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return rowsAffected
         End Function
 
@@ -178,11 +174,7 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Try
-                rowsAffected = Me.Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            rowsAffected = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return rowsAffected
         End Function
     End Class

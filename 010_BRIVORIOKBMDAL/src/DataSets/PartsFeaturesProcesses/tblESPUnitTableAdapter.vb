@@ -132,12 +132,8 @@ Namespace DataSets.PartsFeaturesProcesses
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Try
-                rowsAffected = Me.Adapter.Fill(dataTable)
-            Finally
-                ' Putting the all-rows query back keeps later plain fills loading every unit.
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            ' Putting the all-rows query back keeps later plain fills loading every unit.
+            rowsAffected = FillThenSelectAll(Me.Adapter, dataTable, m_SelectAllCommand)
             Return rowsAffected
         End Function
     End Class

@@ -152,14 +152,9 @@ Namespace DataSets.Security
 
             End If
 
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                ' Restores the select-all command so that a plain Fill afterwards again returns every
-                ' row.
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            ' Restores the select-all command so that a plain Fill afterwards again returns every
+            ' row.
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             ' This is the count of rows added or refreshed, so 0 means no row has that id.
             Return returnValue

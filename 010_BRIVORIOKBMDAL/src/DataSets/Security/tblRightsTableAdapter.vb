@@ -148,13 +148,8 @@ Namespace DataSets.Security
 
             End If
 
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                ' Puts the select-all command back so that later fills are not limited to one id.
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            ' Puts the select-all command back so that later fills are not limited to one id.
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             ' A result of 0 means no right with that id was found.
             Return returnValue

@@ -88,12 +88,7 @@ Public Class tblPartMaterialStandardTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else
@@ -194,12 +189,7 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else
@@ -221,12 +211,7 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else
@@ -248,12 +233,7 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else
@@ -278,12 +258,7 @@ Public Class tblPartMaterialTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else
@@ -382,12 +357,7 @@ Public Class tblProcessMaterialClassIndexTableAdapter
             If Me.ClearBeforeFill = True Then
                 dataTable.Clear()
             End If
-            Dim returnValue As Integer
-            Try
-                returnValue = Me.Adapter.Fill(dataTable)
-            Finally
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            Dim returnValue As Integer = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
             Return returnValue
         Else

@@ -110,12 +110,8 @@ Namespace DataSets.SpeedFeeds
             End If
 
             ' fill the table with the selected rows
-            Try
-                FillByMaterialClass_MaterialCondition = Me.Adapter.Fill(dataTable)
-            Finally
-                ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
+            FillByMaterialClass_MaterialCondition = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         End Function
 
@@ -143,12 +139,8 @@ Namespace DataSets.SpeedFeeds
             End If
 
             ' fill the table with the selected rows
-            Try
-                FillByGroupId = Me.Adapter.Fill(dataTable)
-            Finally
-                ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
-                Me.Adapter.SelectCommand = Me.m_SelectAllCommand
-            End Try
+            ' reset the select all command (so the next time you call Fill inherited method you'll get all the rows)
+            FillByGroupId = FillThenSelectAll(Me.Adapter, dataTable, Me.m_SelectAllCommand)
 
         End Function
 

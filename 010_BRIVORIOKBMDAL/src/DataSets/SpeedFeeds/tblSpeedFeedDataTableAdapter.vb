@@ -171,14 +171,9 @@ Namespace DataSets.SpeedFeeds
             ' new ones.
             If ClearBeforeFill Then dataTable.Clear()
             ' The return value is the number of rows added to the table.
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                ' Restored so later calls on this adapter use select-all again, not the filtered
-                ' query.
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            ' Restored so later calls on this adapter use select-all again, not the filtered
+            ' query.
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -195,12 +190,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetAllByStandard
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -218,12 +208,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByMatGrpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -241,12 +226,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
         ''' <summary>
@@ -264,12 +244,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId_MatGrpId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -288,12 +263,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByOpId_ToolMatId
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -317,12 +287,7 @@ Namespace DataSets.SpeedFeeds
 				.CommandText = SpeedFeedData.GetByOpId_ToolMatId_ClassId_CondId()
 			End With
 			If ClearBeforeFill Then dataTable.Clear()
-			Dim result As Integer
-			Try
-				result = Adapter.Fill(dataTable)
-			Finally
-				Adapter.SelectCommand = m_SelectAllCommand
-			End Try
+			Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
 			Return result
 		End Function
 
@@ -343,12 +308,7 @@ Namespace DataSets.SpeedFeeds
 				.CommandText = SpeedFeedData.GetByOpId_ToolMatId_MatGrpId()
 			End With
 			If ClearBeforeFill Then dataTable.Clear()
-			Dim result As Integer
-			Try
-				result = Adapter.Fill(dataTable)
-			Finally
-				Adapter.SelectCommand = m_SelectAllCommand
-			End Try
+			Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
 			Return result
 		End Function
 
@@ -366,12 +326,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByToolMatId()
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 
@@ -391,12 +346,7 @@ Namespace DataSets.SpeedFeeds
                 .CommandText = SpeedFeedData.GetByToolMatId_MatGrpId()
             End With
             If ClearBeforeFill Then dataTable.Clear()
-            Dim result As Integer
-            Try
-                result = Adapter.Fill(dataTable)
-            Finally
-                Adapter.SelectCommand = m_SelectAllCommand
-            End Try
+            Dim result As Integer = FillThenSelectAll(Adapter, dataTable, m_SelectAllCommand)
             Return result
         End Function
 #End Region
