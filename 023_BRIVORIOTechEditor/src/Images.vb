@@ -111,24 +111,32 @@ Public Class Images
     Public Sub New()
         ' Resource names are the default namespace plus the file name. A name that does not match
         ' gives no stream, and the constructor throws.
-        m_Collapse = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.CollapseChevron.ico")).ToBitmap()
-        m_Expand = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.ExpandChevron.ico")).ToBitmap()
-        m_Folder = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.Folder.ico")).ToBitmap()
-        m_ViewStandard = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.ViewStandard.ico")).ToBitmap()
+        m_Collapse = LoadIconBitmap("ESPRIT.TechEditor.CollapseChevron.ico")
+        m_Expand = LoadIconBitmap("ESPRIT.TechEditor.ExpandChevron.ico")
+        m_Folder = LoadIconBitmap("ESPRIT.TechEditor.Folder.ico")
+        m_ViewStandard = LoadIconBitmap("ESPRIT.TechEditor.ViewStandard.ico")
         ' This one is a PNG, loaded directly as a Bitmap; the .ico files are converted with
         ' ToBitmap.
         m_GlyphInfo = New Bitmap(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.GlyphInfo.png"))
-        m_CuttingTools = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.CuttingTools.ico")).ToBitmap()
-        m_Turret = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.Turret.ico")).ToBitmap()
-        m_Station = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.Station.ico")).ToBitmap()
-        m_DatabaseSelect = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.DatabaseSelect.ico")).ToBitmap()
-        m_GetToolFromDB = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.GetToolFromDB.ico")).ToBitmap()
+        m_CuttingTools = LoadIconBitmap("ESPRIT.TechEditor.CuttingTools.ico")
+        m_Turret = LoadIconBitmap("ESPRIT.TechEditor.Turret.ico")
+        m_Station = LoadIconBitmap("ESPRIT.TechEditor.Station.ico")
+        m_DatabaseSelect = LoadIconBitmap("ESPRIT.TechEditor.DatabaseSelect.ico")
+        m_GetToolFromDB = LoadIconBitmap("ESPRIT.TechEditor.GetToolFromDB.ico")
 
         ' The event log icons are kept as Icon objects rather than converted to bitmaps.
         m_Error = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.eventlogError.ico"))
         m_Information = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.eventlogInfo.ico"))
         m_Warning = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.TechEditor.eventlogWarn.ico"))
     End Sub
+
+    Private Shared Function LoadIconBitmap(ByVal name As String) As Image
+        Using stream As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(name)
+            Using ico As New Icon(stream)
+                Return ico.ToBitmap()
+            End Using
+        End Using
+    End Function
 
     Private disposedValue As Boolean = False        ' So ermitteln Sie überflüssige Aufrufe
 
