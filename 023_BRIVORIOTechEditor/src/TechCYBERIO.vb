@@ -478,6 +478,7 @@ Friend Class TechCYBERIO
         Dim wasHidden As Boolean
         Dim myEx As Exception
         IxriRia.WinApi.SuspendPainting(TechHandler.TechPage.TabControl)
+        Try
         ' Set to -1 before the reset, unlike the tool pick, which sets it to the picked CL
         ' code.
         TechHandler.CurrentUserModifyClCode = -1
@@ -490,7 +491,9 @@ Friend Class TechCYBERIO
         CType(TechHandler.EditTechnology.Item(CStr(CLCode)), ValvaFen.IParameter).Hidden = wasHidden
         ProcessExpressionAndSetValue(CType(TechHandler.EditTechnology.Item(CStr(CLCode)), ValvaFen.Parameter))
         TechHandler.UTechnoProvider.DoModify(CLCode)
-        IxriRia.WinApi.ResumePainting(TechHandler.TechPage.TabControl)
+        Finally
+            IxriRia.WinApi.ResumePainting(TechHandler.TechPage.TabControl)
+        End Try
     End Sub
     Friend Sub SetExpressionToValueAll()
         Dim Param As ValvaFen.Parameter
