@@ -90,11 +90,6 @@ Namespace TechControls
             For itm As Integer = 1 To m_Tools.Count
                 Dim tech As ValvaFen.Technology = m_Tools.Item(itm)
                 If m_Techutils.IsToolValidForOperation(m_Techhandler.EditTechnology.TechnologyType, m_Techutils.ToolTypeFromTechnologyType(tech.TechnologyType), tech) Then
-                    '//498 = tool id
-                    If LCase(tech.Parameter("498").Value).Equals(LCase(strParameterValue)) Then
-                        SelectedToolItemIndex = ItemIndex
-                    End If
-
                     Dim pti As New ParameterToolItem(tech)
 
                     If Not (m_Techhandler.espDocument Is Nothing) Then
@@ -117,6 +112,11 @@ Namespace TechControls
                                 m_ParameterToolItems.Add(pti)
 
                         End Select
+                    End If
+
+                    '//498 = tool id
+                    If m_ParameterToolItems.Contains(pti) AndAlso LCase(tech.Parameter("498").Value).Equals(LCase(strParameterValue)) Then
+                        SelectedToolItemIndex = ItemIndex - 1
                     End If
 
                 End If
@@ -146,6 +146,15 @@ Namespace TechControls
         End Sub
 
         Private Sub SetPopUp()
+            If m_PopupControlHost IsNot Nothing Then
+                RemoveHandler m_PopupControlHost.KeyDown, AddressOf OnPopupKeyDown
+                RemoveHandler m_PopupControlHost.ParameterToolSelect, AddressOf OnParameterToolitemClick
+                ' The old viewer clears the list it was given when it is disposed, so the filled
+                ' list goes on as a new instance.
+                m_ParameterToolItems = New List(Of ParameterToolItem)(m_ParameterToolItems)
+                m_PopupControlHost.Dispose()
+            End If
+            If m_DropDown IsNot Nothing Then m_DropDown.Dispose()
             m_DropDown = New ToolStripDropDown()
             m_PopupControlHost = New ParameterToolToolStripHost(m_Techhandler, m_ParameterToolItems)
             ' The viewer scales itself to the font it inherits (AutoScaleMode Font) once the drop-down
@@ -176,6 +185,7 @@ Namespace TechControls
 
         Friend Sub SetValue(ByVal Value As Integer)
             For itm As Integer = 0 To Me.Items.Count - 1
+                If Not (TypeOf Items(itm) Is ParameterEnumItem) Then Continue For
                 Dim pti As ParameterEnumItem = Items(itm)
                 If Value = pti.Value Then
                     Me.SelectedIndex = itm
@@ -186,6 +196,7 @@ Namespace TechControls
         Friend Function GetValue() As Integer
 
             If SelectedIndex < 0 Then Return -1
+            If Not (TypeOf SelectedItem Is ParameterEnumItem) Then Return -1
             Dim pti As ParameterEnumItem = SelectedItem
             Return pti.Value
         End Function
@@ -299,6 +310,10 @@ Namespace TechControls
                 e.Graphics.DrawString(pti.ToolId, e.Font, brush, e.Bounds.Left + 16, tiHPad)
             Else
                 e.Graphics.DrawString(pti.ToolId, e.Font, brush, e.Bounds.Left, tiHPad)
+            End If
+
+            If (e.State And DrawItemState.Selected) <> DrawItemState.Selected Then
+                brush.Dispose()
             End If
 
         End Sub
