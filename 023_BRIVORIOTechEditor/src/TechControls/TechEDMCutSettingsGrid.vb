@@ -260,7 +260,7 @@ Namespace TechControls
         End Sub
 
         Private Sub SetCutGridTalvevio123Land()
-            CutSettingsGrid1.AddSetting(My.Resources.TPowerRegister, 5071, 5190, GetType(Integer))
+            CutSettingsGrid1.AddSetting(My.Resources.TPowerRegister, 5071, 5080, GetType(Integer))
             CutSettingsGrid1.AddSetting(My.Resources.SFlushRegister, 5082, 5091, GetType(Integer))
             CutSettingsGrid1.AddSetting(My.Resources.DRightOffsetRegister, 5181, 5190, GetType(Integer))
             CutSettingsGrid1.AddSetting(My.Resources.DLeftOffsetRegister, 5104, 5113, GetType(Integer))
@@ -268,7 +268,7 @@ Namespace TechControls
         End Sub
 
         Private Sub SetCutGridTalvevio123Land_TWB()
-            CutSettingsGrid1.AddSetting(My.Resources.TPowerRegister, 5071, 5190, GetType(Integer))
+            CutSettingsGrid1.AddSetting(My.Resources.TPowerRegister, 5071, 5080, GetType(Integer))
             CutSettingsGrid1.AddSetting(My.Resources.SFlushRegister, 5082, 5091, GetType(Integer))
             CutSettingsGrid1.AddSetting(My.Resources.OffsetValues, 5093, 5102, GetType(Double))
         End Sub
