@@ -97,15 +97,17 @@ Public Class TechExpandableGroupBox
             If Me.Expanded Then
                 ' The extra 1 leaves room for the bottom border drawn in OnPaint.
                 height += Me.Padding.Top + Me.Padding.Bottom + 1
+                Dim anyVisible As Boolean = False
                 For Each ctl As System.Windows.Forms.Control In Me.Controls
                     If ctl Is m_TitleBar Then Continue For
                     If ctl.Visible = False Then Continue For
                     height += ctl.Height + Me.VerticalGap
+                    anyVisible = True
                 Next
                 ' Gaps fall only between children, so one is removed. Example: title 20, padding
                 ' 5+5, children 30 and 40, gap 4 gives 20+11+34+44-4 = 105. With no visible child
-                ' this drops below the padding total.
-                height -= Me.VerticalGap
+                ' no gap is removed.
+                If anyVisible Then height -= Me.VerticalGap
             End If
 
             ' Width always follows the proposed width; only the height is computed.
@@ -124,14 +126,14 @@ Public Class TechExpandableGroupBox
         Dim ppp As System.Windows.Forms.Control = Nothing
         ppp = Me.Parent
         If ppp Is Nothing Then Return
-        ' The grandparent must be a ScrollableControl or Nothing; CType throws for any other
-        ' control type.
-        sc = CType(ppp.Parent, ScrollableControl)
-        If sc Is Nothing Then Return
+        ' The grandparent is scrolled only when it is a ScrollableControl; the change event is
+        ' raised either way.
+        sc = TryCast(ppp.Parent, ScrollableControl)
         Dim needRecalc As Boolean = True
         ' AutoScrollPosition.Y is zero or negative, so this is how far Bottom runs past the
         ' visible height of sc; positive means the bottom is hidden.
-        Dim diff As Integer = Me.Bottom - (sc.Height - sc.AutoScrollPosition.Y)
+        Dim diff As Integer = 0
+        If sc IsNot Nothing Then diff = Me.Bottom - (sc.Height - sc.AutoScrollPosition.Y)
         If diff > 0 Then
             needRecalc = False
         End If
