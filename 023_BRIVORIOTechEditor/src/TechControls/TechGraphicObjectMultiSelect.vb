@@ -109,7 +109,7 @@ Partial Friend Class TechGraphicObjectMultiSelect
         End If
         Dim objects As New List(Of Object)
         If Parameter1 IsNot Nothing Then
-            ' An empty value skips decoding, so the current selection set is left as it is.
+            ' An empty value skips decoding and clears the current selection set.
             If CStr(Parameter1.Value) <> "" Then
                 If TechHandler.espDocument IsNot Nothing Then
                     Dim geoms() As Object = CType(CType(TechHandler.espDocument, Esprit.Document).DecodeTechnologyGeometry(CStr(Parameter1.Value)), Object())
@@ -127,6 +127,7 @@ Partial Friend Class TechGraphicObjectMultiSelect
                     MultiItemDigitizeControl1.SelectionSet.Add(objects.ToArray(), Nothing)
                 End If
             Else
+                If MultiItemDigitizeControl1.SelectionSet IsNot Nothing Then MultiItemDigitizeControl1.SelectionSet.Clear()
                 Me.Text = ""
             End If
             MultiItemDigitizeControl1.UltraTree1.Appearance.BackColor = ColorTranslator.FromWin32(CType(Parameter1.Background, Integer))
