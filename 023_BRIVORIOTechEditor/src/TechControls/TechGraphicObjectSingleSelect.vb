@@ -207,8 +207,8 @@ Partial Class TechGraphicObjectSingleSelect : Inherits BaseTechParameterControl
         If Parameter1 IsNot Nothing Then
 
             If CStr(Parameter1.Value) <> "" Then
-                Dim EspObjects() As Object
-                EspObjects = TechHandler.espDocument.DecodeTechnologyGeometry(CStr(Parameter1.Value))
+                Dim EspObjects() As Object = {}
+                If TechHandler.espDocument IsNot Nothing Then EspObjects = TechHandler.espDocument.DecodeTechnologyGeometry(CStr(Parameter1.Value))
                 If EspObjects.Length > 0 Then
                     If EspObjects(0) IsNot Nothing Then
                         Me.SingleItemDigitizeControl1.ValidatedTextBox1.Text = Utilities.GetESPRITObjectName(EspObjects(0))
