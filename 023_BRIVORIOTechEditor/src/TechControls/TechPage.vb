@@ -285,8 +285,21 @@ Namespace TechControls
 
             If Not Me.CustomCLTab Is Nothing Then
                 Me.CustomCLTab.BeginInit()
+                Dim removedCtrls As New List(Of Control)
+                EnumControls(Me.CustomCLTab, removedCtrls)
                 Me.CustomCLTab.Controls.Clear()
                 Me.CustomCLTab.EndInit()
+                For Each ctrl As Control In removedCtrls
+                    Try
+                        Dim TechCtrl As BaseTechParameterControl = TryCast(ctrl, BaseTechParameterControl)
+                        If TechCtrl IsNot Nothing Then
+                            TechCtrl.DisposeEspritobjects()
+                        End If
+                        If TechPageUtils.TabStopControls IsNot Nothing Then TechPageUtils.TabStopControls.Remove(ctrl)
+                        ctrl.Dispose()
+                    Catch ex As System.Exception
+                    End Try
+                Next
             End If
             Dim l As New List(Of Integer)
             For Each p As ValvaFen.Parameter In m_TechHandler.EditTechnology
@@ -445,7 +458,7 @@ Namespace TechControls
                                     Return TechPageUtils.TabStopControls(j)
                                 End If
                             Next
-                            Return TechPageUtils.TabStopControls(0)
+                            Return TechPageUtils.TabStopControls(TechPageUtils.TabStopControls.Count - 1)
                         Else
                             ' Going back from the first entry wraps to the last.
                             Return TechPageUtils.TabStopControls(TechPageUtils.TabStopControls.Count - 1)
