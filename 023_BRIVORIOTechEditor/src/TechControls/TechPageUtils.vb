@@ -224,6 +224,11 @@ Namespace TechControls
                 Dim errText As String = My.Resources.ErrorCreatingControl & " " & gui.Name
                 errText = errText & ex.Message
                 Utilities.ShowError(errText)
+                If ctrl IsNot Nothing Then
+                    ctrl.DisposeEspritobjects()
+                    ctrl.Dispose()
+                End If
+                ctrl = Nothing
             End Try
             Return ctrl
         End Function
