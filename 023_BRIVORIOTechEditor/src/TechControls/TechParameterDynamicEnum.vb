@@ -86,7 +86,7 @@ Friend Class TechParameterDynamicEnum
         If m_ininitialize Then Exit Sub
         Dim value As OwnerDrawComboItem
         value = OwnerDrawCombo1.SelectedItem
-        If CStr(Parameter1.Value) <> value.Name Then
+        If CStr(Parameter1.Value) <> CStr(value.Tag) Then
             Me.TechHandler.BeforeUserModifyParameter(Parameter1.ClCode)
             Parameter1.Value = CStr(value.Tag)
             Me.TechHandler.AfterUserModifyParameter(Parameter1.ClCode)
