@@ -295,7 +295,7 @@ Friend Class TechParameterEnum
 
 
             Infragistics.Win.DrawUtility.AdjustHAlign(Infragistics.Win.HAlign.Left, rcText, rect)
-            Infragistics.Win.DrawUtility.AdjustHAlign(Infragistics.Win.HAlign.Center, rcFramePicture, rect)
+            Infragistics.Win.DrawUtility.AdjustHAlign(Infragistics.Win.HAlign.Right, rcFramePicture, rect)
 
             ' The button sits 3 px right of the combo, matching the gap subtracted above.
             rcButton.Location = New Point(rcText.Right + 3, rect.Top)
@@ -357,7 +357,7 @@ Friend Class TechParameterEnum
 
             Dim drawRect As New System.Drawing.Rectangle(0, 0, CaptionWidth, ParameterEnumComboBox1.Height)
 
-            Dim strFormat As New System.Drawing.StringFormat
+            Using strFormat As New System.Drawing.StringFormat
             With strFormat
                 .Alignment = StringAlignment.Near
                 .LineAlignment = StringAlignment.Center
@@ -372,6 +372,7 @@ Friend Class TechParameterEnum
             Else
                 Infragistics.Win.DrawUtility.DrawString(e.Graphics, Caption, Font, ForeColor, drawRect, strFormat, CType(4, Infragistics.Win.GdiDrawStringFlags))
             End If
+            End Using
         End If
     End Sub
 End Class
