@@ -205,7 +205,7 @@ Public Property TrailingDigits() As Integer
                     SingleItemDigitizeControl1.ValidatedTextBox1.Text = Parameter2.Expression
                 End If
             Else
-                If CStr(Parameter1.Value) <> "" Then
+                If CStr(Parameter1.Value) <> "" AndAlso IsNumeric(Parameter2.Value) Then
                     SingleItemDigitizeControl1.ValidatedTextBox1.Text = CType(Parameter2.Value, Decimal)
                 Else
                     SingleItemDigitizeControl1.ValidatedTextBox1.Text = "0.000000"
