@@ -50,8 +50,8 @@ Partial Friend Class TechParameterFileList
                     SetComboValue(Parameter1.Expression)
                 End If
             Else
-                If ComboBox1.Text <> sVal Then
-                    SetComboValue(sVal)
+                If ComboBox1.Text <> IO.Path.GetFileNameWithoutExtension(sVal) Then
+                    SetComboValue(IO.Path.GetFileNameWithoutExtension(sVal))
                 End If
             End If
             ComboBox1.BackColor = System.Drawing.ColorTranslator.FromWin32(Parameter1.Background)
@@ -91,8 +91,11 @@ Partial Friend Class TechParameterFileList
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         If Parameter1 Is Nothing Then Exit Sub
         Dim val As FontFile
+        Dim bNotify As Boolean = False
         If ComboBox1.SelectedItem IsNot Nothing Then
             val = ComboBox1.SelectedItem
+            bNotify = TechHandler.TechEditType <> EspritConstants.espTechEditType.espTechEditItem AndAlso LCase(CStr(Parameter1.Value)) <> LCase(IO.Path.GetFileName(val.FullPath))
+            If bNotify Then TechHandler.BeforeUserModifyParameter(Parameter1.ClCode)
             ' The expression is cleared and the value gets the file name with extension, not the
             ' display text.
             Parameter1.Expression = ""
@@ -103,9 +106,7 @@ Partial Friend Class TechParameterFileList
                 TechHandler.OnExpression(Parameter1.ClCode, False, Parameter1.Value, Parameter1.Expression, ComboBox1.Text)
             End If
         Else
-            If val.Text <> ComboBox1.Text Then
-                TechHandler.BeforeUserModifyParameter(Parameter1.ClCode)
-                SetComboValue(val.Text)
+            If bNotify Then
                 TechHandler.AfterUserModifyParameter(Parameter1.ClCode)
             End If
         End If
@@ -164,7 +165,7 @@ Partial Friend Class TechParameterFileList
         If ActiveParameter IsNot Nothing Then
             bLocked = ActiveParameter.Locked
         End If
-        tp.ToolStripMenuItemCopy.Enabled = False
+        tp.ToolStripMenuItemCopy.Enabled = ComboBox1.Text <> ""
         tp.ToolStripMenuItemCut.Enabled = False
         tp.ToolStripMenuItemSelectAll.Enabled = False
         tp.ToolStripMenuItemPaste.Enabled = False
