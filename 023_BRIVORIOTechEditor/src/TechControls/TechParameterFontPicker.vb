@@ -142,8 +142,11 @@ Partial Friend Class TechParameterFontPicker
             TechHandler.CurrentUserModifyClCode = Parameter1.ClCode
             Parameter1.Value = GetStringFromFont(dlg.Font)
             Button1.Text = GetStringFromFont(dlg.Font)
+            dlg.Font.Dispose()
             TechHandler.AfterUserModifyParameter(Parameter1.ClCode)
         End If
+        dlg.Dispose()
+        If oFont IsNot Nothing Then oFont.Dispose()
     End Sub
 End Class
 End Namespace
