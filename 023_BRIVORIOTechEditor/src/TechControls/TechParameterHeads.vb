@@ -50,12 +50,8 @@ Friend Class TechParameterHeads
                 item = CType(OwnerDrawCombo1.SelectedItem, BRIVORIO.Controls.OwnerDrawComboItem)
             End If
 
-            If (item Is Nothing) Then
-                Return
-            End If
-
             ' The parameter value is compared as an integer, so it must convert with CInt.
-            If (item.Id <> CInt(Parameter1.Value)) Then
+            If (item Is Nothing OrElse item.Id <> CInt(Parameter1.Value)) Then
                 For i As Integer = 0 To OwnerDrawCombo1.Items.Count - 1
                     Dim anItem As BRIVORIO.Controls.OwnerDrawComboItem = CType(OwnerDrawCombo1.Items(i), BRIVORIO.Controls.OwnerDrawComboItem)
                     If (anItem.Id.Equals(CInt(Parameter1.Value))) Then
