@@ -96,7 +96,7 @@ Friend Class TechParameterPercent
 
 
         If Me.TechHandler.TechEditType = EspritConstants.espTechEditType.espTET_Step Then
-            If CustomTextBox2.Text <> Parameter2.Expression Then
+            If Not Parameter2 Is Nothing AndAlso CustomTextBox2.Text <> Parameter2.Expression Then
                 CustomTextBox2.Text = Parameter2.Expression
             End If
         Else
