@@ -213,8 +213,11 @@ Friend Class TechParameterReal2
 #Region "ContextMenuHandlers"
 
     Public Overrides Sub MenuCopy()
+        Dim strText As String = CustomTextBox1.SelectedText
+        If CustomTextBox2.Focused Then strText = CustomTextBox2.SelectedText
+        If strText = "" Then Exit Sub
         Clipboard.Clear()
-        Clipboard.SetText(CustomTextBox1.SelectedText)
+        Clipboard.SetText(strText)
     End Sub
 
     Public Overrides Sub MenuDelete()
@@ -282,11 +285,13 @@ Friend Class TechParameterReal2
         ' When the active parameter is locked, these items keep whatever state the base
         ' MenuOpening left them in.
         If Not bIsLocked Then
-            tp.ToolStripMenuItemCopy.Enabled = Not (Me.CustomTextBox1.SelectedText = "")
-            tp.ToolStripMenuItemCut.Enabled = Not (Me.CustomTextBox1.SelectedText = "")
+            Dim strSelected As String = Me.CustomTextBox1.SelectedText
+            If Me.CustomTextBox2.Focused Then strSelected = Me.CustomTextBox2.SelectedText
+            tp.ToolStripMenuItemCopy.Enabled = Not (strSelected = "")
+            tp.ToolStripMenuItemCut.Enabled = Not (strSelected = "")
             tp.ToolStripMenuItemSelectAll.Enabled = Me.CustomTextBox1.CanSelect
             tp.ToolStripMenuItemPaste.Enabled = Not (Clipboard.GetText = "")
-            tp.ToolStripMenuItemDelete.Enabled = Not (Me.CustomTextBox1.SelectedText = "")
+            tp.ToolStripMenuItemDelete.Enabled = Not (strSelected = "")
         End If
         ' Expression mode disables setting an expression to its value and saving the item as a
         ' step or default. Parameter mode disables only the two save items.
