@@ -224,7 +224,7 @@ Friend Class TechParameterReal3
         If Parameter3 Is Nothing Then Exit Sub
         If TechHandler.TechEditType = EspritConstants.espTechEditType.espTechEditExpress Then
             If Parameter3.Expression <> CustomTextBox3.Text Then
-                TechHandler.OnExpression(Parameter3.ClCode, False, Parameter3.Value, Parameter1.Expression, CustomTextBox3.Text)
+                TechHandler.OnExpression(Parameter3.ClCode, False, Parameter3.Value, Parameter3.Expression, CustomTextBox3.Text)
 
             End If
         Else
@@ -245,7 +245,7 @@ Friend Class TechParameterReal3
         If Parameter2 Is Nothing Then Exit Sub
         If TechHandler.TechEditType = EspritConstants.espTechEditType.espTechEditExpress Then
             If Parameter2.Expression <> CustomTextBox2.Text Then
-                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter1.Expression, CustomTextBox2.Text)
+                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter2.Expression, CustomTextBox2.Text)
 
             End If
         Else
@@ -264,9 +264,16 @@ Friend Class TechParameterReal3
     End Sub
 
     Public Overrides Sub MenuCopy()
+        Dim selected As String = FocusedSelectedText()
         System.Windows.Forms.Clipboard.Clear()
-        System.Windows.Forms.Clipboard.SetText(CustomTextBox1.SelectedText)
+        If selected <> "" Then System.Windows.Forms.Clipboard.SetText(selected)
     End Sub
+
+    Private Function FocusedSelectedText() As String
+        If CustomTextBox2.Focused Then Return CustomTextBox2.SelectedText
+        If CustomTextBox3.Focused Then Return CustomTextBox3.SelectedText
+        Return CustomTextBox1.SelectedText
+    End Function
 
     Public Overrides Sub MenuDelete()
         ' Only the focused box is affected; with no box focused nothing happens.
@@ -357,14 +364,15 @@ Friend Class TechParameterReal3
         ' MenuOpening gave them.
         If ActiveParameter IsNot Nothing Then
             bLocked = ActiveParameter.Locked
+            If ActiveParameter.Flag And ValvaFen.espParFlag.espParLock Then bLocked = True
         End If
         If bLocked = False Then
-            tp.ToolStripMenuItemCopy.Enabled = Not (CustomTextBox1.SelectedText = "")
-            tp.ToolStripMenuItemCut.Enabled = Not (CustomTextBox1.SelectedText = "")
+            tp.ToolStripMenuItemCopy.Enabled = Not (FocusedSelectedText() = "")
+            tp.ToolStripMenuItemCut.Enabled = Not (FocusedSelectedText() = "")
             tp.ToolStripMenuItemSelectAll.Enabled = CustomTextBox1.CanSelect
             ' Paste is offered only when the clipboard holds text.
             tp.ToolStripMenuItemPaste.Enabled = Not (System.Windows.Forms.Clipboard.GetText = "")
-            tp.ToolStripMenuItemDelete.Enabled = Not (CustomTextBox1.SelectedText = "")
+            tp.ToolStripMenuItemDelete.Enabled = Not (FocusedSelectedText() = "")
         End If
         ' Expression mode disables the set-to-value and both save items; value mode disables only
         ' the save items.
@@ -445,7 +453,7 @@ Friend Class TechParameterReal3
         Else
             CustomTextBox1.IgnoreValidation = False
             CustomTextBox2.IgnoreValidation = False
-            CustomTextBox3.IgnoreValidation = True
+            CustomTextBox3.IgnoreValidation = False
         End If
 
         CustomTextBox1.TextStyle = BRIVORIO.Controls.ValidatedTextBox.Style.Numeric
