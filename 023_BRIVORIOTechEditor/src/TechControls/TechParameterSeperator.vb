@@ -40,6 +40,7 @@ Public Class TechParameterSeperator
         End Get
         Set(ByVal value As System.Drawing.Color)
             m_LineColor = value
+            Me.Invalidate()
         End Set
     End Property
 
@@ -50,6 +51,7 @@ Public Class TechParameterSeperator
         End Get
         Set(ByVal value As Integer)
             m_LineWidth = value
+            Me.Invalidate()
         End Set
     End Property
 
