@@ -71,7 +71,7 @@ Friend Class TechParameterWorkPlanes
         ' With no work planes, the parameter is left untouched.
         If Me.OwnerDrawCombo1.SelectedIndex = -1 AndAlso Me.OwnerDrawCombo1.Items.Count > 0 Then
             Me.OwnerDrawCombo1.SelectedIndex = 0
-            Me.Parameter1.Value = Me.OwnerDrawCombo1.Text
+            If Me.Parameter1 IsNot Nothing Then Me.Parameter1.Value = Me.OwnerDrawCombo1.Text
         End If
         m_ininitialize = False
     End Sub
@@ -90,7 +90,7 @@ Friend Class TechParameterWorkPlanes
                     Dim item As BRIVORIO.Controls.OwnerDrawComboItem = CType(Me.OwnerDrawCombo1.Items(index), BRIVORIO.Controls.OwnerDrawComboItem)
                     If LCase(item.Name).Equals(LCase(CStr(Me.Parameter1.Value))) Then
                         Me.OwnerDrawCombo1.SelectedIndex = index
-                        Return
+                        Exit For
                     End If
                 Next
             End If
