@@ -74,7 +74,10 @@ Public Class Commands
     ''' edits back into Tech and saves the bounds.
     ''' </summary>
     Public Function EditTechModal(ByVal App As Object, ByVal TechHandler As DefaultTechHandler, ByRef Tech As Object, ByVal ParentHWND As Integer, ByVal TechEditType As EspritConstants.espTechEditType, ByVal bEdit As Boolean, ByVal OpNum As Integer) As Integer Implements iCommands.EditTechModal
+        m_Exit = 0
+        TechPageTab = Nothing
         EditTech(App, TechHandler, Tech, TechEditType, False, bEdit, OpNum)
+        If TechPageTab Is Nothing Then Return m_Exit
         Dim s As New Settings
         ' Manual is needed for the restored Top and Left to be used; otherwise Windows Forms
         ' places the form itself.
@@ -87,6 +90,7 @@ Public Class Commands
         TechPageTab.TopLevel = True
         TechPageTab.TopMost = True
         TechPageTab.ShowDialog()
+        m_Exit = TechPageTab.TechPage.ModalExitCode
         If TechPageTab.TechPage.ModalExitCode = 1 Then
             CType(Me.TechHandler.EditTechnology, ValvaFen.ITechnology).CopyTo(CType(Tech, ValvaFen.ITechnology), False)
             ' Bounds are saved only on OK, so moving or resizing a cancelled dialog is
@@ -154,8 +158,8 @@ Public Class Commands
         Catch ex As Exception
 
         End Try
-        ' espNewtech is always passed here, whatever TechEditType the caller gave.
-        t.FireOnEdit(Me.TechHandler.EditTechnology, EspritConstants.espTechEditType.espNewtech, bOverride, ExitCode)
+        ' The TechEditType the caller gave is passed on here.
+        If t IsNot Nothing Then t.FireOnEdit(Me.TechHandler.EditTechnology, TechEditType, bOverride, ExitCode)
 
         ' A custom editor overrode the page. Exit code 2 maps to Cancel and anything else to
         ' OK, with a Nothing sender. No page is built, so TechPageTab and m_TechPage keep
@@ -163,10 +167,12 @@ Public Class Commands
         If bOverride Then
             If (ExitCode = 2) Then
                 Dim e As New TechPageExitEventArgs(m_TechHandler.EditTechnology, TechPageExitEventArgs.DlgExitCode.Cancel, True)
+                m_Exit = e.ExitCode
 
                 RaiseEvent OnTechPageExit(Nothing, e)
             Else
                 Dim e As New TechPageExitEventArgs(m_TechHandler.EditTechnology, TechPageExitEventArgs.DlgExitCode.OK, True)
+                m_Exit = e.ExitCode
 
                 RaiseEvent OnTechPageExit(Nothing, e)
             End If
