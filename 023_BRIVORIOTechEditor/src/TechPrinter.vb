@@ -17,6 +17,7 @@ Class TechPrinter
     Friend Sub Print(ByVal Owner As System.Windows.Forms.Control)
         m_PrintText = Text
         Dim printdlg As New PrintDialog
+        Try
         Dim result As DialogResult
         result = printdlg.ShowDialog(Owner)
         ' Nothing is printed unless the dialog returns OK.
@@ -24,7 +25,9 @@ Class TechPrinter
             m_PrintDocument.PrinterSettings = printdlg.PrinterSettings
             m_PrintDocument.Print()
         End If
+        Finally
         printdlg.Dispose()
+        End Try
     End Sub
 
 #Region "Fields"
@@ -62,7 +65,7 @@ Class TechPrinter
         e.Graphics.DrawString(m_PrintText, Font, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
         m_PrintText = m_PrintText.Substring(chars)
 
-        e.HasMorePages = (m_PrintText.Length > 0)
+        e.HasMorePages = (m_PrintText.Length > 0 AndAlso chars > 0)
     End Sub
 
     Friend Sub New()
