@@ -582,7 +582,7 @@ Public Class TechSpeedsFeeds
         End If
         If Tech.HasClCode(CLCodes.CL_PITCH_1720) Then
             techParameters.ToolPitchFloor = CDbl(Tech.Parameter(CStr(CLCodes.CL_PITCH_1720)).DisplayValue)
-        Else
+        ElseIf Not Tech.HasClCode(CLCodes.CL_PITCH_1726) Then
             techParameters.ToolPitchFloor = 0
         End If
         If Tech.HasClCode(CLCodes.CL_MATERIAL_1724) AndAlso TypeOf (Tech.Parameter(CStr(CLCodes.CL_MATERIAL_1724)).Value) Is String Then
