@@ -98,7 +98,7 @@ Public Class TechUserRules
 
                     For Each currentCodeItem In currentCodeModule.CodeItems
 
-                        iType = "unknown"
+                        imageKey = "unknown"
                         Select Case currentCodeItem.CodeItemType
                             Case CodeItemType.EnumItemCodeitem
                                 imageKey = "enumitem"
