@@ -353,7 +353,7 @@ Public Class Utilities
                 Case EspritConstants.espSpindleOrientation.espXPositive, EspritConstants.espSpindleOrientation.espXNegative
                     CutDirX = 1
                 Case EspritConstants.espSpindleOrientation.espYPositive, EspritConstants.espSpindleOrientation.espYNegative
-                    CutDirX = -1
+                    CutDirY = -1
             End Select
         Else
             Return 0
@@ -442,8 +442,9 @@ Public Class Utilities
 
         Dim myImageCodecInfo As ImageCodecInfo
         Dim myEncoder As System.Drawing.Imaging.Encoder
-        Dim myEncoderParameter As EncoderParameter
-        Dim myEncoderParameters As EncoderParameters
+        Dim myEncoderParameter As EncoderParameter = Nothing
+        Dim myEncoderParameters As EncoderParameters = Nothing
+        Try
 
         ' Get an ImageCodecInfo object that represents the JPEG codec.
         myImageCodecInfo = GetEncoderInfo("image/jpeg")
@@ -461,9 +462,11 @@ Public Class Utilities
         myEncoderParameters.Param(0) = myEncoderParameter
         myBitmap.Save(outputfile, myImageCodecInfo, myEncoderParameters)
 
-        myEncoderParameter.Dispose()
-        myEncoderParameters.Dispose()
+        Finally
+        If myEncoderParameter IsNot Nothing Then myEncoderParameter.Dispose()
+        If myEncoderParameters IsNot Nothing Then myEncoderParameters.Dispose()
         myBitmap.Dispose()
+        End Try
 
         ' Clean Up any pending processes
         GC.Collect()
@@ -619,15 +622,16 @@ Public Class Utilities
     ''' <param name="Filename">Bitmap file name</param>
     ''' <remarks></remarks>
     Friend Shared Sub IpicToBMPFile(ByVal Ipic As stdole.IPictureDisp, ByVal Filename As String)
-        Dim bmp As Bitmap
+        Dim bmp As Bitmap = Nothing
         Dim Hnd As IntPtr
         Try
             Hnd = New IntPtr(Ipic.Handle)
             bmp = System.Drawing.Bitmap.FromHbitmap(Hnd)
             bmp.Save(Filename)
-            bmp.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If bmp IsNot Nothing Then bmp.Dispose()
         End Try
     End Sub
 
