@@ -138,7 +138,7 @@ Partial Public Class MainForm
     Public OutputValues() As Double
     Private Sub OnExpertSystemLaunch() Handles Me.ExpertSystemLaunch
         ' Hidden rows beyond the current pass count are saved too.
-        For i = 1 To 20
+        For i = 1 To Passes.Count
             mTsdParams(CType(i, ThreadSpecifyDepthEnum.Entity)) = Passes.Item(i - 1).Depth
         Next
         ' The upper bound is Count, and the loop below writes indices 0 to 23, so Count must be at
