@@ -327,6 +327,10 @@ Public Class ErrorChecking
 
 	Public Shared Sub Check3DTolerance(ByRef BaseTech As BaseTech)
 		MoldErrorChecking.CheckForStrictlyPositiveValue(BaseTech, 1046)
+		If CDbl(BaseTech.GetValue(1046)) <= 0 Then
+			BaseTech.SetFeedBackOff(272)
+			Exit Sub
+		End If
 
 		If CDbl(BaseTech.GetValue(272)) = 0 Then
 			BaseTech.SetFeedBackOff(1046)
