@@ -23,7 +23,7 @@ Public Class Geometry
         ' Starts True, so a missing or empty chain list counts as closed; the first open chain
         ' ends the loop.
         Dim bClosed As Boolean = True
-        Features = Utilities.TechElementsByClCode(BaseTech, 6235)
+        Features = Utilities.TechElementsByClCode(BaseTech, CLCode)
         If Not Features Is Nothing Then
             For Index = 0 To UBound(Features)
                 FeatureChain = TryCast(Features(Index), Esprit.FeatureChain)
