@@ -1954,8 +1954,8 @@ Public Class Milling
         ' While defaulting, no value is derived, so preset step-overs survive.
         If BaseTech.IsDoDefault Then Exit Sub
         Select Case CInt(BaseTech.GetValue(1206))
-            Case 5, 6, 15
-                ' Patterns 5, 6 and 15 drive the pass count from the step ratio. Every other
+            Case 5, 6, 15, 16
+                ' Patterns 5, 6, 15 and 16 drive the pass count from the step ratio. Every other
                 ' pattern turns the percentage into a distance.
                 Set3DFinishingPassesFromRatio(BaseTech)
             Case Else
@@ -2683,9 +2683,11 @@ Public Class Milling
         ' diameter this gives 0, and Acos(0) is 90 degrees.
         EngagementAngle = 1 - StepOverPercent * 2 / 100
         ' Values with magnitude 1 or more are outside the range Math.Acos accepts and would give
-        ' NaN, so they map straight to 180 degrees. 100 % of diameter gives -1, which means full
+        ' NaN, so they map straight to 0 or 180 degrees. 100 % of diameter gives -1, which means full
         ' engagement.
-        If Math.Abs(EngagementAngle) >= 1 Then
+        If EngagementAngle >= 1 Then
+            EngagementAngle = 0
+        ElseIf EngagementAngle <= -1 Then
             EngagementAngle = 180
         Else
             EngagementAngle = Math.Acos(EngagementAngle)
