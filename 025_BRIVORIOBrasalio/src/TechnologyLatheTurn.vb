@@ -888,10 +888,11 @@ Public Class espTechLatheInsert_146
 
 #Region "Ops Form Operation Parameters"
     ''' <summary>
-    ''' Only RPM is recomputed; the feed fields keep their values.
+    ''' RPM is recomputed, then per-minute feed is refreshed through CL416.
     ''' </summary>
     Public Sub CL418()   ' Calculate CSS
         SetValue(194, LatheSpeed_RPMfromCSS(Me))
+        CL416()
     End Sub
     Public Sub CL416()   'Calculate IPM = CL418(CSS) * CL191(IPR)
         SetValue(191, LatheFeed_PMfromPR(Me))
