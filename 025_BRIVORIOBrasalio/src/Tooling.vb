@@ -20,11 +20,11 @@ Public Class Tooling
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
                         Conversion = 1
                     Else
-                        Conversion = 0.03937007874015748
+                        Conversion = 25.4
                     End If
                 Else
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
-                        Conversion = 25.4
+                        Conversion = 0.03937007874015748
                     Else
                         Conversion = 1
                     End If
@@ -49,11 +49,11 @@ Public Class Tooling
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
                         Conversion = 1
                     Else
-                        Conversion = 0.03937007874015748
+                        Conversion = 25.4
                     End If
                 Else
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
-                        Conversion = 25.4
+                        Conversion = 0.03937007874015748
                     Else
                         Conversion = 1
                     End If
@@ -102,11 +102,11 @@ Public Class Tooling
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
                         Conversion = 1
                     Else
-                        Conversion = 0.03937007874015748
+                        Conversion = 25.4
                     End If
                 Else
                     If CInt(Tool(813).Value) = EspritConstants.espUnitType.espMetric Then
-                        Conversion = 25.4
+                        Conversion = 0.03937007874015748
                     Else
                         Conversion = 1
                     End If
