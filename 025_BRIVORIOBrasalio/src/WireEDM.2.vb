@@ -48,9 +48,13 @@ Partial Public Class WireEDM
             Return KeyList
         End If
 
-        For Each SubKeyName As String In RegKey.GetSubKeyNames()
-            KeyList.Add(SubKeyName)
-        Next
+        Try
+            For Each SubKeyName As String In RegKey.GetSubKeyNames()
+                KeyList.Add(SubKeyName)
+            Next
+        Finally
+            RegKey.Close()
+        End Try
 
         Return KeyList
     End Function
