@@ -162,11 +162,15 @@ Partial Public Class [WireEDM]
         End If
 
         If Not IsInitialization Then
-            ' If both strategies would be -1, the land strategy becomes 0, so at least one cut
-            ' strategy is always active.
+            ' If both strategies would be -1, the land strategy becomes 0 with land and taper, and
+            ' the primary strategy becomes 0 without it, so at least one cut strategy is always active.
             If CInt(BaseTech.GetValue(5011)) = -1 Then
                 If CInt(BaseTech.GetValue(5001)) = -1 Then
-                    BaseTech.SetValue(5001, CType(0, EspritConstants.EspEdmCutStrategyEx))
+                    If IsLandAndTaper Then
+                        BaseTech.SetValue(5001, CType(0, EspritConstants.EspEdmCutStrategyEx))
+                    Else
+                        BaseTech.SetValue(5011, CType(0, EspritConstants.EspEdmCutStrategyEx))
+                    End If
                 End If
             End If
         End If
