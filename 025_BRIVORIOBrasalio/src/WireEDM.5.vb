@@ -54,7 +54,7 @@ Partial Public Class WireEDM
         If Only1Pass = False And (CInt(BaseTech.GetValue(594)) = 2 Or OperationType = 2 Or OperationType = 3) Then
             BaseTech.SetHiddenStatus(230, False)
         Else
-            BaseTech.SetHiddenStatus(230, False)
+            BaseTech.SetHiddenStatus(230, True)
         End If
     End Sub
 
