@@ -32,7 +32,7 @@ Partial Public Class WireEDM
                 ' items returns 0 as soon as the second kind appears.
                 For i = 1 To FeatureSet.Count
                     Chain = TryCast(FeatureSet.Item(i), Esprit.FeatureChain)
-                    If Chain.CutSide = espOffsetSide.espNotCutting Then
+                    If Chain Is Nothing OrElse Chain.CutSide = espOffsetSide.espNotCutting Then
                         Return LevelAlignment
                     Else
                         If Chain.MaterialRemoval = espMaterialRemoval.espRemoveMaterial Then
@@ -153,6 +153,7 @@ Partial Public Class WireEDM
             If Not Chain Is Nothing Then
                 For i = 1 To FeatureSet.Count
                     Chain = TryCast(FeatureSet.Item(i), Esprit.FeatureChain)
+                    If Chain Is Nothing Then Return CycleType
                     If Chain.CutSide = espOffsetSide.espLeft Then
                         IsRemovalMaterialBitFound = True
                     Else
@@ -363,6 +364,7 @@ Partial Public Class WireEDM
             TechPath = Nothing
             If Not Reg Is Nothing Then
                 CurrentPath = CStr(Reg.GetValue("CurrentPath"))
+                Reg.Close()
                 If Not CurrentPath Is Nothing Then
                     ' Any control other than espCTExpert uses the CTMillennium folder.
                     If SetLorvalorControl(BaseTech) = espEDMMachine.espCTExpert Then
@@ -596,6 +598,7 @@ Partial Public Class WireEDM
         If Not Reg Is Nothing Then
             BaseTech.SetFeedBackOff(5024)
             RegSubKey = CType(Reg.GetValue("Path"), String)
+            Reg.Close()
             BaseTech.SetValue(618, RegSubKey)
         Else
             BaseTech.SetFeedBackOn(5024, My.Resources.IDS_InvalidCTExpertMachineName, False, Provider.FeedbackIconType.stExclamation)
