@@ -265,6 +265,7 @@ Partial Public Class WireEDM
         Dim CUT20TechnologyPath As String = Nothing
         If (Not CUT20Technologykey Is Nothing) Then
             CUT20TechnologyPath = CUT20Technologykey.GetValue("Path")
+            CUT20Technologykey.Close()
         End If
         Return CUT20TechnologyPath
     End Function
@@ -288,6 +289,7 @@ Partial Public Class WireEDM
             CUT20Technologykey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(CUT20RegistryPath)
             If (Not CUT20Technologykey Is Nothing) Then
                 Dim StatusValue As String = CUT20Technologykey.GetValue("Status")
+                CUT20Technologykey.Close()
                 ' A missing "Status" value reads as Nothing, which does not equal "ON", so the
                 ' result is false.
                 If StatusValue = "ON" Then
@@ -475,7 +477,7 @@ Partial Public Class WireEDM
                             End Select
                         Case "G41G42"
                             '-check per-pass for G41/G42 offset
-                            If GetPassOffsetType(BaseTech, i - 5148) = 0 Then 'G41G42 offset
+                            If GetPassOffsetType(BaseTech, i - 5148) = 1 Then 'G41G42 offset
                                 Select Case GetMinOrMax
                                     Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                     Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
@@ -483,7 +485,7 @@ Partial Public Class WireEDM
                             End If
                         Case "G40"
                             '-check per-pass for G40 offset
-                            If GetPassOffsetType(BaseTech, i - 5148) = 1 Then 'G40 offset
+                            If GetPassOffsetType(BaseTech, i - 5148) = 0 Then 'G40 offset
                                 Select Case GetMinOrMax
                                     Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                     Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
@@ -496,6 +498,7 @@ Partial Public Class WireEDM
                 GopCount = BaseTech.GetValue(5001)
                 If BaseTech.GetValue(5242) Then 'compensate if opening group exists
                     StartNode = 5094
+                    GopCount = GopCount - 1
                 Else
                     StartNode = 5093 'first pass offset
                 End If
@@ -510,7 +513,7 @@ Partial Public Class WireEDM
                             End Select
                         Case "G41G42"
                             '-check per-pass for G41/G42 offset
-                            If GetPassOffsetType(BaseTech, i - 5093) = 0 Then 'G41G42 offset
+                            If GetPassOffsetType(BaseTech, i - 5093) = 1 Then 'G41G42 offset
                                 Select Case GetMinOrMax
                                     Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                     Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
@@ -518,7 +521,7 @@ Partial Public Class WireEDM
                             End If
                         Case "G40"
                             '-check per-pass for G40 offset
-                            If GetPassOffsetType(BaseTech, i - 5093) = 1 Then 'G40 offset
+                            If GetPassOffsetType(BaseTech, i - 5093) = 0 Then 'G40 offset
                                 Select Case GetMinOrMax
                                     Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                     Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
@@ -529,6 +532,7 @@ Partial Public Class WireEDM
             Case 1, 2, 3, 4, 5, 6
                 'get normal offsets
                 GopCount = BaseTech.GetValue(5001)
+                For i = 5093 To 5093 + GopCount
                 Select Case OffsetType
                     Case "Any"
                         Select Case GetMinOrMax
@@ -537,7 +541,7 @@ Partial Public Class WireEDM
                         End Select
                     Case "G41G42"
                         '-check per-pass for G41/G42 offset
-                        If GetPassOffsetType(BaseTech, i - 5093) = 0 Then 'G41G42 offset
+                        If GetPassOffsetType(BaseTech, i - 5093) = 1 Then 'G41G42 offset
                             Select Case GetMinOrMax
                                 Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                 Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
@@ -545,13 +549,14 @@ Partial Public Class WireEDM
                         End If
                     Case "G40"
                         '-check per-pass for G40 offset
-                        If GetPassOffsetType(BaseTech, i - 5093) = 1 Then 'G40 offset
+                        If GetPassOffsetType(BaseTech, i - 5093) = 0 Then 'G40 offset
                             Select Case GetMinOrMax
                                 Case "Max" : offset = System.Math.Max(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                                 Case "Min" : offset = System.Math.Min(offset, System.Math.Abs(CDbl(BaseTech.GetValue(i))))
                             End Select
                         End If
                 End Select
+                Next i
         End Select
 
 
@@ -719,7 +724,7 @@ Partial Public Class WireEDM
                         Exit For
                     End If
                 Else
-                    RuledFeat = TryCast(SelectedfeatureSet.Item(1), Esprit.RuledFeature)
+                    RuledFeat = TryCast(SelectedfeatureSet.Item(j), Esprit.RuledFeature)
                     If Not RuledFeat Is Nothing Then
                         BridgesExists = CheckForRuledBridge(Basetech, RuledFeat)
                         If BridgesExists = 2 Then
