@@ -81,11 +81,10 @@ Partial Public Class WireEDM
                     FeatureChain = TryCast(FeatureSet.Item(1), Esprit.FeatureChain)
                     If FeatureChain IsNot Nothing Then
                         FeatureChain = TryCast(FeatureSet.Item(intIndex), Esprit.FeatureChain)
-                        ' Both outcomes leave the loop, so for chains only the draft angle of item
-                        ' 1 decides the result.
-                        If FeatureChain.DraftAngle = 0 Then
+                        ' Scanning goes on past untapered chains and stops at the first tapered
+                        ' one.
+                        If FeatureChain Is Nothing OrElse FeatureChain.DraftAngle = 0 Then
                             IsTaperCut = False
-                            Exit For
                         Else
                             IsTaperCut = True
                             Exit For
@@ -98,7 +97,7 @@ Partial Public Class WireEDM
                             ' A draft-conic counts as untapered only when its angle is 0 and
                             ' constant. Scanning goes on past untapered items and stops at the
                             ' first tapered one.
-                            If DraftConicFeature.DraftAngle = 0 And DraftConicFeature.ConstantDraftAngle Then
+                            If DraftConicFeature Is Nothing OrElse (DraftConicFeature.DraftAngle = 0 And DraftConicFeature.ConstantDraftAngle) Then
                                 IsTaperCut = False
                             Else
                                 IsTaperCut = True
