@@ -574,10 +574,6 @@ Partial Public Class espDraftFeatureRecognition_500
 
                     SetHiddenStatus(3024, True)
 
-                Case ClosedFeacount
-
-                    SetHiddenStatus(3024, True)
-
                 Case Circount
 
                     If MaxCirRadius = MinCirRadius Then
@@ -618,6 +614,10 @@ Partial Public Class espDraftFeatureRecognition_500
                         SetHiddenStatus(3024, False)
                         WireEDMErrorChecking.CheckMaxThreadDiameterValidity(Me, 3024, Math.Max(MaxCirRadius, MaxFeaCirRadius) * 2, Math.Min(MinCirRadius, MinFeaCirRadius) * 2)
                     End If
+
+                Case ClosedFeacount
+
+                    SetHiddenStatus(3024, True)
 
                 Case Else
                     'If not processing circles and holes only then hide and set these parameters
