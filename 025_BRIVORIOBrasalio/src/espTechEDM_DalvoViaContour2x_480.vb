@@ -151,10 +151,11 @@ Partial Public Class espTechEDM_DalvoViaContour2x_480
 	Sub CL528()
 		'Reverse Kerf
 		Dim iReverseKerfCut As Integer = GetValue(528)
-		' Only a value of 1 locks 267. Other values leave the lock as it is, so 267 stays
-		' locked until an unlock such as the one in DoDefaults.
+		' Only a value of 1 locks 267. Other values unlock it.
 		If (iReverseKerfCut = 1) Then
 			SetLockedStatus(267, True)
+		Else
+			SetLockedStatus(267, False)
 		End If
 
 	End Sub
