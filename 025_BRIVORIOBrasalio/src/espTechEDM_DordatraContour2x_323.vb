@@ -186,8 +186,8 @@ Partial Public Class espTechEDM_DordatraContour2x_323
 
         ElseIf tmp = 0 Then
 
-            ' When both are equal, both move to 178 + |179| if 473 exceeds 178 + 179.
-            If CDbl(GetValue(473)) > CDbl(GetValue(178)) + CDbl(GetValue(179)) Then
+            ' When both are equal, both move to 178 + |179| if 473 exceeds 178 + |179|.
+            If CDbl(GetValue(473)) > CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))) Then
                 WireEDM.SetValueOnlyIfNew(Me, 473, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
                 WireEDM.SetValueOnlyIfNew(Me, 297, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
             End If
