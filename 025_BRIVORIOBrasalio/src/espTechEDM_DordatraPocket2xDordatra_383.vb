@@ -198,7 +198,7 @@ Public Class espTechEDM_DordatraPocket2xDordatra_383
             ' 297 above 473: 297 is only ever lowered to 178 + |179|.
             If (Math.Round((GetValue(297) - (GetValue(178) + Abs(GetValue(179)))), 5) > 0) Then WireEDM.SetValueOnlyIfNew(Me, 297, GetValue(178) + Abs(GetValue(179)))
         ElseIf result1 = 0 Then
-            If CDbl(GetValue(473)) > (CDbl(GetValue(178)) + CDbl(GetValue(179))) Then
+            If CDbl(GetValue(473)) > (CDbl(GetValue(178)) + Abs(CDbl(GetValue(179)))) Then
                 WireEDM.SetValueOnlyIfNew(Me, 473, GetValue(178) + Abs(GetValue(179)))
                 WireEDM.SetValueOnlyIfNew(Me, 297, GetValue(178) + Abs(GetValue(179)))
             End If
