@@ -202,8 +202,8 @@ Public Class espTechEDM_DordatraPocket2x_321
             If (Math.Round((GetValue(297) - (GetValue(178) + Abs(GetValue(179)))), 5) > 0) Then WireEDM.SetValueOnlyIfNew(Me, 297, GetValue(178) + Abs(GetValue(179)))
         ElseIf result1 = 0 Then
             ' Planes coincide: both move together, staying equal, only when 473 exceeds 178 +
-            ' 179.
-            If CDbl(GetValue(473)) > (CDbl(GetValue(178)) + CDbl(GetValue(179))) Then
+            ' |179|.
+            If CDbl(GetValue(473)) > (CDbl(GetValue(178)) + Abs(CDbl(GetValue(179)))) Then
                 WireEDM.SetValueOnlyIfNew(Me, 473, GetValue(178) + Abs(GetValue(179)))
                 WireEDM.SetValueOnlyIfNew(Me, 297, GetValue(178) + Abs(GetValue(179)))
             End If
