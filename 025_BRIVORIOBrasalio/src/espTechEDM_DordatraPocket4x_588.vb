@@ -123,9 +123,9 @@ Public Class espTechEDM_DordatraPocket4x_588
         PlanesValidation(Me, OperationType)
     End Sub
     Public Sub CL178() 'Esprit Read 'Part Thickness'
-        ' 473 becomes the sum, e.g. 178 = 20 and 179 = 5 give 25; a later edit of 179 or 473
-        ' resets it to 179 alone.
-        SetValue(473, CDbl(GetValue(178)) + CDbl(GetValue(179)))
+        ' 473 is kept equal to 179, e.g. 178 = 20 and 179 = 5 give 5, as an edit of 179 or 473
+        ' also does.
+        SetValue(473, CDbl(GetValue(179)))
         PlanesValidation(Me, OperationType)
     End Sub
     Public Sub CL473() 'Esprit Read 'Top Z Plane'
