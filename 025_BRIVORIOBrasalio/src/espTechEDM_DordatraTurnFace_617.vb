@@ -148,7 +148,7 @@ Public Class espTechEDM_DordatraTurnFace_617
                 SetValueOnlyIfNew(Me, 297, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
             End If
         ElseIf value = 0 Then
-            If CDbl(GetValue(473)) > CDbl(GetValue(178)) + CDbl(GetValue(179)) Then
+            If CDbl(GetValue(473)) > CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))) Then
                 SetValueOnlyIfNew(Me, 473, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
                 SetValueOnlyIfNew(Me, 297, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
             End If
