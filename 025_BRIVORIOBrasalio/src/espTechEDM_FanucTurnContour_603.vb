@@ -281,9 +281,9 @@ Public Class espTechEDM_FanucTurnContour_603 : Inherits BaseTech
     ' param 237
     ' Error message (from "CL5273") Lead mistakenly provided for contour finish pass
     Public Sub CL237()
-        ' CInt rounds half to even, so 0.4 and 0.5 become 0 and 0.6 becomes 1. Nothing gives 0,
+        ' CDbl keeps fractional values, so 0.25 stays 0.25 and is not zero. Nothing gives 0,
         ' and a non-numeric string throws InvalidCastException.
-        Dim LD As Integer = CInt(GetValue(237))
+        Dim LD As Double = CDbl(GetValue(237))
 
         ' Field 5273 is hidden when 237 is zero and shown for any other value, including negative
         ' ones.
