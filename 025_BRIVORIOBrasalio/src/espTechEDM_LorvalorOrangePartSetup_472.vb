@@ -191,7 +191,7 @@ Public Class espTechEDM_LorvalorOrangePartSetup_472
                 SetHiddenStatus(5308, True)
                 SetHiddenStatus(5307, True)
                 SetHiddenStatus(5306, False)
-                SetHiddenStatus(5305, True)
+                SetHiddenStatus(5305, False)
                 SetHiddenStatus(5304, False)
                 SetHiddenStatus(5303, False)
                 SetHiddenStatus(5302, False)
