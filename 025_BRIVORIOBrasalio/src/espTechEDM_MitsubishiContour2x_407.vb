@@ -171,7 +171,7 @@ Public Class espTechEDM_MitsubishiContour2x_407
 
     Public Sub CL5244()
         ' DataFromFeature runs first, so the test below reads values as they stand after it.
-        ' Unlike the other copies, hiding 5252 here keeps its value.
+        ' As in the other copies, hiding 5252 here also clears it to False.
         WireEDM.DataFromFeature(Me)
         If GetValue(5244) Then
             WireEDM.ShowHideOffsetToolpath(Me)
@@ -180,6 +180,7 @@ Public Class espTechEDM_MitsubishiContour2x_407
                 SetHiddenStatus(5252, False)
             Else
                 SetHiddenStatus(5252, True)
+                SetValue(5252, False)
             End If
         End If
     End Sub
