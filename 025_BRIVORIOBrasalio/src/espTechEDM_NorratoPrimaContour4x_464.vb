@@ -58,6 +58,13 @@ Public Class espTechEDM_NorratoPrimaContour4x_464
     Public Sub CL594()
         ' CL5245 is run again so the cutoff strategy and cutoff distance check use the new contour
         ' type.
+        OperationType = SetOperationType(Me)
+        If OperationType = Contour2Axis Then
+            IsLandAndTaper = SetIsLandAndTaper(Me)
+        Else
+            IsLandAndTaper = False
+        End If
+        Only1Pass = SetOnly1Pass(Me, OperationType, IsLandAndTaper)
         ContourTypeChange(Me, OperationType, Only1Pass)
         CL5245()
     End Sub
