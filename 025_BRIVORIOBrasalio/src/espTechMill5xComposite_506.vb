@@ -779,8 +779,8 @@ Public Class espTechMill5xComposite_506
 
     iType = featB.GraphicObjectType
     Select Case iType
-      ' Features and solids are both read through ComFeature.
-      Case espGraphicObjectType.espGraphicObjectTypeFeature, espGraphicObjectType.espGraphicObjectTypeSolid
+      ' Features are read through ComFeature.
+      Case espGraphicObjectType.espGraphicObjectTypeFeature
         featF = featB
 
         spoStartPt = featF.ExtremityPoint(geoExtremityType.geoEndPoint1)
