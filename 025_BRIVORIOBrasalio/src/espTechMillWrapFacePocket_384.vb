@@ -130,25 +130,25 @@ Public Class espTechMillWrapFacePocket_384
                     If CStr(GetValue(498)) = CStr(GetValue(1707)) Then GoTo ExitPart
                     SetValue(498, GetValue(1707))
                     CL498()
-                    Exit Sub
+                    GoTo ExitPart
 
                 ElseIf CBool(GetValue(1706)) And CInt(GetValue(239)) > 0 Then
                     If CStr(GetValue(498)) = CStr(GetValue(711)) Then GoTo ExitPart
                     SetValue(498, GetValue(711))
                     CL498()
-                    Exit Sub
+                    GoTo ExitPart
 
                 ElseIf Not CBool(GetValue(1706)) And CInt(GetValue(239)) > 0 Then
                     If CStr(GetValue(498)) = CStr(GetValue(711)) Then GoTo ExitPart
                     SetValue(498, GetValue(711))
                     CL498()
-                    Exit Sub
+                    GoTo ExitPart
                 End If
             End If
 
         End With
-        InSetPocketRoughTool = False
 ExitPart:
+        InSetPocketRoughTool = False
     End Sub
 
     Private Sub SetPocketFinishTools()
@@ -167,19 +167,19 @@ ExitPart:
                     If CStr(GetValue(498)) = CStr(GetValue(1707)) Then GoTo ExitPart
                     SetValue(1707, GetValue(498))
                     CL1707()
-                    Exit Sub
+                    GoTo ExitPart
 
                 ElseIf CBool(GetValue(1706)) And CInt(GetValue(239)) > 0 Then
                     If CStr(GetValue(498)) = CStr(GetValue(711)) Then GoTo ExitPart
                     SetValue(711, GetValue(498))
                     CL711()
-                    Exit Sub
+                    GoTo ExitPart
 
                 ElseIf Not CBool(GetValue(1706)) And CInt(GetValue(239)) > 0 Then
                     If CStr(GetValue(498)) = CStr(GetValue(711)) Then GoTo ExitPart
                     SetValue(711, GetValue(498))
                     CL711()
-                    Exit Sub
+                    GoTo ExitPart
 
                 End If
             Else
@@ -189,18 +189,18 @@ ExitPart:
                     If CStr(GetValue(498)) = CStr(GetValue(711)) Then GoTo ExitPart
                     SetValue(711, GetValue(498))
                     CL711()
-                    Exit Sub
+                    GoTo ExitPart
                 ElseIf CInt(GetValue(1706)) <> 0 And CStr(GetValue(1707)) = "--??????--" Then
                     If CStr(GetValue(498)) = CStr(GetValue(1707)) Then GoTo ExitPart
                     SetValue(1707, GetValue(498))
                     CL1707()
-                    Exit Sub
+                    GoTo ExitPart
                 End If
             End If
 
         End With
-        InSetPocketFinishTools = False
 ExitPart:
+        InSetPocketFinishTools = False
     End Sub
 
     Sub CL498()
@@ -392,7 +392,7 @@ ExitPart:
     End Sub
 
     Sub CL1710() 'FloorFinishZFeedrate
-        If CDbl(GetValue(1715)) <> 0 Then SetValue(1714, SpeedsFeeds.FloorFinish_ZFeed_PTfromPM(Me))
+        SetValue(1714, SpeedsFeeds.FloorFinish_ZFeed_PTfromPM(Me))
         SpeedsFeeds.IsNullFloorFinishZFeedrate(Me)
     End Sub
     Sub CL1714() 'FloorFinishZFeedrate
