@@ -126,6 +126,7 @@ Public Class espTechMillWrapPocket_389
         If IsDoDefault Then Exit Sub
         If InSetPocketRoughTool Then Exit Sub
         InSetPocketRoughTool = True
+        Try
         ' При изменении 498-о инструмента меняется инструмент чернового
         ' прохода 711 и тип обработки.
         ' При выборе машинной обработки по чертежу и уже выбранной обработке
@@ -162,7 +163,9 @@ Public Class espTechMillWrapPocket_389
                 Exit Sub
             End If
         End If
-        InSetPocketRoughTool = False
+        Finally
+            InSetPocketRoughTool = False
+        End Try
 
     End Sub
 
@@ -178,6 +181,7 @@ Public Class espTechMillWrapPocket_389
         If IsDoDefault Then Exit Sub
         If InSetPocketFinishTools Then Exit Sub
         InSetPocketFinishTools = True
+        Try
 
         ' Set Wall_Finish tool if pocket start page has the tool
         If Not CBool(GetValue(1396)) Then
@@ -219,7 +223,9 @@ Public Class espTechMillWrapPocket_389
                 Exit Sub
             End If
         End If
-        InSetPocketFinishTools = False
+        Finally
+            InSetPocketFinishTools = False
+        End Try
     End Sub
 
     '********************Input Tool 1 ***********************************
@@ -468,7 +474,7 @@ Public Class espTechMillWrapPocket_389
     End Sub
 
     Public Sub CL1710()
-        If CDbl(GetValue(1715)) <> 0 Then
+        If CDbl(GetValue(1710)) <> 0 Then
             ' Рассчитывается новое значений скорости подачи
             SetValue(1714, FloorFinish_ZFeed_PTfromPM(Me))
         End If
@@ -489,8 +495,10 @@ Public Class espTechMillWrapPocket_389
     End Sub
 
     Public Sub CL1715()
-        ' Рассчитывается новое значений скорости подачи
-        SetValue(1711, FloorFinish_MaximumFeed_PMfromPT(Me))
+        If CDbl(GetValue(1715)) <> 0 Then
+            ' Рассчитывается новое значений скорости подачи
+            SetValue(1711, FloorFinish_MaximumFeed_PMfromPT(Me))
+        End If
         IsNullFloorFinishMaxFeedRate(Me)
     End Sub
 
