@@ -40,7 +40,7 @@ Public Class ColorMapDatas
 
     Protected Overrides ReadOnly Property SortDirectionCore As ComponentModel.ListSortDirection
         Get
-            Return MyBase.SortDirectionCore
+            Return m_SortDirection
         End Get
     End Property
 
@@ -75,6 +75,7 @@ Public Class ColorMapDatas
         m_IsSorted = True
         m_SortProperty = [property]
         m_SortDirection = direction
+        Me.ResetBindings()
     End Sub
     Private disposedValue As Boolean = False        ' So we can detect redundant calls
 
