@@ -13,6 +13,11 @@ Public Class Commands
     ''' </summary>
     Public Sub ShowOptions(ByRef App As Object) Implements iCommands.ShowOptions
         If Not App Is Nothing Then
+            ' A window still open from the last call is closed, so it saves its place and lets go of
+            ' the document (Dispose alone skips FormClosing and would clear the document's selection set).
+            If AddInApp IsNot Nothing AndAlso AddInApp.AnalysisForm IsNot Nothing AndAlso Not AddInApp.AnalysisForm.IsDisposed Then
+                AddInApp.AnalysisForm.Close()
+            End If
             AddInApp = New AddInApplication(CType(App, Esprit.Application))
             ' Set before the form is built so that later My.Resources lookups use the host's
             ' language.
