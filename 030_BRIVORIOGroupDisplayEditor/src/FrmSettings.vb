@@ -54,7 +54,7 @@ Public Class FrmSettings
         Dim cv As New Esprit.COLORVALUEPAIR
         Dim Col As System.Drawing.Color
 
-        Col = Color.FromArgb(0, Red, Blue, Green)
+        Col = Color.FromArgb(0, Red, Green, Blue)
         ' ToWin32 packs the colour as 0x00BBGGRR and drops alpha. For example, red 255, green 0,
         ' blue 0 gives 255.
         cv.Color = CUInt(System.Drawing.ColorTranslator.ToWin32(Col))
@@ -207,7 +207,12 @@ Public Class FrmSettings
     End Sub
 
     Private Sub Zebra_TrackBarResolution_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Zebra_TrackBarResolution.Scroll
-        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
+            m_Doc.GroupDisplay.ZebraParameters.Resolution = Zebra_TrackBarResolution.Value
+            m_InScroll = False
+        Else
+            m_InScroll = True
+        End If
     End Sub
 
     Private Sub Zebra_TrackBarWidth_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Zebra_TrackBarWidth.KeyUp
