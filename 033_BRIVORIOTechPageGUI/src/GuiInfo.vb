@@ -47,6 +47,9 @@ Public Class GuiInfo
         If Not Me.CLCode.Equals(g.CLCode) Then Return False
         Return True
     End Function
+    Public Overrides Function GetHashCode() As Integer
+        Return (LCase(Me.Group) & "," & LCase(Me.SubGroup) & "," & Me.CLCode.ToString).GetHashCode()
+    End Function
     Public Overrides Function ToString() As String
         ' Joins the three fields with commas, for example Group "Pocket", SubGroup "Depth",
         ' CLCode 12 gives "Pocket,Depth,12". Commas inside the names are not escaped.
