@@ -89,7 +89,7 @@ Public Class ExpressionEvaluator
                 End If
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
         Try
@@ -314,7 +314,7 @@ Public Class ExpressionEvaluator
             mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
         Catch ex As Exception
             Call CreateProject()
-            mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
+            mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
         End Try
 
         ' AppendTextFromFile reads from a file, so the code is written to a shared file in the
@@ -345,7 +345,7 @@ Public Class ExpressionEvaluator
                 mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
             Catch ex As Exception
                 Call CreateProject()
-                mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
+                mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
             End Try
 
         End If
@@ -793,7 +793,7 @@ Public Class ExpressionEvaluator
             mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
         Catch ex As Exception
             Call CreateProject()
-            mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
+            mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
         End Try
 
         Dim TechParams() As ValvaFen.ParamStruct = Tech.GetParameters
