@@ -210,13 +210,13 @@ Namespace Rules
             Contains = List.Contains(value)
         End Function
         ''' <summary>
-        ''' The stored name is trimmed but the argument is not. So a stored " Run " matches "run",
-        ''' but the argument " run" does not match a stored "Run".
+        ''' Both the stored name and the argument are trimmed. So a stored " Run " matches "run",
+        ''' and the argument " run" matches a stored "Run".
         ''' </summary>
         Public Function Contains(ByVal CodeItemName As String) As Boolean
             Dim oCodeItem As CodeItem
             For Each oCodeItem In Me
-                If LCase(oCodeItem.Name.Trim).Equals(LCase(CodeItemName)) Then
+                If LCase(oCodeItem.Name.Trim).Equals(LCase(Trim(CodeItemName))) Then
                     Return True
                 End If
             Next
