@@ -86,11 +86,12 @@ Public Class RuleModules
                         End If
                         ' Keeps the text up to the first ")", then strips the keyword and cuts at
                         ' "(". For example, "Public Function Area(r As Double) As Double 'help"
-                        ' gives "Area". A matched line must have "(" before its first ")".
+                        ' gives "Area". A matched line without "(" before its first ")" is skipped.
                         ItemName = Mid(sLine, 1, InStr(1, sLine, ")", CompareMethod.Binary))
                         ItemName = Replace(ItemName, "Public Sub ", "", 1, -1, CompareMethod.Binary)
                         ItemName = Replace(ItemName, "Public Function ", "", 1, -1, CompareMethod.Binary)
                         ItemName = Replace(ItemName, "Public Property Get ", "", 1, -1, CompareMethod.Binary)
+                        If InStr(1, ItemName, "(", CompareMethod.Binary) = 0 Then Continue For
                         ItemName = Left(ItemName, InStr(1, ItemName, "(", CompareMethod.Binary) - 1)
 
                         ItemDefinition = Mid(sLine, 1, InStr(1, sLine, ")", CompareMethod.Binary))
@@ -99,7 +100,7 @@ Public Class RuleModules
                         ItemDefinition = Replace(ItemDefinition, "Public Function ", "", 1, -1, CompareMethod.Binary)
                         ItemDefinition = Replace(ItemDefinition, "Public Property Get ", "", 1, -1, CompareMethod.Binary)
                         ItemDefinition = Replace(ItemDefinition, "ByVal ", "", 1, -1, CompareMethod.Binary)
-                        ItemDefinition = Replace(ItemDefinition, "By Ref ", "", 1, -1, CompareMethod.Binary)
+                        ItemDefinition = Replace(ItemDefinition, "ByRef ", "", 1, -1, CompareMethod.Binary)
                         ' These four replaces wrap each parameter in << >>. The "<<>>" removal
                         ' must come last so empty lists return to "()". For example, "Foo(a As
                         ' Integer, b As String)" becomes "Foo(<<a As Integer>>,<< b As String>>)",
@@ -347,7 +348,7 @@ Public Class RuleModules
         Next I
 
         If sRuleModuleName = "" Then Throw New Exception("Invalid PARENT_RULE_MODULE_NAME")
-        If sRuleModuleName = "" Then Throw New Exception("Invalid PARENT_RULE_MODULE_NAME")
+        If sModuleName = "" Then Throw New Exception("Invalid CODE_MODULE_NAME")
 
         Dim oRuleModule As CYBERIORuleProcessor.Rules.RuleModule
         ' An existing rule module and code module are reused, so several files can add to the same
@@ -510,7 +511,7 @@ Public Class RuleModules
         Set(ByVal Value As CYBERIORuleProcessor.Rules.RuleModule)
             Dim ExistingValue As RuleModule = Find(RuleModuleName)
             If (Not ExistingValue Is Nothing) Then
-                ExistingValue = Value
+                List(List.IndexOf(ExistingValue)) = Value
             End If
         End Set
     End Property
