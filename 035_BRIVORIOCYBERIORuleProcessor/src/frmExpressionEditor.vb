@@ -141,7 +141,9 @@ Friend Class frmExpressionEditor
     ''' </summary>
     Private Sub AddCode(ByVal Code As String)
         TextBox1.SelectedText = Code
+        Dim CaretPos As Integer = TextBox1.SelectionStart
         TextBox1.Text = Mid(TextBox1.Text, 1, MaxExpLength)
+        TextBox1.SelectionStart = Math.Min(CaretPos, TextBox1.Text.Length)
     End Sub
 
     Private Sub ToolStrip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
@@ -497,12 +499,13 @@ Friend Class frmExpressionEditor
 
     ''' <summary>
     ''' Runs on every close, including Cancel, so changes to user folders, classes and snippets are
-    ''' saved even when the expression is discarded. Errors from saving are ignored.
+    ''' saved even when the expression is discarded. Errors from saving are shown to the user.
     ''' </summary>
     Private Sub frmExpressionEditor_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             m_RuleModules.SaveUserFiles()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         m_GuiTimer.Stop()
         m_GuiTimer.Dispose()
@@ -547,12 +550,12 @@ Friend Class frmExpressionEditor
         Dim FileName As String = GetOpenFileName()
         If FileName <> "" Then
             Try
-                ' A read error is ignored and the text box keeps its old contents. Loaded text is
+                ' A read error is shown and the text box keeps its old contents. Loaded text is
                 ' not stripped of line breaks or limited to MaxExpLength.
                 Dim FileContents As String = IxriRia.FileIO.GetTextFile(FileName)
                 TextBox1.Text = FileContents
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
@@ -789,6 +792,7 @@ Friend Class frmExpressionEditor
                             ' Adds a node for the loaded module's folder when the tree has none
                             ' yet.
                             xNode = AddRuleModuleNode(CM.Parent.Parent, False, False)
+                            AddCodeModuleNode(CM, False, False)
                         End If
                     End If
                 Catch ex As Exception
@@ -853,6 +857,7 @@ Friend Class frmExpressionEditor
         If F.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             CM.CodeItems.Add(CI)
         End If
+        F.Dispose()
 
         For Each TN As TreeNode In TreeViewMethods.Nodes
             If TN.Tag.Equals(CI) Then
@@ -913,6 +918,7 @@ Friend Class frmExpressionEditor
     End Sub
 
     Private Sub ToolStripMenuItemRenameCodeItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemRenameCodeItem.Click
+        If TreeViewMethods.SelectedNode Is Nothing Then Exit Sub
         Me.TreeViewMethods.LabelEdit = True
         TreeViewMethods.SelectedNode.BeginEdit()
     End Sub
@@ -940,6 +946,7 @@ Friend Class frmExpressionEditor
         Dim F As New frmAddEditCodeNode(CITemp, CI.Parent, True)
 
         Dim R As DialogResult = F.ShowDialog(Me)
+        F.Dispose()
 
         If R = Windows.Forms.DialogResult.OK Then
             With CI
