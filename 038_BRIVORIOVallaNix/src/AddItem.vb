@@ -539,11 +539,11 @@ Public Class AddItem
             TextBoxNewItemName.Enabled = False
             ButtonAdd.Enabled = False
             PanelExistingItemList.Enabled = True
-            TextBoxNewItemName.Focus()
         Else
             TextBoxNewItemName.Enabled = True
             ButtonAdd.Enabled = True
             PanelExistingItemList.Enabled = False
+            TextBoxNewItemName.Focus()
         End If
     End Sub
 
@@ -743,8 +743,9 @@ Public Class AddItem
     Private Sub MergeCreatedTable()
         Dim objValue As Object
         Dim Im As ItemManager
-        Try
-            For Each objValue In htIA.Values
+        Dim failure As Exception = Nothing
+        For Each objValue In htIA.Values
+            Try
 
                 Im = CType(objValue, ItemManager)
 
@@ -778,8 +779,8 @@ Public Class AddItem
 
                             Else
                                 ' The table object itself is added, not a copy, so it must not
-                                ' already belong to another DataSet. Any exception stops the loop
-                                ' through the silent catch.
+                                ' already belong to another DataSet. Any exception skips this
+                                ' table and is raised once the loop ends.
                                 Globaldv.DataViewManager.DataSet.Tables.Add(Im.CurrentLocalDv.Table)
                             End If
                         Else
@@ -789,9 +790,11 @@ Public Class AddItem
 
 
                 End If
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                If failure Is Nothing Then failure = ex
+            End Try
+        Next
+        If failure IsNot Nothing Then Throw failure
     End Sub
 
     Private Sub UpdateChangedTable()
