@@ -116,9 +116,9 @@ Public Class CutsItems
 
   Private Sub ComboboxSourceSetting()
     ' Count includes the new-row placeholder. For example, 3 entered passes give Count 4, so x is
-    ' 3. When x is 0 the combo keeps its previous list.
+    ' 3. When x is 0, or -1 while the grid removes its new row, the combo keeps its previous list.
     Dim x As Integer = Me.DataGridView1.Rows.Count - 1
-    If x = 0 Then
+    If x <= 0 Then
     Else
       Me.mySkim = SettingsReader.Convert(x)
       Me.ComboBoxStrategy.DataSource = Me.mySkim
@@ -151,6 +151,10 @@ Public Class CutsItems
     Me.ComboboxSourceSetting()
 
   End Sub
+  Private Sub DataGridView1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
+    ' When the grid drops its own new row, the last one, Count - 1 would miss a cut.
+    If e.RowIndex < Me.DataGridView1.Rows.Count Then Me.ComboboxSourceSetting()
+  End Sub
   Private Sub ComboBoxStrategy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxStrategy.SelectedIndexChanged
     Try
       If Me.ComboBoxStrategy.SelectedItem IsNot Nothing Then
@@ -176,6 +180,8 @@ Public Class CutsItems
     End If
   End Sub
   Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
+    Dim addedKeys As New List(Of Object)
+    Dim sourceDt As DataTable = CurrentDt
     Try
       ' More than one row means at least one real row besides the placeholder.
       If Me.DataGridView1.Rows.Count > 1 And Edit = True Then
@@ -199,6 +205,7 @@ Public Class CutsItems
             CurrentId = r("CutID")
             ' Each new Guid key is unique, so Add gets no duplicate keys here.
             TolHt.Add(r("CutID"), Me.mySkim(i))
+            addedKeys.Add(r("CutID"))
             i += 1
           End If
 
@@ -233,6 +240,7 @@ Public Class CutsItems
                   row("DataSourceId") = 2
                   Me.CurrentId = row("CutID")
                   Me.TolHt.Add(row("CutID"), Me.mySkim(cutNum))
+                  addedKeys.Add(row("CutID"))
                   cutnum += 1
                 End If
               Case DataRowState.Modified
@@ -248,8 +256,13 @@ Public Class CutsItems
       End If
 
     Catch ex As Exception
-      ' Entries already added to TolHt before the exception remain.
-      Me.DialogResult = DialogResult.Cancel
+      ' Entries added to TolHt before the exception are taken back out, and the dialog stays open.
+      For Each key As Object In addedKeys
+        TolHt.Remove(key)
+      Next
+      CurrentDt = sourceDt
+      MessageBox.Show(ex.Message)
+      Me.DialogResult = DialogResult.None
     End Try
 
   End Sub
