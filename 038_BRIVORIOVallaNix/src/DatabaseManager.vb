@@ -14,7 +14,7 @@ Module ComboboxExtensions
 		End If
 		Dim strArray(sender.Items.Count - 1) As Object
 		sender.Items.CopyTo(strArray, 0)
-		Using g As Object = sender.CreateGraphics()
+		Using g As System.Drawing.Graphics = sender.CreateGraphics()
 			' Starts from the current width, so the drop-down only grows and never shrinks below
 			' what was set before.
 			Dim maxWidth As Integer = sender.DropDownWidth
