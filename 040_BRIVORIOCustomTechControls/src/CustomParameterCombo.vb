@@ -76,6 +76,9 @@ Friend Class CustomParameterCombo
         Dim CustomParam As CustomParameterItem
 
         Me.Items.Clear()
+        If m_TT IsNot Nothing Then
+            m_TT.Dispose()
+        End If
         m_TT = New ToolTip()
         m_TT.SetToolTip(Me, Me.ToolTipText)
 
@@ -93,11 +96,11 @@ Friend Class CustomParameterCombo
                 CustomParam = New CustomParameterItem(Me.CLCode, Flyout)
                 CustomParam.BaseValue = True
                 Me.Items.Add(CustomParam)
+                m_CustomParameterItems.Add(CustomParam)
                 ' If several values match, the last matching one stays selected.
                 If CustomParam.Value.Equals(CType(Tech(CStr(Me.CLCode)), IParameter).Value) = True Then
                     Me.SelectedItem = CustomParam
                 End If
-                m_CustomParameterItems.Add(CustomParam)
             Catch ex As System.Exception
             End Try
         Next
@@ -249,15 +252,15 @@ Public Property CLCode() As Integer
             End If
 
             If hoogte = 1 Then
-                m_Form.Width = CustomParameterCombo.IMAGE_WIDTH * hoogte
+                m_Form.Width = (CustomParameterCombo.IMAGE_WIDTH + 2) * hoogte
             End If
 
-            ' The form height follows the number of rows used: 2 rows give 128 pixels. The width
-            ' grows to the widest row, at most 192 pixels.
-            m_Form.Height = CustomParameterCombo.IMAGE_WIDTH * hoogte
+            ' The form height follows the number of rows used: 2 rows give 132 pixels. The width
+            ' grows to the widest row, at most 198 pixels.
+            m_Form.Height = (CustomParameterCombo.IMAGE_WIDTH + 2) * hoogte
 
-            If m_Form.Width < CustomParameterCombo.IMAGE_WIDTH * breedte Then
-                m_Form.Width = CustomParameterCombo.IMAGE_WIDTH * breedte
+            If m_Form.Width < (CustomParameterCombo.IMAGE_WIDTH + 2) * breedte Then
+                m_Form.Width = (CustomParameterCombo.IMAGE_WIDTH + 2) * breedte
             End If
 
             Dim btn As New Button()
@@ -281,6 +284,7 @@ Public Property CLCode() As Integer
         ' ShowDialog blocks until killForm disposes the form, either from a button click or from
         ' Escape.
         m_Form.ShowDialog(Me)
+        toolTips.Dispose()
 
     End Sub
 
@@ -315,6 +319,10 @@ Public Property CLCode() As Integer
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
 
+        If disposing AndAlso m_TT IsNot Nothing Then
+            m_TT.Dispose()
+            m_TT = Nothing
+        End If
         MyBase.Dispose(disposing)
     End Sub
 
