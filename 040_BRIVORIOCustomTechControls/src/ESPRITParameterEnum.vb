@@ -15,9 +15,9 @@ Public Class ESPRITParameterEnum
     Friend Event OnValueChanged(ByVal Sender As System.Object, ByVal e As ParamEnumValueEventArgs)
 
     Public Sub InitializeControl(ByRef Tech As Technology)
-        ' Only the first Technology passed is kept for write-back, but the combo is re-initialised
+        ' The latest Technology passed is kept for write-back, and the combo is re-initialised
         ' with each one.
-        If m_Tech Is Nothing Then m_Tech = Tech
+        m_Tech = Tech
         CustomParameterCombo1.InitializeControl(Tech)
         If Tech.HasClCode(CLCode) Then
             ' Loads the stored value into the combo before the expression is cleared.
