@@ -173,7 +173,7 @@ Public Class ESPRITParameterText
 
         Dim culture As CultureInfo = Application.CurrentCulture
         Dim newString As String
-        newString = Text
+        newString = CustomTextBox1.Text
         newString = Replace(newString, ".", culture.NumberFormat.NumberDecimalSeparator)
         newString = Replace(newString, ",", culture.NumberFormat.NumberDecimalSeparator)
         Dim IsNum As Double = 0
