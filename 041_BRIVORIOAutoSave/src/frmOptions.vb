@@ -70,7 +70,7 @@ Friend Class frmOptions
     End Sub
 
     Private Sub ButtonGetFolder_Click(sender As System.Object, e As System.EventArgs) Handles ButtonGetFolder.Click
-        Dim FileDialog As New FolderBrowserDialog
+        Using FileDialog As New FolderBrowserDialog
         ' This local hides the form's DialogResult property, so the check below reads the folder
         ' browser's result and leaves the form's result alone.
         Dim DialogResult As DialogResult
@@ -87,6 +87,7 @@ Friend Class frmOptions
                 TextBoxBackupFolder.Text = FileDialog.SelectedPath
             End If
         End If
+        End Using
     End Sub
 
     Private Sub ButtonCRemoveAllBackupFiles_Click(sender As System.Object, e As System.EventArgs)
