@@ -43,7 +43,7 @@ Friend Class UserFolders
     Private m_RootUserFolder As String
 
     Friend Sub New(ByVal RootUserFolder As String)
-        RootUserFolder = RootUserFolder
+        m_RootUserFolder = RootUserFolder
 
         ' Names start with a backslash because UserPath joins them straight onto the root.
         ' "D:\UserData" plus "\CYBERIO" gives "D:\UserData\CYBERIO".
