@@ -164,10 +164,13 @@ Public Class UserSetup
         End Try
 
         ' The key survives if either the CodeBase path or the InprocServer32 default path
-        ' exists. An empty string makes File.Exists return False, so an unread value never
+        ' exists. A bare file name in the default value is looked up in the system folder.
+        ' An empty string makes File.Exists return False, so an unread value never
         ' keeps a key alive.
         If System.IO.File.Exists(CodeBase) = True Then Return False
         If System.IO.File.Exists(DefaultValue) = True Then Return False
+        If DefaultValue <> "" AndAlso InStr(DefaultValue, "\") = 0 AndAlso _
+           System.IO.File.Exists(Environment.SystemDirectory + "\" + DefaultValue) = True Then Return False
 
         Return True
     End Function
