@@ -82,6 +82,9 @@ Public Class eRegistry
                 End If
             Next
         Next
+        For Each key As RegistryKey In al
+            key.Close()
+        Next
 
         ' The toolbar file travels as an extra row outside the registry tree. Open recognises
         ' it by the BINARY_FILE type, not by its key.
@@ -187,15 +190,6 @@ Public Class eRegistry
         If Filename = "" Then Exit Sub
         Registry.CurrentUser.CreateSubKey(FixKey("Software\CallaNia\Esprit"))
         Dim myKey As RegistryKey = Registry.CurrentUser.OpenSubKey(FixKey("Software\CallaNia\Esprit"), True)
-        ' Every subkey except "addins" is removed before the file is read, so they are gone
-        ' even if the file proves unreadable. Values stored directly on the Esprit key stay.
-        Dim subKeyNames() As String = myKey.GetSubKeyNames()
-        For Each subKeyName As String In subKeyNames
-            If LCase(subKeyName) <> "addins" Then
-                myKey.DeleteSubKeyTree(subKeyName)
-            End If
-
-        Next
 
         Dim ds As New dsRegEntries
         Dim dr As dsRegEntries.tblRegEntriesRow
@@ -214,6 +208,16 @@ Public Class eRegistry
             ds.Dispose()
             Exit Sub
         End Try
+
+        ' Every subkey except "addins" is removed once the file has been read, so an unreadable
+        ' file leaves them in place. Values stored directly on the Esprit key stay.
+        Dim subKeyNames() As String = myKey.GetSubKeyNames()
+        For Each subKeyName As String In subKeyNames
+            If LCase(subKeyName) <> "addins" Then
+                myKey.DeleteSubKeyTree(subKeyName)
+            End If
+
+        Next
 
 
 
@@ -265,6 +269,7 @@ Public Class eRegistry
 
                     WriteMacFile(sValue)
             End Select
+            key.Close()
         Next
 
     End Sub
