@@ -20,10 +20,11 @@ Friend Class CommentTokens
         For Each s In sa
             sExt = ""
             sCmtString = ""
-            ' Each entry needs an "=". Without one, sa1 has a single element and sa1(1)
-            ' throws. An empty setting fails the same way, since Split of an empty string
-            ' gives one empty element.
+            ' Each entry needs an "=". Without one, sa1 has a single element and the entry
+            ' is skipped. An empty setting is handled the same way, since Split of an empty
+            ' string gives one empty element.
             Dim sa1() As String = Split(s, "=")
+            If sa1.Length < 2 Then Continue For
             sExt = sa1(0)
             sExt = Replace(sExt, "*", "")
             sCmtString = sa1(1) & " "
@@ -47,8 +48,8 @@ Friend Class CommentTokens
 
     ''' <summary>
     ''' Rebuilds the setting as "ext=marker" pairs joined by "|", with no separator before the
-    ''' first pair or after the last. An empty list writes "". Values are written as held, so
-    ''' the "*" removed on load is not written back.
+    ''' first pair or after the last. An empty list writes "". The "*" removed on load is not
+    ''' written back, and the marker loses the one space that load appended.
     ''' </summary>
     Friend Sub Save()
         Dim sb As New System.Text.StringBuilder
@@ -58,7 +59,9 @@ Friend Class CommentTokens
             If cnt > 1 Then sb.Append("|")
             sb.Append(c.Extension)
             sb.Append("=")
-            sb.Append(c.CommentString)
+            Dim sCmt As String = c.CommentString
+            If Right(sCmt, 1) = " " Then sCmt = Left(sCmt, Len(sCmt) - 1)
+            sb.Append(sCmt)
             cnt += 1
         Next
         Globals.Settings.CommentStrings = sb.ToString
