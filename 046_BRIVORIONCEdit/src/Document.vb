@@ -247,6 +247,8 @@ Public Class Document
                 Modified = False
                 Name = System.IO.Path.GetFileName(File)
                 DocumentForm.Text = Name
+            Else
+                Exit Sub
             End If
             MainForm.RecentFiles.Add(File)
             ' Filename now returns the loaded path, so Name and the tree text follow from it.
@@ -995,6 +997,7 @@ Public Class Document
             Settings.PrintPreviewZoom = mPrintPreviewControl.Zoom
         End If
         Settings.PrintPreviewPosition = mPrintPreviewDialog.Location
+        mPrintPreviewDialog.Dispose()
 
     End Sub
 #End Region
@@ -1144,13 +1147,15 @@ Public Class Document
         ' This acts on the selected text, not on the whole line. With no selection, empty text is
         ' replaced with empty text and nothing changes.
         Dim mCurrentSelectionStart As Integer = DocumentForm.Editor.SelectedView.Selection.StartOffset
-        ' TrimEnd(Nothing) strips every trailing whitespace character, line breaks included, not
-        ' only spaces. For example, "X10  " plus CR LF, seven characters, becomes "X10", three
-        ' characters.
-        Dim mOffset As Integer = DocumentForm.Editor.SelectedView.SelectedText.TrimEnd(Nothing).Length
-        DocumentForm.Editor.SelectedView.SelectedText = DocumentForm.Editor.SelectedView.SelectedText.TrimEnd(Nothing)
+        ' Trailing spaces and tabs are removed, and trailing line breaks are kept. For example,
+        ' "X10  " plus CR LF, seven characters, becomes "X10" plus CR LF, five characters.
+        Dim mText As String = DocumentForm.Editor.SelectedView.SelectedText
+        Dim mTrimmed As String = mText.TrimEnd(Nothing)
+        mTrimmed &= mText.Substring(mTrimmed.Length).Replace(" ", "").Replace(ControlChars.Tab, "")
+        Dim mOffset As Integer = mTrimmed.Length
+        DocumentForm.Editor.SelectedView.SelectedText = mTrimmed
         ' The trimmed text is selected again from the old start to the old start plus its new
-        ' length. With the example above, that is start to start + 3.
+        ' length. With the example above, that is start to start + 5.
         DocumentForm.Editor.SelectedView.Selection.StartOffset = mCurrentSelectionStart
         DocumentForm.Editor.SelectedView.Selection.EndOffset = mCurrentSelectionStart + mOffset
     End Sub
@@ -1341,9 +1346,6 @@ Public Class Document
     ''' <remarks></remarks>
     Public Sub Focus()
         DocumentForm.Editor.SelectedView.Focus()
-        ' Besides focusing, this opens a new line above the caret, so every call changes the
-        ' document.
-        DocumentForm.Editor.SelectedView.OpenLineAbove()
     End Sub
     ''' <summary>
     ''' Inserts a line break at the caret's position, and offsets the view if the insertion point has moved offscreen.
