@@ -164,8 +164,11 @@ Public Class FindReplace
     ''' </summary>
     Public Function FindPrevious(ByVal ShowMessages As Boolean, ByVal mDocument As Document) As FindReplaceResultSet
         SearchUp = Not SearchUp
-        FindPrevious = Find(ShowMessages, mDocument)
-        SearchUp = Not SearchUp
+        Try
+            FindPrevious = Find(ShowMessages, mDocument)
+        Finally
+            SearchUp = Not SearchUp
+        End Try
     End Function
 
     Public Function Find(ByVal ShowMessages As Boolean, ByVal mDocument As Document) As FindReplaceResultSet
