@@ -146,16 +146,16 @@ Friend Class RecentFiles
         ' Empty settings are skipped. Each Add puts its file first, so the last non-empty setting
         ' loaded ends at index 0. Entries loaded earlier whose files no longer exist are dropped
         ' by later Adds.
-        If Globals.Settings.MRU1 <> "" Then Me.Add(Globals.Settings.MRU1)
-        If Globals.Settings.MRU2 <> "" Then Me.Add(Globals.Settings.MRU2)
-        If Globals.Settings.MRU3 <> "" Then Me.Add(Globals.Settings.MRU3)
-        If Globals.Settings.MRU4 <> "" Then Me.Add(Globals.Settings.MRU4)
-        If Globals.Settings.MRU5 <> "" Then Me.Add(Globals.Settings.MRU5)
-        If Globals.Settings.MRU6 <> "" Then Me.Add(Globals.Settings.MRU6)
-        If Globals.Settings.MRU7 <> "" Then Me.Add(Globals.Settings.MRU7)
-        If Globals.Settings.MRU8 <> "" Then Me.Add(Globals.Settings.MRU8)
-        If Globals.Settings.MRU9 <> "" Then Me.Add(Globals.Settings.MRU9)
         If Globals.Settings.MRU10 <> "" Then Me.Add(Globals.Settings.MRU10)
+        If Globals.Settings.MRU9 <> "" Then Me.Add(Globals.Settings.MRU9)
+        If Globals.Settings.MRU8 <> "" Then Me.Add(Globals.Settings.MRU8)
+        If Globals.Settings.MRU7 <> "" Then Me.Add(Globals.Settings.MRU7)
+        If Globals.Settings.MRU6 <> "" Then Me.Add(Globals.Settings.MRU6)
+        If Globals.Settings.MRU5 <> "" Then Me.Add(Globals.Settings.MRU5)
+        If Globals.Settings.MRU4 <> "" Then Me.Add(Globals.Settings.MRU4)
+        If Globals.Settings.MRU3 <> "" Then Me.Add(Globals.Settings.MRU3)
+        If Globals.Settings.MRU2 <> "" Then Me.Add(Globals.Settings.MRU2)
+        If Globals.Settings.MRU1 <> "" Then Me.Add(Globals.Settings.MRU1)
     End Sub
     Friend Sub Save()
         ' All ten slots are cleared first, so slots beyond Count are saved as empty instead of
