@@ -221,6 +221,7 @@ Public Class Renumber
         With New frmRenumber(Me)
             asmResult = .ShowDialog(Globals.MainForm)
             If asmResult = System.Windows.Forms.DialogResult.Cancel Then
+                .Dispose()
                 Exit Sub
             End If
             .Dispose()
@@ -303,9 +304,13 @@ Public Class Renumber
                     End With
                 End If
             End If
-            ' Every line, including the last, is written with a line ending, and the whole
+            ' Every line except the last is written with a line ending, and the whole
             ' document is replaced in a single call.
-            ret.AppendLine(RetBeginningCharacters.ToString & Ln)
+            If i < Lines.Count - 1 Then
+                ret.AppendLine(RetBeginningCharacters.ToString & Ln)
+            Else
+                ret.Append(RetBeginningCharacters.ToString & Ln)
+            End If
 
         Next
         Doc.Editor.Document.ReplaceText(CType(9, ActiproSoftware.SyntaxEditor.DocumentModificationType), _
