@@ -166,10 +166,10 @@ Public Class Utilities
         ' Help for the current ESPRIT culture is preferred, e.g. LCID 1031 looks in
         ' Help\1031\Post.chm. The 1033 folder is the fallback, and "" means neither file exists.
         path2 = EspritInfo.CurrentPath & "\Help\" & rh.Culture.LCID.ToString & "\Post.chm"
-        If File.Exists(path2) Then Return path2
-        If File.Exists(path) Then Return path
         rh.Dispose()
         rh = Nothing
+        If File.Exists(path2) Then Return path2
+        If File.Exists(path) Then Return path
 
         Return ""
     End Function
@@ -206,9 +206,9 @@ Public Class Utilities
 
         ' When gpc.exe is missing, the method returns without a message.
         If fiGPC.Exists Then
-            ' The output is named after the compiler's full file name plus ".pst", so the result
-            ' is always gpc.exe.pst in the compiler's folder.
-            fiPst = New FileInfo(fiGPC.DirectoryName & "\" & fiGPC.Name & ".pst")
+            ' The output is named after the script with ".pst" in place of its extension, and
+            ' is written beside the script.
+            fiPst = New FileInfo(fiScript.DirectoryName & "\" & Path.GetFileNameWithoutExtension(fiScript.Name) & ".pst")
             Dim gpcEngine As New GPCClass
             ' Diagnostics go to gpc.err beside the script. On failure the user may open it, and
             ' nothing opens if no such file was written.
@@ -291,10 +291,20 @@ Public Class Utilities
         ' Copying into a Bitmap lets any Image subtype supply an icon handle. GetHicon makes a
         ' separate handle, so the bitmap is not needed afterwards.
         bmp = New Bitmap(SourceImage)
-        ret = System.Drawing.Icon.FromHandle(bmp.GetHicon)
+        Dim hIcon As IntPtr = bmp.GetHicon
+        Using tmp As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+            ret = CType(tmp.Clone(), System.Drawing.Icon)
+        End Using
+        Try
+            DestroyIcon(hIcon)
+        Catch ex As TypeLoadException
+            ' Mono outside Windows has no DestroyIcon; its handle there is no Win32 icon.
+        End Try
         bmp.Dispose()
         Return ret
     End Function
+
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Friend Shared Function GetTreeDefaultsFile() As String
         ' Builds ApplicationData\CompanyName\ProductName\DockSettings.dat. A failure to create the
