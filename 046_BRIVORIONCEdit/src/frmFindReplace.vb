@@ -4,7 +4,7 @@ Public Class frmFindReplace
     Private Const WM_KEYDOWN As Integer = &H100
     Private Const WM_KEYUP As Integer = &H101
     ''' <summary>
-    ''' True when the replace box and Replace All are enabled and the caption reads as replace.
+    ''' True when the replace box is enabled, Replace All is available and the caption reads as replace.
     ''' </summary>
     Private mvarreplaceMode As Boolean
 
@@ -124,8 +124,8 @@ Public Class frmFindReplace
         ' An empty find box disables Find, Replace, Replace All and Mark All.
         findButton.Enabled = findTextBox.Text.Length > 0
         replaceButton.Enabled = findButton.Enabled
-        replaceAllButton.Enabled = findTextBox.Text.Length > 0
-        markAllButton.Enabled = replaceAllButton.Enabled
+        replaceAllButton.Enabled = mvarreplaceMode AndAlso findTextBox.Text.Length > 0
+        markAllButton.Enabled = findButton.Enabled
     End Sub
 
     Private Sub markAllButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles markAllButton.Click
@@ -214,7 +214,7 @@ Public Class frmFindReplace
             Me.replaceButton.Text = My.Resources.IDS_109
             Me.replaceTextBox.Enabled = True
             Me.label2.Enabled = True
-            Me.replaceAllButton.Enabled = True
+            Me.replaceAllButton.Enabled = findTextBox.Text.Length > 0
         Else
             Me.Text = My.Resources.IDS_103
             ' The " >>" suffix marks that the button first expands the dialog into replace mode.
