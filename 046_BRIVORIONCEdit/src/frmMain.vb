@@ -134,7 +134,7 @@ Partial Public Class frmMain
         For Each FileName As String In My.Application.CommandLineArgs
 
             If File.Exists(FileName) Then
-                ' A failed launch for one file is ignored and the loop moves on to the next file.
+                ' A failed launch for one file is reported and the loop moves on to the next file.
                 Try
                     Dim StartInfo As New ProcessStartInfo()
                     StartInfo.FileName = "wordpad.exe"
@@ -145,6 +145,7 @@ Partial Public Class frmMain
                     System.Diagnostics.Process.Start(StartInfo)
 
                 Catch ex As Exception
+                    Utilities.ShowWarning(FileName & vbCrLf & ex.Message)
 
                 End Try
             End If
