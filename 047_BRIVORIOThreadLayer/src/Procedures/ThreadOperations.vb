@@ -112,7 +112,7 @@ Namespace Procedures
             Dim mDataTable As DataTable
             For Each mDataTable In DsAllowances.Tables
 
-                If GetTypeOfWork(mDataTable.Rows(0)("TypeOfWork").ToString()) = ToW Then
+                If mDataTable.Rows.Count > 0 AndAlso GetTypeOfWork(mDataTable.Rows(0)("TypeOfWork").ToString()) = ToW Then
                     AllowancesList.Add(mDataTable)
                 End If
             Next
@@ -185,9 +185,10 @@ Namespace Procedures
 
             Dim RDataSet As New DataSet("Threadtables")
             Dim myBinaryFormatter As New BinaryFormatter()
-            Dim fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
-            RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-            fsOldXMLFile.Close()
+            Using fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
+                RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
+                fsOldXMLFile.Close()
+            End Using
             Return RDataSet
 
         End Function
@@ -195,9 +196,10 @@ Namespace Procedures
         Public Function getBAllowanceTable(ByVal ThreadFilePath As String) As DataSet
             Dim RDataSet As New DataSet("Allowancetables")
             Dim myBinaryFormatter As New BinaryFormatter()
-            Dim fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
-            RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-            fsOldXMLFile.Close()
+            Using fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
+                RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
+                fsOldXMLFile.Close()
+            End Using
             Return RDataSet
         End Function
         Public Function getSThreadTable(ByVal ThreadFilePath As String) As DataSet
@@ -284,12 +286,14 @@ Namespace Procedures
         Public Sub CreateCustomFile(ByVal fSource As String, ByVal fDest As String)
             Try
                 Dim myBinaryFormatter As New BinaryFormatter()
-                Dim fsOldXMLFile As New FileStream(fSource, FileMode.Open)
-                Dim nDataSet As DataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-                fsOldXMLFile.Close()
+                Dim nDataSet As DataSet
+                Using fsOldXMLFile As New FileStream(fSource, FileMode.Open)
+                    nDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
+                    fsOldXMLFile.Close()
+                End Using
                 nDataSet.WriteXml(fDest, XmlWriteMode.WriteSchema)
             Catch ex As Exception
-
+                Throw
             End Try
         End Sub
 
