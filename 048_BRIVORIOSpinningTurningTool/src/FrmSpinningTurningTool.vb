@@ -114,8 +114,9 @@ Public Class FrmSpinningTurningTool
             Cmb_857.Items.Add(thisTurret.Stations.Item(counter).Name)
         Next
 
-        ' Zero means unset and falls back to the first station of the chosen turret.
-        If CInt(m_tech("857").Value) = 0 Then
+        ' Zero means unset; it, or a station number beyond this turret's stations, falls back to
+        ' the first station of the chosen turret.
+        If CInt(m_tech("857").Value) = 0 OrElse CInt(m_tech("857").Value) > thisTurret.Stations.Count Then
             thisStation = thisTurret.Stations.Item(1)
         Else
             thisStation = thisTurret.Stations.Item(CInt(m_tech("857").Value))
