@@ -217,7 +217,7 @@ Module SpinningToolMod
     End Sub
 
     ''' <summary>
-    ''' Outline in the XY plane, starting and ending on the Y axis, with every value multiplied by
+    ''' Outline in the XY plane, starting and ending on the Y axis, with every length (not the angles) multiplied by
     ''' ScaleFactor. When SBA is zero or negative it has three segments; otherwise it has four.
     ''' </summary>
     Public Function GetSpinningTurningInsertProfile(ByVal ToolTech As ValvaFen.Technology, ByVal ScaleFactor As Double) As EspritSimulation.SimuProfile
@@ -232,8 +232,8 @@ Module SpinningToolMod
         BoreD = CDbl(ToolTech.Item("4104").Value) * ScaleFactor
         BoreL = CDbl(ToolTech.Item("4105").Value) * ScaleFactor
         CL = CDbl(ToolTech.Item("4106").Value) * ScaleFactor
-        SBA = CDbl(ToolTech.Item("4107").Value) * ScaleFactor
-        BTA = CDbl(ToolTech.Item("4108").Value) * ScaleFactor
+        SBA = CDbl(ToolTech.Item("4107").Value)
+        BTA = CDbl(ToolTech.Item("4108").Value)
 
         pSegA = New EspritGeometry.ComSegment
         pSegB = New EspritGeometry.ComSegment
@@ -302,8 +302,8 @@ Module SpinningToolMod
         BoreD = CDbl(ToolTech.Item("4104").Value) * ScaleFactor
         BoreL = CDbl(ToolTech.Item("4105").Value) * ScaleFactor
         CL = CDbl(ToolTech.Item("4106").Value) * ScaleFactor
-        SBA = CDbl(ToolTech.Item("4107").Value) * ScaleFactor
-        BTA = CDbl(ToolTech.Item("4108").Value) * ScaleFactor
+        SBA = CDbl(ToolTech.Item("4107").Value)
+        BTA = CDbl(ToolTech.Item("4108").Value)
 
         pSegA = New EspritGeometry.ComSegment
         pSegB = New EspritGeometry.ComSegment
