@@ -96,7 +96,7 @@ Friend Class ToolBarHelper
         ' A try catch block to read the stream of data into the byte array
         Dim DLLBytes() As [Byte]
         Try
-            ReDim DLLBytes(DLLStream.Length)
+            ReDim DLLBytes(DLLStream.Length - 1)
             DLLStream.Read(DLLBytes, 0, DLLLen)
             DLLStream.Close()
         Catch ByE As Exception
