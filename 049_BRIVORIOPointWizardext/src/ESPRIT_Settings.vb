@@ -65,7 +65,8 @@ Public Class Points
                 Row.X = Trim(Replace(LCase(V(0)), LCase(XPrefix), ""))
             Catch ex As Exception
             End Try
-            ' Once one line has no Y field, Y is skipped for every later line.
+            ' A line with no Y field leaves Y unset for that line only.
+            HasY = True
             If HasY Then
                 Try
                     Row.Y = Trim(Replace(LCase(V(1)), LCase(YPrefix), ""))
