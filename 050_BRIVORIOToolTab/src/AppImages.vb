@@ -31,13 +31,13 @@ Public Class AppImages
         Try
             ' Names are the namespace plus the embedded file name. If a .ico file or the namespace
             ' is renamed, the load fails silently.
-            m_DatabaseNoLink = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.nodatabaselink.ico")).ToBitmap
-            m_DatabaseLinkBad = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.databaselinkbad.ico")).ToBitmap
-            m_DatabaseLinkGood = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.databaselinkgood.ico")).ToBitmap
-            m_Station = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.station.ico")).ToBitmap
-            m_turret = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.turret.ico")).ToBitmap
-            m_FolderOpen = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.folderopen.ico")).ToBitmap
-            m_FolderClosed = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ESPRIT.ToolTab.folderclosed.ico")).ToBitmap
+            m_DatabaseNoLink = LoadResourceBitmap("ESPRIT.ToolTab.nodatabaselink.ico")
+            m_DatabaseLinkBad = LoadResourceBitmap("ESPRIT.ToolTab.databaselinkbad.ico")
+            m_DatabaseLinkGood = LoadResourceBitmap("ESPRIT.ToolTab.databaselinkgood.ico")
+            m_Station = LoadResourceBitmap("ESPRIT.ToolTab.station.ico")
+            m_turret = LoadResourceBitmap("ESPRIT.ToolTab.turret.ico")
+            m_FolderOpen = LoadResourceBitmap("ESPRIT.ToolTab.folderopen.ico")
+            m_FolderClosed = LoadResourceBitmap("ESPRIT.ToolTab.folderclosed.ico")
         Catch ex As Exception
 
         End Try
@@ -60,6 +60,14 @@ Public Class AppImages
         TechUtil = Nothing
         'return the icon as bitmap
         Return icn.ToBitmap
+    End Function
+
+    Private Shared Function LoadResourceBitmap(ByVal resourceName As String) As Image
+        Using s As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(resourceName)
+            Using icn As New Icon(s)
+                Return icn.ToBitmap
+            End Using
+        End Using
     End Function
 
     ''' <summary>
@@ -121,6 +129,7 @@ Public Class AppImages
                 img.Image.Dispose()
             Next
             If m_DatabaseNoLink IsNot Nothing Then m_DatabaseNoLink.Dispose()
+            If m_DatabaseLinkBad IsNot Nothing Then m_DatabaseLinkBad.Dispose()
             If m_DatabaseLinkGood IsNot Nothing Then m_DatabaseLinkGood.Dispose()
             If m_Station IsNot Nothing Then m_Station.Dispose()
             If m_turret IsNot Nothing Then m_turret.Dispose()
