@@ -89,7 +89,8 @@ Public Class GridPrinting
         m_PrintDocument = New PrintDocument
         PrintDialog.Document = m_PrintDocument
 
-        Dim result As DialogResult = PrintDialog.ShowDialog(Parent)
+        Dim result As DialogResult = DialogResult.OK
+        If ShowDialog Then result = PrintDialog.ShowDialog(Parent)
 
         ' Cancelling the dialog prints nothing.
         If result = DialogResult.OK Then
@@ -171,6 +172,9 @@ Public Class GridPrinting
         Dim nCount As Int16
 
         If nPageNo = 1 Then
+            oColumnLefts.Clear()
+            oColumnWidths.Clear()
+            oColumnTypes.Clear()
             For Each oColumn As DataGridViewColumn In m_Grid.Columns
                 If Not oColumn.Visible Then Continue For
 
@@ -190,7 +194,7 @@ Public Class GridPrinting
             Next
         End If
 
-        While nRowPos < (m_Grid.Rows.Count - 1)
+        While nRowPos < m_Grid.Rows.Count AndAlso Not m_Grid.Rows(nRowPos).IsNewRow
 
             Dim oRow As DataGridViewRow = m_Grid.Rows(nRowPos)
 
@@ -258,9 +262,9 @@ Public Class GridPrinting
                     If oColumnTypes(nCount) Is GetType(DataGridViewTextBoxColumn) OrElse _
                         oColumnTypes(nCount) Is GetType(DataGridViewLinkColumn) Then
 
-                        ' The Value of a text, link, button or combo cell must not be Nothing,
+                        ' The Value of a button or combo cell must not be Nothing,
                         ' because ToString is called on it.
-                        e.Graphics.DrawString(oCell.Value.ToString(), _
+                        e.Graphics.DrawString(Convert.ToString(oCell.Value), _
                             oCell.InheritedStyle.Font, _
                             New SolidBrush(oCell.InheritedStyle.ForeColor), _
                             New RectangleF(oColumnLefts(nCount), nTop, _
@@ -275,6 +279,7 @@ Public Class GridPrinting
                         Dim oBitmap As New Bitmap(oButton.Width, oButton.Height)
                         oButton.DrawToBitmap(oBitmap, New Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
                         e.Graphics.DrawImage(oBitmap, New Point(oColumnLefts(nCount), nTop))
+                        oBitmap.Dispose()
 
                     ElseIf oColumnTypes(nCount) Is GetType(DataGridViewCheckBoxColumn) Then
 
@@ -290,6 +295,8 @@ Public Class GridPrinting
                             CType(((oBitmap.Height - oCheckbox.Height) / 2), Int32), _
                             oCheckbox.Width, oCheckbox.Height))
                         e.Graphics.DrawImage(oBitmap, New Point(oColumnLefts(nCount), nTop))
+                        oTempGraphics.Dispose()
+                        oBitmap.Dispose()
 
                     ElseIf oColumnTypes(nCount) Is GetType(DataGridViewComboBoxColumn) Then
 
@@ -297,6 +304,7 @@ Public Class GridPrinting
                         Dim oBitmap As New Bitmap(oComboBox.Width, oComboBox.Height)
                         oComboBox.DrawToBitmap(oBitmap, New Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
                         e.Graphics.DrawImage(oBitmap, New Point(oColumnLefts(nCount), nTop))
+                        oBitmap.Dispose()
                         ' The text is drawn over the combo image, indented 1 pixel and 16 pixels
                         ' narrower so it stays clear of the drop-down arrow. NoWrap keeps it on
                         ' one line.
@@ -354,7 +362,7 @@ Public Class GridPrinting
 
         e.Graphics.DrawString(UserName, _
         m_Grid.Font, Brushes.Black, e.MarginBounds.Left + _
-            (e.MarginBounds.Width - e.Graphics.MeasureString(sPageNo, m_Grid.Font, _
+            (e.MarginBounds.Width - e.Graphics.MeasureString(UserName, m_Grid.Font, _
             e.MarginBounds.Width).Width), _
             e.MarginBounds.Top + e.MarginBounds.Height + 7)
 
