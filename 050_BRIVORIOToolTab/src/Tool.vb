@@ -398,6 +398,12 @@ Public Class Tool : Inherits BindableObjectBase
             Return m_Diameter
         End Get
         Set(ByVal value As Double)
+            If Technology.HasClCode(437) Then
+                Technology("437").Value = value
+            ElseIf Technology.HasClCode(103) Then
+                Technology("103").Value = value
+            End If
+            m_Diameter = value
             If Not m_InInitialize Then
                 TechModified()
             End If
