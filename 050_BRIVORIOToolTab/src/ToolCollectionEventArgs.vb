@@ -10,7 +10,7 @@ Friend Class ToolCollectionEventArgs
     Private m_Tool As Tool
     Private m_IsFirstTurretTool As Boolean
     Friend Sub New(ByVal tl As Tool, ByVal IsFirstTurretTool As Boolean)
-        Me.IsFirstTurretTool = True
+        Me.IsFirstTurretTool = IsFirstTurretTool
         Me.Tool = tl
     End Sub
     ''' <summary>
