@@ -178,7 +178,8 @@ Partial Public Class ToolGrid
 
     Dim dr As DialogResult = setupDlg.ShowDialog(Me.ParentForm)
     If (dr = Windows.Forms.DialogResult.OK) Then
-      Me.PrintDocument = setupDlg.Document
+      Me.PrintDocument.PrinterSettings = setupDlg.PrinterSettings
+      Me.PrintDocument.DefaultPageSettings = setupDlg.PageSettings
       ' PrintGrid passes PrintSettings to its dialog, so the next print starts from these choices.
       Me.PrintSettings = setupDlg.PrinterSettings
       Me.PageSettings = setupDlg.PageSettings
@@ -390,6 +391,10 @@ Partial Public Class ToolGrid
     ElseIf id = MenuItemResetColumns.Name Then
       If MessageBox.Show(My.Resources.ResetColumns & vbNewLine & vbNewLine & My.Resources.AreYouSure, AddInApp.ApplicationName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
         ' False rebuilds the default layout without reapplying saved column settings.
+        For Each col As UltraGridColumn In Me.UltraGrid1.DisplayLayout.Bands(0).Columns
+          col.Hidden = False
+        Next
+        Me.UltraGrid1.DisplayLayout.Bands(0).SortedColumns.Clear()
         FormatGrid(False)
       End If
 
