@@ -212,7 +212,7 @@ Partial Public Class ToolGrid
     ' Invoke machine setup dialog
     '//////////////////////////////////////////////////////////////////////////////////////////////////////////
     Select Case Commands.AddInApp.espApplication.Document.MachiningType
-      Case espMachiningType.espTurningType, espMachiningType.espMillingType
+      Case espMachiningType.espTurningType, espMachiningType.espMillingType, espMachiningType.espMultiTasking
         Commands.AddInApp.espApplication.Document.GUI.EditMachineSetup()
     End Select
 
@@ -514,6 +514,7 @@ Partial Public Class ToolGrid
       ' The first filter is CSV and the second is tab-separated text. AddExtension appends the
       ' chosen filter's extension when the user types none.
       .Filter = My.Resources.GridSaveDlgFilterCSV & " (*.csv)|*.csv|" & My.Resources.GridSaveDlgFilterTab & " (*.txt)|*.txt"
+      .InitialDirectory = LastSaveDirectory
       .RestoreDirectory = True
       .Title = My.Resources.GridSaveDlgTtile
       .AddExtension = True
@@ -781,11 +782,12 @@ Partial Public Class ToolGrid
 
     If RowToolId IsNot Nothing Then
       m_GridRowDrawHandler.HighlightRow = RowToolId
-      ' The grid is repainted only when a row is found. When none is found the highlight is
-      ' cleared without a repaint.
+      ' The grid is repainted whether or not a row is found. When none is found the highlight is
+      ' cleared.
       UltraGrid1.Refresh()
     Else
       m_GridRowDrawHandler.HighlightRow = Nothing
+      UltraGrid1.Refresh()
     End If
 
   End Sub
