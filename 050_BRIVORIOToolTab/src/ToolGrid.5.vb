@@ -324,8 +324,8 @@ Partial Public Class ToolGrid
     End Sub
 
     Private Sub mnuRename_Click(sender As Object, e As EventArgs) Handles mnuRename.Click
-        InRename = True
         If UltraGrid1.Selected.Rows.Count <> 1 Then Exit Sub
+        InRename = True
 
         Dim row As UltraGridRow = UltraGrid1.Selected.Rows(0)
         m_EditRow = row
