@@ -404,6 +404,7 @@ Partial Public Class Tools
         Commands.AddInApp.espApplication.Document.CloseUndoTransaction(dc)
         m_SuspendRefreshturretsStations = False
         RefreshTurretsStations()
+        Commands.AddInApp.espEvents.DisableToolOnDeleteEvent = False
     End Sub
 
     ''' <summary>
@@ -701,7 +702,7 @@ Partial Public Class Tools
             End If
 
             If tech.HasClCode(1707) Then
-                toolid = CStr(tech.[Get]("711").Value)
+                toolid = CStr(tech.[Get]("1707").Value)
                 If ListContainsToolId(toolid, Tools) Then
                     If Not ops.Contains(op) Then ops.Add(op)
                 End If
@@ -880,6 +881,7 @@ Partial Public Class Tools
         Dim Wiz As New BRIVORIO.CYBERIOManagerUI.UIManager
         Dim lst As New List(Of KBMDAL.Collections.CuttingTools.CuttingTool)
         Wiz.ShowAddToolsToGroup(fn, lst)
+        Wiz.Dispose()
 
         'Load into local tools group
         If Not lst Is Nothing Then
@@ -1115,7 +1117,7 @@ Partial Public Class Tools
                         LastResp = cm.MessageAction
                 End Select
 
-                ' Cancel and SkipAll both stop the whole load. Tools already added to the
+                ' Cancel stops the whole load. Tools already added to the
                 ' document earlier in the loop stay there.
                 Select Case LastResp
                     Case frmCustomMessage.CustomMessageAction.Cancel
@@ -1123,7 +1125,7 @@ Partial Public Class Tools
                     Case frmCustomMessage.CustomMessageAction.Skip
                         'do nothing - skip this single tool
                     Case frmCustomMessage.CustomMessageAction.SkipAll
-                        Exit For
+                        'do nothing - skip this and every later conflicting tool
                     Case frmCustomMessage.CustomMessageAction.Copy, frmCustomMessage.CustomMessageAction.CopyAll
 
                         ' A copy loses its database id and takes the unique name, so it cannot
