@@ -50,7 +50,8 @@ Friend Class frmCustomMessage
     End Function
 
     Private Sub frmCustomMessage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If m_Image Is Nothing Then
+        If m_Image IsNot Nothing Then
+            m_Image.Dispose()
             m_Image = Nothing
         End If
         ' Closing the form without a button, for example with the title bar, leaves DialogResult
