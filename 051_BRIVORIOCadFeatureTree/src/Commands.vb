@@ -26,6 +26,10 @@ Public Class Commands
         'Macro Execution Code.  - Always fired before Refresh
         espApp = DirectCast(App, Esprit.Application)
 
+        If Commands.AddInApp IsNot Nothing Then
+            Commands.AddInApp.Dispose()
+        End If
+
         'Create new AddInApplication Object passing in the ESPRIT Application Object
         Commands.AddInApp = New AddInApplication(espApp)
 
