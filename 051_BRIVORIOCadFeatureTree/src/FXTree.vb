@@ -24,6 +24,8 @@ Partial Public Class FXTree
                     ' Interval throw, and the empty handler then leaves the timer not started.
                     m_Timer.Interval = GetSeconds() * 1000
                     m_Timer.Start()
+                ElseIf m_Timer IsNot Nothing Then
+                    m_Timer.Stop()
                 End If
             End If
         Catch ex As Exception
@@ -1302,10 +1304,12 @@ Partial Public Class FXTree
                     If SelectedNode.Parent IsNot Nothing Then
                         If SelectedNode.Parent.Nodes IsNot Nothing Then
                             ' Down from a last child goes to the parent's next sibling. If there
-                            ' is none, SelectNode throws, and the exception is swallowed here.
+                            ' is none, the selection stays where it is.
                             If IsLastNode(SelectedNode.Parent.Nodes, SelectedNode) Then
                                 Try
-                                    SelectNode(SelectedNode.Parent.NextNode)
+                                    If SelectedNode.Parent.NextNode IsNot Nothing Then
+                                        SelectNode(SelectedNode.Parent.NextNode)
+                                    End If
                                 Catch ex As Exception
 
                                 End Try
