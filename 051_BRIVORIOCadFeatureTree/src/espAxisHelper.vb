@@ -30,7 +30,7 @@ Public Class espAxisHelper
                 ' matches. If several properties match, the last one wins.
                 If InStr(LCase(oProps.Item(i).Name), LCase("Vector")) Then
 
-                    Vector = DirectCast(oProps.Item(i).Value, ComVector)
+                    Vector = TryCast(oProps.Item(i).Value, ComVector)
 
                 End If
 
@@ -137,7 +137,7 @@ Public Class espAxisHelper
 
         ' Only the text after the last "(" is kept. For example, "CustomPoint(12,24,48)" becomes
         ' "12,24,48", and X, Y and Z get 12, 24 and 48 after unit conversion.
-        Line = Mid(Line, InStrRev(Line, "("))
+        Line = Mid(Line, InStrRev(Line, "(") + 1)
         Line = Replace(Line, "(", "")
         Line = Replace(Line, ")", "")
 
