@@ -68,9 +68,9 @@ Public Class espWorkCoordinateHelper
                         SW_OriginPoint.SetXyz(lPoint.X, lPoint.Y, lPoint.Z)
                     End If
                 End If
-                ' The match ignores case and takes any name containing this letter. Only a
-                ' ComVector value changes the vector, and unlike the text form it is not
-                ' normalized.
+                ' The match ignores case and takes any name containing this letter; for V,
+                ' the U and W vector names are skipped. Only a ComVector value changes the
+                ' vector, and unlike the text form it is not normalized.
                 If InStr(LCase(lCustomProperties(i).Name), LCase("U")) Then
                     Dim lVector As ComVector = Nothing
                     lVector = TryCast(lCustomProperties(i).Value, ComVector)
@@ -78,7 +78,7 @@ Public Class espWorkCoordinateHelper
                         SW_UVector.SetXyz(lVector.X, lVector.Y, lVector.Z)
                     End If
                 End If
-                If InStr(LCase(lCustomProperties(i).Name), LCase("V")) Then
+                If InStr(LCase(lCustomProperties(i).Name), LCase("V")) > 0 AndAlso InStr(LCase(lCustomProperties(i).Name), LCase("U Vector")) = 0 AndAlso InStr(LCase(lCustomProperties(i).Name), LCase("W Vector")) = 0 Then
                     Dim lVector As ComVector = Nothing
                     lVector = TryCast(lCustomProperties(i).Value, ComVector)
                     If lVector IsNot Nothing Then
@@ -211,7 +211,7 @@ Public Class espWorkCoordinateHelper
         Z = 0.0
         ' The numbers are read from the last "(" onward, so "Origin (10, 20, 30)" becomes "10,
         ' 20, 30" once the brackets are removed.
-        Line = Mid(Line, InStrRev(Line, "("))
+        If InStrRev(Line, "(") > 0 Then Line = Mid(Line, InStrRev(Line, "("))
         Line = Replace(Line, "(", "")
         Line = Replace(Line, ")", "")
         Dim aryValues() As String = Split(Line, ",")
