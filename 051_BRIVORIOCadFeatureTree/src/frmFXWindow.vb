@@ -70,8 +70,6 @@ Public Class frmFXWindow
     ''' call skips the removal.
     ''' </summary>
     Friend Sub KillTab()
-        m_TabIcon.Dispose()
-
         FXTree1.DisposeTree()
 
         If Not m_espProjectManager Is Nothing Then
@@ -81,6 +79,8 @@ Public Class frmFXWindow
             End If
             m_espProjectManager = Nothing
         End If
+
+        m_TabIcon.Dispose()
     End Sub
 
     Private Sub ContextMenuStrip1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
