@@ -57,22 +57,22 @@ Public Class Persistance
     Public Shared Sub SaveCadProject(ByVal cp As CadProject, ByVal Filename As String)
 
         Dim Stream As FileStream = Nothing
+        Dim tempName As String = Filename & ".tmp"
 
-        'If file already exists: delete it and save the serialized data into a new file...
-        If File.Exists(Filename) Then
+        'Save the serialized data into a new temporary file; it replaces the old file only when complete...
+        If File.Exists(tempName) Then
             Try
-                ' The earlier file is gone before serializing starts, so a failed save leaves
-                ' neither the old file nor a complete new one.
-                File.Delete(Filename)
+                ' A leftover temporary file from an earlier save is removed; the project file stays.
+                File.Delete(tempName)
             Catch ex As Exception
                 Throw ex
             End Try
         End If
 
         Try
-            ' CreateNew fails if the file exists, which the delete above rules out unless the
+            ' CreateNew fails if the temporary file exists, which the delete above rules out unless the
             ' file reappears in between.
-            Stream = New FileStream(Filename, FileMode.CreateNew)
+            Stream = New FileStream(tempName, FileMode.CreateNew)
         Catch ex As Exception
             Throw New Exception("Error creating file stream!")
         End Try
@@ -83,6 +83,11 @@ Public Class Persistance
             BinaryFormatter.Serialize(Stream, cp)
             Stream.Close()
             Stream.Dispose()
+            If File.Exists(Filename) Then
+                File.Replace(tempName, Filename, Nothing)
+            Else
+                File.Move(tempName, Filename)
+            End If
         Catch ex As Exception
             Stream.Close()
             Stream.Dispose()
