@@ -104,7 +104,7 @@ Public Class SystemInfo
                 ' CurrentVersion is a string such as "5.1". Times 100 and rounded this gives 510
                 ' (WinXP), and "5.0" gives 500 (Win2k). Other versions, such as "6.1" giving 610,
                 ' are returned as unnamed OSType values.
-                OperatingSystem = CType(CInt(Math.Round(CDbl(v) * 100, 0)), OSType)
+                OperatingSystem = CType(CInt(Math.Round(Double.Parse(CStr(v), System.Globalization.CultureInfo.InvariantCulture) * 100, 0)), OSType)
             Catch ex As Exception
                 Throw New Exception(ex.Message)
             End Try
