@@ -31,6 +31,7 @@ Public Class AddItemForm
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         ' An empty name closes the dialog with Cancel; ItemName is kept in step with the text box
         ' by TextChanged.
+        ItemName = TextBoxItemName.Text
         If Not ItemName = "" Then
             ' The check against the names passed in is case-sensitive, so a name differing only in
             ' case gets past it.
