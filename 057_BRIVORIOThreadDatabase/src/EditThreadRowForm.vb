@@ -31,13 +31,13 @@ Public Class EditThreadRowForm
     End Sub
 
     Public Sub EndEdit()
-        ' Position indexes the table's default view; it matches Rows only while that view is
-        ' unsorted and unfiltered.
-        mTi.Rows(mCM_TableRows.Position).EndEdit()
+        ' Position indexes the table's default view, so the row is taken from the view's current
+        ' item rather than from Rows.
+        CType(mCM_TableRows.Current, DataRowView).Row.EndEdit()
     End Sub
 
     Public Sub cancelEdit()
-        mTi.Rows(mCM_TableRows.Position).CancelEdit()
+        CType(mCM_TableRows.Current, DataRowView).Row.CancelEdit()
     End Sub
 
     Private Sub initCurrency()
@@ -142,11 +142,11 @@ Public Class EditThreadRowForm
     End Sub
 
     Private Sub ButtonReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReset.Click
-        mTi.Rows(mCM_TableRows.Position).EndEdit()
+        CType(mCM_TableRows.Current, DataRowView).Row.EndEdit()
         ' EndEdit pushes any pending edit into the row first, so RejectChanges drops it too and
         ' the row returns to its values as of the last AcceptChanges, not just those at dialog
         ' open.
-        mTi.Rows(mCM_TableRows.Position).RejectChanges()
+        CType(mCM_TableRows.Current, DataRowView).Row.RejectChanges()
     End Sub
 
 End Class
