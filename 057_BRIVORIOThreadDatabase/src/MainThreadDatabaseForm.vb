@@ -93,7 +93,7 @@ Public Class MainThreadDatabaseForm
     Public Sub New(ByVal UnitType As ThreadEnums.Unit, ByVal DatabaseType As ThreadEnums.DatabaseType, ByVal Tow As ThreadEnums.TypeOfWork)
         InitializeComponent()
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
-        Launcher.mOp = New ThreadOperations(DatabaseType, UnitType, ThreadEnums.TypeOfWork.TURNING)
+        Launcher.mOp = New ThreadOperations(DatabaseType, UnitType, Tow)
         Me.InputParams = New ThreadDBParams
         InitParams()
     End Sub
@@ -149,7 +149,6 @@ Public Class MainThreadDatabaseForm
                     sParams.Add(ThreadEnums.Entity.ThreadTableAttr, "")
                     sParams.Add(ThreadEnums.Entity.AllowanceTableAttr, "")
                     sParams.Add(ThreadEnums.Entity.ThreadAttr, "")
-                    sParams.Add(ThreadEnums.Entity.AllowanceAttr, "")
                     sParams.Add(ThreadEnums.Entity.AllowanceAttr, "")
                     sParams.Add(ThreadEnums.Entity.MajorDiamValue, -1)
                     sParams.Add(ThreadEnums.Entity.MinorDiamValue, -1)
@@ -366,6 +365,7 @@ Public Class MainThreadDatabaseForm
     Private Sub MainThreadDatabase_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         InitFilterState()
         InitData()
+        If Me.IsDisposed Then Return
         CreateDatabase()
         InitDatabaseCurrencies()
         LoadingState = False
