@@ -139,7 +139,7 @@ Imports System.Runtime.InteropServices
 
     Private ReadOnly Property SyncRoot() As Object Implements System.Collections.ICollection.SyncRoot
         Get
-            Return False
+            Return ht.SyncRoot
         End Get
     End Property
 
