@@ -98,8 +98,12 @@ Friend Class CustomCombo
         End If
 
         ' draw the background
-        e.Graphics.DrawRectangle(New Pen(FillColor), TextRect)
-        e.Graphics.FillRectangle(New SolidBrush(FillColor), TextRect)
+        Using FillPen As New Pen(FillColor)
+            e.Graphics.DrawRectangle(FillPen, TextRect)
+        End Using
+        Using FillBrush As New SolidBrush(FillColor)
+            e.Graphics.FillRectangle(FillBrush, TextRect)
+        End Using
 
         ' draw image
         If Not (img Is Nothing) Then
@@ -108,7 +112,10 @@ Friend Class CustomCombo
             img.Dispose()
         End If
         ' draw text
-        e.Graphics.DrawString(item.ToString(), font, New SolidBrush(FontColor), TextRect)
+        Using FontBrush As New SolidBrush(FontColor)
+            e.Graphics.DrawString(item.ToString(), font, FontBrush, TextRect)
+        End Using
+        font.Dispose()
 
         ' default draw
         MyBase.OnDrawItem(e)
