@@ -48,10 +48,10 @@ Public Class DocumentSettings
     Friend Sub Edit(Hwnd As Integer)
 
         Dim facilitiesFrm As New frmDocumentSettings(Me)
-        facilitiesFrm.ShowDialog()
-
         IxriRia.WinApi.SetParent(facilitiesFrm.Handle, Hwnd)
         facilitiesFrm.TopLevel = True
+
+        facilitiesFrm.ShowDialog()
 
         facilitiesFrm.Dispose()
     End Sub
