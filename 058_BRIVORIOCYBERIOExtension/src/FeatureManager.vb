@@ -249,7 +249,7 @@ Partial Class FeatureManager
         For Index As Integer = FeaTypeProp.List.Count To 1 Step -1
             ' Every remaining list value must parse as a GUID, or New Guid throws.
             Dim FType As FeatureType = FTypes.Find(New Guid(CStr(FeaTypeProp.List.Item(Index).Value)))
-            If FType Is Nothing Then FeaTypeProp.List.Remove(Index)
+            If FType Is Nothing AndAlso Not String.Equals(FeaTypeProp.List.Item(Index).Value, ListValue) Then FeaTypeProp.List.Remove(Index)
         Next
     End Sub
     Private Function GetListItem(ByVal List As EspritProperties.CustomPropertyList, ByVal Val As String) As EspritProperties.CustomPropertyListItem
