@@ -155,12 +155,19 @@ Partial Public Class KeyManager
         ' "-1" (Any) if none matched. The comparison below therefore checks the old choice against
         ' the rule-derived one.
         AddKeyValues(KeyProp) 'Add rule conform values to the options for this key
+        If espUDFListLItem Is Nothing Then
+            Return
+        End If
+        If CStr(espUDFListLItem.Value) = "-1" Then
+            KeyProp.Value = "-1"
+            Return
+        End If
 
         ' Stays Guid.Empty when the old item's value does not parse as a Guid, because the parse
         ' error is swallowed.
         Dim sExistingKeyDBID As Guid = Guid.Empty
         Try
-            If Not CStr(espUDFListLItem.Value) = "-1" OrElse Not CStr(espUDFListLItem.Value) = "" Then
+            If Not CStr(espUDFListLItem.Value) = "-1" AndAlso Not CStr(espUDFListLItem.Value) = "" Then
                 sExistingKeyDBID = New Guid(CStr(espUDFListLItem.Value))
             End If
         Catch ex As Exception
