@@ -106,8 +106,8 @@ Public Class espTechEDM_DordatraTurnContour_601
                 SetValueOnlyIfNew(Me, 297, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
             End If
         ElseIf difference = 0 Then
-            ' Equal planes move together, only when they sit above 178 + 179.
-            If (CDbl(GetValue(473)) > (CDbl(GetValue(178)) + CDbl(GetValue(179)))) Then
+            ' Equal planes move together, only when they sit above 178 + |179|.
+            If (CDbl(GetValue(473)) > (CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))) Then
                 SetValueOnlyIfNew(Me, 473, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
                 SetValueOnlyIfNew(Me, 297, CDbl(GetValue(178)) + Math.Abs(CDbl(GetValue(179))))
             End If
