@@ -59,6 +59,7 @@ Partial Public Class WireEDM
             If Not DraftConicFeature Is Nothing Then
                 For i = 1 To FeatureSet.Count
                     DraftConicFeature = TryCast(FeatureSet.Item(i), Esprit.DraftConicFeature)
+                    If DraftConicFeature Is Nothing Then Return LevelAlignment
                     If DraftConicFeature.MaterialRemoval = espMaterialRemoval.espRemoveMaterial Then
                         IsRemovalMaterialBitFound = True
                     Else
@@ -82,6 +83,7 @@ Partial Public Class WireEDM
             If Not RuledFeature Is Nothing Then
                 For i = 1 To FeatureSet.Count
                     RuledFeature = TryCast(FeatureSet.Item(i), Esprit.RuledFeature)
+                    If RuledFeature Is Nothing Then Return LevelAlignment
                     If RuledFeature.MaterialRemoval = espMaterialRemoval.espRemoveMaterial Then
                         IsRemovalMaterialBitFound = True
                     Else
@@ -177,6 +179,7 @@ Partial Public Class WireEDM
             If Not DraftConicFeature Is Nothing Then
                 For i = 1 To FeatureSet.Count
                     DraftConicFeature = TryCast(FeatureSet.Item(i), Esprit.DraftConicFeature)
+                    If DraftConicFeature Is Nothing Then Return CycleType
                     If DraftConicFeature.CutSide = espOffsetSide.espLeft Then
                         IsRemovalMaterialBitFound = True
                     Else
@@ -200,6 +203,7 @@ Partial Public Class WireEDM
             If Not RuledFeature Is Nothing Then
                 For i = 1 To FeatureSet.Count
                     RuledFeature = TryCast(FeatureSet.Item(i), Esprit.RuledFeature)
+                    If RuledFeature Is Nothing Then Return CycleType
                     If RuledFeature.CutSide = espOffsetSide.espLeft Then
                         IsRemovalMaterialBitFound = True
                     Else

@@ -717,6 +717,7 @@ Partial Public Class WireEDM
                 DraftConicProfile = TryCast(SelectedfeatureSet.Item(1), Esprit.DraftConicFeature)
                 If Not DraftConicProfile Is Nothing Then
                     DraftConicProfile = TryCast(SelectedfeatureSet.Item(j), Esprit.DraftConicFeature)
+                    If DraftConicProfile Is Nothing Then Continue For
                     BridgesExists = CheckForDraftConicBridge(Basetech, DraftConicProfile)
                     ' A checker result of 2 is the only value counted as a bridge.
                     If BridgesExists = 2 Then
