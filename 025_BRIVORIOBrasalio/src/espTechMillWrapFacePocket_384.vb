@@ -405,7 +405,7 @@ ExitPart:
         SpeedsFeeds.IsNullFloorFinishMaxFeedRate(Me)
     End Sub
     Sub CL1715() 'FloorFinishMaximumFeedRate
-        SetValue(1711, SpeedsFeeds.FloorFinish_MaximumFeed_PMfromPT(Me))
+        If CDbl(GetValue(1715)) <> 0 Then SetValue(1711, SpeedsFeeds.FloorFinish_MaximumFeed_PMfromPT(Me))
         SpeedsFeeds.IsNullFloorFinishMaxFeedRate(Me)
     End Sub
 
