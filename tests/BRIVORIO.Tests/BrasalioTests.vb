@@ -279,6 +279,11 @@ Public Class BrasalioTests
         Assert.Equal(Math.Round(200 * 1000 / Math.PI / 10), CDbl(p(194)))
         ' Per minute is per tooth × RPM × the tool's 4 flutes.
         Assert.Equal(0.05 * CDbl(p(194)) * 4, CDbl(p(191)), 6)
+        ' A tool kept in inches on metric output: its 0.5 in are 12.7 mm.
+        AddTool(doc, espTechnologyType.espToolMillEndMill, 498, "EM05", 103, 0.5, 813, CInt(espUnitType.espInch), 111, 4)
+        p.Modify(498, "EM05")
+        p.Provider.DoModify(418)
+        Assert.Equal(Math.Round(200 * 1000 / Math.PI / 12.7), CDbl(p(194)))
     End Sub
 
 #End Region
@@ -351,6 +356,8 @@ Public Class BrasalioTests
         Assert.Equal("The primary cut-off distance cannot be zero.", p.Message(90))
         ' Without a secondary stop there is no secondary distance.
         Assert.True(p.Hidden(5223))
+        ' A plain contour (594 = 1) does not burn to the exit point.
+        Assert.True(p.Hidden(230))
         ' A fixed entry: distance only, and the exit move follows the entry.
         p.Modify(228, CInt(espEDMMoveType.espEDMMoveTypeFix))
         Assert.Equal("Distance", p.Caption(227))
