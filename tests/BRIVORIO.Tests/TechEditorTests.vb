@@ -149,7 +149,7 @@ Public Class TechEditorTests
             End Sub)
         Using H
             Dim tool = H.Tool("EM10")
-            H.Cmds.EditTechModal(H.App, Nothing, tool, 0, espTechEditType.espTechEdit, True, -1)
+            Assert.Equal(1, H.Cmds.EditTechModal(H.App, Nothing, tool, 0, espTechEditType.espTechEdit, True, -1))
             Assert.Equal(12.0, tool("103").Value)
             ' No exit event in modal use; the dialog's bounds are kept for the next time.
             Assert.Empty(H.Exits)
@@ -192,6 +192,9 @@ Public Class TechEditorTests
             Assert.True(e.UsedCustomEditor)
             Assert.Equal(TechPageExitEventArgs.DlgExitCode.Cancel, e.ExitCode)
             Assert.Null(H.Tab("Contour 1"))
+            ' As a dialog too: no page is shown, and the editor's Cancel is returned.
+            Assert.Equal(0, H.Cmds.EditTechModal(H.App, Nothing, H.Op("19"), 0, espTechEditType.espTechEdit, True, 1))
+            Assert.Equal(2, H.Exits.Count)
         End Using
     End Sub
 

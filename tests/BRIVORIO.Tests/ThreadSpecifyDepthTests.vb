@@ -98,4 +98,15 @@ Public Class ThreadSpecifyDepthTests
         Assert.Equal(0.1, f.OutputValues(21), 6)
     End Sub
 
+    <Fact>
+    Public Sub OKWithoutDepthsHandsOverWhatTheHostGave()
+        ' No total depth: the grid stays empty, and OK hands the host's values back.
+        Dim p = FirstLaunch()
+        p(E.TotalDepth) = 0
+        Dim f As New DepthForm(p)
+        Assert.Equal(DialogResult.OK, Show(f, Sub(w) w.ButtonOK.PerformClick()))
+        Assert.Equal({4, 0, 0}, f.OutputValues.Take(3))
+        Assert.Equal(0, f.OutputValues(22))
+    End Sub
+
 End Class
