@@ -396,6 +396,7 @@ Friend Class TechCYBERIO
         Catch myEx
         End Try
 
+        Try
         ' Tool parameters are evaluated first, in the order 498, 711, 1707, and skipped in the
         ' loop below, so every other expression is evaluated after the tool values are set.
         If TechHandler.EditTechnology.HasClCode(BaseTechHandler.CLCodes.CL_TOOL1_498) Then
@@ -421,8 +422,10 @@ Friend Class TechCYBERIO
         TechHandler.UTechnoProvider.DoDefaults()
         CYBERIOTechProcessor.SetColors(TechHandler.EditTechnology)
 
-        IxriRia.WinApi.ResumePainting(m_techHandler.TechPage.TabControl)
-        m_techHandler.TechPage.Cursor = System.Windows.Forms.Cursors.Default
+        Finally
+            IxriRia.WinApi.ResumePainting(m_techHandler.TechPage.TabControl)
+            m_techHandler.TechPage.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
     End Sub
 
     ''' <summary>
