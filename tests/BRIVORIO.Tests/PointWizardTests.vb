@@ -141,8 +141,8 @@ Public Class PointWizardTests
         IO.File.WriteAllLines(file, {"x1.5 Y2 z3 extra", "X4", "X5 Y6"})
         Dim pts As Points = CType(Activator.CreateInstance(GetType(Points).Assembly.GetTypes().Single(Function(t) Attribute.GetCustomAttributes(t, GetType(Runtime.InteropServices.ProgIdAttribute)).Cast(Of Runtime.InteropServices.ProgIdAttribute)().Any(Function(a) a.Value = "ESPRIT.PointWizardext.Points"))), Points)
         pts.OpenFile(file, " ", "X", "Y", "Z", 7)
-        ' Prefixes of any case; once a line has no Y, no later line's Y is read.
-        Assert.Equal({"1 1.5 2 3", "2 4 - 7", "3 5 - 7"}, Rows(pts.tblPoints))
+        ' Prefixes of any case; a line without Y leaves only its own Y unset.
+        Assert.Equal({"1 1.5 2 3", "2 4 - 7", "3 5 6 7"}, Rows(pts.tblPoints))
         Assert.False(pts.tblPoints.DefaultView.AllowEdit)
         ' Each file replaces the points read before; a missing file is an error to the caller.
         IO.File.WriteAllLines(file, {"8 9"})
