@@ -268,16 +268,20 @@ Namespace IxriRia
                 End If
             End If
             Key = Nothing
-            Select Case Root
-                Case RootNode.ClassesRoot
-                    Key = Registry.ClassesRoot.CreateSubKey(KeyName)
-                Case RootNode.CurrentConfig
-                    Key = Registry.CurrentConfig.CreateSubKey(KeyName)
-                Case RootNode.CurrentUser
-                    Key = Registry.CurrentUser.CreateSubKey(KeyName)
-                Case RootNode.LocalMachine
-                    Key = Registry.LocalMachine.CreateSubKey(KeyName)
-            End Select
+            Try
+                Select Case Root
+                    Case RootNode.ClassesRoot
+                        Key = Registry.ClassesRoot.CreateSubKey(KeyName)
+                    Case RootNode.CurrentConfig
+                        Key = Registry.CurrentConfig.CreateSubKey(KeyName)
+                    Case RootNode.CurrentUser
+                        Key = Registry.CurrentUser.CreateSubKey(KeyName)
+                    Case RootNode.LocalMachine
+                        Key = Registry.LocalMachine.CreateSubKey(KeyName)
+                End Select
+            Catch ex As System.Exception
+                ' A key that can't be created (no write access) is ignored like a failed write.
+            End Try
             If Not Key Is Nothing Then
                 Try
                     ' Write failures are swallowed, so the caller gets no signal that nothing was
