@@ -118,6 +118,7 @@ Namespace IxriRia
             For Each S In tReg.GetSubKeyNames
                 retval.Add(S)
             Next
+            tReg.Close()
             Return retval
         End Function
         ''' <summary>
@@ -149,6 +150,7 @@ Namespace IxriRia
                     GetRegValue = tReg.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    tReg.Close()
                     tReg = Nothing
                 End Try
             End If
@@ -172,6 +174,7 @@ Namespace IxriRia
                         GetRegValue = tReg.GetValue(ValueName)
                     Catch ex As Exception
                     Finally
+                        tReg.Close()
                         tReg = Nothing
                     End Try
                 End If
@@ -222,6 +225,7 @@ Namespace IxriRia
                     tReg.SetValue(ValueName, Value)
                 Catch ex As Exception
                 Finally
+                    tReg.Close()
                     tReg = Nothing
                 End Try
             End If
@@ -261,21 +265,22 @@ Namespace IxriRia
             If KeyName Is Nothing Then Exit Sub
             Select Case Root
                 Case RootNode.ClassesRoot
-                    ' CreateSubKey is used here, so a missing key is created before the value is
-                    ' deleted. A missing value raises an exception, which is swallowed.
-                    tReg = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(KeyName)
+                    ' The key is opened writable; a missing key is left alone. A missing value
+                    ' raises an exception, which is swallowed.
+                    tReg = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentConfig
-                    tReg = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(KeyName)
+                    tReg = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(KeyName, True)
                 Case RootNode.CurrentUser
-                    tReg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+                    tReg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName, True)
                 Case RootNode.LocalMachine
-                    tReg = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+                    tReg = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName, True)
             End Select
             If Not tReg Is Nothing Then
                 Try
                     tReg.DeleteValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    tReg.Close()
                     tReg = Nothing
                 End Try
             End If
@@ -566,6 +571,7 @@ Namespace Data
             Dim val As Object
             For i As Integer = 0 To Me.Items.Count - 1
                 val = [property].GetValue(Me.Items(i))
+                If val Is Nothing Then Continue For
                 If val.Equals(key) Then
                     mFind = i
                 End If
