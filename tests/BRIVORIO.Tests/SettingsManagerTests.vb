@@ -64,6 +64,14 @@ Public Class SettingsManagerTests
 
     <Fact>
     Public Sub ImportWritesNothingOutsideTheSettingsTree()
+        ' A file that is no settings file is refused and the settings stay.
+        File.WriteAllText(SettingsFile, "not a settings file")
+        Using d As New Dialogs(DialogResult.OK)
+            eRegistry.Open(SettingsFile)
+            Assert.Equal({"Settings Manager|Invalid file!"}, d.Shown)
+        End Using
+        Assert.Equal("mm", Registry.CurrentUser.OpenSubKey(Options).GetValue("Units"))
+
         Dim ds As New dsRegEntries()
         For Each row As String() In New String()() {
                 New String() {"Software\Elsewhere", "A", "1"},

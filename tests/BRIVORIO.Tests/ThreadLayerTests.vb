@@ -79,6 +79,12 @@ Public Class ThreadLayerTests
         inside.SetUserData(ThreadEnums.Unit.Metric)
         Assert.Equal({"2A", "6G", "6g"}, Names(inside.edAllowancesList).OrderBy(Function(n) n, StringComparer.Ordinal))
         Assert.Equal(2, inside.ThreadsList.Find("TableName", "UNC"))
+        ' A user table emptied of all its rows does not stop the load.
+        Dim custom As ThreadOperations = Loaded(ThreadEnums.DatabaseType.mCustom, ThreadEnums.TypeOfWork.ID)
+        custom.SetUserData(ThreadEnums.Unit.Metric)
+        custom.edsAllowances.Tables("2A").Rows.Clear()
+        custom.UpdateDatabases(True, Entity.AllowanceEntity)
+        Assert.Equal({"6G"}, Names(custom.AllowancesList))
     End Sub
 
     <Fact>
