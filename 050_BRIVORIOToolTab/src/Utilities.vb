@@ -276,9 +276,9 @@ Public Class Utilities
     End Function
 
     Friend Shared Function GetUniqueFileName(ByVal Extension As String) As String
-        Dim strfile = Path.GetTempFileName
         Dim strExt As String
         strExt = Path.GetTempFileName
+        File.Delete(strExt)
         strExt = Path.GetFileName(strExt)
         strExt = Path.ChangeExtension(strExt, Extension)
         ' TempDir is joined by plain concatenation, so it must end with a path separator for the
