@@ -22,6 +22,7 @@ Public Class Commands
     End Sub
     Public Sub Show(ByVal App As Object) Implements iCommands.Show
         Dim app2 As Esprit.Application = CType(App, Esprit.Application)
+        If AddInApp IsNot Nothing Then AddInApp.Dispose()
         AddInApp = New AddInApplication(app2)
         AddInApp.Initialize()
         ' The culture is set before frmMain is created, so the form picks up resources in the
