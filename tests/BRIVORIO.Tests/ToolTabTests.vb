@@ -243,6 +243,9 @@ Public Class ToolTabTests
         Click(Grid.mnuDeleteUnused)
         Assert.Equal({"OD55", "GR3"}, DocToolIds())
         Assert.Equal({"1 - Upper turret: S1:OD55 S2:GR3 S3: S4:", "2 - Lower turret: S1: S2: S3:"}, Shown())
+        ' A tool the host deletes afterwards leaves the grid too.
+        Doc.HostTools.Remove("GR3")
+        Assert.Equal("1 - Upper turret: S1:OD55 S2: S3: S4:", Shown()(0))
     End Sub
 
     <Fact>
@@ -281,6 +284,19 @@ Public Class ToolTabTests
         Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8"}, DocToolIds())
         Assert.Equal("Drill 10", CStr(Value("DR10", 7)))
         Assert.Equal("Drill 10", CStr(Row("DR10").Cells("Comment").Value))
+    End Sub
+
+    <Fact>
+    Public Sub PastingKeepsEveryExistingToolWhenSoAnsweredAndAddsTheOthers()
+        SelectTools("DR10", "EM8")
+        Click(Grid.mnuCopyTool)
+        SelectTools("EM8")
+        Click(Grid.mnuDelete)
+        Click(Grid.mnuPaste, onWindow:=Sub(f)
+                                           CType(f, frmCustomMessage).CheckBox1.Checked = True
+                                           Press(f, "Keep tool")
+                                       End Sub)
+        Assert.Equal({"OD55", "GR3", "DR10", "TH60", "EM8"}, DocToolIds())
     End Sub
 
     <Fact>
