@@ -363,6 +363,8 @@ Public Class ToolTabTests
         ClickHeader("Comment", Grid.MenuItemRemoveThisColumn)
         Assert.True(Grid.UltraGrid1.DisplayLayout.Bands(0).Columns("Comment").Hidden)
         Assert.Contains("Comment|", Commands.AddInApp.Settings.ColumnSettingsLathe)
+        ClickHeader("ToolID", Grid.MenuItemResetColumns, DialogResult.Yes)
+        Assert.False(Grid.UltraGrid1.DisplayLayout.Bands(0).Columns("Comment").Hidden)
         ClickHeader("ToolID", Grid.MenuItemZoom200)
         Assert.Equal(200, Commands.AddInApp.Settings.Zoom)
         Click(Grid.mnuOptions, onWindow:=Sub(f)
