@@ -456,9 +456,9 @@ Namespace IxriRia
 			Catch ex As Exception
 				Throw ex
 			End Try
-			' Read file to end (the last byte will be length l).
+			' Read file to end (the array holds exactly l bytes).
 			Try
-				ReDim retArray((file.Length))
+				ReDim retArray((file.Length - 1))
 				file.Read(retArray, 0, l)
 				file.Close()
 			Catch ex As Exception
