@@ -393,7 +393,7 @@ Public Class NCEditTests
                                                      .MaxDigits = 2, .RenumberSelectionOnly = True, .SkipCharacters = "", .BeginningCharacters = ""}
                          r.Renumber()
                      End Sub)
-        Assert.Equal("N1" & vbLf & "N98 X1" & vbLf & "N99 " & vbLf & "N98 " & vbLf & "N5" & vbLf, Text(doc))
+        Assert.Equal("N1" & vbLf & "N98 X1" & vbLf & "N99 " & vbLf & "N98 " & vbLf & "N5", Text(doc))
     End Sub
 
     <Fact>
@@ -454,7 +454,7 @@ Public Class NCEditTests
                 dlg.ButtonApply.PerformClick()
                 dlg.ButtonCancel.PerformClick()
             End Sub)
-        Assert.Equal("%" & vbLf & "O1000" & vbLf & "N0100 G90 G54" & vbLf & "N0105 G00 X10. Y20." & vbLf & "N0110 M30" & vbLf & "%" & vbLf, Text(doc))
+        Assert.Equal("%" & vbLf & "O1000" & vbLf & "N0100 G90 G54" & vbLf & "N0105 G00 X10. Y20." & vbLf & "N0110 M30" & vbLf & "%", Text(doc))
         Assert.Equal(100, Globals.Settings.RenumberStartNumber)
     End Sub
 
