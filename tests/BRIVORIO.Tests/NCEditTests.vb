@@ -483,7 +483,7 @@ Public Class NCEditTests
             Open(NcFile("post.asc", "{ post }"))
             shown = NCEditApp.Ui(Sub() NCEditApp.Click("CompileESPRITPostFile"))
             Assert.Single(shown)
-            Assert.True(File.Exists(Path.Combine(install, "prog", "gpc.exe.pst")))
+            Assert.True(File.Exists(Path.Combine(Folder, "post.pst")))
 
             Open(NcFile("bad.asc", "{ post"))
             shown = NCEditApp.Ui(Sub() NCEditApp.Click("CompileESPRITPostFile"), DialogResult.Yes)
