@@ -612,8 +612,10 @@ Public Class NCEditTests
         editor.Start()
         Assert.True(editor.Join(TimeSpan.FromSeconds(60)), "The editor did not close.")
         Assert.Null(failure)
-        Assert.Single(shown)
+        ' The notice, then a warning for each file, as no WordPad can start here.
+        Assert.Equal(3, shown.Count)
         Assert.Contains("WordPad", shown(0))
+        Assert.Contains(files(1), shown(2))
         Assert.Equal(0, Globals.MainForm.Documents.Count)
     End Sub
 #End Region
