@@ -313,6 +313,10 @@ Public Class NCEditTests
         NCEditApp.Click("SelectAll")
         NCEditApp.Click("TrimSpaces")
         Assert.Equal("g01X10Y5", Text(doc))
+        Dim lines As Document = Open(NcFile("b.nc", "X10  " & vbCrLf & "Y5"))
+        SelectText(lines, 0, 6)
+        NCEditApp.Click("TrimTrailingSpaces")
+        Assert.Equal("X10" & vbLf & "Y5", Text(lines))
     End Sub
 
     <Fact>
@@ -382,6 +386,18 @@ Public Class NCEditTests
         Assert.Equal("M30", doc.SelectedText)
         shown = NCEditApp.Ui(Sub() NCEditApp.Click("FindNext"))
         Assert.Single(shown)
+
+        ' In find mode, typing leaves Replace All off.
+        Dim replaceAll As Boolean = True
+        NCEditApp.Ui(Sub() NCEditApp.Click("Find"), DialogResult.OK,
+            Sub(f)
+                Dim dlg As frmFindReplace = TryCast(f, frmFindReplace)
+                If dlg Is Nothing Then Return
+                dlg.findTextBox.Text = "G"
+                replaceAll = dlg.replaceAllButton.Enabled
+                dlg.closeButton.PerformClick()
+            End Sub)
+        Assert.False(replaceAll)
     End Sub
 
     <Fact>
@@ -435,6 +451,14 @@ Public Class NCEditTests
         Assert.Equal(files(0), NCEditApp.Main.RecentFiles(0))
         Assert.Equal(files(11), NCEditApp.Main.RecentFiles(1))
         Assert.False(NCEditApp.Main.RecentFiles.Contains(files(10)))
+        ' Saved and loaded again, as between two starts, the order stays.
+        Dim reloaded As RecentFiles = Nothing
+        NCEditApp.Ui(Sub()
+                         NCEditApp.Main.RecentFiles.Save()
+                         reloaded = New RecentFiles()
+                     End Sub)
+        Assert.Equal(files(0), reloaded(0))
+        Assert.Equal(files(11), reloaded(1))
     End Sub
 
     <Fact>
