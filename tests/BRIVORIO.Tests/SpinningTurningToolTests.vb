@@ -184,6 +184,10 @@ Public Class SpinningTurningToolTests
         spt3.GetOrientation(u, v)
         Assert.Equal({0.0, -1.0, 0.0, 0.866, 0.0, -0.5}, Rounded(u, v))
         Assert.True(spt3.Selected)
+        ' An inch tool in a metric document: lengths times 25.4, the side angle unchanged, so the
+        ' holder's first corner lies 25.4 times as far out.
+        Dim corner = Function(f As Double) CType(CType(SpinningToolMod.GetSpinningTurningHolderProfile(Tool("SPT1"), f), HostSimuProfile).Elements(0), EspritGeometry.ComSegment).EndPoint.X
+        Assert.Equal(Math.Round(25.4 * corner(1), 6), Math.Round(corner(25.4), 6))
     End Sub
 
     Private Shared Function Rounded(ByVal u As Object, ByVal v As Object) As Double()
