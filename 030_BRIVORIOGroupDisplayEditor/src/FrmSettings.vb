@@ -244,11 +244,21 @@ Public Class FrmSettings
     End Sub
 
     Private Sub Normal_TrackBarArrowHeight_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Normal_TrackBarArrowHeight.Scroll
-        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
+            m_Doc.GroupDisplay.NormalsParameters.Height = Normal_TrackBarArrowHeight.Value
+            m_InScroll = False
+        Else
+            m_InScroll = True
+        End If
     End Sub
 
     Private Sub Zebra_TrackBarWidth_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Zebra_TrackBarWidth.Scroll
-        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
+            m_Doc.GroupDisplay.ZebraParameters.StripWidth = Zebra_TrackBarWidth.Value
+            m_InScroll = False
+        Else
+            m_InScroll = True
+        End If
     End Sub
 
     Private Sub Normal_ButtonArrowColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Normal_ButtonArrowColor.Click
