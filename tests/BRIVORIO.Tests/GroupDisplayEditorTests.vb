@@ -106,6 +106,19 @@ Public Class GroupDisplayEditorTests
     End Sub
 
     <Fact>
+    Public Sub ABarTurnedByTheWheelReachesTheDocument()
+        ' The wheel scrolls a bar with no button down and no MouseUp or KeyUp after it.
+        Dim form = Open()
+        For Each bar In {form.Zebra_TrackBarResolution, form.Zebra_TrackBarWidth, form.Normal_TrackBarArrowHeight}
+            bar.Value = bar.Maximum
+            GetType(TrackBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bar, {EventArgs.Empty})
+        Next
+        Assert.Equal(2048.0, Display.HostZebraParameters.Resolution)
+        Assert.Equal(100.0, Display.HostZebraParameters.StripWidth)
+        Assert.Equal(50.0, Display.HostNormalsParameters.Height)
+    End Sub
+
+    <Fact>
     Public Sub ValuesOutsideTheBarsAreBroughtIntoRange()
         Display.HostZebraParameters.Resolution = 4000
         Display.HostZebraParameters.StripWidth = 5
