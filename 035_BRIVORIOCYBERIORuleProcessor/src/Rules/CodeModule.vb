@@ -394,7 +394,7 @@ Namespace Rules
         Public Function Contains(ByVal CodeModuleName As String) As Boolean
             Dim oCodeModule As CodeModule
             For Each oCodeModule In Me
-                If LCase(oCodeModule.Name.Trim).Equals(LCase(CodeModuleName)) Then
+                If LCase(oCodeModule.Name.Trim).Equals(LCase(Trim(CodeModuleName))) Then
                     Return True
                 End If
             Next

@@ -567,7 +567,7 @@ Public Class RuleModules
     Public Function Contains(ByVal RuleModuleName As String) As Boolean
         Dim oRuleModule As RuleModule
         For Each oRuleModule In Me
-            If LCase(oRuleModule.Name.Trim).Equals(LCase(RuleModuleName)) Then
+            If LCase(oRuleModule.Name.Trim).Equals(LCase(Trim(RuleModuleName))) Then
                 Return True
             End If
         Next
