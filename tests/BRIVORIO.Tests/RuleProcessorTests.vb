@@ -108,8 +108,12 @@ Public Class RuleProcessorTests
     <Fact>
     Public Sub RuleLibraryIsReadFromTheInstallAndTheUserFolders()
         WriteRuleLibrary()
+        ' A public variable whose name begins with Sub, and a ByRef parameter.
+        File.WriteAllText(Path.Combine(Folder("Data", "CYBERIO", "VBModules"), "Totals.bas"), String.Join(vbCrLf,
+            "Public SubTotal As Double", "Public Function Scale(ByRef Value As Double) As Double", "End Function", ""))
         Dim modules As New RuleModules()
         modules.LoadAllObjects()
+        Assert.Equal("Scale(<<Value As Double>>)", modules("VB Modules").CodeModules.Find("Totals").CodeItems.Find("Scale").Code)
 
         Dim removal As CodeModule = modules("ESPRIT Constants").CodeModules.Find("espMaterialRemoval")
         Assert.Equal(RuleConstants.CodeModuleType.EnumModuleType, removal.ModuleType)
