@@ -180,6 +180,7 @@ Public Class Registry
         For Each strValue In regKey.GetSubKeyNames
             keyNames.Add(strValue)
         Next
+        regKey.Close()
         Return keyNames
 #End If
     End Function
@@ -215,6 +216,7 @@ Public Class Registry
                 Ret = regKey.GetValue(ValueName)
             Catch ex As Exception
             Finally
+                regKey.Close()
                 regKey = Nothing
             End Try
         End If
@@ -235,6 +237,7 @@ Public Class Registry
                     Ret = regKey.GetValue(ValueName)
                 Catch ex As Exception
                 Finally
+                    regKey.Close()
                     regKey = Nothing
                 End Try
             End If
@@ -287,6 +290,7 @@ Public Class Registry
                 regKey.SetValue(ValueName, Value)
             Catch ex As Exception
             Finally
+                regKey.Close()
                 regKey = Nothing
             End Try
         End If
@@ -350,6 +354,7 @@ Public Class Registry
                 regKey.DeleteValue(ValueName)
             Catch ex As Exception
             Finally
+                regKey.Close()
                 regKey = Nothing
             End Try
         End If
