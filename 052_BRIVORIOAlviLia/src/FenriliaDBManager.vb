@@ -64,6 +64,7 @@ Imports System.Runtime.InteropServices
     ''' <returns><c>True</c> in case loading succeeded, otherwise <c>false</c>.</returns>
     Public Function LoadExpertSystem(Optional ByVal en As FenriliaEnums.Unit = 0) As <MarshalAs(UnmanagedType.VariantBool)> Boolean Implements IFenriliaDB.LoadExpertSystem
         Try
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(en)
             ' The retriever must exist before ShowDialog so it is subscribed to ValueProvided
             ' while the dialog is open.
@@ -100,6 +101,7 @@ Imports System.Runtime.InteropServices
             ' params takes the caller's object first, so after a cancelled dialog GetParams
             ' returns dbp itself.
             params = dbp
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(en, dbp, dType) ' give the unit of the system to the Form
             OutR = New OutputRetriever(mpf)          ' give "StartForm" a reference to construct a new OutputRetriver
             If mpf.ShowDialog = Windows.Forms.DialogResult.OK Then  ' if everything works fine
@@ -122,6 +124,7 @@ Imports System.Runtime.InteropServices
 
             params = dbp
             ' Unit and database type for the dialog are read from dbp, so dbp has to be set.
+            If mpf IsNot Nothing Then mpf.Dispose()
             mpf = New SettingsReader(dbp.UnitType, dbp, dbp.DatabaseType) ' give the unit of the system to the Form
             OutR = New OutputRetriever(mpf)                ' give "StartForm" a reference to construct a new OutputRetriver
             If mpf.ShowDialog = Windows.Forms.DialogResult.OK Then  ' if everything works fine
