@@ -134,6 +134,22 @@ Public Class ThreadDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub FormOpenedForMillingOffersOnlyTheInsideAllowances()
+        Dim seen As String = Nothing
+        Using d As New Dialogs(DialogResult.OK, ThreadDatabaseFixture.Guard(ThreadDatabaseFixture.[On](Of MainThreadDatabaseForm)(
+            Sub(m)
+                seen = String.Join(",", m.ComboBoxAllowances.Items.Cast(Of DataTable)().Select(Function(t) t.TableName))
+                m.ButtonCancel.PerformClick()
+            End Sub)))
+            Using f As New MainThreadDatabaseForm(ThreadEnums.Unit.Metric, ThreadEnums.DatabaseType.ThreadCutting, ThreadEnums.TypeOfWork.MILLING)
+                f.ShowDialog()
+            End Using
+        End Using
+        EdmFixture.Check()
+        Assert.Equal("6G", seen)
+    End Sub
+
+    <Fact>
     Public Sub SavedThreadOutsideTheFilterTurnsTheFilterOff()
         Dim dbp As ThreadDBParams = EarlierChoices(ThreadEnums.TypeOfWork.OD, "6g", "MC6")
         dbp.AddDoubleValue(Entity.MajorDiamValue, 11)
