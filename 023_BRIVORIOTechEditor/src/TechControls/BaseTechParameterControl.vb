@@ -976,7 +976,7 @@ Friend Class BaseTechParameterControl
         If Not String.IsNullOrEmpty(Caption) AndAlso Not HideCaption Then
             ' -- get the cpation area of the control
             Dim rectCaption As Rectangle = New Rectangle(0, 0, CaptionWidth, Me.Height)
-            Dim strFormat As New StringFormat
+            Using strFormat As New StringFormat
             ' -- Style it
             strFormat.Alignment = StringAlignment.Near
             strFormat.LineAlignment = StringAlignment.Center
@@ -997,6 +997,7 @@ Friend Class BaseTechParameterControl
 
 
             End If
+            End Using
 
         End If
 

@@ -281,6 +281,7 @@ Namespace TechControls
             Dim textStart As Integer = e.Bounds.Top + (e.Bounds.Height - Me.FontHeight) \ 2
 
             e.Graphics.DrawString(item.Caption, e.Font, foreBrush, e.Bounds.Left, textStart)
+            If (e.State And DrawItemState.Selected) = 0 Then foreBrush.Dispose()
         End Sub
         ''' <summary>
         ''' Call only after InitializeControl has built a popup.
