@@ -371,6 +371,24 @@ Public Class TechEditorTests
             Assert.Equal("DR6", tech("1707").Value)
             Assert.Equal("DR6", combo.Text)
             Assert.DoesNotContain("--??????--", combo.Items.Cast(Of ParameterToolItem)().Select(Function(i) i.ToolId))
+            ' The value names a missing tool again: the list is made anew, and its tree still holds the tools.
+            tech("1707").Value = "EM12"
+            Assert.Equal("--??????--", combo.Text)
+            GetType(ParameterToolComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {press})
+            Application.DoEvents()
+            viewer = CType(EditorHost.Member(Of ParameterToolToolStripHost)(combo, "m_PopupControlHost").Control, ParameterToolViewer)
+            Assert.True(EditorHost.Member(Of ToolStripDropDown)(combo, "m_DropDown").Visible)
+            Assert.Contains("DR6", viewer.UltraTree1.Nodes.Cast(Of Infragistics.Win.UltraWinTree.UltraTreeNode)().Select(Function(n) n.Text))
+        End Using
+        ' On a mill-turn machine a tool without a turret is not listed: the contour's EM10 shows as
+        ' missing, not as the next tool of the list.
+        Using H As New TechEditorHost()
+            H.Doc.MachiningType = espMachiningType.espMillTurn
+            H.Tool("EM10")("856").Value = 0
+            H.Cmds.EditTech(H.App, Nothing, H.Op("19"), espTechEditType.espTechEdit, True, 1)
+            Dim combo = CType(H.Item(498), TechParameterToolControl).ComboBoxTools
+            Assert.Equal({"--??????--", "DR6"}, combo.Items.Cast(Of ParameterToolItem)().Select(Function(i) i.ToolId).ToArray())
+            Assert.Equal("--??????--", combo.Text)
         End Using
     End Sub
 
