@@ -228,12 +228,13 @@ Friend Class TechParameterPercent
     End Sub
 #Region "Context Menu Events"
     Public Overrides Sub MenuCopy()
+        ' The focused box's selection is copied. Clipboard.SetText rejects an empty string.
+        Dim strText As String = CustomTextBox1.SelectedText
+        If CustomTextBox2.Focused Then strText = CustomTextBox2.SelectedText
+        If strText = "" Then Exit Sub
         ' The clipboard is cleared before the new text is set.
         Clipboard.Clear()
-        ' This always copies the first box's selection, whichever box has focus. Clipboard.SetText
-        ' rejects an empty string, and the menu enables Copy only when this selection is
-        ' non-empty.
-        Clipboard.SetText(CustomTextBox1.SelectedText)
+        Clipboard.SetText(strText)
     End Sub
     Public Overrides Sub MenuDelete()
         ' Each action applies to whichever box has focus, and does nothing if neither does.
@@ -326,13 +327,15 @@ Friend Class TechParameterPercent
         End If
 
         If Not Locked Then
-            ' Copy, cut and delete follow the selection in the first box only.
-            tp.ToolStripMenuItemCopy.Enabled = If(CustomTextBox1.SelectedText = "", False, True)
-            tp.ToolStripMenuItemCut.Enabled = If(CustomTextBox1.SelectedText = "", False, True)
+            ' Copy, cut and delete follow the selection in the focused box.
+            Dim strSelected As String = CustomTextBox1.SelectedText
+            If CustomTextBox2.Focused Then strSelected = CustomTextBox2.SelectedText
+            tp.ToolStripMenuItemCopy.Enabled = If(strSelected = "", False, True)
+            tp.ToolStripMenuItemCut.Enabled = If(strSelected = "", False, True)
             tp.ToolStripMenuItemSelectAll.Enabled = CustomTextBox1.CanSelect
             ' Paste is enabled only when the clipboard holds text.
             tp.ToolStripMenuItemPaste.Enabled = If(Clipboard.GetText = "", False, True)
-            tp.ToolStripMenuItemDelete.Enabled = If(CustomTextBox1.SelectedText = "", False, True)
+            tp.ToolStripMenuItemDelete.Enabled = If(strSelected = "", False, True)
         End If
 
         ' Step mode disables three items and CreateModify disables two. Both run after the
