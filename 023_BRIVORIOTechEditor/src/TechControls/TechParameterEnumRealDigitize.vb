@@ -269,7 +269,7 @@ Public Property TrailingDigits() As Integer
         If Parameter2 Is Nothing Then Exit Sub
         If TechHandler.TechEditType = EspritConstants.espTechEditType.espSharedGeometryEdit Then
             If Parameter2.Expression <> SingleItemDigitizeControl1.Text Then
-                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter1.Expression, SingleItemDigitizeControl1.Text)
+                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter2.Expression, SingleItemDigitizeControl1.Text)
             End If
         Else
             'Handle all kind of values and expressions

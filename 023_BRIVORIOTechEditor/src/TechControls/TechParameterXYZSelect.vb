@@ -297,7 +297,7 @@ Friend Class TechParameterXYZSelect
             End If
         Else
             If Mid$(Me.XyzDigitizeControl1.ValidatedTextBoxY.Text, 1, 1) = "=" Then
-                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter1.Expression, Me.XyzDigitizeControl1.ValidatedTextBoxY.Text)
+                TechHandler.OnExpression(Parameter2.ClCode, False, Parameter2.Value, Parameter2.Expression, Me.XyzDigitizeControl1.ValidatedTextBoxY.Text)
             Else
                 If CDbl(Parameter2.Value) <> Me.XyzDigitizeControl1.ValidatedTextBoxY.NumericValue Then
                     TechHandler.BeforeUserModifyParameter(Parameter2.ClCode)
@@ -318,7 +318,7 @@ Friend Class TechParameterXYZSelect
             End If
         Else
             If Mid$(Me.XyzDigitizeControl1.ValidatedTextBoxZ.Text, 1, 1) = "=" Then
-                TechHandler.OnExpression(Parameter3.ClCode, False, Parameter3.Value, Parameter1.Expression, Me.XyzDigitizeControl1.ValidatedTextBoxZ.Text)
+                TechHandler.OnExpression(Parameter3.ClCode, False, Parameter3.Value, Parameter3.Expression, Me.XyzDigitizeControl1.ValidatedTextBoxZ.Text)
             Else
                 If CDbl(Parameter3.Value) <> Me.XyzDigitizeControl1.ValidatedTextBoxZ.NumericValue Then
                     TechHandler.BeforeUserModifyParameter(Parameter3.ClCode)
