@@ -54,16 +54,14 @@ Friend Class TechParameterDynamicEnum
             End If
 
             ' The selected tag and the parameter value are compared as text, as the list's values
-            ' are (a number or a file name). When they differ, the matching item is selected and
-            ' the method returns at once. That skips the colours, MyBase.SetParameters and
-            ' SetHiddenStatus on this pass.
+            ' are (a number or a file name). When they differ, the matching item is selected.
             If Not CStr(oitem.Tag).Equals(CStr(Parameter1.Value)) Then
                 For i As Integer = 0 To OwnerDrawCombo1.Items.Count - 1
                     Dim citem As OwnerDrawComboItem
                     citem = OwnerDrawCombo1.Items(i)
                     If CStr(citem.Tag).Equals(CStr(Parameter1.Value)) Then
                         OwnerDrawCombo1.SelectedIndex = i
-                        Exit Sub
+                        Exit For
                     End If
                 Next
             End If

@@ -39,8 +39,7 @@ Friend Class TechParameterHeads
 
     ''' <summary>
     ''' Moves the selection to the item whose Id equals the parameter value. For example, a value of
-    ''' 3 selects the item with Id 3. If that happens, the method returns before colors and the base
-    ''' refresh are applied.
+    ''' 3 selects the item with Id 3.
     ''' </summary>
     Public Overrides Sub SetParameters()
 
@@ -58,7 +57,7 @@ Friend Class TechParameterHeads
                         ' Setting SelectedIndex raises SelectedIndexChanged. That handler finds
                         ' the Id already equal to the value and writes nothing.
                         OwnerDrawCombo1.SelectedIndex = i
-                        Return
+                        Exit For
                     End If
                 Next
             End If

@@ -44,15 +44,13 @@ Friend Class TechParameterSpindles
                 For lngIndex = 0 To OwnerDrawCombo1.Items.Count - 1
                     Dim oItem As OwnerDrawComboItem = CType(OwnerDrawCombo1.Items(lngIndex), OwnerDrawComboItem)
                     If (oItem.Id.Equals(CInt(Parameter1.Value))) Then
-                        ' A match returns at once, so colours and the base update are not applied
-                        ' on this path; the change handler sees an equal Id and records no edit.
+                        ' The change handler sees an equal Id and records no edit.
                         OwnerDrawCombo1.SelectedIndex = lngIndex
-                        Exit Sub
+                        Exit For
                     End If
                 Next
             End If
-            ' Reached when no item has the stored Id or the text already matched; the selection is
-            ' then left unchanged.
+            ' When no item has the stored Id the selection is left unchanged.
             OwnerDrawCombo1.BackColor = System.Drawing.ColorTranslator.FromWin32(CInt(Parameter1.Background))
             OwnerDrawCombo1.ForeColor = System.Drawing.ColorTranslator.FromWin32(CInt(Parameter1.Foreground))
         End If
