@@ -200,6 +200,14 @@ Public Class CutsItems
 
     End Sub
 
+    Private Sub DataGridView1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
+        ' A deleted cut shortens the list. When the grid drops its own new row, the last one,
+        ' Count - 1 would miss a cut, so the list is kept then.
+        If e.RowIndex < DataGridView1.Rows.Count Then
+            ComboboxSourceSetting()
+        End If
+    End Sub
+
 
 
     Private Sub ComboBoxStrategy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxStrategy.SelectedIndexChanged
@@ -236,6 +244,8 @@ Public Class CutsItems
 
 
     Private Sub ButtonOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOk.Click
+        Dim addedKeys As New List(Of Object)
+        Dim sourceDt As DataTable = CurrentDt
         Try
             ' More than one row means at least one data row besides the placeholder.
             If Me.DataGridView1.Rows.Count > 1 And Edit = True Then
@@ -270,6 +280,7 @@ Public Class CutsItems
 
                         CurrentId = addRow.Item("CutID")
                         TolHt.Add(addRow.Item("CutID"), mySkim(x))
+                        addedKeys.Add(addRow.Item("CutID"))
                         x = x + 1
                     End If
                 Next
@@ -310,6 +321,7 @@ Public Class CutsItems
 
                                     CurrentId = Row.Item("CutID")
                                     TolHt.Add(Row.Item("CutID"), mySkim(x))
+                                    addedKeys.Add(Row.Item("CutID"))
 
                                     x = x + 1
                                 End If
@@ -334,8 +346,13 @@ Public Class CutsItems
 
             End If
         Catch ex As Exception
-            ' Any failure while building the table reports Cancel to the caller.
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            ' Entries added to TolHt before the failure are taken back out, and the dialog stays open.
+            For Each key As Object In addedKeys
+                TolHt.Remove(key)
+            Next
+            CurrentDt = sourceDt
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
 
     End Sub

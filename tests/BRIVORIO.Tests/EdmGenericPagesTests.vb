@@ -92,6 +92,8 @@ Public Class EdmGenericPagesTests
                                                            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.DataGridView1, {New DataGridViewCellEventArgs(form.DataGridView1.Rows(0).Cells("Offset").ColumnIndex, 0)})
                                                            Assert.True(form.DataGridView1.Rows(0).Cells("Offset").ReadOnly)
                                                            table.Rows.Add(Nothing, Nothing, Nothing, 114, 8.0, 0.13, Nothing, Nothing, Nothing)
+                                                           ' A second added cut, deleted before OK, takes no number.
+                                                           table.Rows.Add(Nothing, Nothing, Nothing, 116, 9.0, 0.12, Nothing, Nothing, Nothing).Delete()
                                                            form.ButtonOk.PerformClick()
                                                        End Sub))
             Assert.Equal(DialogResult.OK, form.ShowDialog())
@@ -101,6 +103,7 @@ Public Class EdmGenericPagesTests
         ' The added cut takes a new id, the tolerance and the strategy name of its number.
         Assert.Equal("TL1", added("ToleranceID"))
         Assert.Equal(36, CStr(added("CutID")).Length)
+        Assert.Equal("2", added("CutNumber"))
         Assert.Equal(SettingsReader.Convert(3)(CInt(added("CutNumber"))), form.TolHt(added("CutID")))
     End Sub
 
