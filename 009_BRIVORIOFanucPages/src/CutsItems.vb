@@ -145,6 +145,14 @@ Public Class CutsItems
         ComboboxSourceSetting()
     End Sub
 
+    Private Sub DataGridView1_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
+        ' A deleted cut shortens the list. When the grid drops its own new row, the last one,
+        ' Count - 1 would miss a cut, so the list is kept then.
+        If e.RowIndex < DataGridView1.Rows.Count Then
+            ComboboxSourceSetting()
+        End If
+    End Sub
+
     Private Sub ComboBoxStrategy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxStrategy.SelectedIndexChanged
         Try
             If ComboBoxStrategy.SelectedItem Is Nothing Then
@@ -179,6 +187,8 @@ Public Class CutsItems
 #Region " Database interaction"
 
     Private Sub ValidateEntries()
+        Dim addedKeys As New List(Of Object)
+        Dim sourceDt As DataTable = CurrentDt
 
         Try
 
@@ -214,6 +224,7 @@ Public Class CutsItems
                         ' CurrentId ends up holding the last CutID added.
                         CurrentId = ROW2("CutID")
                         TolHt.Add(ROW2("CutID"), mySkim(ind))
+                        addedKeys.Add(ROW2("CutID"))
                         ind = ind + 1
                     End If
                 Next
@@ -256,6 +267,7 @@ Public Class CutsItems
                                 row("DataSourceID") = 2
                                 CurrentId = row("CutID")
                                 TolHt.Add(row("CutID"), mySkim(ind))
+                                addedKeys.Add(row("CutID"))
                                 ind = ind + 1
                             Case DataRowState.Modified
 
@@ -277,7 +289,13 @@ Public Class CutsItems
 
 
         Catch ex As Exception
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            ' Entries added to TolHt before the failure are taken back out, and the dialog stays open.
+            For Each key As Object In addedKeys
+                TolHt.Remove(key)
+            Next
+            CurrentDt = sourceDt
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
 
     End Sub
