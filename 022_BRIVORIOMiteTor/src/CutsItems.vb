@@ -571,6 +571,14 @@ Public Class CutsItems
         ComboboxSourceSetting()
     End Sub
 
+    Private Sub DataGridViewCuts_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridViewCuts.RowsRemoved
+        ' A deleted cut shortens the list. When the grid drops its own new row, the last one,
+        ' Count - 1 would miss a cut, so the list is kept then.
+        If e.RowIndex < DataGridViewCuts.Rows.Count Then
+            ComboboxSourceSetting()
+        End If
+    End Sub
+
     Private Sub ComboBoxStrategy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxStrategy.SelectedIndexChanged
         Try
             If ComboBoxStrategy.SelectedItem IsNot Nothing Then
@@ -620,9 +628,11 @@ Public Class CutsItems
 
     ''' <summary>
     ''' Body of OK. Setting DialogResult closes the modal dialog: OK when data was gathered, Cancel
-    ''' when there is nothing to return or an error occurred.
+    ''' when there is nothing to return. An error is shown and keeps the dialog open.
     ''' </summary>
     Private Sub UpdateViewStates()
+        Dim addedKeys As New List(Of Object)
+        Dim sourceDt As DataTable = CurrentDt
         Try
             ' Builds fresh Cuts, Aic and CutSettings tables from the grids with new Guid Ids;
             ' every cut row gets the Id of the single settings row.
@@ -762,6 +772,7 @@ Public Class CutsItems
                             ' Each new cut Id maps to its strategy name. The keys are fresh Guids,
                             ' so Add never meets a duplicate here.
                             TolHt.Add(rw("Id"), mySkim(cpt))
+                            addedKeys.Add(rw("Id"))
                             cpt = cpt + 1
                             ' mySkim holds one strategy name per cut and cpt indexes it, so at
                             ' most mySkim.Length rows are saved. With three names, a fourth filled
@@ -811,6 +822,7 @@ Public Class CutsItems
                                         row("DataSourceId") = 2
                                         CurrentId = CStr(row("Id"))
                                         TolHt.Add(row("Id"), mySkim(startI))
+                                        addedKeys.Add(row("Id"))
                                         Ry = CDbl(row("Ry"))
                                         precision = CInt(row("Precision"))
                                         startI = startI + 1
@@ -842,9 +854,13 @@ Public Class CutsItems
                 End If
             End If
         Catch ex As Exception
-            ' Any failure while gathering ends the dialog with Cancel; entries already added to
-            ' TolHt stay.
-            DialogResult = DialogResult.Cancel
+            ' Entries added to TolHt before the failure are taken back out, and the dialog stays open.
+            For Each key As Object In addedKeys
+                TolHt.Remove(key)
+            Next
+            CurrentDt = sourceDt
+            MessageBox.Show(ex.Message, My.Resources.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            DialogResult = DialogResult.None
         End Try
     End Sub
 
