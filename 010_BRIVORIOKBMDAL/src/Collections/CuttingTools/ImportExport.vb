@@ -30,23 +30,10 @@ Namespace Collections.CuttingTools
         Private ReadOnly m_ThreadParmLock As New Object
 
         ''' <summary>
-        ''' Runs work, which sets the fields above and calls a worker, under the lock, so concurrent
-        ''' runs do not overwrite each other's arguments. With Asynchronous set it runs on a new
-        ''' thread that is not joined, so the call returns at once and only the After events signal
-        ''' that the work is done.
+        ''' Runs work under the lock of the fields above (see ImportExportWorker.RunLocked).
         ''' </summary>
         Private Sub RunWorker(ByVal work As Threading.ThreadStart)
-            Dim locked As Threading.ThreadStart = Sub()
-                                                      SyncLock m_ThreadParmLock
-                                                          work()
-                                                      End SyncLock
-                                                  End Sub
-            If Asynchronous = True Then
-                Dim _thread As New Threading.Thread(locked)
-                _thread.Start()
-            Else
-                locked()
-            End If
+            ImportExportWorker.RunLocked(m_ThreadParmLock, Asynchronous, work)
         End Sub
 
 

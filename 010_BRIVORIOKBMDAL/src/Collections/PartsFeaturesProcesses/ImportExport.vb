@@ -24,22 +24,10 @@ Namespace Collections.PartsFeaturesProcesses
         Private ReadOnly m_ThreadParm_Lock As New Object
 
         ''' <summary>
-        ''' Runs work, which sets the fields above and calls a worker, under the lock. With
-        ''' Asynchronous set it runs on a new thread that is not joined, so the call returns before
-        ''' the work is done; the After events signal the end.
+        ''' Runs work under the lock of the fields above (see ImportExportWorker.RunLocked).
         ''' </summary>
         Private Sub RunWorker(ByVal work As Threading.ThreadStart)
-            Dim locked As Threading.ThreadStart = Sub()
-                                                      SyncLock m_ThreadParm_Lock
-                                                          work()
-                                                      End SyncLock
-                                                  End Sub
-            If Asynchronous Then
-                Dim workerThread As New Threading.Thread(locked)
-                workerThread.Start()
-            Else
-                locked()
-            End If
+            ImportExportWorker.RunLocked(m_ThreadParm_Lock, Asynchronous, work)
         End Sub
 
         ''' <summary>
