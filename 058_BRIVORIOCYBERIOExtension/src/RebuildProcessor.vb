@@ -27,7 +27,11 @@ Friend Class RebuildProcessor
 
         End If
 
-        If m_RebuildSettings.RebuildOperations Then RebuildOps()
+        If m_RebuildSettings.RebuildOperations Then
+            RaiseEvent BeforeOperationRebuild(Me, EventArgs.Empty)
+            RebuildOps()
+            RaiseEvent AfterOperationRebuild(Me, EventArgs.Empty)
+        End If
 
     End Sub
     Private Sub RebuildOps()
