@@ -588,7 +588,7 @@ Partial Public Class TechnologyHandler
                 m_TechUtils.UTechno.Values(142) = oMachineSetup.CoordinateMode
                 m_TechUtils.UTechno.Values(152) = oMachineSetup.StartPositionX
                 m_TechUtils.UTechno.Values(153) = oMachineSetup.StartPositionY
-                m_TechUtils.UTechno.Values(154) = oMachineSetup.StartPositionX
+                m_TechUtils.UTechno.Values(154) = oMachineSetup.StartPositionZ
                 m_TechUtils.UTechno.Values(459) = oMachineSetup.StartAngleAxis1
                 m_TechUtils.UTechno.Values(460) = oMachineSetup.StartAngleAxis2
                 m_TechUtils.UTechno.Values(525) = oMachineSetup.CoordinateSystem
@@ -1513,7 +1513,7 @@ Partial Public Class TechnologyHandler
     End Sub
 
     ''' <summary>
-    ''' Returns 25.4 when the tool's unit (code 813) is metric and the document's is not, 1/25.4
+    ''' Returns 1/25.4 when the tool's unit (code 813) is metric and the document's is not, 25.4
     ''' when the tool is in inches and the document is not, and 1 when they match or 813 is absent.
     ''' A tool value of 10 multiplied by 1/25.4 becomes about 0.3937.
     ''' </summary>
@@ -1526,9 +1526,9 @@ Partial Public Class TechnologyHandler
         End If
         If UnitType <> Connect.AddInApp.espApplication.Document.SystemUnit Then
             If UnitType = espUnitType.espMetric Then
-                Return 25.4
-            Else
                 Return 1 / 25.4
+            Else
+                Return 25.4
             End If
         Else
             Return 1
@@ -1563,7 +1563,7 @@ Partial Public Class TechnologyHandler
                 m_Technology.Item(CStr(CLCode)).Expression = Math.Abs(CInt(m_Technology.Item(CStr(CLCode)).Value)).ToString
                 bSet = True
             Case espTechnologyCodeType.espTechString
-                Select Case m_CurrentMenuItemCLCode
+                Select Case CLCode
                     Case CL_TOOL1_498, CL_TOOL2_711, CL_TOOL3_1707
                         m_Technology.Item(CStr(CLCode)).Expression = "GetToolById(""" & m_Technology.Item(CStr(CLCode)).Value.ToString & """)"
                         bSet = True
@@ -1653,7 +1653,7 @@ Partial Public Class TechnologyHandler
             oPropertiesString.AppendLine("Tool Id: " & oTechData.ToolIdFinish)
             oPropertiesString.AppendLine("Tool Style: " & oTechData.ToolStyleFinish.ToString)
             oPropertiesString.AppendLine("Tool Material: " & oTechData.ToolMaterialIdFinish.ToString)
-            If oTechData.ToolPitch > -1 Then
+            If oTechData.ToolPitchFinish > -1 Then
                 oPropertiesString.AppendLine("Pitch: " & CStr(oTechData.ToolPitchFinish))
             End If
             oPropertiesString.AppendLine("Flutes: " & CStr(oTechData.ToolNoFlutesFinish))

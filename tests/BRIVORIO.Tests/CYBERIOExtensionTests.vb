@@ -378,6 +378,19 @@ Public Class CYBERIOExtensionTests
         App.HostAddIn.Run(menu(5).CommandID)
         Assert.Equal("10", tech("600").Expression)
         Assert.Equal("", tech("498").Expression)
+        ' The page's menu turns every value into an expression, a tool into its lookup.
+        menu = HostItemMenu()
+        Utility.RaiseItemMenu(menu, -1)
+        App.HostAddIn.Run(menu(5).CommandID)
+        Assert.Equal("GetToolById(""DR6"")", tech("498").Expression)
+    End Sub
+
+    <Fact>
+    Public Sub AMetricToolsLengthsReachTheRulesOfAnInchDocumentInInches()
+        Doc.SystemUnit = espUnitType.espInch
+        CType(Doc.Tools("DR6")("103"), ValvaFen.ParameterClass).HasUnit = True
+        EditedDrilling().FireOnLoadTool(498)
+        Assert.Equal(6 / 25.4, CDbl(CType(Utility.UTechno, ValvaFen.UTechnoClass).Values(103)), 6)
     End Sub
 
     <Fact>
