@@ -33,6 +33,10 @@ Friend Class frmDocumentSettings
         ' This must be assigned before the Init calls, which all read DocumentSettings.
         m_DocumentSettings = DocSettings
         m_InInitialize = True
+        ' The part type and default group handlers use these tooltips, so they are created
+        ' before those combos are filled.
+        m_TTPartType = New ToolTip
+        m_TTDefaultGroup = New ToolTip
 
         ' The order matters. Classes are filled from the standard selected here, and
         ' conditions from the selected class, so each call must follow the one it reads from.
@@ -43,11 +47,6 @@ Friend Class frmDocumentSettings
         InitMaterialConditions()
 
         m_InInitialize = False
-        ' The part type and default group handlers use these tooltips. Selection events raised
-        ' earlier, while those combos are filled, find them Nothing and end in the handlers'
-        ' Catch blocks.
-        m_TTPartType = New ToolTip
-        m_TTDefaultGroup = New ToolTip
 
         ' The control allows 1 to 1000, so a stored factor outside that range makes this
         ' assignment throw.
@@ -354,11 +353,10 @@ Friend Class frmDocumentSettings
     End Sub
 
     Private Sub frmDocumentSettings1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' This is written back on every close, including Cancel and Escape, before the
-        ' DialogResult check.
-        Me.DocumentSettings.DocumentZFeedRateFactor = CInt(NumericUpDownZFeedrateFactor.Value)
-
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
+            ' This is written back only when the dialog closes with OK.
+            Me.DocumentSettings.DocumentZFeedRateFactor = CInt(NumericUpDownZFeedrateFactor.Value)
+
             If Not (CustomComboPartTypes.SelectedItem Is Nothing) Then
                 Dim cbPt As CustomComboPartTypeItem = CType(CustomComboPartTypes.SelectedItem, CustomComboPartTypeItem)
                 ' After initialisation a combo always has an item selected, so choosing None
@@ -461,7 +459,7 @@ Friend Class frmDocumentSettings
                 End If
 
             Else
-                DocumentSettings.DocumentPartType = Nothing
+                DocumentSettings.DocumentDefaultTechGroup = Nothing
                 m_TTDefaultGroup.RemoveAll()
             End If
         Catch ex As Exception

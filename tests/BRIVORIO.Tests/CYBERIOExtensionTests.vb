@@ -114,10 +114,14 @@ Public Class CYBERIOExtensionTests
     <Fact>
     Public Sub CancelKeepsTheSettingsButNoneClearsThem()
         SetDocumentSettings()
-        Using SettingsDialog(Sub(f) Pick(f.CustomComboPartTypes, "None"), DialogResult.Cancel)
+        Using SettingsDialog(Sub(f)
+                                 Pick(f.CustomComboPartTypes, "None")
+                                 f.NumericUpDownZFeedrateFactor.Value = 80
+                             End Sub, DialogResult.Cancel)
             Cmds.CYBERIODocumentSetUp(App)
         End Using
         Assert.Equal("Housings", DocValue("CYBERIO_PartName"))
+        Assert.Null(DocValue("CYBERIO_ZFeedRateFactor"))
         Using SettingsDialog(Sub(f)
                                  Assert.Equal("Housings", f.CustomComboPartTypes.Text)
                                  Pick(f.CustomComboPartTypes, "None")
