@@ -112,14 +112,15 @@ Public Class FreeFormEditor
                 Select Case m_Feature.Item(i).Type
                     Case EspritConstants.espFreeFormElementType.espFreeFormPartSurface
                         coll.Add(m_Feature.Item(i).Object)
-                        ' Only part elements seed the reverse-normal cache from the stored element
-                        ' flag. Check and stock elements resolve later through their custom
-                        ' property or body.
+                        ' Part, check and stock elements all seed the reverse-normal cache from
+                        ' the stored element flag.
                         SetReverseNormalValue(m_Feature.Item(i).Object, m_Feature.Item(i).IsSurfaceNormalReversed)
                     Case EspritConstants.espFreeFormElementType.espFreeFormStockSurface
                         lst2.Add(m_Feature.Item(i).Object)
+                        SetReverseNormalValue(m_Feature.Item(i).Object, m_Feature.Item(i).IsSurfaceNormalReversed)
                     Case EspritConstants.espFreeFormElementType.espFreeFormCheckSurface
                         lst1.Add(m_Feature.Item(i).Object)
+                        SetReverseNormalValue(m_Feature.Item(i).Object, m_Feature.Item(i).IsSurfaceNormalReversed)
                 End Select
                 If Not se Is Nothing Then
                     m_PartSelectionSet.Add(se.Object)
@@ -534,6 +535,8 @@ EspritConstants.espDigitizeType.espSolidEdge}
     ''' </summary>
     Friend Sub CancelEdit()
         Commands.AddInApp.espApplication.Document.ActiveSelectionSet = Nothing
+        Commands.AddInApp.espApplication.Document.VisualAttributes.RemoveAll()
+        Commands.AddInApp.espApplication.Document.InvalidateWindows()
 
         Commands.AddInApp.CurrentCommands.AfterFeatureCreationCancelled()
         DisposeTab()

@@ -112,7 +112,7 @@ Public Class FreeFormFeatureEditorTests
         Dim f As HostFreeFormFeature = Host.Doc.HostFreeFormFeatures.Add()
         f.Name = "Old"
         f.Add(top, espFreeFormElementType.espFreeFormPartSurface).IsSurfaceNormalReversed = True
-        f.Add(floor, espFreeFormElementType.espFreeFormStockSurface)
+        f.Add(floor, espFreeFormElementType.espFreeFormStockSurface).IsSurfaceNormalReversed = True
         f.Grouped = True
 
         Cmds.EditFeature(Host.App)
@@ -125,7 +125,7 @@ Public Class FreeFormFeatureEditorTests
 
         Assert.Equal(1, Host.Doc.HostFreeFormFeatures.Count)
         Assert.Equal("New", f.Name)
-        Assert.Equal({"PartSurface Surface (" & top.Key & ") reversed", "PartSurface Surface (" & wall.Key & ")", "StockSurface Surface (" & floor.Key & ")"}, Elements(f))
+        Assert.Equal({"PartSurface Surface (" & top.Key & ") reversed", "PartSurface Surface (" & wall.Key & ")", "StockSurface Surface (" & floor.Key & ") reversed"}, Elements(f))
         Assert.False(Exits.Single().IsNewObject)
     End Sub
 
