@@ -34,7 +34,7 @@ Public Class RunOnceSetupTests
         Assert.Equal(Data & "\NC_Files", SetupFixture.UserPath("NCfilesDir"))
         Assert.Equal("seed", File.ReadAllText(Data & "\UFenrilia-EDM_Metric.mdb"))
         Dim v As FileVersionInfo = FileVersionInfo.GetVersionInfo(Path.Combine(Install, "prog", "esprit.exe"))
-        Assert.Equal(String.Join(".", v.FileMajorPart, v.FileMinorPart, v.FileBuildPart, v.ProductPrivatePart), SetupFixture.UserVersion())
+        Assert.Equal(String.Join(".", v.FileMajorPart, v.FileMinorPart, v.FileBuildPart, v.FilePrivatePart), SetupFixture.UserVersion())
 
         ' The same install version again: nothing is redone.
         Directory.Delete(Data & "\Post")

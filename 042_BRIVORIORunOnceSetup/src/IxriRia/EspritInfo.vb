@@ -419,7 +419,7 @@ Namespace IxriRia
                         Me.m_MajorVersion = Info.FileMajorPart
                         Me.m_MinorVersion = Info.FileMinorPart
                         Me.m_MajorBuild = Info.FileBuildPart
-                        Me.m_MinorBuild = Info.ProductPrivatePart
+                        Me.m_MinorBuild = Info.FilePrivatePart
                     Catch ex As Exception
 
                     End Try
