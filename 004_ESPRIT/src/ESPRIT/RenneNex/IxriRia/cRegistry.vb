@@ -390,13 +390,13 @@ Friend Class cRegistry
         Try
             Select Case Root
                 Case RootNode.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey(KeyName)
+                    Microsoft.Win32.Registry.ClassesRoot.DeleteSubKeyTree(KeyName)
                 Case RootNode.CurrentConfig
-                    Microsoft.Win32.Registry.CurrentConfig.DeleteSubKey(KeyName)
+                    Microsoft.Win32.Registry.CurrentConfig.DeleteSubKeyTree(KeyName)
                 Case RootNode.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.DeleteSubKey(KeyName)
+                    Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(KeyName)
                 Case RootNode.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(KeyName)
+                    Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(KeyName)
             End Select
         Catch ex As Exception
 
