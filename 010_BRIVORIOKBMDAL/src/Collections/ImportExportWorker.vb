@@ -1,6 +1,6 @@
 Namespace Collections
     ''' <summary>
-    ''' The worker run that both ImportExport classes share.
+    ''' The worker run that the three ImportExport classes share.
     ''' </summary>
     Friend Module ImportExportWorker
         ''' <summary>

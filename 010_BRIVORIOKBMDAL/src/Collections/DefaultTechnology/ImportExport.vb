@@ -30,22 +30,10 @@ Public Class ImportExport
     Private ReadOnly m_ThreadParm_Lock As New Object
 
     ''' <summary>
-    ''' Runs work, which sets the fields above and calls a worker, under the lock. With
-    ''' Asynchronous set it runs on a new thread that is not joined, so the call returns at once
-    ''' and the outcome shows only through events and message boxes.
+    ''' Runs work under the lock of the fields above (see ImportExportWorker.RunLocked).
     ''' </summary>
     Private Sub RunWorker(ByVal work As ThreadStart)
-        Dim locked As ThreadStart = Sub()
-                                        SyncLock m_ThreadParm_Lock
-                                            work()
-                                        End SyncLock
-                                    End Sub
-        If Asynchronous Then
-            Dim workerThread As New Thread(locked)
-            workerThread.Start()
-        Else
-            locked()
-        End If
+        ImportExportWorker.RunLocked(m_ThreadParm_Lock, Asynchronous, work)
     End Sub
 
     Private m_Asynchronous As Boolean = False
