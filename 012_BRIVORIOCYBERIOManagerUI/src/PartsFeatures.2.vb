@@ -119,22 +119,14 @@ Partial Friend Class PartsFeatures
             originalVars.FillByKeyId_ValueId(pasteVal.OriginalValue.KeyId, pasteVal.OriginalValue.Id)
             For Each var As Variable In originalVars
                 Dim NewVar As Variable
-                Try
-                    ' A variable that already exists for the new key and value is left unchanged,
-                    ' not overwritten.
-                    If Not variableExists(pasteVal.NewValue.KeyId, pasteVal.NewValue.Id, var.Name, cpVars) Then
-                        NewVar = New Variable(pasteVal.NewValue.KeyId, pasteVal.NewValue.Id, var.Name, var.Value)
-                        cpVars.Add(NewVar)
-                    End If
-                Catch ex As Exception
-                    Throw
-                End Try
+                ' A variable that already exists for the new key and value is left unchanged,
+                ' not overwritten.
+                If Not variableExists(pasteVal.NewValue.KeyId, pasteVal.NewValue.Id, var.Name, cpVars) Then
+                    NewVar = New Variable(pasteVal.NewValue.KeyId, pasteVal.NewValue.Id, var.Name, var.Value)
+                    cpVars.Add(NewVar)
+                End If
             Next
-            Try
-                cpVars.SaveChanges()
-            Catch ex As Exception
-                Throw
-            End Try
+            cpVars.SaveChanges()
         Next
         Me.ParentForm.Activate()
     End Sub
