@@ -216,7 +216,6 @@ Friend Class CuttingToolsTechHandler
 
             Case EspritConstants.cyberioItemMenuCommand.espCYBERIOItemMenuCmdClear
                 Dim utech As New ValvaFen.TechnologyUtility
-                Dim CYBERIOUserTech As New BRIVORIO.KBMDAL.CYBERIOSettings.UserTechnology
                 ' A fresh technology of the same type is built in the remembered unit of the
                 ' edited technology. Its value for this parameter becomes the cleared value.
                 t = utech.CreateTechnology(m_Tech.TechnologyType, CType(m_Unit, EspritConstants.espUnit))
@@ -247,8 +246,6 @@ Friend Class CuttingToolsTechHandler
                 m_TechProcessor.ResetTechnology(m_Tech, m_OriginalTech)
 
             Case EspritConstants.cyberioPageMenuCommand.espCYBERIOPageMenuCmdClear
-                Dim CYBERIOUserTech As New BRIVORIO.KBMDAL.CYBERIOSettings.UserTechnology
-
                 Dim utech As New ValvaFen.TechnologyUtility
                 t = utech.CreateTechnology(m_Tech.TechnologyType, CType(m_Unit, EspritConstants.espUnit))
                 ' After the whole page is reset, every parameter is marked Manual before
