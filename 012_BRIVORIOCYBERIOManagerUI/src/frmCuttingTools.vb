@@ -56,7 +56,6 @@ Friend Class frmCuttingTools
     Private WithEvents m_ToolGrid As Inf.UltraGrid
     Private WithEvents m_CMToolGroups As CurrencyManager
     Private WithEvents m_GuiTimer As System.Windows.Forms.Timer
-    Private m_IsProcessing As Boolean
     Private m_RunningThreads As Integer
     Private m_DisposeAfterThread As Boolean = False
     Private m_CYBERIOSettings As KBMDAL.CYBERIOSettings.CYBERIOCuttingToolManager
