@@ -324,11 +324,7 @@ Public Class DBOperations
             If ColIX = (ColCount - 1) Then
                 SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL))"
             Else
-                If ColIX = 0 Then
-                    SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL)) AND "
-                Else
-                    SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL)) AND "
-                End If
+                SBColumns &= "(([" & dc.ColumnName & "]=?) OR ([" & dc.ColumnName & "] IS NULL)) AND "
             End If
             Math.Min(Threading.Interlocked.Increment(ColIX), ColIX - 1)
         Next
