@@ -362,7 +362,6 @@ Public Class DBOperations
         Dim SBColumns As String = ""
         Dim SBWhereClause As String = ""
         Dim ColIX As Integer = 0
-        Dim ColCount As Integer = dt.Columns.Count
         Dim htCr As Hashtable = SettingsReader.InitIDHashtable()
         Dim htRk As Hashtable = SettingsReader.InitRKHashtable()
 
@@ -374,13 +373,9 @@ Public Class DBOperations
                 Else
                     SBColumns &= "[" & dc.ColumnName & "] = ?"
                 End If
-                ColIX = ColIX + 1
-            Else
-                ColIX = ColIX + 1
             End If
         Next
 
-        ColIX = 0
         ' Each column takes two parameters. For example, columns ID, A, B with ID skipped give 2
         ' SET values plus 6 WHERE values, 8 in all.
         For Each dc As DataColumn In dt.Columns
