@@ -184,12 +184,4 @@ Class TextPrint
         End If
     End Sub
 
-    ''' <summary>
-    ''' Mid takes 1-based start positions and rejects 0, so the first page's offset of 0 becomes
-    ''' 1. Every other value passes through unchanged.
-    ''' </summary>
-    Friend Function UpgradeZeros(ByVal Input As Integer) As Integer
-        If Input = 0 Then Return 1 Else Return Input
-    End Function
-
 End Class
