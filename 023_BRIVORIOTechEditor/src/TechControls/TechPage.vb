@@ -291,10 +291,6 @@ Namespace TechControls
                 Me.CustomCLTab.EndInit()
                 For Each ctrl As Control In removedCtrls
                     Try
-                        Dim TechCtrl As BaseTechParameterControl = TryCast(ctrl, BaseTechParameterControl)
-                        If TechCtrl IsNot Nothing Then
-                            TechCtrl.DisposeEspritobjects()
-                        End If
                         If TechPageUtils.TabStopControls IsNot Nothing Then TechPageUtils.TabStopControls.Remove(ctrl)
                         ctrl.Dispose()
                     Catch ex As System.Exception

@@ -225,7 +225,6 @@ Namespace TechControls
                 errText = errText & ex.Message
                 Utilities.ShowError(errText)
                 If ctrl IsNot Nothing Then
-                    ctrl.DisposeEspritobjects()
                     ctrl.Dispose()
                 End If
                 ctrl = Nothing
