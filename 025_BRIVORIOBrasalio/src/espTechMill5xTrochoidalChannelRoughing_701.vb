@@ -81,9 +81,6 @@ Public Class espTechMill5xTrochoidalChannelRoughing_701
         ' the pass count is not 1.
         CL6681() '2011-02-15 - The 2 enumerations must be change to show or hide depending
         CL6682() ' the value of the first enumeration
-        ' This runs after CL6682 and only when the pass count is not 1, so 6653 and 6654
-        ' stay hidden where CL6682 hid them for a single pass.
-        If CInt(Me.GetValue(6682)) <> 1 Then CL6652()
         CL3179()
 
         Mold.CollisionDetectionParametersVisibility(Me, False)
