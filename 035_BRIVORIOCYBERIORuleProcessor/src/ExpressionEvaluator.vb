@@ -313,8 +313,8 @@ Public Class ExpressionEvaluator
         Try
             mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
         Catch ex As Exception
+            ' CreateProject leaves mProjectItem on the new project's temp module.
             Call CreateProject()
-            mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
         End Try
 
         ' AppendTextFromFile reads from a file, so the code is written to a shared file in the
@@ -344,8 +344,8 @@ Public Class ExpressionEvaluator
             Try
                 mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
             Catch ex As Exception
+                ' CreateProject leaves mProjectItem on the new project's temp module.
                 Call CreateProject()
-                mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
             End Try
 
         End If
@@ -792,8 +792,8 @@ Public Class ExpressionEvaluator
         Try
             mProjectItem = mProject.ProjectItems.AddCodeModule(CONST_PROJECT_TEMPMODULE)
         Catch ex As Exception
+            ' CreateProject leaves mProjectItem on the new project's temp module.
             Call CreateProject()
-            mProjectItem = mProject.ProjectItems(CONST_PROJECT_TEMPMODULE)
         End Try
 
         Dim TechParams() As ValvaFen.ParamStruct = Tech.GetParameters
