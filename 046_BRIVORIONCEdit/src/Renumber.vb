@@ -220,10 +220,6 @@ Public Class Renumber
 
         With New frmRenumber(Me)
             asmResult = .ShowDialog(Globals.MainForm)
-            If asmResult = System.Windows.Forms.DialogResult.Cancel Then
-                .Dispose()
-                Exit Sub
-            End If
             .Dispose()
         End With
 
