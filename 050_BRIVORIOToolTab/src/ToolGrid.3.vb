@@ -780,15 +780,10 @@ Partial Public Class ToolGrid
       Next
     Next
 
-    If RowToolId IsNot Nothing Then
-      m_GridRowDrawHandler.HighlightRow = RowToolId
-      ' The grid is repainted whether or not a row is found. When none is found the highlight is
-      ' cleared.
-      UltraGrid1.Refresh()
-    Else
-      m_GridRowDrawHandler.HighlightRow = Nothing
-      UltraGrid1.Refresh()
-    End If
+    ' The grid is repainted whether or not a row is found. When none is found the highlight is
+    ' cleared.
+    m_GridRowDrawHandler.HighlightRow = RowToolId
+    UltraGrid1.Refresh()
 
   End Sub
 
