@@ -284,17 +284,13 @@ Namespace Procedures
         End Function
 
         Public Sub CreateCustomFile(ByVal fSource As String, ByVal fDest As String)
-            Try
-                Dim myBinaryFormatter As New BinaryFormatter()
-                Dim nDataSet As DataSet
-                Using fsOldXMLFile As New FileStream(fSource, FileMode.Open)
-                    nDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-                    fsOldXMLFile.Close()
-                End Using
-                nDataSet.WriteXml(fDest, XmlWriteMode.WriteSchema)
-            Catch ex As Exception
-                Throw
-            End Try
+            Dim myBinaryFormatter As New BinaryFormatter()
+            Dim nDataSet As DataSet
+            Using fsOldXMLFile As New FileStream(fSource, FileMode.Open)
+                nDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
+                fsOldXMLFile.Close()
+            End Using
+            nDataSet.WriteXml(fDest, XmlWriteMode.WriteSchema)
         End Sub
 
         Private Sub ResetThreadInch()
