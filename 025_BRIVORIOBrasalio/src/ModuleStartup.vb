@@ -1,5 +1,5 @@
 ''' <summary>
-''' Names for CL codes that the wire-EDM callbacks (WireEDM.3) and the mold pages read by name.
+''' Names for CL codes that the wire-EDM callbacks (WireEDM.StrategyCallbacks.vb) and the mold pages read by name.
 ''' Each value is the CL code the other pieces of this library use for the same parameter: the
 ''' handler of that number on the pages, or the code the numbered helpers read for the same rule.
 ''' </summary>
