@@ -9,8 +9,6 @@ Partial Public Class [WireEDM]
     Private Shared IsInitialization As Boolean
 
     Public Shared Sub RetractLength(ByRef BaseTech As BaseTech, ByVal OperationType As Short)
-        'Report No 3816
-        'Report No 3632
         If Not IsInitialization Then
             ' The final-cut length is copied from the between-cuts length only while both retract
             ' settings hold the same choice, then rechecked for the operation type.
@@ -93,7 +91,6 @@ Partial Public Class [WireEDM]
     End Sub
 
     Public Shared Sub DataFromFeature(ByRef BaseTech As BaseTech)
-        'Reportno. TS-GEN-003-INV-RPT-145
         If CType(BaseTech.GetValue(5244), Boolean) Then
             BaseTech.SetHiddenStatus(284, True) 'All diameters
             BaseTech.SetHiddenStatus(282, True) 'CuttingDepth
@@ -111,7 +108,6 @@ Partial Public Class [WireEDM]
                 ' When both land and primary strategies would be -1, the primary one is set to 0,
                 ' so at least one strategy stays active.
                 If CInt(BaseTech.GetValue(5001)) = -1 Then
-                    'Report 10338 and 10337
                     If CInt(BaseTech.GetValue(5011)) = -1 Then
                         BaseTech.SetValue(5011, _
                         CType(0, EspritConstants.EspEdmCutStrategyEx))
@@ -176,7 +172,6 @@ Partial Public Class [WireEDM]
         End If
     End Sub
 
-    'Report No 12007
     Public Shared Sub SetPrimaryStrategyTurnFace(ByRef BaseTech As BaseTech)
         Dim EnumArray() As Integer
         EnumArray = New Integer() {0}
@@ -207,12 +202,10 @@ Partial Public Class [WireEDM]
     End Sub
 
     Public Shared Sub InternalCornerRoundingPocket(ByRef BaseTech As BaseTech)
-        'Report No. 6006
         If CInt(BaseTech.GetValue(5001)) = 0 Then
             BaseTech.SetGroupStatus(True, "Internal Corner Rounding")
 
         Else
-            'Report No. 6113
             BaseTech.SetGroupStatus(False, "Internal Corner Rounding")
             If CType(BaseTech.GetValue(5335), Boolean) Then
                 BaseTech.SetHiddenStatus(5336, False)
@@ -247,7 +240,7 @@ Partial Public Class [WireEDM]
     Public Shared Sub LookAhead(ByRef BaseTech As BaseTech)
         ' When 549 is 0, look-ahead parameter 235 is hidden.
         If CInt(BaseTech.GetValue(549)) = 0 Then
-            BaseTech.SetHiddenStatus(235, True) 'Report No 3358
+            BaseTech.SetHiddenStatus(235, True)
         Else
             BaseTech.SetHiddenStatus(235, False)
         End If
@@ -255,11 +248,9 @@ Partial Public Class [WireEDM]
 
     Public Shared Sub PocketStrategy(ByRef BaseTech As BaseTech, ByVal Only1Pass As Boolean, ByVal OperationType As Short)
         'Set the hidden status of Lookahead parameter in pocket based on DynamicStrategy
-        '//Begin Report BDM-05
         If CInt(BaseTech.GetValue(403)) = 1 Then
             BaseTech.SetHiddenStatus(232, False)
         Else
-            'Report No 10336
             If Not IsInitialization Then
                 ' Strategy 2 also forces the entry-point rotation to 2, but only outside
                 ' initialization, so loading stored values does not overwrite them.
@@ -285,7 +276,7 @@ Partial Public Class [WireEDM]
 
     Public Shared Sub PocketEntryExitStrategy(ByRef BaseTech As BaseTech, ByVal OperationType As Short)
         If CInt(BaseTech.GetValue(5001)) = 0 Then
-            'PTM 10716 entry exit commands  
+            'Entry exit commands
             If Not HideLeadInPointCoordinates(BaseTech) Or Not HideLeadOutPointCoordinates(BaseTech) Then
 
                 If Not HideLeadInPointCoordinates(BaseTech) Then
@@ -313,8 +304,7 @@ Partial Public Class [WireEDM]
                 BaseTech.SetGroupStatus(True, "Retract Moves")
 
             Else
-                'END PTM 10716 entry exit commands 
-                'Report 11253 and Jira 495
+                'End of entry exit commands
                 If Not BaseTech.CLExists(531) Or CInt(BaseTech.Technology.TechnologyType) = 586 _
                     Or CInt(BaseTech.Technology.TechnologyType) = 525 Then
 
@@ -324,7 +314,6 @@ Partial Public Class [WireEDM]
                     'if Entry and Startup section is not present and atlease one
                     'lead in or lead out point is present then entry and startup merge cycle will be generated
 
-                    'Report No 3420 and JIra 495
                     BaseTech.SetGroupStatus(True, "Retract Moves")
                     BaseTech.SetHiddenStatus(228, True)
                     BaseTech.SetHiddenStatus(227, True)
@@ -333,29 +322,25 @@ Partial Public Class [WireEDM]
                     BaseTech.SetHiddenStatus(5278, True)
                     BaseTech.SetHiddenStatus(5274, True)
 
-                    'PTM 10716 entry exit commands 
+                    'Entry exit commands
                     BaseTech.SetHiddenStatus(5237, True)
                     BaseTech.SetHiddenStatus(5238, True)
                     BaseTech.SetHiddenStatus(5239, True)
                     BaseTech.SetHiddenStatus(5280, True)
                     BaseTech.SetHiddenStatus(5281, True)
-                    'END PTM 10716 entry exit commands
+                    'End of entry exit commands
 
                     BaseTech.SetSeperatorStatus(True, "EntryStartupSeparator")
                     BaseTech.SetSeperatorStatus(True, "EntryExitSeparator")
 
-                    'Report No 3420
-                    'End Jira 495
                 End If
             End If
         Else
-            'Report Number 3422
             BaseTech.SetSeperatorStatus(False, "EntryExitSeparator")
             BaseTech.SetSeperatorStatus(False, "EntryStartupSeparator")
             BaseTech.SetTabStatus(False, "Approaches")
             BaseTech.SetGroupStatus(False, "Retract Moves")
             BaseTech.SetHiddenStatus(228, False)
-            'Report Number 3421
             BaseTech.SetHiddenStatus(5237, False)
             ' Entry-move visibility is refreshed only when the land strategy is not 0, after the
             ' shared entry and retract fields are shown again.
@@ -367,7 +352,6 @@ Partial Public Class [WireEDM]
         ' Grouping is Only1Pass Or ((2 Or 3) And strategy 1), as in RotateEntryPoint.
         If Only1Pass Or _
           (OperationType = 2 Or OperationType = 3) And CInt(BaseTech.GetValue(5001)) = 1 Then
-            'Report No 3383
             BaseTech.SetHiddenStatus(5020, True)
         Else
             BaseTech.SetHiddenStatus(5020, False)
@@ -423,10 +407,8 @@ Partial Public Class [WireEDM]
         If CInt(BaseTech.GetValue(594)) = 2 _
         Or CInt(BaseTech.GetValue(594)) = 1 Then
             BaseTech.SetHiddenStatus(450, False)
-            'Report 11499
         Else
             BaseTech.SetHiddenStatus(450, True)
-            'Report 11499
         End If
     End Sub
 
@@ -597,7 +579,6 @@ Partial Public Class [WireEDM]
         'Set the hidden status of LookAhead Parameter
         Select Case OperationType
             Case 2
-                'Report No 10209
                 If Only1Pass = True Or _
                     CInt(BaseTech.GetValue(403)) = 2 Then
                     BaseTech.SetHiddenStatus(235, True)
@@ -610,7 +591,7 @@ Partial Public Class [WireEDM]
                     BaseTech.SetHiddenStatus(235, True)
                 Else
                     If CInt(BaseTech.GetValue(549)) = 0 Then
-                        BaseTech.SetHiddenStatus(235, True) 'Report No 3358
+                        BaseTech.SetHiddenStatus(235, True)
                     Else
                         BaseTech.SetHiddenStatus(235, False)
                     End If

@@ -379,9 +379,9 @@ Public Class espTechMill3DFinish_221
     End Sub
     Sub CL2003() ' set feature covering off
     End Sub
-    Sub CL2023() ' sharp corner disabled (bug 5071)
+    Sub CL2023() ' sharp corner disabled
     End Sub
-    Sub CL2020() ' plunge disabled (bug 5071)
+    Sub CL2020() ' plunge disabled
     End Sub
     Sub CL1212() ' update operation graphics
     End Sub

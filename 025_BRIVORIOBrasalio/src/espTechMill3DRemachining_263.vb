@@ -205,9 +205,9 @@ Public Class espTechMill3DRemachining_263
     End Sub
     Sub CL2003() ' set feature covering off
     End Sub
-    Sub CL2023() ' sharp corner disabled (bug 5071)
+    Sub CL2023() ' sharp corner disabled
     End Sub
-    Sub CL2020() ' plunge disabled (bug 5071)
+    Sub CL2020() ' plunge disabled
     End Sub
     Sub CL2022() ' open operation editor
     End Sub

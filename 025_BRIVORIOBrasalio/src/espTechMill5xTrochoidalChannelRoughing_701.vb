@@ -216,7 +216,7 @@ Public Class espTechMill5xTrochoidalChannelRoughing_701
         End If
 
         'Continuous Side Cuts will hide
-        'RAP Top and Bottom fields.  GTC "Bug 172"
+        'RAP Top and Bottom fields.
         'GTC 6.4.4.5
 
         Me.SetHiddenStatus(6668, blnHideCuttingPasses)
