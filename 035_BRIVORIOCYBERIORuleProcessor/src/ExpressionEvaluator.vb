@@ -319,15 +319,15 @@ Public Class ExpressionEvaluator
 
         ' AppendTextFromFile reads from a file, so the code is written to a shared file in the
         ' ESPRIT temp folder, in the system default encoding. Each call overwrites it.
-        File.WriteAllText(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod", [Procedure], System.Text.Encoding.Default)
+        File.WriteAllText(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod", [Procedure], System.Text.Encoding.Default)
 
         Try
-            mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+            mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
         Catch ex As Exception
             ' CreateProject reassigns mProjectItem to the newly created temp module, so the retry
             ' appends to that module. A second failure is not caught.
             Call CreateProject()
-            mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+            mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
         End Try
 
 
@@ -366,13 +366,13 @@ Public Class ExpressionEvaluator
             End If
         Next
 
-        File.WriteAllText(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod", [Procedure], System.Text.Encoding.Default)
+        File.WriteAllText(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod", [Procedure], System.Text.Encoding.Default)
 
         Try
-            mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+            mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
         Catch ex As Exception
             Call CreateProject()
-            mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+            mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
         End Try
 
 
@@ -807,12 +807,12 @@ Public Class ExpressionEvaluator
             End If
         Next
         If sb.ToString <> "" Then
-            File.WriteAllText(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod", sb.ToString, System.Text.Encoding.Default)
+            File.WriteAllText(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod", sb.ToString, System.Text.Encoding.Default)
             Try
-                mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+                mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
             Catch ex As Exception
                 Call CreateProject()
-                mProjectItem.AppendTextFromFile(CStr(mvarEspritApplication.TempDir) & "\CYBERIOTempCode.mod")
+                mProjectItem.AppendTextFromFile(mvarEspritApplication.TempDir & "\CYBERIOTempCode.mod")
             End Try
         End If
 
@@ -860,7 +860,7 @@ Public Class ExpressionEvaluator
             ' Tool parameters are evaluated only when present and carrying an expression.
             If Tech.HasClCode(CInt(tmpCLCode)) Then
                 tmpParam = Tech.Item(tmpCLCode)
-                If CStr(Tech.Item(tmpCLCode).Expression) <> "" Then
+                If Tech.Item(tmpCLCode).Expression <> "" Then
                     ProcessesExpressionForAllTech(Tech, tmpParam.ClCode)
                 End If
             End If
