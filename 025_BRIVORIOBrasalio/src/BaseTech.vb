@@ -300,7 +300,7 @@ Public MustInherit Class BaseTech
         If ForceOnModify Then
             If CLExists(CLCode) Then
                 Technology(CStr(CLCode)).Source = espTechItemSourceType.espSourceUserCurrent
-                Technology(CStr(CLCode)).Value = CType(Value, Object)
+                Technology(CStr(CLCode)).Value = Value
                 ' In expression editing the value's text becomes the expression, so Value must not
                 ' be Nothing there.
                 If TechEditType = espTechEditType.espExpressionTechEdit Then
@@ -326,7 +326,7 @@ Public MustInherit Class BaseTech
             Exit Sub
         End If
         SetSourceToComputed(CLCode)
-        Technology(CStr(CLCode)).Value = CType(Value, Object)
+        Technology(CStr(CLCode)).Value = Value
         ' Value must not be Nothing in expression editing, because its text is copied into the
         ' expression.
         If TechEditType = espTechEditType.espExpressionTechEdit Then

@@ -2630,9 +2630,9 @@ Public Class Milling
 
         ' The offset is not rebuilt when parameter 225 has Source 2 or carries an expression. That
         ' value is left as it stands, and its visibility is not refreshed either.
-        If DirectCast(BaseTech.Technology.Item("225"), ValvaFen.Parameter).Source = 2 Then Exit Sub
+        If BaseTech.Technology.Item("225").Source = 2 Then Exit Sub
         ' An empty Expression is the only case that goes on to recompute.
-        If DirectCast(BaseTech.Technology.Item("225"), ValvaFen.Parameter).Expression <> "" Then Exit Sub
+        If BaseTech.Technology.Item("225").Expression <> "" Then Exit Sub
 
         Dim ToolDiameter As Double = 0 ' Initialize ToolDiameter with 0
         ToolDiameter = Tooling.MillToolDiameter(ToolStyle, BaseTech, BaseTech.Document.SystemUnit)

@@ -428,16 +428,16 @@ Partial Public Class espTechEDM_DalvoViaContour2x_480
 	Sub CL5082()
 		' The helper takes the entry field numbers by position, so keep this argument order
 		' when changing it.
-		WireEDM.Entry(Me, CInt(5082), CInt(5083), CInt(5084), CInt(5072), CInt(2829), CInt(2828), CInt(2830), CInt(2834), CInt(5081), CInt(5080), CInt(5073), CInt(5085), CInt(5074), CInt(5075), CInt(5076), CInt(5077), CInt(5330))
+		WireEDM.Entry(Me, 5082, 5083, 5084, 5072, 2829, 2828, 2830, 2834, 5081, 5080, 5073, 5085, 5074, 5075, 5076, 5077, 5330)
 	End Sub
 
 	Sub CL5087()
 		' The edited radius field goes first. CL5086 passes the same pair in reverse order.
-		WireEDM.EntryRad(Me, CInt(5081), CInt(5080), CInt(5327))
+		WireEDM.EntryRad(Me, 5081, 5080, 5327)
 	End Sub
 
 	Sub CL5086()
-		WireEDM.EntryRad(Me, CInt(5080), CInt(5081), CInt(5327))
+		WireEDM.EntryRad(Me, 5080, 5081, 5327)
 	End Sub
 
 
@@ -448,12 +448,12 @@ Partial Public Class espTechEDM_DalvoViaContour2x_480
 
 	Sub CL5081()
 		' 5080 and 5081 run the same show/hide rule with identical arguments.
-		WireEDM.ShowOrHideEntryRadius(Me, CInt(5079), CInt(5085), CInt(5084), CInt(5081))
+		WireEDM.ShowOrHideEntryRadius(Me, 5079, 5085, 5084, 5081)
 
 	End Sub
 
 	Sub CL5080()
-		WireEDM.ShowOrHideEntryRadius(Me, CInt(5079), CInt(5085), CInt(5084), CInt(5081))
+		WireEDM.ShowOrHideEntryRadius(Me, 5079, 5085, 5084, 5081)
 
 	End Sub
 
@@ -468,13 +468,13 @@ Partial Public Class espTechEDM_DalvoViaContour2x_480
 
 	Sub CL5078()
 		' 5078 and 5083 share this quadrant rule.
-		WireEDM.EntryQdrnt(Me, CInt(5078), CInt(5084))
+		WireEDM.EntryQdrnt(Me, 5078, 5084)
 
 	End Sub
 
 
 	Sub CL5083()
-		WireEDM.EntryQdrnt(Me, CInt(5078), CInt(5084))
+		WireEDM.EntryQdrnt(Me, 5078, 5084)
 	End Sub
 
 

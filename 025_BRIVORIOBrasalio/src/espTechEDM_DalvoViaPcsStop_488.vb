@@ -32,7 +32,7 @@ Partial Public Class espTechEDM_DalvoViaPcsStop_488
 
 	Sub CL165()
 		' Only the number 165 is passed. The parts-per-stack check runs when 165 changes.
-		WireEDM.CheckPartsPerStackForNonCuts(CInt(165))
+		WireEDM.CheckPartsPerStackForNonCuts(165)
 	End Sub
 
 	Sub CL613()

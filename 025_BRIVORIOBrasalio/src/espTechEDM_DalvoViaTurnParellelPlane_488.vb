@@ -64,7 +64,7 @@ Partial Public Class espTechEDM_DalvoViaTurnParellelPlane_488
 
 	Sub CL630()
 		' Only the number 630 is passed to the conic check, not the page.
-		WireEDM.ConicVerification(CInt(630))
+		WireEDM.ConicVerification(630)
 	End Sub
 
 	Sub CL423()
