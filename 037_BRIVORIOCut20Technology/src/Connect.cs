@@ -36,16 +36,13 @@ namespace BRIVORIO.Cut20Technology
 				// A missing settings key is not created here; unload then leaves no status behind.
 				if (regWARP == null)
 					return;
-				Microsoft.Win32.RegistryKey argkey = regWARP;
-				argkey.SetValue("Status", "OFF");
-				argkey = null;
+				regWARP.SetValue("Status", "OFF");
 				regWARP = null;
 			}
 			catch (Exception ex)
 			{
 				// Any failure while unloading is swallowed so it never reaches the host.
 				ProjectData.SetProjectError(ex);
-				Exception e = ex;
 				ProjectData.ClearProjectError();
 			}
 		}
