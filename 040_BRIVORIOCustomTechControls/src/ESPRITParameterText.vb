@@ -176,13 +176,13 @@ Public Class ESPRITParameterText
         newString = CustomTextBox1.Text
         newString = Replace(newString, ".", culture.NumberFormat.NumberDecimalSeparator)
         newString = Replace(newString, ",", culture.NumberFormat.NumberDecimalSeparator)
-        Dim IsNum As Double = 0
+        Dim Number As Double = 0
         Try
-            IsNum = CDbl(newString)
+            Number = CDbl(newString)
         Catch ex As Exception
-            IsNum = 0
+            Number = 0
         End Try
-        Return IsNum
+        Return Number
     End Function
     ''' <summary>
     ''' Resets to zero shown with TrailingDigits decimals, so 3 digits gives "0.000".
