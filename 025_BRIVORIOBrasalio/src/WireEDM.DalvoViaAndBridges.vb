@@ -51,7 +51,7 @@ Partial Public Class WireEDM
     End Function
 
     Public Shared Sub BurnToExitPoint(ByRef BaseTech As BaseTech, ByVal OperationType As Short, ByVal Only1Pass As Boolean)
-        If Only1Pass = False And (CInt(BaseTech.GetValue(594)) = 2 Or OperationType = 2 Or OperationType = 3) Then
+        If Only1Pass = False And (CInt(BaseTech.GetValue(594)) = 2 Or OperationType = Pocket2Axis Or OperationType = Pocket4Axis) Then
             BaseTech.SetHiddenStatus(230, False)
         Else
             BaseTech.SetHiddenStatus(230, True)
@@ -318,7 +318,7 @@ Partial Public Class WireEDM
             End Select
             ' Operation type 2 always hides the lead-out coordinates, overriding both the strategy
             ' case above and the feature check.
-            If (OperationType = 2) Or HideLeadOutPointCoordinates(BaseTech) Then
+            If (OperationType = Pocket2Axis) Or HideLeadOutPointCoordinates(BaseTech) Then
                 BaseTech.SetHiddenStatus(5280, True)
                 BaseTech.SetHiddenStatus(5281, True)
             Else

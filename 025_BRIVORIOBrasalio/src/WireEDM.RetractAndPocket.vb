@@ -30,7 +30,7 @@ Partial Public Class [WireEDM]
 
         ' And binds tighter than Or, so this reads 6 Or ((1 Or 3) And thread at an angle). VB's Or
         ' and And do not short-circuit, so IsThreadAtAnAngle runs even when OperationType is 6.
-        If OperationType = 6 Or (OperationType = 1 Or OperationType = 3) And IsThreadAtAnAngle(BaseTech) Then
+        If OperationType = TurnFace Or (OperationType = Contour4Axis Or OperationType = Pocket4Axis) And IsThreadAtAnAngle(BaseTech) Then
             EnumArray = New Integer() {1}
             BaseTech.SetEnumeration(5235, EnumArray)
             ' The value is forced to 1 as well as the list narrowed, so a stored 0 or 2 cannot
@@ -74,7 +74,7 @@ Partial Public Class [WireEDM]
 
         ' Same grouping as in RetractBetweenCuts: 6 Or ((1 Or 3) And thread at an angle). Both
         ' sides are always evaluated.
-        If OperationType = 6 Or (OperationType = 1 Or OperationType = 3) And IsThreadAtAnAngle(BaseTech) Then
+        If OperationType = TurnFace Or (OperationType = Contour4Axis Or OperationType = Pocket4Axis) And IsThreadAtAnAngle(BaseTech) Then
             EnumArray = New Integer() {1}
             BaseTech.SetEnumeration(5236, EnumArray)
             BaseTech.SetValue(5236, CType(1, EspritConstants.EspEdmRetractMoveFenrilia))
@@ -185,9 +185,9 @@ Partial Public Class [WireEDM]
                                                 ByVal OperationType As Short)
         ' OperationType 4 and unlisted types change nothing here.
         Select Case OperationType
-            Case 0, 1, 5, 6
+            Case Contour2Axis, Contour4Axis, TurnContour, TurnFace
                 InternalCornerRoundingContour(BaseTech) 'Contour
-            Case 2, 3 'Pocket
+            Case Pocket2Axis, Pocket4Axis 'Pocket
                 InternalCornerRoundingPocket(BaseTech)
 
         End Select
@@ -221,12 +221,12 @@ Partial Public Class [WireEDM]
 
         'TS 12456
         If Only1Pass Or _
-           (OperationType = 2 Or OperationType = 3) And CInt(BaseTech.GetValue(5001)) = 1 Then
+           (OperationType = Pocket2Axis Or OperationType = Pocket4Axis) And CInt(BaseTech.GetValue(5001)) = 1 Then
 
             BaseTech.SetHiddenStatus(5274, True)
 
         ElseIf CInt(BaseTech.GetValue(594)) = 2 _
-                Or (OperationType = 2 Or OperationType = 3) Then
+                Or (OperationType = Pocket2Axis Or OperationType = Pocket4Axis) Then
 
             BaseTech.SetHiddenStatus(5274, False)
 
@@ -351,7 +351,7 @@ Partial Public Class [WireEDM]
     Public Shared Sub AllCutInOneDirection(ByRef BaseTech As BaseTech, ByVal OperationType As Short, ByVal Only1Pass As Boolean)
         ' Grouping is Only1Pass Or ((2 Or 3) And strategy 1), as in RotateEntryPoint.
         If Only1Pass Or _
-          (OperationType = 2 Or OperationType = 3) And CInt(BaseTech.GetValue(5001)) = 1 Then
+          (OperationType = Pocket2Axis Or OperationType = Pocket4Axis) And CInt(BaseTech.GetValue(5001)) = 1 Then
             BaseTech.SetHiddenStatus(5020, True)
         Else
             BaseTech.SetHiddenStatus(5020, False)
@@ -578,7 +578,7 @@ Partial Public Class [WireEDM]
     Public Shared Sub PocketLookAhead(ByRef BaseTech As BaseTech, ByVal Only1Pass As Boolean, ByVal OperationType As Short)
         'Set the hidden status of LookAhead Parameter
         Select Case OperationType
-            Case 2
+            Case Pocket2Axis
                 If Only1Pass = True Or _
                     CInt(BaseTech.GetValue(403)) = 2 Then
                     BaseTech.SetHiddenStatus(235, True)
@@ -586,7 +586,7 @@ Partial Public Class [WireEDM]
                     BaseTech.SetHiddenStatus(235, False)
                 End If
 
-            Case 3
+            Case Pocket4Axis
                 If Only1Pass = True Then
                     BaseTech.SetHiddenStatus(235, True)
                 Else
@@ -604,7 +604,7 @@ Partial Public Class [WireEDM]
                                              ByVal IsLandAndTaper As Boolean) As Boolean
 
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 If IsLandAndTaper Then
                     'TS 11712
                     If (CInt(BaseTech.GetValue(5001)) = -1 Or _
@@ -633,7 +633,7 @@ Partial Public Class [WireEDM]
                     End If
                 End If
             ' For these types only land strategy 0 means a single pass.
-            Case 1, 2, 3, 4, 5
+            Case Contour4Axis, Pocket2Axis, Pocket4Axis, TurnWhileBurn, TurnContour
                 'TS 11638
                 If CInt(BaseTech.GetValue(5001)) = 0 Then
                     SetOnly1Pass = True
@@ -641,7 +641,7 @@ Partial Public Class [WireEDM]
                     SetOnly1Pass = False
                 End If
             ' Type 6 depends only on 5402. Types outside 0 to 6 return False.
-            Case 6
+            Case TurnFace
                 If CInt(BaseTech.GetValue(5402)) = 1 Then
                     SetOnly1Pass = True
                 Else
@@ -656,27 +656,27 @@ Partial Public Class [WireEDM]
         Select Case CType(BaseTech.Technology.TechnologyType, EspritConstants.EspTechnologyType)
             Case 323, 337, 351, 363, 377, 407, 427, _
                 439, 451, 463, 473, 487, 526
-                SetOperationType = 0
+                SetOperationType = Contour2Axis
             Case 325, 339, 353, 365, 378, 408, 428, _
                 440, 452, 464, 475, 488, 527
-                SetOperationType = 1
+                SetOperationType = Contour4Axis
 
             Case 321, 335, 349, 361, 376, 406, 426, _
                 438, 450, 462, 471, 486, 525
-                SetOperationType = 2
+                SetOperationType = Pocket2Axis
 
             ' Each range covers 13 types, for example 585 to 597. This matches the 13 values
             ' listed for groups 0 to 2.
             Case 585 To 597
-                SetOperationType = 3
+                SetOperationType = Pocket4Axis
 
             Case 570 To 582
-                SetOperationType = 4
+                SetOperationType = TurnWhileBurn
             Case 598 To 610
-                SetOperationType = 5
+                SetOperationType = TurnContour
 
             Case 614 To 626
-                SetOperationType = 6
+                SetOperationType = TurnFace
         End Select
     End Function
 End Class

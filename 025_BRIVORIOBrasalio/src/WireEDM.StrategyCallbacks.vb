@@ -24,11 +24,11 @@ Partial Public Class WireEDM
 
     Public Shared Sub OffsetCornerBlend(ByRef BaseTech As BaseTech, OperationType As Int16, Only1Pass As Boolean)
         ' Operation types outside 0 to 6 change nothing.
-        If OperationType = 2 OrElse OperationType = 3 Then 'if Pocketing roughing or pocketing finishing
+        If OperationType = Pocket2Axis OrElse OperationType = Pocket4Axis Then 'if Pocketing roughing or pocketing finishing
             OffsetCornerBlendPocket(BaseTech, Only1Pass)
         End If
 
-        If OperationType = 0 OrElse OperationType = 1 OrElse OperationType = 4 OrElse OperationType = 5 OrElse OperationType = 6 Then 'if contouring or taper or contouring simple or land and taper or taper turning
+        If OperationType = Contour2Axis OrElse OperationType = Contour4Axis OrElse OperationType = TurnWhileBurn OrElse OperationType = TurnContour OrElse OperationType = TurnFace Then 'if contouring or taper or contouring simple or land and taper or taper turning
             OffsetCornerBlendContour(BaseTech)
         End If
     End Sub
@@ -86,9 +86,9 @@ Partial Public Class WireEDM
         ' Only operation types 0 and 1 are handled. Any other type leaves the cut off strategy as
         ' it is.
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 CutOffStrategy2axis(BaseTech, IsLandAndTaper)
-            Case 1
+            Case Contour4Axis
                 CutOffStrategy4axis(BaseTech)
         End Select
     End Sub
@@ -192,7 +192,7 @@ Partial Public Class WireEDM
     Public Shared Sub FirstRoughCutOn(ByRef BaseTech As BaseTech, OperationType As Int16, IsLandAndTaper As Boolean)
         ' The user chooses only for strategy 3, or for strategy 0 on a 2 axis land-and-taper
         ' operation. Every other case hides the field and fixes or keeps its value.
-        If CInt(BaseTech.GetValue(espParameter.espWireEDMCutOffStrategy)) = 3 Or (CInt(BaseTech.GetValue(espParameter.espWireEDMCutOffStrategy)) = 0 And OperationType = 0 And IsLandAndTaper) Then
+        If CInt(BaseTech.GetValue(espParameter.espWireEDMCutOffStrategy)) = 3 Or (CInt(BaseTech.GetValue(espParameter.espWireEDMCutOffStrategy)) = 0 And OperationType = Contour2Axis And IsLandAndTaper) Then
             ' Both offsets must differ from -1 for the choice to be shown.
             If CInt(BaseTech.GetValue(espParameter.espEdmPrimaryOffset)) <> -1 And CInt(BaseTech.GetValue(espParameter.espEdmSecondaryOffset)) <> -1 Then
                 BaseTech.SetHiddenStatus(espParameter.espCutFirstRoughCutOnly, False)
@@ -229,11 +229,11 @@ Partial Public Class WireEDM
     Public Shared Sub PrimaryStop(ByRef BaseTech As BaseTech, OperationType As Int16)
         ' Types other than 0, 1 and 6 leave the primary stop and stock to leave as they are.
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 PrimaryStop2axis(BaseTech)
-            Case 1
+            Case Contour4Axis
                 PrimaryStop4axis(BaseTech)
-            Case 6
+            Case TurnFace
                 PrimaryStopTurnFace(BaseTech)
         End Select
     End Sub
@@ -321,11 +321,11 @@ Partial Public Class WireEDM
     ''' <param name="BaseTech">Reference to the current baseTechnology object</param>
     Public Shared Sub SecondaryStop(ByRef BaseTech As BaseTech, OperationType As Int16)
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 SecondaryStop2axis(BaseTech)
             ' Turn face (6) shares the 4 axis secondary stop rules. For the primary stop, however,
             ' it has its own PrimaryStopTurnFace.
-            Case 1, 6 '6 -> Wire EDM Turn Face
+            Case Contour4Axis, TurnFace '6 -> Wire EDM Turn Face
                 SecondaryStop4axis(BaseTech)
         End Select
     End Sub
@@ -384,9 +384,9 @@ Partial Public Class WireEDM
     ''' <remarks>This callback delegates to 2 axis and a 4 axis skim cut off callbacks depending of the input parameter OperationType</remarks>
     Public Shared Sub SkimCutOff(ByRef BaseTech As BaseTech, OperationType As Int16)
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 SkimCutOff2axis(BaseTech)
-            Case 1
+            Case Contour4Axis
                 SkimCutOff4axis(BaseTech)
         End Select
     End Sub
@@ -425,9 +425,9 @@ Partial Public Class WireEDM
     ''' <remarks>This callback delegates to 2 axis and a 4 axis setStrategy callbacks depending of the input parameter OperationType</remarks>
     Public Shared Sub SetStrategy(ByRef BaseTech As BaseTech, OperationType As Int16)
         Select Case OperationType
-            Case 0
+            Case Contour2Axis
                 SetStrategy2axis(BaseTech)
-            Case 1
+            Case Contour4Axis
                 SetStrategy4axis(BaseTech)
         End Select
     End Sub
@@ -506,7 +506,7 @@ Partial Public Class WireEDM
                 ' For this move type the lead-in X and Y are offered only for operation type 2,
                 ' and only when HideLeadInPointCoordinates returns False. All other operation
                 ' types hide them.
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -525,7 +525,7 @@ Partial Public Class WireEDM
                 ' whatever caption they had before.
                 BaseTech.SetCaption(espParameter.espEDMEntryDistance, My.Resources.IDS_EdmEntryExitTangent)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -543,7 +543,7 @@ Partial Public Class WireEDM
 
                 ' Parafore, Meander and Tapered offer X and Y for types 0, 2, 4, 5 and 6. For any
                 ' other type, X and Y keep their previous hidden state.
-                If OperationType = 0 Or OperationType = 2 Or OperationType = 4 Or OperationType = 5 Or OperationType = 6 Then 'If the operation is contouring, taper or contouring simple
+                If OperationType = Contour2Axis Or OperationType = Pocket2Axis Or OperationType = TurnWhileBurn Or OperationType = TurnContour Or OperationType = TurnFace Then 'If the operation is contouring, taper or contouring simple
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -558,7 +558,7 @@ Partial Public Class WireEDM
                 BaseTech.SetHiddenStatus(espParameter.espEDMEntryDistance, True)
                 BaseTech.SetCaption(espParameter.espEDMEntryRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 0 Or OperationType = 2 Or OperationType = 4 Or OperationType = 5 Or OperationType = 6 Then 'If the operation is contouring, taper or contouring simple
+                If OperationType = Contour2Axis Or OperationType = Pocket2Axis Or OperationType = TurnWhileBurn Or OperationType = TurnContour Or OperationType = TurnFace Then 'If the operation is contouring, taper or contouring simple
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -574,7 +574,7 @@ Partial Public Class WireEDM
                 BaseTech.SetCaption(espParameter.espEDMEntryDistance, My.Resources.IDS_EdmEntryExitDistance)
                 BaseTech.SetCaption(espParameter.espEDMEntryRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -594,7 +594,7 @@ Partial Public Class WireEDM
                 ' field as the tangent length.
                 BaseTech.SetCaption(espParameter.espEDMEntryRadius, My.Resources.IDS_EdmEntryExitNormal)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -613,7 +613,7 @@ Partial Public Class WireEDM
                 BaseTech.SetCaption(espParameter.espEDMEntryDistance, My.Resources.IDS_EdmEntryExitDistance)
                 BaseTech.SetCaption(espParameter.espEDMEntryRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadInPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMEntryY, False)
@@ -655,7 +655,7 @@ Partial Public Class WireEDM
                 BaseTech.SetHiddenStatus(espParameter.espEDMExitDistance, False)
                 BaseTech.SetCaption(espParameter.espEDMExitDistance, My.Resources.IDS_EdmEntryExitDistance)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -672,7 +672,7 @@ Partial Public Class WireEDM
                 BaseTech.SetHiddenStatus(espParameter.espEDMExitDistance, False)
                 BaseTech.SetCaption(espParameter.espEDMExitDistance, My.Resources.IDS_EdmEntryExitTangent)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -690,7 +690,7 @@ Partial Public Class WireEDM
 
                 ' As for entry, a type outside 0, 2, 4, 5 and 6 leaves the exit X and Y visibility
                 ' as it was.
-                If OperationType = 0 Or OperationType = 2 Or OperationType = 4 Or OperationType = 5 Or OperationType = 6 Then 'If the operation is contouring, taper or contouring simple
+                If OperationType = Contour2Axis Or OperationType = Pocket2Axis Or OperationType = TurnWhileBurn Or OperationType = TurnContour Or OperationType = TurnFace Then 'If the operation is contouring, taper or contouring simple
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -704,7 +704,7 @@ Partial Public Class WireEDM
                 BaseTech.SetHiddenStatus(espParameter.espEDMExitDistance, True)
                 BaseTech.SetCaption(espParameter.espEDMExitRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 0 Or OperationType = 2 Or OperationType = 4 Or OperationType = 5 Or OperationType = 6 Then 'If the operation is contouring, taper or contouring simple
+                If OperationType = Contour2Axis Or OperationType = Pocket2Axis Or OperationType = TurnWhileBurn Or OperationType = TurnContour Or OperationType = TurnFace Then 'If the operation is contouring, taper or contouring simple
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -719,7 +719,7 @@ Partial Public Class WireEDM
                 BaseTech.SetCaption(espParameter.espEDMExitDistance, My.Resources.IDS_EdmEntryExitDistance)
                 BaseTech.SetCaption(espParameter.espEDMExitRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -737,7 +737,7 @@ Partial Public Class WireEDM
                 BaseTech.SetCaption(espParameter.espEDMExitDistance, My.Resources.IDS_EdmEntryExitTangent)
                 BaseTech.SetCaption(espParameter.espEDMExitRadius, My.Resources.IDS_EdmEntryExitNormal)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)
@@ -755,7 +755,7 @@ Partial Public Class WireEDM
                 BaseTech.SetCaption(espParameter.espEDMExitDistance, My.Resources.IDS_EdmEntryExitDistance)
                 BaseTech.SetCaption(espParameter.espEDMExitRadius, My.Resources.IDS_EdmEntryExitRadius)
 
-                If OperationType = 2 Then
+                If OperationType = Pocket2Axis Then
                     If HideLeadOutPointCoordinates(BaseTech) = False Then
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitX, False)
                         BaseTech.SetHiddenStatus(espParameter.espEDMExitY, False)

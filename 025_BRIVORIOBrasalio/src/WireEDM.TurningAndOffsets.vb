@@ -25,7 +25,7 @@ Partial Public Class WireEDM
         Dim CodeBehind As Boolean = False
 
         Select Case OperationType
-            Case 0 'Profile
+            Case Contour2Axis 'Profile
                 ' For profile operations with one pass and parameter 5224 at 1, the retract fields
                 ' are hidden. Land and taper is the exception: when both 5001 and 5011 are at
                 ' least 0, they stay shown.
@@ -35,12 +35,12 @@ Partial Public Class WireEDM
                         CodeBehind = False
                     End If
                 End If
-            Case 1 'tapper
+            Case Contour4Axis 'tapper
                 If Only1Pass And CInt(BaseTech.GetValue(5224)) = 3 Then
                     CodeBehind = True
                 End If
             ' For these types the single-pass flag is ignored, and only parameter 5001 decides.
-            Case 2, 3 'Wire cut, Turn Face
+            Case Pocket2Axis, Pocket4Axis 'Wire cut, Turn Face
                 If CInt(BaseTech.GetValue(5001)) <= 1 Then
                     CodeBehind = True
                 End If
@@ -450,7 +450,7 @@ Partial Public Class WireEDM
         End Select
 
         Select Case OperationType
-            Case 0 'Profile
+            Case Contour2Axis 'Profile
 
                 'get opening group offsets
                 GopCount = BaseTech.GetValue(5011)
@@ -529,7 +529,7 @@ Partial Public Class WireEDM
                             End If
                     End Select
                 Next i
-            Case 1, 2, 3, 4, 5, 6
+            Case Contour4Axis, Pocket2Axis, Pocket4Axis, TurnWhileBurn, TurnContour, TurnFace
                 'get normal offsets
                 GopCount = BaseTech.GetValue(5001)
                 For i = 5093 To 5093 + GopCount
@@ -645,7 +645,7 @@ Partial Public Class WireEDM
         BaseTech.SetFeedBackOff(CLCODE)
 
 
-        If OperationType = 1 Or OperationType = 3 Then 'explorations (entry and exit)
+        If OperationType = Contour4Axis Or OperationType = Pocket4Axis Then 'explorations (entry and exit)
             If IsThreadAtAnAngle(BaseTech) = True Then 'check if thread at an angle
                 ' Only 3, 4 and 5 are allowed for an angled thread. The current value is kept in
                 ' the list with a warning, so the combo can still show it. Values 0 and 7 are
@@ -675,7 +675,7 @@ Partial Public Class WireEDM
             End If
         End If
 
-        If OperationType = 4 Then  'exit explo last pt 
+        If OperationType = TurnWhileBurn Then  'exit explo last pt 
             ' Only 3 is allowed for this type. Any other current value is kept in the list,
             ' following the same ordering rule, and a warning is shown.
             If CInt(BaseTech.GetValue(CLCODE)) <> 3 Then

@@ -75,7 +75,7 @@ Partial Public Class espTechEDM_LorvalorFanucTurnFace_623 ' inherits from Base T
         OperationType = WireEDM.SetOperationType(Me)
         ' 0 is Contour2Axis, the only type for which land and taper is evaluated. Every other type
         ' forces it to False before Only1Pass is derived from it.
-        If OperationType = 0 Then
+        If OperationType = Contour2Axis Then
             'Sets IsLandAndTaper
             IsLandAndTaper = WireEDM.SetIsLandAndTaper(Me)
         Else
@@ -498,7 +498,7 @@ Partial Public Class espTechEDM_LorvalorFanucTurnWhileBurn_579 ' inherits from B
 
         ' 0 is Contour2Axis, the only type for which land and taper is evaluated. Every other type
         ' forces it to False before Only1Pass is derived from it.
-        If OperationType = 0 Then
+        If OperationType = Contour2Axis Then
             'Sets IsLandAndTaper
             IsLandAndTaper = WireEDM.SetIsLandAndTaper(Me)
         Else
