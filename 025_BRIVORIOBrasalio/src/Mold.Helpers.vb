@@ -502,15 +502,15 @@ Public Class Mold
     End Function
 
     Public Shared Sub AutotiltSmoothingVisibility(ByRef BaseTech As BaseTech)
-        Dim bVisibility As Boolean = True
+        Dim bHidden As Boolean = True
         Dim val As EspritConstants.espAutotiltSmoothing = CType(BaseTech.GetValue(3365), EspritConstants.espAutotiltSmoothing)
 
         ' 3405 is shown only when the 3365 smoothing value is 1.
         If val = 1 Then
-            bVisibility = False
+            bHidden = False
         End If
 
-        BaseTech.SetHiddenStatus(3405, bVisibility)
+        BaseTech.SetHiddenStatus(3405, bHidden)
     End Sub
 
     Public Shared Function ToolAssemblyClearanceInToolpathParameters(ByRef BaseTech As BaseTech) As Boolean
@@ -540,38 +540,38 @@ Public Class Mold
     End Function
 
     Public Shared Sub CollisionDetectionParametersVisibility(ByRef BaseTech As BaseTech, ByVal bForceRTCPValue As Boolean)
-        ' Despite their names, these flags are passed as the hidden status, so True hides the
+        ' These flags are passed as the hidden status, so True hides the
         ' parameter or group.
-        Dim bToolClearVisibility As Boolean = True
-        Dim bAutotiltVisibility As Boolean = True
-        Dim bRapidLinksVisibility As Boolean = True
-        Dim bTrimVisibility As Boolean = True
-        Dim bTrimAngleVisibility As Boolean
+        Dim bToolClearHidden As Boolean = True
+        Dim bAutotiltHidden As Boolean = True
+        Dim bRapidLinksHidden As Boolean = True
+        Dim bTrimHidden As Boolean = True
+        Dim bTrimAngleHidden As Boolean
 
         Dim val As EspritConstants.espCollisionCheck = CType(BaseTech.GetValue(6630), EspritConstants.espCollisionCheck)
 
         Select Case val
             Case 0
-                bToolClearVisibility = True
-                bAutotiltVisibility = True
-                bTrimVisibility = True
+                bToolClearHidden = True
+                bAutotiltHidden = True
+                bTrimHidden = True
             Case 1
-                bToolClearVisibility = False
-                bAutotiltVisibility = True
-                bTrimVisibility = True
+                bToolClearHidden = False
+                bAutotiltHidden = True
+                bTrimHidden = True
             Case 2
-                bToolClearVisibility = False
-                bAutotiltVisibility = True
-                bTrimVisibility = False
+                bToolClearHidden = False
+                bAutotiltHidden = True
+                bTrimHidden = False
             Case 3
-                bToolClearVisibility = False
-                bAutotiltVisibility = False
-                bRapidLinksVisibility = False
-                bTrimVisibility = True
+                bToolClearHidden = False
+                bAutotiltHidden = False
+                bRapidLinksHidden = False
+                bTrimHidden = True
             Case Else
-                bToolClearVisibility = True
-                bAutotiltVisibility = True
-                bTrimVisibility = True
+                bToolClearHidden = True
+                bAutotiltHidden = True
+                bTrimHidden = True
         End Select
 
         ' These six types only get choices 0 and 1, and autotilt and trimming are hidden whatever
@@ -580,8 +580,8 @@ Public Class Mold
                 CType(BaseTech.Technology, ValvaFen.ITechnology).TechnologyType = 710 Or CType(BaseTech.Technology, ValvaFen.ITechnology).TechnologyType = 553 Or _
                 CType(BaseTech.Technology, ValvaFen.ITechnology).TechnologyType = 708 Or CType(BaseTech.Technology, ValvaFen.ITechnology).TechnologyType = 707) Then
 
-            bAutotiltVisibility = True
-            bTrimVisibility = True
+            bAutotiltHidden = True
+            bTrimHidden = True
 
             Dim EnumChoice2() As Integer = {0, 1}
             BaseTech.SetEnumeration(6630, EnumChoice2)
@@ -589,7 +589,7 @@ Public Class Mold
 
             ' Choice 3 is offered only when autotilt is available.
             If IsAutotiltAvailable(BaseTech) = False Then
-                bAutotiltVisibility = True
+                bAutotiltHidden = True
                 Dim EnumChoice3() As Integer = {0, 1, 2}
                 BaseTech.SetEnumeration(6630, EnumChoice3)
             Else
@@ -600,13 +600,13 @@ Public Class Mold
 
         End If
 
-        BaseTech.SetGroupStatus(bToolClearVisibility, "Tool Clearances")
+        BaseTech.SetGroupStatus(bToolClearHidden, "Tool Clearances")
 
         ' For the types listed in ToolAssemblyClearanceInToolpathParameters, 3225 and 3470 always
         ' stay visible, whatever the collision mode.
         If Not ToolAssemblyClearanceInToolpathParameters(BaseTech) Then
-            BaseTech.SetHiddenStatus(3225, bToolClearVisibility)
-            BaseTech.SetHiddenStatus(3470, bToolClearVisibility)
+            BaseTech.SetHiddenStatus(3225, bToolClearHidden)
+            BaseTech.SetHiddenStatus(3470, bToolClearHidden)
         Else
             BaseTech.SetHiddenStatus(3225, False)
             BaseTech.SetHiddenStatus(3470, False)
@@ -627,25 +627,25 @@ Public Class Mold
             If HasAutotiltInToolpathParameters(BaseTech) Then
                 ' For these types autotilt is shown only while 3410 is true, and rapid links are
                 ' always shown.
-                bAutotiltVisibility = Not CBool(BaseTech.GetValue(3410))
-                bRapidLinksVisibility = False
+                bAutotiltHidden = Not CBool(BaseTech.GetValue(3410))
+                bRapidLinksHidden = False
             End If
 
-            BaseTech.SetGroupStatus(bRapidLinksVisibility, "Autotilt")
-            BaseTech.SetHiddenStatus(3471, bAutotiltVisibility)
-            BaseTech.SetHiddenStatus(3412, bAutotiltVisibility)
-            BaseTech.SetHiddenStatus(3365, bAutotiltVisibility)
+            BaseTech.SetGroupStatus(bRapidLinksHidden, "Autotilt")
+            BaseTech.SetHiddenStatus(3471, bAutotiltHidden)
+            BaseTech.SetHiddenStatus(3412, bAutotiltHidden)
+            BaseTech.SetHiddenStatus(3365, bAutotiltHidden)
             AutotiltSmoothingVisibility(BaseTech)
 
-            BaseTech.SetGroupStatus(bRapidLinksVisibility, "Rapid Links")
-            BaseTech.SetHiddenStatus(3211, bRapidLinksVisibility)
+            BaseTech.SetGroupStatus(bRapidLinksHidden, "Rapid Links")
+            BaseTech.SetHiddenStatus(3211, bRapidLinksHidden)
         End If
 
 
         ' 3200 is only touched on non-5-axis technologies. It is cleared whenever autotilt is
         ' hidden, and set only when the caller asks for it while autotilt is shown.
         If Is5Axis(BaseTech) = False Then
-            If bAutotiltVisibility = False Then
+            If bAutotiltHidden = False Then
                 ' The group is addressed by this exact string, trailing space included.
                 BaseTech.SetGroupStatus(False, "NC Output ")
                 If bForceRTCPValue = True Then
@@ -659,20 +659,20 @@ Public Class Mold
         End If
 
 
-        BaseTech.SetGroupStatus(bTrimVisibility, "Trimming")
-        BaseTech.SetHiddenStatus(6631, bTrimVisibility)
+        BaseTech.SetGroupStatus(bTrimHidden, "Trimming")
+        BaseTech.SetHiddenStatus(6631, bTrimHidden)
         ' The trim angle is shown only when trimming is shown and 6631 is true.
-        bTrimAngleVisibility = bTrimVisibility Or Not CBool(BaseTech.GetValue(6631))
-        BaseTech.SetHiddenStatus(6632, bTrimAngleVisibility)
+        bTrimAngleHidden = bTrimHidden Or Not CBool(BaseTech.GetValue(6631))
+        BaseTech.SetHiddenStatus(6632, bTrimAngleHidden)
     End Sub
     Public Shared Sub ZLimitsVisibility(ByRef BaseTech As BaseTech)
         ' 6646 itself is always shown, and 1293 and 1294 follow it. Both are hidden while 6646 is
         ' false.
-        Dim bZLimitsVisibility As Boolean = Not CBool(BaseTech.GetValue(6646))
+        Dim bZLimitsHidden As Boolean = Not CBool(BaseTech.GetValue(6646))
 
         BaseTech.SetHiddenStatus(6646, False)
-        BaseTech.SetHiddenStatus(1293, bZLimitsVisibility)
-        BaseTech.SetHiddenStatus(1294, bZLimitsVisibility)
+        BaseTech.SetHiddenStatus(1293, bZLimitsHidden)
+        BaseTech.SetHiddenStatus(1294, bZLimitsHidden)
     End Sub
     Public Shared Sub InitRoughingCuttingStrategyCombo(ByRef BaseTech As BaseTech)
         '======RoughCut2D======================

@@ -483,8 +483,8 @@ Public Class espTechMoldRoughing5_709
     Public Sub CL1361()
         ' Defaults cover Direct, Zig Zag and One Way. Only Tiled changes them, and a value outside
         ' 1 to 4 keeps them as well.
-        Dim visHighSpeedStrategy As Boolean = True
-        Dim visCutClimb As Boolean = False
+        Dim hideHighSpeedStrategy As Boolean = True
+        Dim hideCutClimb As Boolean = False
         Select Case CInt(GetValue(1361))
             Case 1 '  Direct
                 ' Clears 3326 and runs its rule before hiding it, so 3327 is unlocked and not left
@@ -496,14 +496,14 @@ Public Class espTechMoldRoughing5_709
                 SetHiddenStatus(3326, False)
             Case 4 'Tiled 
                 SetHiddenStatus(3326, True)
-                visHighSpeedStrategy = False
-                visCutClimb = True
+                hideHighSpeedStrategy = False
+                hideCutClimb = True
         End Select
 
         ' Both groups get one status for Tiled and the opposite for every other value.
-        SetGroupStatus(visHighSpeedStrategy, "High Speed Offset")
-        SetGroupStatus(visHighSpeedStrategy, "Slotting Strategy")
-        SetHiddenStatus(3329, visCutClimb) ' 3329 CutClimb
+        SetGroupStatus(hideHighSpeedStrategy, "High Speed Offset")
+        SetGroupStatus(hideHighSpeedStrategy, "Slotting Strategy")
+        SetHiddenStatus(3329, hideCutClimb) ' 3329 CutClimb
     End Sub
 #End Region
 

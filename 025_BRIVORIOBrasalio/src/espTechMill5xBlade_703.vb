@@ -186,18 +186,18 @@ Public Class espTechMill5xBlade_703
   End Sub
 
   Sub CL3410()
-    Dim IsVisible As Boolean
+    Dim IsHidden As Boolean
     ' SetHiddenStatus takes a hidden flag. When 3410 is set these four are shown, otherwise
     ' hidden.
     If CBool(GetValue(3410)) Then
-      IsVisible = False
+      IsHidden = False
     Else
-      IsVisible = True
+      IsHidden = True
     End If
-    SetHiddenStatus(3471, IsVisible)
-    SetHiddenStatus(3412, IsVisible)
-    SetHiddenStatus(3365, IsVisible)
-    SetHiddenStatus(3411, IsVisible)
+    SetHiddenStatus(3471, IsHidden)
+    SetHiddenStatus(3412, IsHidden)
+    SetHiddenStatus(3365, IsHidden)
+    SetHiddenStatus(3411, IsHidden)
     ' Runs even when 3411 was just hidden, so 3413 stays in line with the value of 3411.
     CL3411()
   End Sub

@@ -386,8 +386,8 @@ Public Class espTechMill5xImpeller_508
         Dim byPassActivated As Boolean
         Dim blankActivated As Boolean
         Dim ByPassDirection As Boolean
-        Dim isEndVisible As Boolean
-        Dim isStartVisible As Boolean
+        Dim isEndHidden As Boolean
+        Dim isStartHidden As Boolean
 
 
         ' Bypass means the alternating direction, or the pump roughing or efficiency mode.
@@ -395,24 +395,24 @@ Public Class espTechMill5xImpeller_508
         byPassActivated = CType(GetValue(3286), EspritConstants.espMill5xImpellerRoughingMode) = EspritConstants.espMill5xImpellerRoughingMode.espMill5xImpellerRoughingModePumpRoughing
         blankActivated = CType(GetValue(3286), EspritConstants.espMill5xImpellerRoughingMode) = EspritConstants.espMill5xImpellerRoughingMode.espMill5xImpellerRoughingModeEfficiency
         Dim IsByPass As Boolean = ByPassDirection Or byPassActivated Or blankActivated
-        isEndVisible = False
-        isStartVisible = False
+        isEndHidden = False
+        isStartHidden = False
         ' These flags are passed below as hidden statuses, so True hides the field.
         If IsLimitWhole() Or IsLimitEndOnly() Then 'Limit End
-            isEndVisible = True
+            isEndHidden = True
         End If
         If IsLimitWhole() Or IsLimitStartOnly() Then 'Limit Start
-            isStartVisible = True
+            isStartHidden = True
         End If
         ' Without bypass, 6653 shows only for start-only or start-and-end limits, and 6654 only
         ' for end-only or start-and-end; both are hidden under bypass. 6655 and 6656 follow the
         ' same limit rule but show only under bypass. For example, 12 under alternating hides 6653
         ' and 6654 and shows 6655 and 6656.
-        SetHiddenStatus(6653, isEndVisible Or IsByPass) 'Limit End
-        SetHiddenStatus(6654, isStartVisible Or IsByPass) ' Limit Start
+        SetHiddenStatus(6653, isEndHidden Or IsByPass) 'Limit End
+        SetHiddenStatus(6654, isStartHidden Or IsByPass) ' Limit Start
 
-        SetHiddenStatus(6655, isEndVisible Or Not IsByPass) ' End Remains
-        SetHiddenStatus(6656, isStartVisible Or Not IsByPass) ' Start Remains
+        SetHiddenStatus(6655, isEndHidden Or Not IsByPass) ' End Remains
+        SetHiddenStatus(6656, isStartHidden Or Not IsByPass) ' Start Remains
 
     End Sub
 

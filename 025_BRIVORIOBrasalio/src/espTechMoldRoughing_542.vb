@@ -197,7 +197,7 @@ Public Class espTechMoldRoughing_542
     End Sub
     'CL1361
     Public Sub CL1361()
-        Dim blnVisible As Boolean = True
+        Dim blnHideGroups As Boolean = True
         Dim blnHide As Boolean = False
 
         ' Case 1 turns 3326 off and runs its rule before hiding it, so 3327 is unlocked and not
@@ -212,11 +212,11 @@ Public Class espTechMoldRoughing_542
                 SetHiddenStatus(3326, False)
             Case 4
                 SetHiddenStatus(3326, True)
-                blnVisible = False
+                blnHideGroups = False
                 blnHide = True
         End Select
-        SetGroupStatus(blnVisible, "High Speed Offset")
-        SetGroupStatus(blnVisible, "Slotting Strategy")
+        SetGroupStatus(blnHideGroups, "High Speed Offset")
+        SetGroupStatus(blnHideGroups, "Slotting Strategy")
         SetHiddenStatus(3329, blnHide)
     End Sub
 
