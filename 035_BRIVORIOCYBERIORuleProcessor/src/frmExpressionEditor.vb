@@ -881,8 +881,7 @@ Friend Class frmExpressionEditor
 
     Private Function GetSelectedCodeItem() As Rules.CodeItem
         If TreeViewMethods.SelectedNode Is Nothing = False Then
-            Dim CI As Rules.CodeItem = CType(TreeViewMethods.SelectedNode.Tag, Rules.CodeItem)
-            Return CI
+            Return CType(TreeViewMethods.SelectedNode.Tag, Rules.CodeItem)
         End If
         Return Nothing
     End Function
