@@ -426,7 +426,7 @@ Partial Public Class [WireEDM]
                 Operation = BaseTech.Document.Operations(count)
                 If Not Operation.Suppress Then
                     TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
-                    If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 362 And _
+                    If TechInOperation.TechnologyType = 362 And _
                         TechInOperation.HasClCode(604) Then
                         If CType(TechInOperation("ProcessAsCommand").Value, Boolean) = False Then
                             Exit Function
@@ -453,8 +453,8 @@ Partial Public Class [WireEDM]
                     TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
                     ' And binds tighter than Or. Type 350 matches without the CL check, and
                     ' HasClCode(5027) applies only to type 338.
-                    If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 350 _
-                    Or CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 338 And _
+                    If TechInOperation.TechnologyType = 350 _
+                    Or TechInOperation.TechnologyType = 338 And _
                         TechInOperation.HasClCode(5027) Then
                         If CType(TechInOperation("ProcessMainandSubFiles").Value, Boolean) = False Then
                             Exit Function
@@ -480,7 +480,7 @@ Partial Public Class [WireEDM]
             For count = BaseTech.Document.Operations.Count To 1 Step -1
                 Operation = BaseTech.Document.Operations.Item(count)
                 TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
-                If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 362 And _
+                If TechInOperation.TechnologyType = 362 And _
                     TechInOperation.HasClCode(5021) And TechInOperation.HasClCode(5029) Then
                     ' True only when both TravelMode and GOPMode are 1. Any other pair ends the
                     ' scan with False.
@@ -508,8 +508,8 @@ Partial Public Class [WireEDM]
                 TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
                 ' As above, type 350 matches without the two CL code checks; they apply only to
                 ' 338.
-                If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 350 _
-                Or CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 338 And _
+                If TechInOperation.TechnologyType = 350 _
+                Or TechInOperation.TechnologyType = 338 And _
                     TechInOperation.HasClCode(5021) And TechInOperation.HasClCode(5029) Then
                     If CInt(TechInOperation("TravelMode").Value) = 1 And _
                         CInt(TechInOperation("GOPMode").Value) = 1 Then
@@ -535,7 +535,7 @@ Partial Public Class [WireEDM]
                 Operation = BaseTech.Document.Operations(count)
                 If Not Operation.Suppress Then
                     TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
-                    If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 472 And _
+                    If TechInOperation.TechnologyType = 472 And _
                         TechInOperation.HasClCode(700) Then
                         If CType(TechInOperation("ProcessAsCommand").Value, Boolean) = False Then
                             Exit Function
@@ -560,7 +560,7 @@ Partial Public Class [WireEDM]
             For count = BaseTech.Document.Operations.Count To 1 Step -1
                 Operation = BaseTech.Document.Operations.Item(count)
                 TechInOperation = CType(Operation.Technology, ValvaFen.Technology)
-                If CType(TechInOperation.TechnologyType, EspritConstants.EspTechnologyType) = 472 And _
+                If TechInOperation.TechnologyType = 472 And _
                     TechInOperation.HasClCode(5021) And TechInOperation.HasClCode(5029) Then
                     If CInt(TechInOperation("TravelMode").Value) = 1 And _
                         CInt(TechInOperation("GOPMode").Value) = 1 Then
@@ -653,7 +653,7 @@ Partial Public Class [WireEDM]
     Public Shared Function SetOperationType(ByRef BaseTech As BaseTech) As Short
         ' Types that match no case return 0, the same as the contour group, so an unlisted type is
         ' treated as group 0.
-        Select Case CType(BaseTech.Technology.TechnologyType, EspritConstants.EspTechnologyType)
+        Select Case BaseTech.Technology.TechnologyType
             Case 323, 337, 351, 363, 377, 407, 427, _
                 439, 451, 463, 473, 487, 526
                 SetOperationType = Contour2Axis
