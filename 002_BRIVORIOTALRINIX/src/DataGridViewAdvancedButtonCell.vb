@@ -1,4 +1,4 @@
-Imports mGlobals.ComponentModel
+Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 
 ''' <summary>

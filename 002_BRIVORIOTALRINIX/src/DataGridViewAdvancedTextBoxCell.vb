@@ -1,5 +1,5 @@
 Imports Microsoft.Win32.SafeHandles
-Imports mGlobals.ComponentModel
+Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 
 ''' <summary>

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports mGlobals.Data
+Imports System.Data
 Imports BRIVORIO.TALRINIX.Managers
 
 ''' <summary>
