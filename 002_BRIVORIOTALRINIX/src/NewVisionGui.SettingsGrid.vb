@@ -282,7 +282,7 @@ Partial Public Class NewVisionGui
             Try
                 ' For a row whose section is enabled, one click starts editing and opens the
                 ' combo list, so the user does not need a second click.
-                If CBool(GetSettingsInfoByIndex(e.RowIndex).IsEnabled) Then
+                If GetSettingsInfoByIndex(e.RowIndex).IsEnabled Then
                     settingsDatagrid.SelectionMode = DataGridViewSelectionMode.CellSelect
                     settingsDatagrid.BeginEdit(True)
                     Dim comboBox1 As DataGridViewComboBoxEditingControl = TryCast(settingsDatagrid.EditingControl, DataGridViewComboBoxEditingControl)
@@ -301,7 +301,7 @@ Partial Public Class NewVisionGui
         Try
             If Not e.RowIndex = -1 Then
                 ' Edits on a row whose section is not enabled are not passed to the presenter.
-                If Not CBool(GetSettingsInfoByIndex(e.RowIndex).IsEnabled) Then
+                If Not GetSettingsInfoByIndex(e.RowIndex).IsEnabled Then
                     Return
                 End If
                 Select Case _presenter.ParentPresenter.CurrentEditionMode
