@@ -1521,8 +1521,7 @@ Partial Public Class Vision5Presenter
     Public Function GetCutItemById(ByVal Id As Guid) As CutItem
         Dim guidList As New List(Of Guid)()
         guidList.Add(Id)
-        Dim punchItem As CutItem = _talvevioServiceFacade.CutSettingRepository.GetItemsById(guidList).FirstOrDefault()
-        Return punchItem
+        Return _talvevioServiceFacade.CutSettingRepository.GetItemsById(guidList).FirstOrDefault()
     End Function
 
     Public Property UseFinishQuality As Boolean
