@@ -648,8 +648,7 @@ Friend Class ResourceHelper
 
     Public ReadOnly Property CurrentThreadCulture() As CultureInfo
         Get
-            Dim ret As CultureInfo = Thread.CurrentThread.CurrentCulture
-            Return ret
+            Return Thread.CurrentThread.CurrentCulture
         End Get
     End Property
 
