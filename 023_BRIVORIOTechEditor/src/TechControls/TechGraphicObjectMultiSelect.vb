@@ -139,7 +139,7 @@ Partial Friend Class TechGraphicObjectMultiSelect
         If TechHandler.espDocument IsNot Nothing Then
             geomstr = CType(TechHandler.espDocument, Esprit.Document).EncodeTechnologyGeometry(objects.ToArray())
             ' Writing only when the encoded string differs avoids reassigning an unchanged value.
-            If CStr(geomstr) <> CStr(ActiveParameter.Value) Then
+            If geomstr <> CStr(ActiveParameter.Value) Then
                 ActiveParameter.Value = geomstr
             End If
         End If
@@ -222,7 +222,7 @@ Partial Friend Class TechGraphicObjectMultiSelect
         Dim objects() As Object = Me.MultiItemDigitizeControl1.Objects
         Dim geomstr As String = ""
         geomstr = CType(TechHandler.espDocument, Esprit.Document).EncodeTechnologyGeometry(CType(objects, System.Array))
-        If CStr(geomstr) <> CStr(ActiveParameter.Value) Then
+        If geomstr <> CStr(ActiveParameter.Value) Then
             ' Selections made during InitializeControl keep their current Source; only later
             ' changes mark the value as coming from another source.
             If m_Initialize = False Then
