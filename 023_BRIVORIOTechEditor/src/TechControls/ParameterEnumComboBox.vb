@@ -182,8 +182,7 @@ Namespace TechControls
             If Me.SelectedIndex < 0 Then
                 Return Nothing
             Else
-                Dim ParamEnumItem As ParameterEnumItem = CType(Me.SelectedItem, ParameterEnumItem)
-                Return ParamEnumItem
+                Return CType(Me.SelectedItem, ParameterEnumItem)
             End If
         End Function
 
