@@ -123,12 +123,12 @@ Public Class TechExpandableGroupBox
         Dim pos As System.Drawing.Point = PointToClient(System.Windows.Forms.Control.MousePosition)
         RecalcLayout()
         Dim sc As ScrollableControl = Nothing
-        Dim ppp As System.Windows.Forms.Control = Nothing
-        ppp = Me.Parent
-        If ppp Is Nothing Then Return
+        Dim parentCtrl As System.Windows.Forms.Control = Nothing
+        parentCtrl = Me.Parent
+        If parentCtrl Is Nothing Then Return
         ' The grandparent is scrolled only when it is a ScrollableControl; the change event is
         ' raised either way.
-        sc = TryCast(ppp.Parent, ScrollableControl)
+        sc = TryCast(parentCtrl.Parent, ScrollableControl)
         Dim needRecalc As Boolean = True
         ' AutoScrollPosition.Y is zero or negative, so this is how far Bottom runs past the
         ' visible height of sc; positive means the bottom is hidden.
@@ -144,8 +144,8 @@ Public Class TechExpandableGroupBox
             If 0 - y > Me.Top Then
                 y = 0 - Me.Top + Me.VerticalGap
             End If
-            ppp.AutoScrollOffset = New System.Drawing.Point(0, y)
-            sc.ScrollControlIntoView(ppp)
+            parentCtrl.AutoScrollOffset = New System.Drawing.Point(0, y)
+            sc.ScrollControlIntoView(parentCtrl)
         End If
         pos = PointToScreen(pos)
         WinApi.SetCursorPos(pos.X, pos.Y)
