@@ -393,7 +393,7 @@ Public ReadOnly Property Objects() As Object()
             If Not m_Document.ActiveSelectionSet Is Nothing Then
                 ' The document's active set is cleared only when it is this control's own set.
                 ' Names are GUIDs, so a name match identifies it.
-                If DirectCast(m_Document.ActiveSelectionSet, Esprit.SelectionSet).Name.Equals(DirectCast(m_SelectionSet, Esprit.SelectionSet).Name) Then
+                If m_Document.ActiveSelectionSet.Name.Equals(m_SelectionSet.Name) Then
                     m_Document.ActiveSelectionSet = Nothing
 
                     If ClearVisualAttributesOnDocSSChange Then
@@ -658,7 +658,7 @@ Public ReadOnly Property Objects() As Object()
         If m_Document.ActiveSelectionSet Is Nothing Then
             EndSelection()
         Else
-            If Not DirectCast(m_SelectionSet, Esprit.SelectionSet).Name = DirectCast(m_Document.ActiveSelectionSet, Esprit.SelectionSet).Name Then
+            If Not m_SelectionSet.Name = m_Document.ActiveSelectionSet.Name Then
                 EndSelection()
             End If
         End If

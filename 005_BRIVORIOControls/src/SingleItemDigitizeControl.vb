@@ -470,7 +470,7 @@ Public Class SingleItemDigitizeControl
             Dim va As VisualAttribute = Nothing
             ' The attribute is looked up by object, so it is found only while the object is still
             ' highlighted.
-            va = CType(m_Document, Document).VisualAttributes.Find(SelectedObject)
+            va = m_Document.VisualAttributes.Find(SelectedObject)
             If Not va Is Nothing Then
                 m_Document.VisualAttributes.Remove(va)
             Else
