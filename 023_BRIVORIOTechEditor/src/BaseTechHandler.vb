@@ -257,7 +257,7 @@ Partial Public MustInherit Class BaseTechHandler
         Dim sbMsg As New System.Text.StringBuilder
         Dim sISError As String = ""
         ' EditTechnology must be set. The feature may be Nothing, and the message then says so.
-        Dim oFeature As Object = CType(Me.EditTechnology, Technology).Feature
+        Dim oFeature As Object = Me.EditTechnology.Feature
 
         Dim ClCodeDescription As String
         If oFeature Is Nothing Then
@@ -269,13 +269,13 @@ Partial Public MustInherit Class BaseTechHandler
             espGraphicObject = Nothing
         End If
         sbMsg.AppendLine(My.Resources.ResultsFor & " " & Me.EditTechnology.Name)
-        sbMsg.AppendLine(My.Resources.Item & " " & CType(Me.EditTechnology, Technology)(CStr(Clcode)).Caption & " (CL:" & Clcode & ")")
+        sbMsg.AppendLine(My.Resources.Item & " " & Me.EditTechnology(CStr(Clcode)).Caption & " (CL:" & Clcode & ")")
         sbMsg.AppendLine()
         sbMsg.AppendLine(My.Resources.FeatureObject & " = " & ClCodeDescription)
         sbMsg.AppendLine()
         ' Evaluates against the current feature. Error text returned through sISError is passed to
         ' the dialog together with the result.
-        Dim retvalue As Object = Me.ExpressionEvaluator.ProcessExpression(CType(Me.EditTechnology, Technology), CType(Me.EditTechnology, Technology)(CStr(Clcode)), oFeature, False, Expr, sISError)
+        Dim retvalue As Object = Me.ExpressionEvaluator.ProcessExpression(Me.EditTechnology, Me.EditTechnology(CStr(Clcode)), oFeature, False, Expr, sISError)
         If retvalue IsNot Nothing Then
             sbMsg.AppendLine(My.Resources.Result & " = " & retvalue.ToString)
         Else
@@ -706,7 +706,7 @@ Partial Public MustInherit Class BaseTechHandler
     Public Overridable Sub OnModify(ByVal ClCode As Integer, ByVal byUser As Boolean)
         'Preview 
         If Not Me.TechPreview Is Nothing Then
-            Me.TechPreview.Preview(CType(Me.EditTechnology, Technology), ClCode)
+            Me.TechPreview.Preview(Me.EditTechnology, ClCode)
         End If
         RaiseEvent OnEditTechnologyModified(Me, Nothing)
     End Sub
@@ -988,8 +988,8 @@ Partial Public MustInherit Class BaseTechHandler
     'IN this section the code is to support split2 
     Private Sub m_EditTechnology_OnGetTool(ByVal ClCode As Integer, ByRef pToolTechnology As ValvaFen.ITechnology)
         If Me.espDocument Is Nothing Then Exit Sub
-        If Not CType(Me.EditTechnology, ValvaFen.Technology).HasClCode(ClCode) Then Exit Sub
-        Dim sToolName As String = CStr(CType(CType(Me.EditTechnology, ValvaFen.Technology)(ClCode.ToString), ValvaFen.Parameter).Value)
+        If Not Me.EditTechnology.HasClCode(ClCode) Then Exit Sub
+        Dim sToolName As String = CStr(Me.EditTechnology(ClCode.ToString).Value)
         Dim tech As ValvaFen.Technology = Nothing
         ' Reading TechTools through the property creates m_TechTools, so the field access below is
         ' never Nothing.
