@@ -158,9 +158,9 @@ Public Class ExpandableGroupBoxExtender
 
       If isMouseOverHeader Then
         If expandbox.Expanded Then
-          drawParams.DrawImage(CType(ArrowUpHot, Image), drawParams.Element.Rect, True, Nothing)
+          drawParams.DrawImage(ArrowUpHot, drawParams.Element.Rect, True, Nothing)
         Else
-          drawParams.DrawImage(CType(ArrowDownHot, Image), drawParams.Element.Rect, True, Nothing)
+          drawParams.DrawImage(ArrowDownHot, drawParams.Element.Rect, True, Nothing)
         End If
 
 
