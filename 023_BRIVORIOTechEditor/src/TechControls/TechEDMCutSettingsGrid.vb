@@ -20,7 +20,7 @@ Namespace TechControls
             Get
                 ' The grid tracks the active parameter, so this panel reports whichever cell is
                 ' active there.
-                Return CType(CutSettingsGrid1.ActiveParameter, ValvaFen.Parameter)
+                Return CutSettingsGrid1.ActiveParameter
             End Get
         End Property
 

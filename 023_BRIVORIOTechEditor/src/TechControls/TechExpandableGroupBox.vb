@@ -16,7 +16,7 @@ Public Class TechExpandableGroupBox
     '=============================================================================================
     Public Sub New()
         InitializeComponent()
-        m_TitleBar.GlyphInfo = New CheckBoxImageGlyphInfo(CType(Commands.AddInApp.Images.GlyphInfo, System.Drawing.Bitmap), "Custom checkbox glyphs")
+        m_TitleBar.GlyphInfo = New CheckBoxImageGlyphInfo(Commands.AddInApp.Images.GlyphInfo, "Custom checkbox glyphs")
         Me.DoubleBuffered = True
 
         ' Caption text follows a Windows system colour rather than a fixed one.

@@ -160,7 +160,7 @@ Friend Class TechParameterEnum
 
     Public Sub SetSidePicture()
         Dim item As ParameterEnumItem = Nothing
-        item = CType(ParameterEnumComboBox1.GetCurrentParameterEnumItem, ParameterEnumItem)
+        item = ParameterEnumComboBox1.GetCurrentParameterEnumItem
         ' With no current item the previous picture is kept, not cleared.
         If item IsNot Nothing Then
             Me.PictureBox1.Image = item.Image

@@ -142,7 +142,7 @@ Friend Class TechParameterHeads
             bReadOnly = ActiveParameter.Locked
         End If
         If (bReadOnly = False) Then
-            tp.ToolStripMenuItemCopy.Enabled = (CType(OwnerDrawCombo1, Controls.OwnerDrawCombo).Text <> "")
+            tp.ToolStripMenuItemCopy.Enabled = (OwnerDrawCombo1.Text <> "")
             tp.ToolStripMenuItemCut.Enabled = False
             tp.ToolStripMenuItemSelectAll.Enabled = False
             tp.ToolStripMenuItemPaste.Enabled = False

@@ -53,7 +53,7 @@ Friend Class TechParameterReal3
     Public Property TrailingDigits() As Integer
         Get
             ' The setter keeps all three boxes equal, so reading the first box is enough.
-            Return CType(CustomTextBox1.TrailingDigits, Integer)
+            Return CustomTextBox1.TrailingDigits
         End Get
         Set(ByVal Value As Integer)
             CustomTextBox1.TrailingDigits = Value
