@@ -241,8 +241,7 @@ Public Class CustomPropUtilities
     End Sub
 
     Friend Shared Function GetStringProperty(ByVal CP As EMP.CustomProperties, ByVal PropId As EMP.espReservedCustomPropertyType) As String
-        Dim String_ As String = CStr(CP.ValueByEnumerationDefault(PropId, ""))
-        Return String_
+        Return CStr(CP.ValueByEnumerationDefault(PropId, ""))
     End Function
     Friend Shared Sub SetStringProperty(ByVal CP As EMP.CustomProperties, ByVal PropId As EMP.espReservedCustomPropertyType, ByVal Value As String)
         CP.AssignByEnumeration(PropId, Value)
