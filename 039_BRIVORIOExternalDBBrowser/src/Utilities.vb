@@ -73,8 +73,7 @@ End Structure
             DefaultUsed = True
         End If
         ' IsDefaultBrowser is always True here, whether or not the default path was used.
-        Dim Browser As New BrowserInfo(Path, [NameSpace], True)
-        Return Browser
+        Return New BrowserInfo(Path, [NameSpace], True)
     End Function
 
 End Class 
