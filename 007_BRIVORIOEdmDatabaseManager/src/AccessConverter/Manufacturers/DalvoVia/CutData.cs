@@ -39,8 +39,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.DalvoVia
         /// </summary>
         public CutData Clone()
         {
-            CutData cutData = new CutData(ToleranceId, Id, Spool, Feedrate, Offset);
-            return cutData;
+            return new CutData(ToleranceId, Id, Spool, Feedrate, Offset);
         }
 
         #endregion

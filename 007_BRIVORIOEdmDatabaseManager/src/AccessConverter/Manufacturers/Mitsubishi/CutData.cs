@@ -32,8 +32,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Mitsubishi
         /// </summary>
         public CutData Clone()
         {
-            var cutdata = new CutData(ToleranceId,Id, EPac,Feedrate,Offset,StepIncrement);           
-            return cutdata;
+            return new CutData(ToleranceId,Id, EPac,Feedrate,Offset,StepIncrement);
         }
     }
 }

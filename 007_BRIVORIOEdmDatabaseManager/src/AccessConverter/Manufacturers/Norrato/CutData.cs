@@ -38,8 +38,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Norrato
         /// </summary>
         public CutData Clone()
         {
-            CutData cutData = new CutData(ToleranceId, Id, Crit, Feedrate, Offset);
-            return cutData;
+            return new CutData(ToleranceId, Id, Crit, Feedrate, Offset);
         }
 
         #endregion

@@ -28,8 +28,7 @@ namespace BRIVORIO.EdmDatabaseManager.AccessConverter.Manufacturers.Selvotro
         /// </summary>
         public CutData Clone()
         {
-            var cutdata = new CutData(ToleranceId, this.Id, this.Power, this.Offset);
-            return cutdata;
+            return new CutData(ToleranceId, this.Id, this.Power, this.Offset);
         }
     }
 }

@@ -27,8 +27,7 @@ namespace BRIVORIO.EdmDatabaseManager.Manager.Model.Factory
         public static IMachine CreateMachine(string fileName, int lcid, bool isEditMode)
         {
             // Returns a new Machine on each call, exposed only through IMachine.
-            IMachine machine = new Machine(fileName, lcid, isEditMode);
-            return machine;
+            return new Machine(fileName, lcid, isEditMode);
         }
 
         /// <summary>
