@@ -48,7 +48,7 @@ namespace BRIVORIO.LocalizationHelper
             if (!integerOnly)
             {
                 // Add the decimal character (single decimal only, sorry ppl in germany!)
-                numericChars.Add((int)decimalSeperator, Convert.ToChar(decimalSeperator));
+                numericChars.Add((int)decimalSeperator, decimalSeperator);
             }
 
             // Add the minus sign if required
