@@ -30,13 +30,13 @@ namespace BRIVORIO.Wpf.DragDrop
                     // The owner is taken from the container, not the sender, so in nested item
                     // controls the collection and item come from the list that really holds the
                     // clicked container.
-                    var item = ItemsControl.ItemsControlFromItemContainer(itemContainer);
+                    var owner = ItemsControl.ItemsControlFromItemContainer(itemContainer);
 
                     DragAnchorPosition = e.GetPosition(itemContainer);
                     // Items is the fallback when no ItemsSource is bound, so SourceCollection is
                     // set whenever a container was hit.
-                    SourceCollection = item.ItemsSource ?? item.Items;
-                    SourceItem = item.ItemContainerGenerator.ItemFromContainer(itemContainer);
+                    SourceCollection = owner.ItemsSource ?? owner.Items;
+                    SourceItem = owner.ItemContainerGenerator.ItemFromContainer(itemContainer);
                     SourceItems = itemsControl.GetSelectedItems();
                     if (SourceItems.Cast<object>().Count() <= 1)
                     {
