@@ -294,7 +294,7 @@ Friend Class ParameterRealDigitize
                 ' OnExpression() method within ITS.
                 Dim tempExpr As String
                 ' Drops the "=". For example, "=2*3" passes "2*3".
-                tempExpr = Mid(CStr(SingleItemDigitizeControl1.ValidatedTextBox1.Text), 2)
+                tempExpr = Mid(SingleItemDigitizeControl1.ValidatedTextBox1.Text, 2)
 
                 Me.TechHandler.OnExpression(Me.Parameter1.ClCode, False, Me.Parameter1.Value, Me.Parameter1.Expression, tempExpr)
 

@@ -138,7 +138,7 @@ Friend Class TechParameterToolControl
         If (Me.Parameter1.Flag And 4) <> 0 Then
             IsLocked = True
         Else
-            IsLocked = CBool(Me.Parameter1.Locked)
+            IsLocked = Me.Parameter1.Locked
         End If
         If IsLocked Then
             Me.ComboBoxTools.Enabled = False

@@ -136,7 +136,7 @@ Friend Class TechParameterWorkPlanes
         If (Me.Parameter1.Flag And 4) <> 0 Then
             IsLocked = True
         Else
-            IsLocked = CBool(Me.Parameter1.Locked)
+            IsLocked = Me.Parameter1.Locked
         End If
         If IsLocked Then
             Me.OwnerDrawCombo1.Enabled = False
