@@ -134,7 +134,7 @@ Public Class SingleValuePointDigitizeControl
 
     Sub BeginSelection()
 
-        Dim oppo As EspritConstants.espDigitizeType() = { _
+        Dim digitizeTypes As EspritConstants.espDigitizeType() = { _
             espDigitizeType.espDigitizePoint, _
             espDigitizeType.espDigitizeFeatureEnd, _
             espDigitizeType.espDigitizeFeatureApex, _
@@ -142,8 +142,8 @@ Public Class SingleValuePointDigitizeControl
 
         ' The mask and prompt are set before the set becomes active, so the first pick already
         ' uses them.
-        SelectionSet.DigitizeMask() = oppo
-        m_SelectionSet.DigitizePrompt = Utilities.GetDigitizePrompt(oppo)
+        SelectionSet.DigitizeMask() = digitizeTypes
+        m_SelectionSet.DigitizePrompt = Utilities.GetDigitizePrompt(digitizeTypes)
 
         If Not m_document Is Nothing Then
             m_document.ActiveSelectionSet = m_SelectionSet
