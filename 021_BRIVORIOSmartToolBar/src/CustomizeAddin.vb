@@ -827,7 +827,7 @@ Friend Class CustomizeAddin
                 Call FillProperty(mAddinCollect, AddinToolBar.SelectedIndex + 1, False)
             Else
                 ' A result of 0 or -1 is treated as no matching host toolbar.
-                Index = CInt(FindIndexFromNAme(CStr(Me.ToolBarChild.Text)))
+                Index = CInt(FindIndexFromNAme(Me.ToolBarChild.Text))
 
                 If Index = 0 Or Index = -1 Then Exit Sub
                 MyToolBar = LoadToolBar.EspritApp.ToolBars(Index)
