@@ -270,7 +270,7 @@ Partial Public Class MainForm
             e.Cell.Row.Update()
             If e.Cell.Row.Index = 0 Then
                 ' Only the first row feeds FirstDepthOfCut back into the parameters.
-                RaiseEvent ParamsTableModified(ThreadSpecifyDepthEnum.Entity.FirstDepthOfCut, DirectCast(DirectCast(dgvThreadDepths.ActiveCell.Row.ListObject, Object), ThreadPass).IncrementalDepth)
+                RaiseEvent ParamsTableModified(ThreadSpecifyDepthEnum.Entity.FirstDepthOfCut, DirectCast(dgvThreadDepths.ActiveCell.Row.ListObject, ThreadPass).IncrementalDepth)
             End If
             UpdateThreadPasses(DirectCast(Me.dgvThreadDepths.ActiveCell.Row.ListObject, ThreadPass))
             dgvThreadDepths.Refresh()
