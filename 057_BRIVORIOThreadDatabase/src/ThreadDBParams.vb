@@ -187,7 +187,7 @@ Imports System.Runtime.InteropServices
     ''' not shift the others.
     ''' </summary>
     Private Sub Insert(ByVal index As Integer, ByVal value As Object) Implements System.Collections.IList.Insert
-        Dim pType As Data.ThreadEnums.Entity = CInt(index)
+        Dim pType As Data.ThreadEnums.Entity = index
         If ht.Contains(pType) Then
             ht(pType) = value
         Else
@@ -231,14 +231,14 @@ Imports System.Runtime.InteropServices
     ''' </summary>
     Private Overloads Property Item1(ByVal index As Integer) As Object Implements System.Collections.IList.Item
         Get
-            Dim pType As Data.ThreadEnums.Entity = CInt(index)
+            Dim pType As Data.ThreadEnums.Entity = index
             If ht.Contains(pType) Then
                 Return ht(pType)
             End If
             Return Nothing
         End Get
         Set(ByVal value As Object)
-            Dim pType As Data.ThreadEnums.Entity = CInt(index)
+            Dim pType As Data.ThreadEnums.Entity = index
             If ht.Contains(pType) Then
                 ht(pType) = value
             Else
@@ -258,7 +258,7 @@ Imports System.Runtime.InteropServices
     End Sub
 
     Private Sub RemoveAt(ByVal index As Integer) Implements System.Collections.IList.RemoveAt
-        Dim pType As Data.ThreadEnums.Entity = CInt(index)
+        Dim pType As Data.ThreadEnums.Entity = index
         If ht.Contains(pType) Then
             ht.Remove(pType)
         End If
