@@ -254,8 +254,7 @@ Public MustInherit Class BindableObjectCollectionBase
         pdc = System.ComponentModel.TypeDescriptor.GetProperties(m_type)
         ' The descriptors are sorted by name, so grid columns appear in alphabetical order.
         ' listAccessors is not used.
-        Dim pdcSorted As PropertyDescriptorCollection = pdc.Sort()
-        Return pdcSorted
+        Return pdc.Sort()
 
     End Function
     Protected Function GetListName(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As String Implements System.ComponentModel.ITypedList.GetListName

@@ -271,8 +271,7 @@ Public Class Utilities
         Next
         EspTools = Nothing
 
-        Dim ToolName As String = GetUniqueName(ToolNames, CStr(ToolTech("498").Value))
-        Return ToolName
+        Return GetUniqueName(ToolNames, CStr(ToolTech("498").Value))
     End Function
 
     Friend Shared Function GetUniqueFileName(ByVal Extension As String) As String
