@@ -22,8 +22,7 @@ Imports System.Runtime.InteropServices
     Public ReadOnly Property ItemsName(ByVal pType As Data.ThreadEnums.Entity) As <MarshalAs(UnmanagedType.BStr)> String
         Get
             If ht.Contains(pType) Then
-                Dim s As String = CStr(ht(pType))
-                Return s
+                Return CStr(ht(pType))
             End If
             Return ""
         End Get
