@@ -56,7 +56,7 @@ Public Class CYBERIOManagerCoreTests
         Return std
     End Function
 
-#Region "J011 the program's switches"
+#Region "The program's switches"
 
     <Fact>
     Public Sub HelpSwitchListsTheSwitches()
