@@ -635,7 +635,7 @@ Public Class BrasalioTests
 
 #End Region
 
-#Region "Rules the jobs rest on"
+#Region "Rules the cases above rest on"
 
     <Fact>
     Public Sub WireCutOffStrategiesFollowLandAndTaper()
