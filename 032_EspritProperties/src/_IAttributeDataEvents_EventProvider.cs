@@ -31,11 +31,11 @@ namespace EspritProperties {
         public void add_OnValueChanged(_IAttributeDataEvents_OnValueChangedEventHandler pDelegate) {
             _IAttributeDataEvents_SinkHelper pSink;
             System.Int32 dwCookie;
-            bool __psCallFlag = default;
+            bool lockTaken = default;
             try {
                 // The flag makes the finally block exit the monitor only if Enter actually took
                 // the lock.
-                System.Threading.Monitor.Enter(((object)(this)), ref __psCallFlag);
+                System.Threading.Monitor.Enter(((object)(this)), ref lockTaken);
                 // The connection point is looked up lazily on the first subscription, and again
                 // after the last one was removed.
                 if ((m_ConnectionPoint == null)) {
@@ -50,7 +50,7 @@ namespace EspritProperties {
                 m_aEventSinkHelpers.Add(pSink);
             }
             finally {
-                if (__psCallFlag) {
+                if (lockTaken) {
                     System.Threading.Monitor.Exit(((object)(this)));
                 }
             }
@@ -60,9 +60,9 @@ namespace EspritProperties {
             int intNumHelpers;
             int intCount;
             _IAttributeDataEvents_SinkHelper pSink;
-            bool __psCallFlag = default;
+            bool lockTaken = default;
             try {
-                System.Threading.Monitor.Enter(((object)(this)), ref __psCallFlag);
+                System.Threading.Monitor.Enter(((object)(this)), ref lockTaken);
                 // The list is null before the first add and after the last remove, so removing
                 // then does nothing.
                 if ((m_aEventSinkHelpers != null)) {
@@ -94,7 +94,7 @@ namespace EspritProperties {
                 }
             }
             finally {
-                if (__psCallFlag) {
+                if (lockTaken) {
                     System.Threading.Monitor.Exit(((object)(this)));
                 }
             }
