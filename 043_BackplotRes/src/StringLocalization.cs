@@ -109,7 +109,7 @@ namespace BackplotRes
 
             // The table is always built from language 0, the neutral culture, whatever
             // DefaultLanguage is. Its values are the English text that callers pass in.
-            ResourceSet ResSet = ResManager.GetResourceSet(ESPRITResouceUtility.GetCultureFromEspLangauge(0), true, true);
+            ResourceSet ResSet = ResManager.GetResourceSet(ESPRITResouceUtility.GetCultureFromEspLangauge(LanguageEnglish), true, true);
 
             idict = ResSet.GetEnumerator();
 
