@@ -56,7 +56,7 @@ namespace GroupManagerRes
             this.ResourceTable = null;
             // The English resource set (index 0) is always used here, whatever language is chosen,
             // because the table is keyed by English text.
-            IDictionaryEnumerator enumerator = GroupManagerRes.My.Resources.Resources.ResourceManager.GetResourceSet(BRIVORIOResouceUtility.GetCultureFromEspLangauge(0), true, true).GetEnumerator();
+            IDictionaryEnumerator enumerator = GroupManagerRes.My.Resources.Resources.ResourceManager.GetResourceSet(BRIVORIOResouceUtility.GetCultureFromEspLangauge(LanguageEnglish), true, true).GetEnumerator();
             this.ResourceTable = new Hashtable();
             while (enumerator.MoveNext())
             {
