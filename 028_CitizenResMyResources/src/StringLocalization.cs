@@ -7,8 +7,7 @@ namespace CitizenRes
 {
     /// <summary>
     /// COM class the host creates by ProgId to look up the Citizen strings by their English text
-    /// (written after the other localisation parts; _StringLocalization, VB6LocalizationForms and
-    /// ESPRITResouceUtility are 036's).
+    /// (_StringLocalization, VB6LocalizationForms and ESPRITResouceUtility are 036's).
     /// </summary>
     [ProgId("CitizenRes.StringLocalization")]
     [ClassInterface(ClassInterfaceType.None)]
