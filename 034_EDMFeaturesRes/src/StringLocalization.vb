@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' COM class the host creates by ProgId to look up the EDM-feature strings by their English text
-''' (written after the other localisation parts; ESPRITResouceUtility and VB6LocalizationForms are 036's).
+''' (ESPRITResouceUtility and VB6LocalizationForms are 036's).
 ''' </summary>
 <ProgId("EDMFeaturesRes.StringLocalization")>
 <ClassInterface(ClassInterfaceType.None)>
