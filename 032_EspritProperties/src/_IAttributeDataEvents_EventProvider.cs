@@ -20,7 +20,7 @@ namespace EspritProperties {
             byte[] tmp_byteGUID = new byte[] { 81, 226, 250, 192, 125, 118, 178, 69, 152, 183, 191, 61, 78, 222, 100, 12 };
             tmp_IID = new System.Guid(tmp_byteGUID);
             pCPC.FindConnectionPoint(ref tmp_IID, out pConnectionPoint);
-            m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pConnectionPoint));
+            m_ConnectionPoint = pConnectionPoint;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
