@@ -19,7 +19,7 @@ namespace EspritTools
             // the source object.
             Guid g = new Guid(new byte[] { 0xF2, 0x43, 150, 0x60, 0x71, 100, 120, 0x4f, 180, 0xf5, 0xdf, 0x31, 0xc3, 0xa2, 0x1b, 0x27 });
             ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref g, out tmp);
-            m_ConnectionPoint = (IConnectionPoint)tmp;
+            m_ConnectionPoint = tmp;
             // A fresh list here matches the null list left behind when the last handler is
             // removed.
             m_aEventSinkHelpers = new ArrayList();
