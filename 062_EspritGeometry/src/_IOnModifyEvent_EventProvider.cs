@@ -32,7 +32,7 @@ internal sealed partial class _IOnModifyEvent_EventProvider : _IOnModifyEvent_Ev
 			30, 227, 1, 210, 143, 131
 		});
 		((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref guid, out ppCP);
-		m_ConnectionPoint = (IConnectionPoint)ppCP;
+		m_ConnectionPoint = ppCP;
 		m_aEventSinkHelpers = new ArrayList();
 	}
 
