@@ -43,7 +43,7 @@ namespace Esprit
             ((IConnectionPointContainer)(m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmp, out pCPoint);
             // The list is created only after the connection point is found, so a failed lookup
             // leaves no empty list behind.
-            m_ConnectionPoint = (IConnectionPoint)pCPoint;
+            m_ConnectionPoint = pCPoint;
 
             // Create the arraylist to store all event sink helpers.
             m_aEventSinkHelpers = new System.Collections.ArrayList();

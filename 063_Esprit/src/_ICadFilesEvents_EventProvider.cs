@@ -36,7 +36,7 @@ namespace Esprit {
             // exactly 16 bytes.
             tmpIID = new System.Guid(new byte[] {((byte)(167)), ((byte)(194)), ((byte)(209)), ((byte)(170)), ((byte)(58)), ((byte)(131)), ((byte)(64)), ((byte)(65)), ((byte)(171)), ((byte)(192)), ((byte)(38)), ((byte)(68)), ((byte)(121)), ((byte)(164)), ((byte)(150)), ((byte)(31))});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         

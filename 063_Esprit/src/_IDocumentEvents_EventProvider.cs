@@ -49,7 +49,7 @@ new WeakReference((IConnectionPointContainer)ConnectionPointContainer,false);
             0x94, 0xa9, 0x7d, 0x76, 0x17 }); 
 		((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(
 ref _Guid,out cp);
-		m_ConnectionPoint = (IConnectionPoint) cp;
+		m_ConnectionPoint = cp;
  		// The sink list is created with the connection point and set back to null with it, so
  		// either both are set or neither is.
  		m_aEventSinkHelpers = new System.Collections.ArrayList(); 

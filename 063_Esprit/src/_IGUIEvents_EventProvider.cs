@@ -19,7 +19,7 @@ internal sealed partial class _IGUIEvents_EventProvider : _IGUIEvents_Event, IDi
     IConnectionPoint pLocalInterface_IConnectionPoint = null;
     Guid eventsIid = new Guid(new byte[] { 239, 93, 215, 160, 144, 224, 11, 75, 143, 57, 125, 188, 90, 82, 2, 130 });
     ((IConnectionPointContainer) (this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref eventsIid, out pLocalInterface_IConnectionPoint);
-    this.m_ConnectionPoint = ((IConnectionPoint) (pLocalInterface_IConnectionPoint));
+    this.m_ConnectionPoint = pLocalInterface_IConnectionPoint;
     this.m_aEventSinkHelpers = new ArrayList();
   }
 

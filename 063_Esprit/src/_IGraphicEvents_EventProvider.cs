@@ -27,7 +27,7 @@ namespace Esprit {
             // IID of the graphic events source interface; exactly 16 bytes are required.
             tmpIID = new System.Guid(new byte[] {((byte)(81)), ((byte)(202)), ((byte)(250)), ((byte)(188)), ((byte)(48)), ((byte)(50)), ((byte)(0)), ((byte)(71)), ((byte)(166)), ((byte)(165)), ((byte)(161)), ((byte)(80)), ((byte)(17)), ((byte)(62)), ((byte)(134)), ((byte)(18))});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         

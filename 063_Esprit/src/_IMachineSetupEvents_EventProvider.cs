@@ -24,7 +24,7 @@ namespace Esprit {
             // IID of the machine setup source interface; the array must hold 16 bytes.
             tmpIID = new System.Guid(new byte[] {((byte)(170)), ((byte)(206)), ((byte)(129)), ((byte)(188)), ((byte)(16)), ((byte)(204)), ((byte)(232)), ((byte)(68)), ((byte)(174)), ((byte)(139)), ((byte)(7)), ((byte)(188)), ((byte)(211)), ((byte)(86)), ((byte)(56)), ((byte)(81))});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         

@@ -23,7 +23,7 @@ internal sealed partial class _INCCodeEvents_EventProvider : _INCCodeEvents_Even
     IConnectionPoint pLocalInterface_IConnectionPoint = null;
     Guid eventsIid = new Guid(new byte[] { 69, 189, 118, 0, 45, 91, 63, 74, 170, 142, 7, 137, 217, 16, 249, 85 });
     ((IConnectionPointContainer) (this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref eventsIid, out pLocalInterface_IConnectionPoint);
-    this.m_ConnectionPoint = ((IConnectionPoint) (pLocalInterface_IConnectionPoint));
+    this.m_ConnectionPoint = pLocalInterface_IConnectionPoint;
     this.m_aEventSinkHelpers = new ArrayList();
   }
 

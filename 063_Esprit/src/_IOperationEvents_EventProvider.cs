@@ -49,7 +49,7 @@ namespace Esprit {
 			// match the interface the host raises these operation events on.
 			System.Guid tmpGuid = new System.Guid(new byte[] { 0x7d, 0xf4, 0x42, 0x91, 0xe, 0x6d, 0xf3, 0x4d, 0xa8, 0x5e, 0xe1, 0x3a, 0xcd, 0x17, 0xeb, 0x31});
 			((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref tmpGuid, out tempConnectionPoint);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) tempConnectionPoint;
+			m_ConnectionPoint = tempConnectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}//end of Init
 		#endregion

@@ -23,7 +23,7 @@ internal sealed partial class _ISelectionSetEvents_EventProvider : _ISelectionSe
     IConnectionPoint pLocalInterface_IConnectionPoint = null;
     Guid eventsIid = new Guid(new byte[] { 196, 212, 195, 202, 114, 201, 159, 70, 159, 122, 199, 36, 95, 104, 93, 122 });
     ((IConnectionPointContainer) (this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref eventsIid, out pLocalInterface_IConnectionPoint);
-    this.m_ConnectionPoint = ((IConnectionPoint) (pLocalInterface_IConnectionPoint));
+    this.m_ConnectionPoint = pLocalInterface_IConnectionPoint;
     this.m_aEventSinkHelpers = new ArrayList();
   }
 

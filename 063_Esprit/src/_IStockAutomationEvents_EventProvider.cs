@@ -32,7 +32,7 @@ namespace Esprit
 			// If the container has been collected, Target is null here.
 			IConnectionPointContainer cpContainer = (IConnectionPointContainer)m_wkConnectionPointContainer.Target;
 			cpContainer.FindConnectionPoint(ref _uuidOfSinkInterface, out cpTemp); 
-			m_ConnectionPoint = (IConnectionPoint)cpTemp; 
+			m_ConnectionPoint = cpTemp; 
 			m_aEventSinkHelpers = new ArrayList(); 
 		} 
  
