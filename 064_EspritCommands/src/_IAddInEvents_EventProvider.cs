@@ -34,7 +34,7 @@ namespace EspritCommands {
             // object alive.
             wkConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(m_wkConnectionPointContainer.Target));
             wkConnectionPointContainer.FindConnectionPoint(ref g_IID_IAddInEvents, out aCP);
-            m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(aCP));
+            m_ConnectionPoint = aCP;
             // Init always starts with an empty list, because any earlier list was dropped with the
             // old connection point.
             m_aEventSinkHelpers = new System.Collections.ArrayList();
