@@ -21,7 +21,7 @@ namespace ValvaFen
                                      0xcb, 0x18, 0xa1, 240, 0xae, 0x1b, 0x72, 0x4f, 0x9c, 0x98, 0xd4, 41, 0x15, 0xc1, 0xf1, 0xa2
                                  });
             ((IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref guid, out ppCP);
-            this.m_ConnectionPoint = (IConnectionPoint)ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

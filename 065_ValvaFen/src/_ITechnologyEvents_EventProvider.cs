@@ -51,7 +51,7 @@ namespace ValvaFen {
                         127, 
                         237});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmp, out tempConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tempConnectionPoint));
+            this.m_ConnectionPoint = tempConnectionPoint;
             // A fresh list is needed each time, because the last removal sets this field to null.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }

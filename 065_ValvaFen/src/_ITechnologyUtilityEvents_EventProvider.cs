@@ -23,7 +23,7 @@ namespace ValvaFen
             // so these bytes must match it exactly.
             Guid riid = new Guid (new byte[] { 104, 57, 80, 87, 113, 185, 5, 76, 180, 78, 249, 99, 78, 171, 14, 120});
             ((IConnectionPointContainer) (m_wkConnectionPointContainer.Target)).FindConnectionPoint (ref riid, out tmp);
-            m_ConnectionPoint = (IConnectionPoint) tmp;
+            m_ConnectionPoint = tmp;
             // A fresh list is created here because removing the last sink sets both this list and
             // the connection point to null. Rebuilding them together keeps them either both set or
             // both null. The remove_ methods read a null list as nothing to remove.
