@@ -86,7 +86,7 @@ Partial Friend Class OpGrid
             Static InitialDirectory As String = ""
             Dim Config As Esprit.Configuration = AddInApp.espApplication.Configuration
             If InitialDirectory = "" Then
-                InitialDirectory = CType(Config.GetFileDirectory(espFileType.espToolFile), String)
+                InitialDirectory = Config.GetFileDirectory(espFileType.espToolFile)
             End If
             Config = Nothing
 
@@ -257,7 +257,7 @@ Partial Friend Class OpGrid
         Static InitialDirectory As String = ""
         Dim Config As Esprit.Configuration = AddInApp.espApplication.Configuration
         If InitialDirectory = "" Then
-            InitialDirectory = CType(Config.GetFileDirectory(espFileType.espPartProcessFile), String)
+            InitialDirectory = Config.GetFileDirectory(espFileType.espPartProcessFile)
         End If
         Config = Nothing
 

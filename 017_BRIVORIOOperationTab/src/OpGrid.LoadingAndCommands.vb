@@ -260,7 +260,7 @@ Partial Friend Class OpGrid
 
     Friend Sub Zoom(ByVal Percent As Integer)
         If Percent <= 0 Then Percent = 100
-        Grid.DisplayLayout.Override.RowAppearance.FontData.SizeInPoints = CSng(m_OriginalFontSize * Percent / 100)
+        Grid.DisplayLayout.Override.RowAppearance.FontData.SizeInPoints = m_OriginalFontSize * Percent / 100
         AddInApp.Settings.Zoom = Percent
     End Sub
 

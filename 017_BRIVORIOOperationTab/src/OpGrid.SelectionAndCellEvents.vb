@@ -316,7 +316,7 @@ Partial Friend Class OpGrid
             Dim tTechnology As ValvaFen.Technology
             Dim tTools As EspritTools.Tools = Nothing
 
-            tTools = CType(Commands.AddInApp.espApplication.Document.Tools, EspritTools.Tools)
+            tTools = Commands.AddInApp.espApplication.Document.Tools
             tTechnology = Nothing
 
             Try

@@ -135,7 +135,7 @@ Partial Friend Class OperationItem
                         Try
                             ' A tool that isn't found leaves ToolTech Nothing. The row is still
                             ' built, but without tool data and without a tool-change row.
-                            ToolTech = CType(CType(doc.Tools, EspritTools.Tools)(ToolId), ValvaFen.Technology)
+                            ToolTech = CType(doc.Tools(ToolId), ValvaFen.Technology)
                         Catch ex As Exception
                             'tool not found
                         End Try
@@ -284,7 +284,7 @@ Partial Friend Class OperationItem
                 If ToolId <> "" Then
                     Try
                         'get the tool's data from whatever library it is in
-                        ToolTech = CType(CType(doc.Tools, EspritTools.Tools)(ToolId), ValvaFen.Technology)
+                        ToolTech = CType(doc.Tools(ToolId), ValvaFen.Technology)
                     Catch ex As Exception
                         'tool not found
                     End Try

@@ -139,7 +139,7 @@ Partial Friend Class espAppDocEvents
                             Try
                                 ' A failed tool lookup leaves pToolTechnology Nothing, and the
                                 ' row is still refreshed from the operation technology.
-                                pToolTechnology = CType(CType(espDoc.Tools, EspritTools.Tools)(strToolId), ValvaFen.Technology)
+                                pToolTechnology = CType(espDoc.Tools(strToolId), ValvaFen.Technology)
                             Catch ex As Exception
                             End Try
                         End If
