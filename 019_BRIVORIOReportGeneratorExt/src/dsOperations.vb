@@ -36,7 +36,7 @@ Friend Class dsOperations
 
         Dim mStrings As EspritStrings.EspStringsClass = New EspritStrings.EspStringsClass
 
-        Dim currentLanguage As EspritConstants.espLanguage = CType(FrmReportSelector.AddInApp.espApplication.Configuration.Language, EspritConstants.espLanguage)
+        Dim currentLanguage As EspritConstants.espLanguage = FrmReportSelector.AddInApp.espApplication.Configuration.Language
 
         ' Operation, technology and parameter rows share the operation key as their ID, which
         ' links the three tables.

@@ -27,7 +27,7 @@ Friend Class dsTools
         Dim tcount As Integer
         Dim oTools As EspritTools.Tools = Nothing
         Dim oParam As ValvaFen.Parameter = Nothing
-        oTools = CType(FrmReportSelector.AddInApp.espApplication.Document.Tools, EspritTools.Tools)
+        oTools = FrmReportSelector.AddInApp.espApplication.Document.Tools
         tcount = oTools.Count
         Dim tt As Integer
         Dim keep As Boolean = False
