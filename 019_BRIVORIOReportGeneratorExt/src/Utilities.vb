@@ -312,8 +312,7 @@ Imports Esprit
         ' doubled so that the value stays literal text.
         Dim RegstrMatch As String = "\b" & FindString & "\b"
         Dim Options As System.Text.RegularExpressions.RegexOptions = Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Multiline
-        Dim sReturn As String = Text.RegularExpressions.Regex.Replace(Source, RegstrMatch, ReplaceString.Replace("$", "$$"), Options)
-        Return sReturn
+        Return Text.RegularExpressions.Regex.Replace(Source, RegstrMatch, ReplaceString.Replace("$", "$$"), Options)
     End Function
 
     Private Function FixRegExString(ByVal MatchString As String) As String
