@@ -32,7 +32,7 @@ Public Class frmFXWindow
         Me.m_espProjectManager = Commands.AddInApp.espApplication.ProjectManager
         ' Reading Me.Handle creates the window handle here. The icon is kept in a field and
         ' disposed only in KillTab, because the tab uses its handle for as long as the tab exists.
-        Me.m_espProjectManagerTab = CType(Me.m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, My.Resources.IDS_2, Me.m_TabIcon.Handle.ToInt32, "20*Krunchy"), Esprit.PMTab)
+        Me.m_espProjectManagerTab = Me.m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, My.Resources.IDS_2, Me.m_TabIcon.Handle.ToInt32, "20*Krunchy")
         ' Makes the form a child of the tab container window, so it draws inside the project
         ' manager pane and not as a top-level window. This needs the handle that PMTabs.Add was
         ' given.
