@@ -131,8 +131,7 @@ Friend Class Utilities
 
         Try
             Dim ptr As New System.IntPtr(Ipic.Handle)
-            Dim bmp As System.Drawing.Bitmap = System.Drawing.Image.FromHbitmap(ptr)
-            Return bmp
+            Return System.Drawing.Image.FromHbitmap(ptr)
         Catch ex As Exception
             Return Nothing
         End Try

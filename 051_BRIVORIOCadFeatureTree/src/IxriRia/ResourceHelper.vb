@@ -255,8 +255,7 @@ Friend Class ResourceHelper
 
     Public ReadOnly Property CurrentThreadCulture() As CultureInfo
         Get
-            Dim currentCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
-            Return currentCulture
+            Return Thread.CurrentThread.CurrentCulture
         End Get
 
     End Property
