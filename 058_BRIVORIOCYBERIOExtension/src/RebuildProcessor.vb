@@ -61,7 +61,7 @@ Friend Class RebuildProcessor
                 Catch ex As Exception
                     ' A failing operation only shows this message, and the loop goes on with the
                     ' next one, so one bad operation does not stop the rest.
-                    MessageBox.Show(CStr(My.Resources.Resources.String24) & " - (" & CStr(My.Resources.Resources.String25) & "-" & espOpe.Key & ")" & espOpe.Name & vbNewLine & vbNewLine & My.Resources.Resources.String26 & ex.Message, Connect.AddInApp.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(My.Resources.Resources.String24 & " - (" & My.Resources.Resources.String25 & "-" & espOpe.Key & ")" & espOpe.Name & vbNewLine & vbNewLine & My.Resources.Resources.String26 & ex.Message, Connect.AddInApp.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
 

@@ -813,7 +813,7 @@ Partial Public Class TechnologyHandler
 
         ' An empty 613 is filled with the technology name.
         If m_Technology.HasClCode(613) Then
-            If m_Technology.Item("613").Value.Equals(CStr("")) Then
+            If m_Technology.Item("613").Value.Equals("") Then
                 m_Technology.Item("613").Value = m_Technology.Name
             End If
 
@@ -1118,7 +1118,7 @@ Partial Public Class TechnologyHandler
                                 bSetToolTurret = True
                             End If
                             If m_Technology.HasClCode(CL_TOOL2_711) Then
-                                m_Technology.Item(CStr(CL_TOOL2_711)).Value = CStr(STR_NOTOOL)
+                                m_Technology.Item(CStr(CL_TOOL2_711)).Value = STR_NOTOOL
                                 m_Technology.Item(CStr(CL_TOOL2_711)).Expression = ""
                             End If
                         ElseIf ClCode = CL_TURRET2_779 Then
@@ -1127,7 +1127,7 @@ Partial Public Class TechnologyHandler
                                 bSetToolTurret = True
                             End If
                             If m_Technology.HasClCode(CL_TOOL1_498) Then
-                                m_Technology.Item(CStr(CL_TOOL1_498)).Value = CStr(STR_NOTOOL)
+                                m_Technology.Item(CStr(CL_TOOL1_498)).Value = STR_NOTOOL
                                 m_Technology.Item(CStr(CL_TOOL1_498)).Expression = ""
                             End If
                         End If
@@ -1401,7 +1401,7 @@ Partial Public Class TechnologyHandler
         If Not ToolList Is Nothing Then
             Dim nCount As Integer
             Dim sList(ToolList.Count) As String
-            sList(0) = CStr(STR_NOTOOL)
+            sList(0) = STR_NOTOOL
             nCount = 1
             For Each sKey As Object In ToolList.Values
                 sList(nCount) = CStr(sKey)
