@@ -348,7 +348,7 @@ Namespace IxriRia
                 If Value.GetType.Equals(GetType(Color)) = True Then
                     Dim mColor As Color = CType(Value, Color)
                     If mColor.Equals(Color.Empty) = False Then
-                        Newvalue = CStr((mColor.R.ToString & "," & mColor.G.ToString & "," & mColor.B.ToString & "," & mColor.A.ToString))
+                        Newvalue = mColor.R.ToString & "," & mColor.G.ToString & "," & mColor.B.ToString & "," & mColor.A.ToString
                         Value = Newvalue
                     Else
                         Value = Nothing
