@@ -151,8 +151,7 @@ Friend Class Utilities
             Dim ptr As New System.IntPtr(Ipic.Handle)
             'bitmap can then be made from a hicon
             IconX = System.Drawing.Icon.FromHandle(ptr)
-            Dim BMap As Bitmap = IconX.ToBitmap
-            Return (BMap)
+            Return IconX.ToBitmap
         Catch ex As Exception
             Return Nothing
         End Try
