@@ -1061,12 +1061,12 @@ Friend Class frmDefaultTechnology
             ' final name.
             [Step].BeginEdit()
             Try
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Caption
+                [Step].Name = Technology.Caption
             Catch ex As Exception
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                [Step].Name = Technology.Name
             End Try
             If [Step].Name = "" Then
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                [Step].Name = Technology.Name
             End If
             [Step].EndEdit()
             m_UserAdd = False
@@ -1133,12 +1133,12 @@ Friend Class frmDefaultTechnology
                 ' Caption may throw on the COM object. Name is used when it throws, and also when
                 ' the caption is empty.
                 Try
-                    m_CurrentEditDefaultStep.Name = DirectCast(Technology, ValvaFen.ITechnology).Caption
+                    m_CurrentEditDefaultStep.Name = Technology.Caption
                 Catch ex As Exception
-                    m_CurrentEditDefaultStep.Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                    m_CurrentEditDefaultStep.Name = Technology.Name
                 End Try
                 If m_CurrentEditDefaultStep.Name = "" Then
-                    m_CurrentEditDefaultStep.Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                    m_CurrentEditDefaultStep.Name = Technology.Name
                 End If
                 m_CurrentEditDefaultStep.EndEdit()
                 m_UserAdd = False
@@ -1189,12 +1189,12 @@ Friend Class frmDefaultTechnology
 
             [Step].BeginEdit()
             Try
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Caption
+                [Step].Name = Technology.Caption
             Catch ex As Exception
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                [Step].Name = Technology.Name
             End Try
             If [Step].Name = "" Then
-                [Step].Name = DirectCast(Technology, ValvaFen.ITechnology).Name
+                [Step].Name = Technology.Name
             End If
             [Step].EndEdit()
 
