@@ -307,8 +307,7 @@ Partial Friend Class frmSpeedsFeeds
     End Function
     Private Function GetCopyFileName() As String
         ' The file sits under the user's roaming application data folder.
-        Dim Filename As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\EspritToolList.etl"
-        Return Filename
+        Return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\EspritToolList.etl"
     End Function
 
     ''' <summary>
