@@ -302,8 +302,7 @@ Namespace IxriRia
             Get
                 ' This is the formatting culture, which can differ from the UI culture the
                 ' constructors set.
-                Dim CurCul As CultureInfo = Thread.CurrentThread.CurrentCulture
-                Return CurCul
+                Return Thread.CurrentThread.CurrentCulture
             End Get
         End Property
 
