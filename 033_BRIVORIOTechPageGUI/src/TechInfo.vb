@@ -259,8 +259,7 @@ Public Class TechInfo
     ''' separator is always added, so Folder is expected without a trailing backslash.
     ''' </summary>
     Public Shared Function GetFileName(Folder As String, Techtype As espTechnologyType) As String
-        Dim S As String = Folder & "\" & Techtype.ToString & "_" & CInt(Techtype).ToString & ".xml"
-        Return S
+        Return Folder & "\" & Techtype.ToString & "_" & CInt(Techtype).ToString & ".xml"
     End Function
 
     ''' <summary>
