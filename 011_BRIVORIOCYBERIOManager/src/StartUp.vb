@@ -56,7 +56,7 @@ Module StartUp
 
         Dim m_startUpArgument As String
         Dim TargetString As String = ""
-        Dim m_InstallFlag As Integer = 0
+        Dim m_ArgumentIndex As Integer = 0
 
         Dim m_Import As Boolean = False
         Dim m_Export As Boolean = False
@@ -76,7 +76,7 @@ Module StartUp
 
 
         TargetString = ""
-        m_InstallFlag = 0
+        m_ArgumentIndex = 0
         For Each strArgument As String In Args
             m_startUpArgument = strArgument
             ' Braced switches are lowercased and every "/p{" and "}" is stripped, e.g. "/P{1433}"
@@ -149,14 +149,14 @@ Module StartUp
                     StartUpType = StartUpAction.ShowProcessTechnologyManager
                 Case "/speedfeedmanager"
                     StartUpType = StartUpAction.ShowSpeedFeedManager
-                ' The file name is taken from the next argument, because m_InstallFlag holds the
+                ' The file name is taken from the next argument, because m_ArgumentIndex holds the
                 ' index of the current one. When /i is the last argument the index is out of range
                 ' and the name becomes "". The next argument is still matched as a switch in its
                 ' own pass.
                 Case "/i"
                     m_Import = True
                     Try
-                        m_ImportFileName = Args(m_InstallFlag + 1)
+                        m_ImportFileName = Args(m_ArgumentIndex + 1)
                     Catch ex As Exception
                         m_ImportFileName = ""
                     End Try
@@ -165,7 +165,7 @@ Module StartUp
                 Case "/e"
                     m_Export = True
                     Try
-                        m_ImportFileName = Args(m_InstallFlag + 1)
+                        m_ImportFileName = Args(m_ArgumentIndex + 1)
                     Catch ex As Exception
                         m_ImportFileName = ""
                     End Try
@@ -193,9 +193,9 @@ Module StartUp
                     StartUpType = StartUpAction.KnowledgebaseConnection
                 Case Else
             End Select
-            ' This must stay the last step of the loop so that m_InstallFlag equals the index of
+            ' This must stay the last step of the loop so that m_ArgumentIndex equals the index of
             ' the argument being read.
-            m_InstallFlag = m_InstallFlag + 1
+            m_ArgumentIndex = m_ArgumentIndex + 1
         Next
 
         Try
