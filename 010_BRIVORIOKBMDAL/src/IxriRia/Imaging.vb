@@ -10,13 +10,13 @@ Namespace IxriRia
 
             If Ipic Is Nothing Then Return Nothing
 
-            Dim loretta As IntPtr
+            Dim PictureHandle As IntPtr
             Try
                 ' Handle is a 32-bit OLE handle, so it is wrapped as IntPtr for the GDI+ call.
-                loretta = New IntPtr(Ipic.Handle)
+                PictureHandle = New IntPtr(Ipic.Handle)
                 ' FromHbitmap copies the pixels into a new Bitmap, and the picture keeps ownership
                 ' of its GDI handle.
-                Dim bm As Bitmap = Bitmap.FromHbitmap(loretta)
+                Dim bm As Bitmap = Bitmap.FromHbitmap(PictureHandle)
                 Return bm
             Catch ex As Exception
                 ' Any failure gives Nothing, the same as a Nothing input.
@@ -29,12 +29,12 @@ Namespace IxriRia
 
             If Ipic Is Nothing Then Return Nothing
 
-            Dim loretta As IntPtr
+            Dim PictureHandle As IntPtr
             Try
-                loretta = New IntPtr(Ipic.Handle)
-                Dim patsy As System.Drawing.Icon = Icon.FromHandle(loretta)
+                PictureHandle = New IntPtr(Ipic.Handle)
+                Dim PictureIcon As System.Drawing.Icon = Icon.FromHandle(PictureHandle)
                 ' ToBitmap gives a separate bitmap that does not depend on the icon staying alive.
-                Dim bm As Bitmap = patsy.ToBitmap
+                Dim bm As Bitmap = PictureIcon.ToBitmap
                 Return bm
             Catch ex As Exception
                 Return Nothing
@@ -47,8 +47,8 @@ Namespace IxriRia
             If Ipic Is Nothing Then Return
 
             Try
-                Dim mungo As IntPtr = New IntPtr(Ipic.Handle)
-                Dim bm As Bitmap = Bitmap.FromHbitmap(mungo)
+                Dim PictureHandle As IntPtr = New IntPtr(Ipic.Handle)
+                Dim bm As Bitmap = Bitmap.FromHbitmap(PictureHandle)
                 Try
                     bm.Save(Filename, ImageFormat.Bmp)
                 Finally

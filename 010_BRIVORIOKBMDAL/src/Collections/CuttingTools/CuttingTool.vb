@@ -663,7 +663,7 @@ Ex:
     ''' Returns an empty string when no material row is found for the id.
     ''' </summary>
     Friend Function GetToolMaterialString(ByVal ToolMaterialId As Guid) As String
-        Dim ToolM As String = ""
+        Dim MaterialName As String = ""
         Dim Result
         Dim SqlParam(0) As SqlParameter
         Dim dt As DataTable = Nothing
@@ -679,12 +679,12 @@ Ex:
             dt = CType(Result, DataTable)
         End If
         Try
-            ToolM = CType(dt.Rows(0).Item("_Name"), String)
+            MaterialName = CType(dt.Rows(0).Item("_Name"), String)
         Catch ex As Exception
 
         End Try
         If dt IsNot Nothing Then dt.Dispose()
-        Return ToolM
+        Return MaterialName
 
     End Function
 

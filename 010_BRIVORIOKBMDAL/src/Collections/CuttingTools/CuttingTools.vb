@@ -378,36 +378,36 @@ Namespace Collections.CuttingTools
         Private Function CSVImport_GetTechType(ByVal sLine As String) As EspritConstants.espTechnologyType
 
             Dim retVal As EspritConstants.espTechnologyType = 0
-            Dim foo As String = ""
+            Dim TypeText As String = ""
 
             ' Example: "Drill[1_5]" becomes "1_5", then "5" after the first underscore, so the
             ' type is 5. "-" is treated like "_". Text with no underscore is used whole, so "[5]"
             ' also gives 5.
-            foo = Mid(sLine, InStr(sLine, "["))
-            foo = Replace(foo, "]", "")
-            foo = Replace(foo, "[", "")
-            foo = Replace(foo, "-", "_")
-            foo = Mid(foo, InStr(foo, "_") + 1)
+            TypeText = Mid(sLine, InStr(sLine, "["))
+            TypeText = Replace(TypeText, "]", "")
+            TypeText = Replace(TypeText, "[", "")
+            TypeText = Replace(TypeText, "-", "_")
+            TypeText = Mid(TypeText, InStr(TypeText, "_") + 1)
 
-            If IsNumeric(foo) Then retVal = CInt(foo)
+            If IsNumeric(TypeText) Then retVal = CInt(TypeText)
             Return retVal
 
         End Function
 
         Private Function CSVImport_GetCode(ByVal sCode As String) As Integer
             Dim retVal As Integer
-            Dim foo As String = LCase(sCode)
+            Dim CodeText As String = LCase(sCode)
 
             retVal = -1
             ' Example: "(v_103)" is lowercased, cut after "v_" and before the first ")", giving
             ' 103. Anything left that isn't numeric gives -1.
-            If InStr(foo, "v_") <> 0 Then
-                foo = Mid(foo, InStr(foo, "v_") + 2)
+            If InStr(CodeText, "v_") <> 0 Then
+                CodeText = Mid(CodeText, InStr(CodeText, "v_") + 2)
             End If
-            If InStr(foo, ")") <> 0 Then
-                foo = Mid(foo, 1, InStr(foo, ")") - 1)
+            If InStr(CodeText, ")") <> 0 Then
+                CodeText = Mid(CodeText, 1, InStr(CodeText, ")") - 1)
             End If
-            If IsNumeric(foo) Then retVal = CInt(foo)
+            If IsNumeric(CodeText) Then retVal = CInt(CodeText)
 
             Return retVal
         End Function

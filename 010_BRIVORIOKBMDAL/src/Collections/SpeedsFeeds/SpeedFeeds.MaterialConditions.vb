@@ -292,9 +292,9 @@ Namespace Collections.SpeedsFeeds
             m_ThreadParamTable = Table
 
             If Me.Asynchronous = True Then
-                Dim thDemo As New System.Threading.Thread(AddressOf Internal_FillFromTable)
-                m_FillThread = thDemo
-                thDemo.Start()
+                Dim thdFill As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+                m_FillThread = thdFill
+                thdFill.Start()
             Else
                 Internal_FillFromTable()
             End If

@@ -309,9 +309,9 @@ Namespace Collections.SpeedsFeeds
             m_ThreadParamTable = Table
 
             If Me.Asynchronous = True Then
-                Dim thDemo As New System.Threading.Thread(AddressOf Internal_FillFromTable)
-                thDemo.Start()
-                m_FillThread = thDemo
+                Dim thdFill As New System.Threading.Thread(AddressOf Internal_FillFromTable)
+                thdFill.Start()
+                m_FillThread = thdFill
             Else
                 Internal_FillFromTable()
             End If
