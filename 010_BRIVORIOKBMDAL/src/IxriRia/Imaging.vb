@@ -16,8 +16,7 @@ Namespace IxriRia
                 PictureHandle = New IntPtr(Ipic.Handle)
                 ' FromHbitmap copies the pixels into a new Bitmap, and the picture keeps ownership
                 ' of its GDI handle.
-                Dim bm As Bitmap = Bitmap.FromHbitmap(PictureHandle)
-                Return bm
+                Return Bitmap.FromHbitmap(PictureHandle)
             Catch ex As Exception
                 ' Any failure gives Nothing, the same as a Nothing input.
                 Return Nothing
@@ -34,8 +33,7 @@ Namespace IxriRia
                 PictureHandle = New IntPtr(Ipic.Handle)
                 Dim PictureIcon As System.Drawing.Icon = Icon.FromHandle(PictureHandle)
                 ' ToBitmap gives a separate bitmap that does not depend on the icon staying alive.
-                Dim bm As Bitmap = PictureIcon.ToBitmap
-                Return bm
+                Return PictureIcon.ToBitmap
             Catch ex As Exception
                 Return Nothing
             End Try

@@ -579,8 +579,7 @@ Friend Class ResourceHelper
 
     Public ReadOnly Property CurrentThreadCulture() As CultureInfo
         Get
-            Dim c As CultureInfo = Thread.CurrentThread.CurrentCulture
-            Return c
+            Return Thread.CurrentThread.CurrentCulture
         End Get
     End Property
 

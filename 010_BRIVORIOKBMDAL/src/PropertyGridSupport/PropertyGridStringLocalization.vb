@@ -111,8 +111,7 @@ Namespace PropertyGridSupport
 
             ' The list holds Integer values in the order Enum.GetValues returned them, and the
             ' grid shows each one through ConvertTo.
-            Dim combosource As StandardValuesCollection = New StandardValuesCollection(m_Values)
-            Return combosource
+            Return New StandardValuesCollection(m_Values)
 
         End Function
 
@@ -247,8 +246,7 @@ Namespace PropertyGridSupport
 
         Public Overrides Function GetStandardValues(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.ComponentModel.TypeConverter.StandardValuesCollection
 
-            Dim combosource As StandardValuesCollection = New StandardValuesCollection(m_Values)
-            Return combosource
+            Return New StandardValuesCollection(m_Values)
 
         End Function
 

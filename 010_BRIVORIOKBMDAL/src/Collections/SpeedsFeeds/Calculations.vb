@@ -215,8 +215,7 @@ Namespace Collections.SpeedsFeeds
             'however the adjust what we want is the AverageFeed based on the for a given cut depth.
             If Not CalcNodeTmp Is Nothing Then cTmpNodes.Add(CalcNodeTmp)
             If Not CalcNodeMaxTmp Is Nothing Then cTmpNodes.Add(CalcNodeMaxTmp)
-            Dim CalcNode As CalculationNode = Me.CalculationsGetAdjustSpeedFeedData(cTmpNodes, Diameter, CutDepth)
-            Return CalcNode
+            Return Me.CalculationsGetAdjustSpeedFeedData(cTmpNodes, Diameter, CutDepth)
         End Function
 #Region "Output Text"
 
