@@ -27,7 +27,7 @@ Namespace CYBERIOSettings
             m_FilterProcessesByMaterial = GetRegSetting("ProcessManager", "FilterProcessesByMaterial", m_FilterProcessesByMaterial)
 		End Sub
 		Public Sub Save()
-			SaveRegSetting("ProcessManager", "MaxProcesses", CInt(m_MaxProcesses))
+			SaveRegSetting("ProcessManager", "MaxProcesses", m_MaxProcesses)
 			' The enum is written as its integer, and Reload turns it back into
 			' ProcessReturnStyle.
 			SaveRegSetting("ProcessManager", "ProcessListReturnStyle", CInt(m_ProcessListReturnStyle))

@@ -1049,7 +1049,7 @@ Namespace Collections.CuttingTools
                 Return CType(List.Item(index), CuttingTool)
             End Get
             Set(ByVal value As CuttingTool)
-                List.Item(index) = CType(value, CuttingTool)
+                List.Item(index) = value
             End Set
         End Property
 
