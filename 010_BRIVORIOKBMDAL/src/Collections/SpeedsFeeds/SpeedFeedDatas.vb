@@ -50,16 +50,16 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(2) As SqlParameter
             Params(0) = New SqlParameter("@ToolMaterialId", CutterMaterialId)
             Params(1) = New SqlParameter("@MaterialGroupId", MaterialGroupId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByToolMatId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByToolMatId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByCutterMaterial_Standard(ByVal CutterMaterial As Guid, _
@@ -72,15 +72,15 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(1) As SqlParameter
             Params(0) = New SqlParameter("@ToolMaterialId", CutterMaterial)
             Params(1) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByToolMatId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByToolMatId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByMaterialGroup_Operation_ToolMaterial_Standard(ByVal MaterialGroupId As Guid, _
@@ -95,7 +95,7 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(3) As SqlParameter
             Params(0) = New SqlParameter("@MaterialGroupId", MaterialGroupId)
@@ -103,9 +103,9 @@ Namespace Collections.SpeedsFeeds
             Params(2) = New SqlParameter("@ToolMaterialId", CutterMaterialId)
             Params(3) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByClass_Condition_Operation_ToolMaterial_Standard(ByVal ClassId As Guid, _
@@ -123,7 +123,7 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(4) As SqlParameter
             Params(0) = New SqlParameter("@ClassId", ClassId)
@@ -132,9 +132,9 @@ Namespace Collections.SpeedsFeeds
             Params(3) = New SqlParameter("@ToolMaterialId", CutterMaterialId)
             Params(4) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId_ClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId_ClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByClass_Condition_Standard(ByVal ClassId As Guid, _
@@ -148,16 +148,16 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(2) As SqlParameter
             Params(0) = New SqlParameter("@ClassId", ClassId)
             Params(1) = New SqlParameter("@ConditionId", ConditionId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByClassId_CondId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByOperation_CutterMaterial_Standard(ByVal OperationId As Guid, _
@@ -171,16 +171,16 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(2) As SqlParameter
             Params(0) = New SqlParameter("@OperationId", OperationId)
             Params(1) = New SqlParameter("@ToolMaterialId", CutterMaterialId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_ToolMatId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByOperation_MaterialGroup_Standard(ByVal OperationId As Guid, _
@@ -194,16 +194,16 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(2) As SqlParameter
             Params(0) = New SqlParameter("@OperationId", OperationId)
             Params(1) = New SqlParameter("@MaterialGroupId", MaterialGroupId)
             Params(2) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId_MatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByOperation_Standard(ByVal OperationId As Guid, ByVal StandardId As Guid)
@@ -215,16 +215,16 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(1) As SqlParameter
             Params(0) = New SqlParameter("@OperationId", OperationId)
             Params(1) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId, CommandType.Text, _
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByOpId, CommandType.Text, _
                                                  DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Sub FillByMaterialGroup_Standard(ByVal MaterialGroupId As Guid, ByVal StandardId As Guid)
@@ -236,15 +236,15 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(1) As SqlParameter
             Params(0) = New SqlParameter("@MaterialGroupId", MaterialGroupId)
             Params(1) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByMatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetByMatGrpId, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
 
@@ -257,14 +257,14 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(0) As SqlParameter
             Params(0) = New SqlParameter("@StandardId", StandardId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetAllByStandard, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetAllByStandard, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Overloads Sub Fill(ByVal SpeedFeedDataId As Guid)
@@ -276,14 +276,14 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
 
             Dim Params(0) As SqlParameter
             Params(0) = New SqlParameter("@Id", SpeedFeedDataId)
 
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetById, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetById, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Params)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public Overrides Sub Fill()
@@ -295,11 +295,11 @@ Namespace Collections.SpeedsFeeds
             Me.WaitForFill()
             Me.Clear()
 
-            Dim dummy As Object
+            Dim QueryResult As Object
             ' The full load takes no parameters, so Nothing is passed.
-            dummy = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetAll, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
+            QueryResult = DataBaseUtilities.ExecuteSql(SQLProcedures.SpeedFeedData.GetAll, CommandType.Text, DataBaseUtilities.SQLType.ExecuteQuery, Nothing)
 
-            Me.FillFromTable(dummy)
+            Me.FillFromTable(QueryResult)
 
         End Sub
         Public ReadOnly Property MaterialClassId() As Guid
