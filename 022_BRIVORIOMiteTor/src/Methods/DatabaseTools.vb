@@ -194,8 +194,8 @@ Public Class DatabaseTools
         Return sqlstr
     End Function
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
-        ' The first column must match exactly, while the other columns also match a NULL in
-        ' the database. The placeholders are positional, so SubmitDelete adds exactly one value
+        ' The first column must match exactly, while the other columns (and a first column that
+        ' is also the last) also match a NULL in the database. The placeholders are positional, so SubmitDelete adds exactly one value
         ' per column in column order.
         Dim sqlstr As String = "DELETE FROM [" & dt.TableName & "] WHERE ("
         Dim whereStr As String = ""

@@ -582,8 +582,8 @@ Public Class Operations
     End Function
 
     ''' <summary>
-    ''' The first column must match exactly. Every other column also matches when the stored value
-    ''' is null. There is one placeholder per column, so SubmitDelete supplies one value each.
+    ''' The first column must match exactly, unless it is also the last. Every other column also
+    ''' matches when the stored value is null. There is one placeholder per column, so SubmitDelete supplies one value each.
     ''' </summary>
     Private Shared Function BuildDeleteCommandString(ByVal dt As DataTable) As String
         Dim del As String = "DELETE FROM [" + dt.TableName + "] WHERE ("
