@@ -286,7 +286,7 @@ Namespace IxriRia
                 Try
                     ' Write failures are swallowed, so the caller gets no signal that nothing was
                     ' stored.
-                    If Not Value Is Nothing Then Key.SetValue(ValueName, Value)
+                    Key.SetValue(ValueName, Value)
                 Catch ex As System.Exception
                     'Typically we are not running as an administrator so we can't write the key for local machine or classes root
                     'so we just ignore this
