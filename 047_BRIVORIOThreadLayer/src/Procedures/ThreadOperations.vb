@@ -181,26 +181,25 @@ Namespace Procedures
             Return nStrings
         End Function
 
+        ''' <summary>
+        ''' Reads the DataSet that BinaryFormatter wrote to the file, which is closed also when
+        ''' reading fails.
+        ''' </summary>
+        Private Shared Function ReadBinaryDataSet(ByVal FilePath As String) As DataSet
+            Dim myBinaryFormatter As New BinaryFormatter()
+            Using fsOldXMLFile As New FileStream(FilePath, FileMode.Open)
+                Return DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
+            End Using
+        End Function
+
         Public Function getBThreadTable(ByVal ThreadFilePath As String) As DataSet
 
-            Dim RDataSet As New DataSet("Threadtables")
-            Dim myBinaryFormatter As New BinaryFormatter()
-            Using fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
-                RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-                fsOldXMLFile.Close()
-            End Using
-            Return RDataSet
+            Return ReadBinaryDataSet(ThreadFilePath)
 
         End Function
 
         Public Function getBAllowanceTable(ByVal ThreadFilePath As String) As DataSet
-            Dim RDataSet As New DataSet("Allowancetables")
-            Dim myBinaryFormatter As New BinaryFormatter()
-            Using fsOldXMLFile As New FileStream(ThreadFilePath, FileMode.Open)
-                RDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-                fsOldXMLFile.Close()
-            End Using
-            Return RDataSet
+            Return ReadBinaryDataSet(ThreadFilePath)
         End Function
         Public Function getSThreadTable(ByVal ThreadFilePath As String) As DataSet
 
@@ -284,13 +283,7 @@ Namespace Procedures
         End Function
 
         Public Sub CreateCustomFile(ByVal fSource As String, ByVal fDest As String)
-            Dim myBinaryFormatter As New BinaryFormatter()
-            Dim nDataSet As DataSet
-            Using fsOldXMLFile As New FileStream(fSource, FileMode.Open)
-                nDataSet = DirectCast(myBinaryFormatter.Deserialize(fsOldXMLFile), DataSet)
-                fsOldXMLFile.Close()
-            End Using
-            nDataSet.WriteXml(fDest, XmlWriteMode.WriteSchema)
+            ReadBinaryDataSet(fSource).WriteXml(fDest, XmlWriteMode.WriteSchema)
         End Sub
 
         Private Sub ResetThreadInch()
