@@ -214,13 +214,7 @@ Namespace Rules
         ''' and the argument " run" matches a stored "Run".
         ''' </summary>
         Public Function Contains(ByVal CodeItemName As String) As Boolean
-            Dim oCodeItem As CodeItem
-            For Each oCodeItem In Me
-                If LCase(oCodeItem.Name.Trim).Equals(LCase(Trim(CodeItemName))) Then
-                    Return True
-                End If
-            Next
-            Return False
+            Return Find(Trim(CodeItemName)) IsNot Nothing
         End Function
         Public Function Find(ByVal ByValCodeItemName As String) As CodeItem
             Dim oCodeItem As CodeItem

@@ -392,13 +392,7 @@ Namespace Rules
             Return Nothing
         End Function
         Public Function Contains(ByVal CodeModuleName As String) As Boolean
-            Dim oCodeModule As CodeModule
-            For Each oCodeModule In Me
-                If LCase(oCodeModule.Name.Trim).Equals(LCase(Trim(CodeModuleName))) Then
-                    Return True
-                End If
-            Next
-            Return False
+            Return Find(Trim(CodeModuleName)) IsNot Nothing
         End Function
         Protected Overrides Sub OnInsert(ByVal index As Integer, ByVal value As Object)
         End Sub

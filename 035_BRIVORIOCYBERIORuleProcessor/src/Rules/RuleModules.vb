@@ -565,13 +565,7 @@ Public Class RuleModules
         Return (List.Contains(value))
     End Function
     Public Function Contains(ByVal RuleModuleName As String) As Boolean
-        Dim oRuleModule As RuleModule
-        For Each oRuleModule In Me
-            If LCase(oRuleModule.Name.Trim).Equals(LCase(Trim(RuleModuleName))) Then
-                Return True
-            End If
-        Next
-        Return False
+        Return Find(Trim(RuleModuleName)) IsNot Nothing
     End Function
     Protected Overrides Sub OnInsert(ByVal index As Integer, ByVal value As Object)
     End Sub
