@@ -302,13 +302,14 @@ Module StartUp
         Dim onlyName As String = System.IO.Path.GetFileNameWithoutExtension(ModName)
 
         Dim P As System.Diagnostics.Process
+        Dim SameName() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(onlyName)
         ' The count includes the current process, so a second copy is present only when it is
         ' above 1.
-        If System.Diagnostics.Process.GetProcessesByName(onlyName).Length > 1 Then
+        If SameName.Length > 1 Then
 
             Dim currentId As Integer = System.Diagnostics.Process.GetCurrentProcess.Id
             Dim H As IntPtr = IntPtr.Zero
-            For Each P In System.Diagnostics.Process.GetProcessesByName(onlyName)
+            For Each P In SameName
                 If P.Id <> currentId Then
                     H = P.MainWindowHandle
                     Exit For
