@@ -71,7 +71,9 @@ Friend Class frmAddEditCodeNode
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Dim oCodeItem As CodeItem
-        If Me.TextBoxName.Text.Trim = "" Then
+        ' The name as it is saved, lowercased for the comparisons below.
+        Dim NewName As String = Me.TextBoxName.Text.Trim.ToLower
+        If NewName = "" Then
             MessageBox.Show(Strings("BlankNameError"), AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' Resetting DialogResult to None keeps the modal dialog open so the name can be
             ' corrected.
@@ -80,9 +82,9 @@ Friend Class frmAddEditCodeNode
         End If
         If bEditMode = True Then 'check for duplicate names when editing an existing code item
             ' Names compare ignoring case, so a case-only rename skips the scan and is accepted.
-            If Me.TextBoxName.Text.Trim.ToLower <> Me.CodeItem.Name.ToLower Then 'Only check for duplicate if the name has changed
+            If NewName <> Me.CodeItem.Name.ToLower Then 'Only check for duplicate if the name has changed
                 For Each oCodeItem In CodeItems
-                    If oCodeItem.Name.ToLower.Equals(Me.TextBoxName.Text.Trim.ToLower) Then
+                    If oCodeItem.Name.ToLower.Equals(NewName) Then
                         MessageBox.Show(Strings("DuplicateClassNameError"), AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Me.DialogResult = Windows.Forms.DialogResult.None
                         Return
@@ -92,7 +94,7 @@ Friend Class frmAddEditCodeNode
         Else 'check for duplicate names when creating a new item
             ' A new item's name must not match any name in CodeItems, ignoring case.
             For Each oCodeItem In Me.CodeItems
-                If oCodeItem.Name.ToLower.Equals(Me.TextBoxName.Text.Trim.ToLower) Then
+                If oCodeItem.Name.ToLower.Equals(NewName) Then
                     MessageBox.Show(Strings("DuplicateClassNameError"), AppName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Me.DialogResult = Windows.Forms.DialogResult.None
                     Return
