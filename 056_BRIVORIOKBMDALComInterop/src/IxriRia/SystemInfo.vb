@@ -38,17 +38,9 @@ Public Class SystemInfo
     ''' stops the sequence and gives False.
     ''' </summary>
     Public Shared Function HasRegistryAdminPriveleges() As Boolean
-        Try
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AdminTest").Close()
-            Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\AdminTest")
-            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\AdminTest").Close()
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("Software\AdminTest")
-            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Software\AdminTest").Close()
-            Microsoft.Win32.Registry.ClassesRoot.DeleteSubKey("Software\AdminTest")
-            HasRegistryAdminPriveleges = True
-        Catch ex As Exception
-            HasRegistryAdminPriveleges = False
-        End Try
+        Return Registry.CanWriteKeys(Registry.RootNode.CurrentUser) AndAlso _
+               Registry.CanWriteKeys(Registry.RootNode.LocalMachine) AndAlso _
+               Registry.CanWriteKeys(Registry.RootNode.ClassesRoot)
     End Function
 
     Public Shared ReadOnly Property RegisteredOwner() As String
