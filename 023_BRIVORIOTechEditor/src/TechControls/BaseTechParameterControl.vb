@@ -522,6 +522,17 @@ Friend Class BaseTechParameterControl
 
 #Region "Context Menu Items"
 
+    ''' <summary>
+    ''' The selection of the first focused box among Others, or of First when none of them has
+    ''' focus. For example, (box1, box2) with box2 focused gives box2's selection.
+    ''' </summary>
+    Protected Shared Function FocusedSelectedText(ByVal First As TextBox, ByVal ParamArray Others() As TextBox) As String
+        For Each box As TextBox In Others
+            If box.Focused Then Return box.SelectedText
+        Next
+        Return First.SelectedText
+    End Function
+
     Public Overridable Sub MenuCopy()
 
     End Sub

@@ -229,8 +229,7 @@ Friend Class TechParameterPercent
 #Region "Context Menu Events"
     Public Overrides Sub MenuCopy()
         ' The focused box's selection is copied. Clipboard.SetText rejects an empty string.
-        Dim strText As String = CustomTextBox1.SelectedText
-        If CustomTextBox2.Focused Then strText = CustomTextBox2.SelectedText
+        Dim strText As String = FocusedSelectedText(CustomTextBox1, CustomTextBox2)
         If strText = "" Then Exit Sub
         ' The clipboard is cleared before the new text is set.
         Clipboard.Clear()
@@ -328,8 +327,7 @@ Friend Class TechParameterPercent
 
         If Not Locked Then
             ' Copy, cut and delete follow the selection in the focused box.
-            Dim strSelected As String = CustomTextBox1.SelectedText
-            If CustomTextBox2.Focused Then strSelected = CustomTextBox2.SelectedText
+            Dim strSelected As String = FocusedSelectedText(CustomTextBox1, CustomTextBox2)
             tp.ToolStripMenuItemCopy.Enabled = If(strSelected = "", False, True)
             tp.ToolStripMenuItemCut.Enabled = If(strSelected = "", False, True)
             tp.ToolStripMenuItemSelectAll.Enabled = CustomTextBox1.CanSelect

@@ -213,8 +213,7 @@ Friend Class TechParameterReal2
 #Region "ContextMenuHandlers"
 
     Public Overrides Sub MenuCopy()
-        Dim strText As String = CustomTextBox1.SelectedText
-        If CustomTextBox2.Focused Then strText = CustomTextBox2.SelectedText
+        Dim strText As String = FocusedSelectedText(CustomTextBox1, CustomTextBox2)
         If strText = "" Then Exit Sub
         Clipboard.Clear()
         Clipboard.SetText(strText)
@@ -285,8 +284,7 @@ Friend Class TechParameterReal2
         ' When the active parameter is locked, these items keep whatever state the base
         ' MenuOpening left them in.
         If Not bIsLocked Then
-            Dim strSelected As String = Me.CustomTextBox1.SelectedText
-            If Me.CustomTextBox2.Focused Then strSelected = Me.CustomTextBox2.SelectedText
+            Dim strSelected As String = FocusedSelectedText(Me.CustomTextBox1, Me.CustomTextBox2)
             tp.ToolStripMenuItemCopy.Enabled = Not (strSelected = "")
             tp.ToolStripMenuItemCut.Enabled = Not (strSelected = "")
             tp.ToolStripMenuItemSelectAll.Enabled = Me.CustomTextBox1.CanSelect

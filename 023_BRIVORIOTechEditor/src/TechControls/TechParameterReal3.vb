@@ -264,16 +264,10 @@ Friend Class TechParameterReal3
     End Sub
 
     Public Overrides Sub MenuCopy()
-        Dim selected As String = FocusedSelectedText()
+        Dim selected As String = FocusedSelectedText(CustomTextBox1, CustomTextBox2, CustomTextBox3)
         System.Windows.Forms.Clipboard.Clear()
         If selected <> "" Then System.Windows.Forms.Clipboard.SetText(selected)
     End Sub
-
-    Private Function FocusedSelectedText() As String
-        If CustomTextBox2.Focused Then Return CustomTextBox2.SelectedText
-        If CustomTextBox3.Focused Then Return CustomTextBox3.SelectedText
-        Return CustomTextBox1.SelectedText
-    End Function
 
     Public Overrides Sub MenuDelete()
         ' Only the focused box is affected; with no box focused nothing happens.
@@ -367,12 +361,13 @@ Friend Class TechParameterReal3
             If ActiveParameter.Flag And ValvaFen.espParFlag.espParLock Then bLocked = True
         End If
         If bLocked = False Then
-            tp.ToolStripMenuItemCopy.Enabled = Not (FocusedSelectedText() = "")
-            tp.ToolStripMenuItemCut.Enabled = Not (FocusedSelectedText() = "")
+            Dim strSelected As String = FocusedSelectedText(CustomTextBox1, CustomTextBox2, CustomTextBox3)
+            tp.ToolStripMenuItemCopy.Enabled = Not (strSelected = "")
+            tp.ToolStripMenuItemCut.Enabled = Not (strSelected = "")
             tp.ToolStripMenuItemSelectAll.Enabled = CustomTextBox1.CanSelect
             ' Paste is offered only when the clipboard holds text.
             tp.ToolStripMenuItemPaste.Enabled = Not (System.Windows.Forms.Clipboard.GetText = "")
-            tp.ToolStripMenuItemDelete.Enabled = Not (FocusedSelectedText() = "")
+            tp.ToolStripMenuItemDelete.Enabled = Not (strSelected = "")
         End If
         ' Expression mode disables the set-to-value and both save items; value mode disables only
         ' the save items.
