@@ -17,6 +17,10 @@ Friend Class CustomParameterCombo
     Private Const IMAGE_WIDTH As Integer = 64
     Private Const IMAGE_HEIGHT As Integer = 64
     ''' <summary>
+    ''' Width and height of each picture button in the popup grid, and so of each grid cell.
+    ''' </summary>
+    Private Const BUTTON_SIZE As Integer = IMAGE_WIDTH + 2
+    ''' <summary>
     ''' When sent with wParam 0, CB_SHOWDROPDOWN hides the list part of the combo.
     ''' </summary>
     Private Const CB_SHOWDROPDOWN As Integer = &H14F
@@ -252,21 +256,21 @@ Public Property CLCode() As Integer
             End If
 
             If hoogte = 1 Then
-                m_Form.Width = (CustomParameterCombo.IMAGE_WIDTH + 2) * hoogte
+                m_Form.Width = BUTTON_SIZE * hoogte
             End If
 
             ' The form height follows the number of rows used: 2 rows give 132 pixels. The width
             ' grows to the widest row, at most 198 pixels.
-            m_Form.Height = (CustomParameterCombo.IMAGE_WIDTH + 2) * hoogte
+            m_Form.Height = BUTTON_SIZE * hoogte
 
-            If m_Form.Width < (CustomParameterCombo.IMAGE_WIDTH + 2) * breedte Then
-                m_Form.Width = (CustomParameterCombo.IMAGE_WIDTH + 2) * breedte
+            If m_Form.Width < BUTTON_SIZE * breedte Then
+                m_Form.Width = BUTTON_SIZE * breedte
             End If
 
             Dim btn As New Button()
             With btn
-                .Width = CustomParameterCombo.IMAGE_WIDTH + 2
-                .Height = CustomParameterCombo.IMAGE_WIDTH + 2
+                .Width = BUTTON_SIZE
+                .Height = BUTTON_SIZE
                 .Image = itm.FlyoutImage
                 ' Row and column are 1-based, so row 2 starts at 66 pixels.
                 .Top = .Height * hoogte - .Height
