@@ -33,7 +33,8 @@ Public Class frmDBSetUp
 
 
     Private Sub frmDBSetUp_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        Me.m_toolTip = New ToolTip
+        ' Held in the form's components, so disposing the form also disposes the tooltip.
+        Me.m_toolTip = New ToolTip(Me.components)
         Me.m_toolTip.SetToolTip(ButtonSaveReport, My.Resources.String476)
         Me.m_toolTip.SetToolTip(ButtonReportToClipboard, My.Resources.String477)
 
@@ -215,7 +216,6 @@ Public Class frmDBSetUp
     End Sub
 
     Private Sub ButtonExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonExit.Click
-        Me.m_toolTip.Dispose()
         Me.Dispose()
     End Sub
 
