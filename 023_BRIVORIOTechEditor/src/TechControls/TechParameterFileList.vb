@@ -50,8 +50,9 @@ Partial Friend Class TechParameterFileList
                     SetComboValue(Parameter1.Expression)
                 End If
             Else
-                If ComboBox1.Text <> IO.Path.GetFileNameWithoutExtension(sVal) Then
-                    SetComboValue(IO.Path.GetFileNameWithoutExtension(sVal))
+                Dim sName As String = IO.Path.GetFileNameWithoutExtension(sVal)
+                If ComboBox1.Text <> sName Then
+                    SetComboValue(sName)
                 End If
             End If
             ComboBox1.BackColor = System.Drawing.ColorTranslator.FromWin32(Parameter1.Background)
