@@ -207,8 +207,6 @@ Public Class ImportOperations
 
                 End If
             End While
-        Catch ex As Exception
-            Throw
         Finally
             sr.Close()
         End Try
