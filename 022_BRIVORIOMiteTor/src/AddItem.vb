@@ -686,6 +686,20 @@ Public Class AddItem
 		Return TnString
 	End Function
 
+	''' <summary>
+	''' WireDiameter and Thickness are stored in base units but shown multiplied by UnitFactor and
+	''' rounded to 6 places. Node text and the htIA and htiID keys use the shown value, so later
+	''' lookups by node Text match. Other tables show the text as stored.
+	''' </summary>
+	Private Function ShownNodeText(ByVal Value As String) As String
+		If CurrentTableName = "WireDiameter" Or CurrentTableName = "Thickness" Then
+			Dim WmatToInt As Double = Double.Parse(Value.Trim, mGlobalRes.mCi)
+			WmatToInt = Math.Round(WmatToInt * ExpertSystem.UnitFactor, 6)
+			Return WmatToInt.ToString
+		End If
+		Return Value
+	End Function
+
 	Private Sub SavePreviousEntry()
 		' At the last table, the cuts parameters live in the L_ fields, so they are stored instead
 		' of the main fields. A node is only stored there if it already has children.
@@ -1120,22 +1134,8 @@ Public Class AddItem
 							If TreeView1.Nodes.Count = 0 Then
 								TreeView1.Nodes.Add(CurrentLocalDv.Table.TableName)
 								RefTableName = CurrentLocalDv.Table.TableName
-								Dim tempTn As TreeNode
-
-								' WireDiameter and Thickness are stored in base units but shown
-								' multiplied by UnitFactor and rounded to 6 places. The node text
-								' and the htiID key use the shown value, so later lookups by node
-								' Text match.
-								If CurrentTableName = "WireDiameter" Or CurrentTableName = "Thickness" Then
-									Dim WmatToInt As Double = Double.Parse(I.ToString.Trim, mGlobalRes.mCi)
-
-									WmatToInt = Math.Round(WmatToInt * ExpertSystem.UnitFactor, 6)
-
-									tempTn = New TreeNode(WmatToInt.ToString, 0, 0)
-									Str = WmatToInt.ToString
-								Else
-									tempTn = New TreeNode(I.ToString, 0, 0)
-								End If
+								Str = ShownNodeText(I.ToString)
+								Dim tempTn As New TreeNode(Str, 0, 0)
 
 
 								TreeView1.Nodes.Item(0).Nodes.Add(tempTn)
@@ -1151,17 +1151,8 @@ Public Class AddItem
 								SetItemManagerStorage(CurrentSelectedNode, CType(TreeView1.Nodes.Item(0).Tag, ItemManager))
 
 							Else
-								Dim tempTn As TreeNode
-
-								If CurrentTableName = "WireDiameter" Or CurrentTableName = "Thickness" Then
-									Dim WmatToInt As Double = Double.Parse(I.ToString.Trim, mGlobalRes.mCi)
-									WmatToInt = Math.Round(WmatToInt * ExpertSystem.UnitFactor, 6)
-
-									tempTn = New TreeNode(WmatToInt.ToString, 0, 0)
-									Str = WmatToInt.ToString
-								Else
-									tempTn = New TreeNode(I.ToString, 0, 0)
-								End If
+								Str = ShownNodeText(I.ToString)
+								Dim tempTn As New TreeNode(Str, 0, 0)
 
 
 								CurrentSelectedNode.Nodes.Add(tempTn)
@@ -1212,12 +1203,7 @@ Public Class AddItem
 
 
 						If Not TreeView1.Nodes.Count = 0 Then
-							Dim NodeText As String = drv.Row(CurrentColDescription).ToString
-							If CurrentTableName = "WireDiameter" Or CurrentTableName = "Thickness" Then
-								Dim WmatToInt As Double = Double.Parse(NodeText.Trim, mGlobalRes.mCi)
-								WmatToInt = Math.Round(WmatToInt * ExpertSystem.UnitFactor, 6)
-								NodeText = WmatToInt.ToString
-							End If
+							Dim NodeText As String = ShownNodeText(drv.Row(CurrentColDescription).ToString)
 							htIA.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & NodeText)
 							htiID.Remove(GetChildNodeString(CurrentSelectedNode) & "_" & NodeText)
 
