@@ -364,13 +364,9 @@ Public Class DatabaseTools
 
                 Select Case dr.RowState
                 Case DataRowState.Added
-                    If CheckRowValidity(dtSource, dr) Then
-                        ' accept only if it is not the last row in the table
-                        If Not dr(dr.Table.Columns(0).ColumnName).ToString = "[----- blank -----]" Then
-                            myRetvalue = SubmitInsert(dtSource, dr, ad.InsertCommand)
-                        Else
-                            myRetvalue = 0
-                        End If
+                    ' accept only if it is not the last row in the table
+                    If CheckRowValidity(dtSource, dr) AndAlso Not dr(dr.Table.Columns(0).ColumnName).ToString = "[----- blank -----]" Then
+                        myRetvalue = SubmitInsert(dtSource, dr, ad.InsertCommand)
                     Else
                         myRetvalue = 0
                     End If

@@ -780,13 +780,9 @@ Public Class Operations
             For Each dr As DataRow In dtSource.Select("", "", RowState)
                 Select Case dr.RowState
                     Case DataRowState.Added
-                        If Operations.CheckRowValidity(dtSource, dr) Then
-                            If dr(dr.Table.Columns(0).ColumnName).ToString() <> "[----- blank -----]" Then
-                                retCode = Operations.SubmitInsert(dtSource, dr, dopAdapter.InsertCommand)
+                        If Operations.CheckRowValidity(dtSource, dr) AndAlso dr(dr.Table.Columns(0).ColumnName).ToString() <> "[----- blank -----]" Then
+                            retCode = Operations.SubmitInsert(dtSource, dr, dopAdapter.InsertCommand)
 
-                            Else
-                                retCode = 0
-                            End If
                         Else
                             retCode = 0
                         End If
