@@ -216,10 +216,8 @@ Public Class Renumber
     ' Shows the renumber dialog for this instance.
     Public Sub ShowRenumberDialog()
 
-        Dim asmResult As System.Windows.Forms.DialogResult
-
         With New frmRenumber(Me)
-            asmResult = .ShowDialog(Globals.MainForm)
+            .ShowDialog(Globals.MainForm)
             .Dispose()
         End With
 
