@@ -300,11 +300,8 @@ Public Class Renumber
             End If
             ' Every line except the last is written with a line ending, and the whole
             ' document is replaced in a single call.
-            If i < Lines.Count - 1 Then
-                ret.AppendLine(RetBeginningCharacters.ToString & Ln)
-            Else
-                ret.Append(RetBeginningCharacters.ToString & Ln)
-            End If
+            ret.Append(RetBeginningCharacters.ToString & Ln)
+            If i < Lines.Count - 1 Then ret.AppendLine()
 
         Next
         Doc.Editor.Document.ReplaceText(CType(9, ActiproSoftware.SyntaxEditor.DocumentModificationType), _
