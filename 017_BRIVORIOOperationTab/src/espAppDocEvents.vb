@@ -105,12 +105,11 @@ Partial Friend Class espAppDocEvents
         Dim espDoc As Esprit.Document = CType(Commands.AddInApp.espApplication, Esprit.IDualApplication).Document
 
         For Each pGraphicObject As Esprit.GraphicObject In pGraphicsArray
-            ' A technology object anywhere in the array reloads every operation and ends the
-            ' handler; the remaining objects are not processed.
+            ' A technology object anywhere in the array reloads every operation through the
+            ' RefreshOps after the loop; the remaining objects are not processed.
             If pGraphicObject.GraphicObjectType = EspritConstants.espGraphicObjectType.espTechnology Then
-                Commands.AddInApp.PMOpTab.OpGrid.RefreshOps()
-                Commands.AddInApp.PMOpTab.OpGrid.Grid.EndUpdate()
-                Exit Sub
+                ToolChanged = True
+                Exit For
             End If
             If pGraphicObject.GraphicObjectType = EspritConstants.espGraphicObjectType.espOperation Then
 
