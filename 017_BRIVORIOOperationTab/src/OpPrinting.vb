@@ -35,7 +35,6 @@ Friend Class OpPrinting
         m_text = Text
         ' A new document is created on each call. WithEvents attaches the PrintPage handler to it.
         m_PrintDocument = New Printing.PrintDocument()
-        m_Reader = Nothing
         m_PrintDocument.Print()
 
     End Sub
@@ -51,13 +50,18 @@ Friend Class OpPrinting
         Dim PrintDialog As New System.Windows.Forms.PrintDialog()
         m_PrintDocument = New Printing.PrintDocument()
         PrintDialog.Document = m_PrintDocument
-        m_Reader = Nothing
         Dim result As System.Windows.Forms.DialogResult = PrintDialog.ShowDialog(PrintDialogParent)
         ' Nothing is printed when the dialog is cancelled.
         If result = System.Windows.Forms.DialogResult.OK Then
             m_PrintDocument.Print()
         End If
 
+    End Sub
+
+    Private Sub m_PrintDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles m_PrintDocument.BeginPrint
+        ' BeginPrint runs once per job, before the first PrintPage, so every print starts at the
+        ' first line of the text.
+        m_Reader = New System.IO.StringReader(m_text)
     End Sub
 
     Private Sub m_PrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles m_PrintDocument.PrintPage
@@ -73,7 +77,6 @@ Friend Class OpPrinting
         Dim printFont As Font = Me.Font
         Dim myBrush As New SolidBrush(Color.Black)
 
-        If m_Reader Is Nothing Then m_Reader = New System.IO.StringReader(m_text)
         Dim streamToPrint As System.IO.StringReader = m_Reader
 
         '''''' Calculate the number of lines per page.
@@ -87,12 +90,7 @@ Friend Class OpPrinting
             count += 1
         End While
 
-        If streamToPrint.Peek() <> -1 Then
-            e.HasMorePages = True
-        Else
-            e.HasMorePages = False
-            m_Reader = Nothing
-        End If
+        e.HasMorePages = streamToPrint.Peek() <> -1
 
         myBrush.Dispose()
 
