@@ -59,7 +59,6 @@ Friend Class UltraGridRowDrawFilter
                     Dim m_UltraGrid As UltraGrid
                     Dim iRightOffset As Integer
                     Dim iTotalOffset As Integer
-                    Dim pn As Pen
                     Dim g As Graphics = drawParams.Graphics
                     Dim rowele As RowUIElement = CType(drawParams.Element.GetDescendant(GetType(RowUIElement), HighlightRow), RowUIElement)
                     ' A row that is scrolled out of view has no element, so no border is
@@ -78,8 +77,7 @@ Friend Class UltraGridRowDrawFilter
                     If Not HighlightRow.GetUIElement(m_UltraGrid.ActiveRowScrollRegion) Is Nothing Then
                         ' The pen is centred on the rectangle edge, so part of the border
                         ' falls outside the row.
-                        pn = New Pen(BorderColor, BorderWidth)
-                        Using pn
+                        Using pn As New Pen(BorderColor, BorderWidth)
                             g.DrawRectangle(pn, HighlightRow.GetUIElement(m_UltraGrid.ActiveRowScrollRegion).Rect)
                         End Using
                     End If
