@@ -186,7 +186,8 @@ Public Class FrmSettings
     ''' <summary>
     ''' One flag shared by all three track bars. Scroll sets it, and KeyUp or MouseUp writes the
     ''' value to the document once, so a drag updates the display on release rather than on every
-    ''' tick.
+    ''' tick. A scroll with no mouse button down (the wheel, the keys) has no release to wait for,
+    ''' so its Scroll handler runs the MouseUp handler at once.
     ''' </summary>
     Private m_InScroll As Boolean
     Private Sub Zebra_TrackBarResolution_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Zebra_TrackBarResolution.KeyUp
@@ -207,12 +208,8 @@ Public Class FrmSettings
     End Sub
 
     Private Sub Zebra_TrackBarResolution_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Zebra_TrackBarResolution.Scroll
-        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
-            m_Doc.GroupDisplay.ZebraParameters.Resolution = Zebra_TrackBarResolution.Value
-            m_InScroll = False
-        Else
-            m_InScroll = True
-        End If
+        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then Zebra_TrackBarResolution_MouseUp(sender, Nothing)
     End Sub
 
     Private Sub Zebra_TrackBarWidth_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Zebra_TrackBarWidth.KeyUp
@@ -244,21 +241,13 @@ Public Class FrmSettings
     End Sub
 
     Private Sub Normal_TrackBarArrowHeight_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Normal_TrackBarArrowHeight.Scroll
-        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
-            m_Doc.GroupDisplay.NormalsParameters.Height = Normal_TrackBarArrowHeight.Value
-            m_InScroll = False
-        Else
-            m_InScroll = True
-        End If
+        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then Normal_TrackBarArrowHeight_MouseUp(sender, Nothing)
     End Sub
 
     Private Sub Zebra_TrackBarWidth_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Zebra_TrackBarWidth.Scroll
-        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
-            m_Doc.GroupDisplay.ZebraParameters.StripWidth = Zebra_TrackBarWidth.Value
-            m_InScroll = False
-        Else
-            m_InScroll = True
-        End If
+        m_InScroll = True
+        If System.Windows.Forms.Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then Zebra_TrackBarWidth_MouseUp(sender, Nothing)
     End Sub
 
     Private Sub Normal_ButtonArrowColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Normal_ButtonArrowColor.Click
