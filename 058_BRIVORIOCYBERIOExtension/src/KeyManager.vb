@@ -167,7 +167,7 @@ Partial Public Class KeyManager
         ' error is swallowed.
         Dim sExistingKeyDBID As Guid = Guid.Empty
         Try
-            If Not CStr(espUDFListLItem.Value) = "-1" AndAlso Not CStr(espUDFListLItem.Value) = "" Then
+            If Not CStr(espUDFListLItem.Value) = "" Then
                 sExistingKeyDBID = New Guid(CStr(espUDFListLItem.Value))
             End If
         Catch ex As Exception
