@@ -238,7 +238,7 @@ Public Class espPlaneHelper : Implements IDisposable
 
         ' InStrRev picks the last "(", so text before it, including earlier brackets, is
         ' dropped.
-        If InStrRev(Line, "(") > 0 Then Line = Mid(Line, InStrRev(Line, "("))
+        Line = Mid(Line, InStrRev(Line, "(") + 1)
         Line = Replace(Line, "(", "")
         Line = Replace(Line, ")", "")
         Dim arrLine As String() = Split(Line, ",")
@@ -338,7 +338,7 @@ Public Class espPointHelper : Implements IDisposable
         Y = 0.0
         Z = 0.0
 
-        If InStrRev(Line, "(") > 0 Then Line = Mid(Line, InStrRev(Line, "("))
+        Line = Mid(Line, InStrRev(Line, "(") + 1)
         Line = Replace(Line, "(", "")
         Line = Replace(Line, ")", "")
         Dim arrLine As String() = Split(Line, ",")

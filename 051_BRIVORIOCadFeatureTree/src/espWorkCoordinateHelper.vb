@@ -211,7 +211,7 @@ Public Class espWorkCoordinateHelper
         Z = 0.0
         ' The numbers are read from the last "(" onward, so "Origin (10, 20, 30)" becomes "10,
         ' 20, 30" once the brackets are removed.
-        If InStrRev(Line, "(") > 0 Then Line = Mid(Line, InStrRev(Line, "("))
+        Line = Mid(Line, InStrRev(Line, "(") + 1)
         Line = Replace(Line, "(", "")
         Line = Replace(Line, ")", "")
         Dim aryValues() As String = Split(Line, ",")
