@@ -30,14 +30,22 @@ Public Class EditThreadRowForm
 
     End Sub
 
+    ''' <summary>
+    ''' Position indexes the table's default view, so the row is taken from the view's current
+    ''' item rather than from Rows.
+    ''' </summary>
+    Private ReadOnly Property CurrentRow() As DataRow
+        Get
+            Return CType(mCM_TableRows.Current, DataRowView).Row
+        End Get
+    End Property
+
     Public Sub EndEdit()
-        ' Position indexes the table's default view, so the row is taken from the view's current
-        ' item rather than from Rows.
-        CType(mCM_TableRows.Current, DataRowView).Row.EndEdit()
+        CurrentRow.EndEdit()
     End Sub
 
     Public Sub cancelEdit()
-        CType(mCM_TableRows.Current, DataRowView).Row.CancelEdit()
+        CurrentRow.CancelEdit()
     End Sub
 
     Private Sub initCurrency()
@@ -142,11 +150,11 @@ Public Class EditThreadRowForm
     End Sub
 
     Private Sub ButtonReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReset.Click
-        CType(mCM_TableRows.Current, DataRowView).Row.EndEdit()
+        CurrentRow.EndEdit()
         ' EndEdit pushes any pending edit into the row first, so RejectChanges drops it too and
         ' the row returns to its values as of the last AcceptChanges, not just those at dialog
         ' open.
-        CType(mCM_TableRows.Current, DataRowView).Row.RejectChanges()
+        CurrentRow.RejectChanges()
     End Sub
 
 End Class
