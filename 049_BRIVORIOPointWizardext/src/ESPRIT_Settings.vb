@@ -34,7 +34,7 @@ Public Class Points
 
         Dim ID As Integer
 
-        Dim HasY, HasZ As Boolean
+        Dim HasZ As Boolean
 
         Dim I As Integer
 
@@ -42,7 +42,6 @@ Public Class Points
         Dim V() As String
 
         Dim Lines As ArrayList = FileIO.GetTextFileArray(FileName)
-        HasY = True
         HasZ = True
         ID = 100
 
@@ -66,14 +65,10 @@ Public Class Points
             Catch ex As Exception
             End Try
             ' A line with no Y field leaves Y unset for that line only.
-            HasY = True
-            If HasY Then
-                Try
-                    Row.Y = Trim(Replace(LCase(V(1)), LCase(YPrefix), ""))
-                Catch ex As Exception
-                    HasY = False
-                End Try
-            End If
+            Try
+                Row.Y = Trim(Replace(LCase(V(1)), LCase(YPrefix), ""))
+            Catch ex As Exception
+            End Try
 
             Try
                 ' A line with fewer than three fields gets DefaultZ, formatted as text in the
