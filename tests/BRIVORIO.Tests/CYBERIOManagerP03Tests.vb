@@ -528,6 +528,21 @@ Public Class CYBERIOManagerP03Tests
         Return w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Select(Function(r) CStr(r.Cells("Name").Value)).ToList()
     End Function
 
+    ''' <summary>Makes the seeded step the steps grid's active and selected row.</summary>
+    Private Sub SelectStep(ByVal w As frmDefaultTechnology)
+        Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
+        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
+        stepRow.Selected = True
+    End Sub
+
+    ''' <summary>
+    ''' What the host's installer writes: its folder (the page layouts under Data) and language.
+    ''' </summary>
+    Private Shared Sub RegisterHostInstall()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
+    End Sub
+
     ''' <summary>
     ''' The window lists the neutral groups and the chosen group's steps and exports the group as
     ''' XML; a new group is refused by the licence, as saving default technology needs it; a step
@@ -543,9 +558,7 @@ Public Class CYBERIOManagerP03Tests
         Dim groups As String() = Nothing
         Dim steps As New List(Of String)
         Dim shown As Boolean, locked As Boolean, pages As Integer
-        ' What the host's installer writes: its folder (the page layouts under Data) and language.
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
+        RegisterHostInstall()
         Try
             Using driver As New WindowDriver(60)
                 driver.OnWindow("frmDefaultTechnology", Sub(f)
@@ -561,9 +574,7 @@ Public Class CYBERIOManagerP03Tests
                                                             ' The step is edited on the technology editor's page in the window.
                                                             SelectById(w.ComboBoxDefaultGroups, id)
                                                             WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix), 10000)
-                                                            Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
-                                                            w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
-                                                            stepRow.Selected = True
+                                                            SelectStep(w)
                                                             ' The selected step is saved as a process file.
                                                             w.MenuItemStepsSavePRC.PerformClick()
                                                             WaitFor(Function() File.Exists(prc), 10000)
@@ -610,17 +621,14 @@ Public Class CYBERIOManagerP03Tests
     Public Sub LeavingAStepsPageTakesItOutOfTheWindow()
         Dim id As Guid = SeedDefaultGroup()
         Dim shown As Integer = -1, left As Integer = -1, unlocked As Boolean
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT").SetValue("CurrentPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\D.P.Technology\ESPRIT\Setup").SetValue("LanguageID", 1033)
+        RegisterHostInstall()
         Using driver As New WindowDriver(60)
             driver.OnWindow("frmDefaultTechnology", Sub(f)
                                                         Dim w As frmDefaultTechnology = CType(f, frmDefaultTechnology)
                                                         WaitFor(Function() GroupsFilled(w), 10000)
                                                         SelectById(w.ComboBoxDefaultGroups, id)
                                                         WaitFor(Function() StepNames(w).Contains("Finish contour " & m_Suffix), 10000)
-                                                        Dim stepRow As Infragistics.Win.UltraWinGrid.UltraGridRow = w.CustomUltraGridDefaultSteps.Grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CStr(r.Cells("Name").Value) = "Finish contour " & m_Suffix)
-                                                        w.CustomUltraGridDefaultSteps.Grid.ActiveRow = stepRow
-                                                        stepRow.Selected = True
+                                                        SelectStep(w)
                                                         w.MenuItemStepsEdit.PerformClick()
                                                         Application.DoEvents()
                                                         shown = w.PanelTechPage.Controls.Count
