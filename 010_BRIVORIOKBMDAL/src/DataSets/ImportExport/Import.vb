@@ -449,6 +449,7 @@ Public Class Import
                 RaiseEvent OnDeSerializeData(Me, New FileIOEventArgs(Filename))
                 Dim bfFormatter As New BinaryFormatter()
                 bfFormatter.Binder = New ImportBinder()
+                bfFormatter.SurrogateSelector = New ImportSurrogate()
                 objData = bfFormatter.Deserialize(CType(mfsFile, Stream))
                 If Not objData Is Nothing Then
                     Dim ExportedData As CYBERIODatasets = Nothing
@@ -480,17 +481,55 @@ Public Class Import
         End If
     End Sub
 
-    'only lets the export file load types of this library, of System.Data and of the core library,
-    'whose types (Version, Hashtable, arrays...) the DataSets' binary form is written with
+    'only lets the export file load types of this library and the Version that each DataSet's
+    'XML form is written with
     Private NotInheritable Class ImportBinder
         Inherits SerializationBinder
 
         Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
             Dim simpleName As String = New AssemblyName(assemblyName).Name
-            If simpleName = GetType(Import).Assembly.GetName().Name OrElse simpleName = "System.Data" OrElse simpleName = GetType(Object).Assembly.GetName().Name Then
+            If simpleName = GetType(Import).Assembly.GetName().Name OrElse (simpleName = GetType(Object).Assembly.GetName().Name AndAlso typeName = GetType(Version).FullName) Then
                 Return Nothing
             End If
             Throw New SerializationException("Type not allowed in import file: " & typeName)
+        End Function
+    End Class
+
+    'reads the schema that a DataSet of the export file carries before the DataSet does: a column
+    'may only be of a type that this library's DataSets give their columns (xs:anyType is Object)
+    Private NotInheritable Class ImportSurrogate
+        Implements ISurrogateSelector, ISerializationSurrogate
+
+        Private Shared ReadOnly ColumnTypes() As Type = {GetType(String), GetType(Integer), GetType(Double), GetType(Boolean), GetType(Guid)}
+
+        Public Function GetSurrogate(ByVal type As Type, ByVal context As StreamingContext, ByRef selector As ISurrogateSelector) As ISerializationSurrogate Implements ISurrogateSelector.GetSurrogate
+            selector = Me
+            If GetType(DataSet).IsAssignableFrom(type) Then Return Me
+            Return Nothing
+        End Function
+
+        Public Function SetObjectData(ByVal obj As Object, ByVal info As SerializationInfo, ByVal context As StreamingContext, ByVal selector As ISurrogateSelector) As Object Implements ISerializationSurrogate.SetObjectData
+            Dim schema As New System.Xml.XmlTextReader(New StringReader(info.GetString("XmlSchema")))
+            While schema.Read()
+                Dim columnType As String = schema.GetAttribute("DataType", "urn:schemas-microsoft-com:xml-msdata")
+                Dim xsdType As String = schema.GetAttribute("type")
+                If (columnType IsNot Nothing AndAlso Array.IndexOf(ColumnTypes, Type.GetType(columnType, False)) < 0) OrElse Mid(xsdType, InStrRev(xsdType, ":") + 1) = "anyType" Then
+                    Throw New SerializationException("Type not allowed in import file: " & If(columnType, xsdType))
+                End If
+            End While
+            Return Activator.CreateInstance(obj.GetType(), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {info, context}, Nothing)
+        End Function
+
+        Public Sub GetObjectData(ByVal obj As Object, ByVal info As SerializationInfo, ByVal context As StreamingContext) Implements ISerializationSurrogate.GetObjectData
+            Throw New NotSupportedException()
+        End Sub
+
+        Public Sub ChainSelector(ByVal selector As ISurrogateSelector) Implements ISurrogateSelector.ChainSelector
+            Throw New NotSupportedException()
+        End Sub
+
+        Public Function GetNextSelector() As ISurrogateSelector Implements ISurrogateSelector.GetNextSelector
+            Return Nothing
         End Function
     End Class
 
