@@ -509,6 +509,7 @@ Public Class Utilities
 
             Try
                 formatter = New BinaryFormatter
+                formatter.Binder = New ObjectTypeBinder(ObjectType)
                 fs = New FileStream(Filename, FileMode.Open)
 
                 RetVal = formatter.Deserialize(fs)
@@ -527,6 +528,24 @@ Public Class Utilities
         Return RetVal
 
     End Function
+
+    'only lets the file load the type that the caller asks for
+    Private NotInheritable Class ObjectTypeBinder
+        Inherits SerializationBinder
+
+        Private ReadOnly m_ObjectType As System.Type
+
+        Public Sub New(ByVal ObjectType As System.Type)
+            m_ObjectType = ObjectType
+        End Sub
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As System.Type
+            If typeName = m_ObjectType.FullName AndAlso New System.Reflection.AssemblyName(assemblyName).Name = m_ObjectType.Assembly.GetName().Name Then
+                Return Nothing
+            End If
+            Throw New SerializationException("Type not allowed in file: " & typeName)
+        End Function
+    End Class
 
     ''' <summary>
     ''' Display a notimplemented message

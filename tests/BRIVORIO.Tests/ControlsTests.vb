@@ -385,6 +385,15 @@ Public Class ControlsTests
         Assert.Equal("", CustomPropUtilities.GetTechCustomFile(tech))
     End Sub
 
+    <Fact>
+    Public Sub BinaryFileIsReadBackOnlyAsTheTypeAskedFor()
+        Dim file As String = IO.Path.GetTempFileName()
+        Assert.True(Utilities.SerializeObject(New Version(1, 2), file, True))
+        Assert.Equal(New Version(1, 2), Utilities.DeSerializeObject(file, GetType(Version), True))
+        Assert.Null(Utilities.DeSerializeObject(file, GetType(Drawing.Point), True))
+        IO.File.Delete(file)
+    End Sub
+
 #Region "Owner-drawn combo"
     <Fact>
     Public Sub OwnerDrawComboDrawsAnItemsIconBeforeItsName()
