@@ -5,6 +5,7 @@ Imports System.Text
 Imports System.IO
 Imports System.Drawing.Imaging
 Imports System.Reflection
+Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports BRIVORIO.Brasalio
 Public Class Utilities
@@ -711,6 +712,7 @@ Public Class Utilities
             Dim fsin As FileStream = Nothing
             Try
                 binFormatter = New BinaryFormatter()
+                binFormatter.Binder = New ObjectTypeBinder(ObjectType)
                 fsin = New FileStream(Filename, FileMode.Open)
                 Rtn = binFormatter.Deserialize(fsin)
             Catch
@@ -723,6 +725,24 @@ Public Class Utilities
         End If
         Return Rtn
     End Function
+
+    'only lets the file load the type that the caller asks for
+    Private NotInheritable Class ObjectTypeBinder
+        Inherits SerializationBinder
+
+        Private ReadOnly m_ObjectType As System.Type
+
+        Public Sub New(ByVal ObjectType As System.Type)
+            m_ObjectType = ObjectType
+        End Sub
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As System.Type
+            If typeName = m_ObjectType.FullName AndAlso New System.Reflection.AssemblyName(assemblyName).Name = m_ObjectType.Assembly.GetName().Name Then
+                Return Nothing
+            End If
+            Throw New SerializationException("Type not allowed in file: " & typeName)
+        End Function
+    End Class
 
     Friend Shared Sub NotImplemented(ByVal Msg As String)
         MessageBox.Show("Not Implemented!" & vbCrLf & vbCrLf & Msg, My.Resources.AppName, MessageBoxButtons.OK, MessageBoxIcon.Information)

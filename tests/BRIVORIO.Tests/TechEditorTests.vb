@@ -677,6 +677,15 @@ Public Class TechEditorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BinaryFileIsReadBackOnlyAsTheTypeAskedFor()
+        Dim file As String = Path.GetTempFileName()
+        Assert.True(Utilities.SerializeObject(New Version(1, 2), file, True))
+        Assert.Equal(New Version(1, 2), Utilities.DeSerializeObject(file, GetType(Version), True))
+        Assert.Null(Utilities.DeSerializeObject(file, GetType(Drawing.Point), True))
+        System.IO.File.Delete(file)
+    End Sub
+
 #End Region
 
 #Region "Arrange page and keep its state"
