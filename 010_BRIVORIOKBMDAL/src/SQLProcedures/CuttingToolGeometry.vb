@@ -231,7 +231,7 @@ Friend Class CuttingToolGeometry
 
     ''' <summary>
     ''' Every column is set from a parameter, so all fifteen must be bound even when only one value
-    ''' changes.
+    ''' changes. @Id, the row's key, picks the one row to change; a tool may have several.
     ''' </summary>
     Friend Shared Function Update() As String
         Dim sSQL As New Text.StringBuilder
@@ -251,7 +251,7 @@ Friend Class CuttingToolGeometry
         sSQL.AppendLine("fldStartAngle_tblCuttingToolGeometry = @StartAngle,")
         sSQL.AppendLine("fldEndAngle_tblCuttingToolGeometry = @EndAngle,")
         sSQL.AppendLine("fldCustomType_tblCuttingToolGeometry = @CustomType")
-        sSQL.AppendLine("WHERE (fldCuttingToolId_tblCuttingToolGeometry = @CuttingToolId)")
+        sSQL.AppendLine("WHERE (fldPKId_tblCuttingToolGeometry = @Id)")
 
         Return sSQL.ToString
     End Function

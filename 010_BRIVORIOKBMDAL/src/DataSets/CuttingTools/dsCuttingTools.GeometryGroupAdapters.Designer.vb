@@ -73,6 +73,7 @@ Namespace DataSets.CuttingTools
                 .Connection = Me.m_Connection
                 .CommandType = System.Data.CommandType.Text
                 .CommandText = SQLProcedures.CuttingToolGeometry.Update
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@Id", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Id", System.Data.DataRowVersion.Original, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@CuttingToolId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "CuttingToolId", System.Data.DataRowVersion.Original, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ComGeoType", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ComGeoType", System.Data.DataRowVersion.Current, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@SPx", System.Data.SqlDbType.Float, 8, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SPx", System.Data.DataRowVersion.Current, Nothing))
