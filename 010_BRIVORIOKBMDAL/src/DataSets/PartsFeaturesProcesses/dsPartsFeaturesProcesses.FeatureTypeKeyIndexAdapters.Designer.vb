@@ -118,7 +118,7 @@ Namespace DataSets.PartsFeaturesProcesses
                     .Parameters.AddWithValue("@EspFeatureType",EspFeatureType)
                     .Connection = BRIVORIO.KBMDAL.Database.DataConnection.SQLConnection
                     .CommandType = System.Data.CommandType.Text
-                    .CommandText = SQLProcedures.FeatureType.GetByPartType_EspfeatureType
+                    .CommandText = SQLProcedures.FeatureType.GetByEspFeatureType
                 End With
                 
                 If Me.ClearBeforeFill = true Then
