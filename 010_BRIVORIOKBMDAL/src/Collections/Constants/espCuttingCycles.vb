@@ -113,8 +113,8 @@ Namespace Collections.Constants
             Dim params(3) As SqlParameter
             params(0) = New SqlParameter("@Id", CuttingCycle.Id)
             params(1) = New SqlParameter("@Name", CuttingCycle.Name)
-            params(2) = New SqlParameter("@ToolType", CuttingCycle.Id)
-            params(3) = New SqlParameter("@TechType", CuttingCycle.Name)
+            params(2) = New SqlParameter("@ToolType", CuttingCycle.ToolType)
+            params(3) = New SqlParameter("@TechType", CuttingCycle.Category)
             Return params
         End Function
         Protected Overrides Function GetUpdateParameters(ByVal obj As DataObjectBase) As SqlParameter()
@@ -122,8 +122,8 @@ Namespace Collections.Constants
             Dim params(3) As SqlParameter
             params(0) = New SqlParameter("@Id", CuttingCycle.Id)
             params(1) = New SqlParameter("@Name", CuttingCycle.Name)
-            params(2) = New SqlParameter("@ToolType", CuttingCycle.Id)
-            params(3) = New SqlParameter("@TechType", CuttingCycle.Name)
+            params(2) = New SqlParameter("@ToolType", CuttingCycle.ToolType)
+            params(3) = New SqlParameter("@TechType", CuttingCycle.Category)
             Return params
         End Function
         ''' <summary>
