@@ -472,7 +472,7 @@ Friend Class frmProcessTechnology
         End If
         objpd = Nothing
         objpd = Me.PropertyGrid1.SelectedGridItem.PropertyDescriptor
-        If objpd.Name.ToLower <> "recognitionrule" Then
+        If objpd Is Nothing OrElse objpd.Name.ToLower <> "recognitionrule" Then
             ToolStripMenuItemPropeGridSeperator1.Visible = False
             Exit Sub
         Else
