@@ -781,6 +781,7 @@ Friend Class DatabaseSetup
             ' The instance's Windows service is looked up by the name MSSQL$KBMSS. If it
             ' cannot be found, this step fails before any connection is tried.
             Svc = Ms.Services("MSSQL$KBMSS")
+            If Svc Is Nothing Then Throw New InvalidOperationException("MSSQL$KBMSS not found")
 
             RaiseEvent OutputMessage(Me, New ImportExportEventArgs(My.Resources.String578 & " " & LocalMachineName, ImportExport.MessageOutputStyle.Information))
         Catch ex As Exception

@@ -29,7 +29,7 @@ namespace Microsoft.SqlServer.Management.Smo.Wmi
         public ServiceCollection Services { get; }
     }
 
-    /// <summary>The SQL Server services of the computer by name ("MSSQL$instance"); an unknown name throws.</summary>
+    /// <summary>The SQL Server services of the computer by name ("MSSQL$instance"); an unknown name gives null.</summary>
     public class ServiceCollection
     {
         private readonly ManagedComputer m_Computer;
@@ -47,7 +47,7 @@ namespace Microsoft.SqlServer.Management.Smo.Wmi
                     if (string.Equals(service, name, StringComparison.OrdinalIgnoreCase))
                         return new Service(service, LocalInstances.Port(i.Value));
                 }
-                throw new KeyNotFoundException("The service " + name + " does not exist on " + m_Computer.Name + ".");
+                return null;
             }
         }
     }

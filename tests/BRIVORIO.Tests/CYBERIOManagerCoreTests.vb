@@ -429,6 +429,13 @@ Public Class CYBERIOManagerSetupTests
     End Sub
 
     <Fact>
+    Public Sub SilentSetupWithoutTheInstancesServiceFailsThatStep()
+        NewInstall(True)
+        Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL", True).DeleteValue("KBMSS")
+        Assert.Contains(R.String579, SilentSetup())
+    End Sub
+
+    <Fact>
     Public Sub SetupWindowListsTheStepsAndReportsAMissingDataFile()
         NewInstall(False)
         Dim steps As New List(Of String)
