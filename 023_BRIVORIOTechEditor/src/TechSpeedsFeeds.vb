@@ -647,11 +647,12 @@ Public Class TechSpeedsFeeds
 
         'récupération du type de matériau
         If Tech.HasClCode(CLCodes.CL_MATERIALTYPE_418) Then
-            ' The material class falls back from 418 to 334. Any other value, or neither code
-            ' present, uses the empty id (any class).
+            ' The material class falls back from 418 to 334. Values 1 and 2 are read as an id the way
+            ' the types of cut are: being no id, they give the empty id (any class), as any other
+            ' value or neither code present does.
             Select Case CDbl(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_418)).Value)
                 Case 1, 2
-                    techParameters.MaterialClassId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_418)).Value))
+                    techParameters.MaterialClassId = TechHandler.TechCYBERIO.GuidFromString(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_418)).Value))
                 Case Else
                     techParameters.MaterialClassId = Guid.Empty
             End Select
@@ -659,7 +660,7 @@ Public Class TechSpeedsFeeds
             If Tech.HasClCode(CLCodes.CL_MATERIALTYPE_334) Then
                 Select Case CDbl(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_334)).Value)
                     Case 1, 2
-                        techParameters.MaterialClassId = New Guid(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_334)).Value))
+                        techParameters.MaterialClassId = TechHandler.TechCYBERIO.GuidFromString(CStr(Tech.Parameter(CStr(CLCodes.CL_MATERIALTYPE_334)).Value))
                     Case Else
                         techParameters.MaterialClassId = Guid.Empty
                 End Select

@@ -547,6 +547,8 @@ Public Class TechEditorTests
                 H.Item(code).MenuEditProperties()
             Next
             Assert.Equal(10.0, CDbl(tech("103").Value))
+            ' A material type of 1 is no knowledge-base id: the rows of any class are asked for.
+            tech.AddClCode(334, espTechnologyCodeType.espInteger, "MaterialType").Value = 1
             ' The user asks for the knowledge base's speeds and feeds (025 shows the type of cut)
             ' and picks a type of cut of its list.
             CType(H.Item(1762), TechParameterEnum).ParameterEnumComboBox1.SetValue(-1)
