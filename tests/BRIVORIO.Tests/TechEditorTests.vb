@@ -437,6 +437,27 @@ Public Class TechEditorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PointPickedIntoAnXYZFieldSetsTheCodesTheTechnologyHolds()
+        Using H As New TechEditorHost()
+            Dim tech = H.Op("20")
+            H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
+            ' An X, Y, Z field whose X code the drilling lacks: Y goes to the start depth, Z to the
+            ' total depth.
+            Dim gui As New BRIVORIO.TechPageGUI.TechParameterXYZSelect()
+            For Each code In {9999, 174, 176}
+                gui.Parameters.Add(New BRIVORIO.TechPageGUI.Parameter With {.CLCode = code})
+            Next
+            Dim xyz As New TechParameterXYZSelect()
+            xyz.InitializeControl(H.Cmds.TechHandler, gui)
+            xyz.OnDigitizeButtonPressed()
+            Assert.True(CType(H.Doc.ActiveSelectionSet, HostSelectionSet).Digitize(H.Doc.Points("10")))
+            Assert.Equal(25.0, CDbl(tech("174").Value))
+            Assert.Equal(-15.0, CDbl(tech("176").Value))
+            Assert.Equal(-1, H.Cmds.TechHandler.CurrentUserModifyClCode)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Edit parameter expressions"

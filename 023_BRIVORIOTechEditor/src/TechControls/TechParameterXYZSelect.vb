@@ -504,7 +504,6 @@ Friend Class TechParameterXYZSelect
                 End Try
 
         End Select
-        TechHandler.BeforeUserModifyParameter(Parameter1.ClCode)
         ' GlobalYZX rotates the axes: Parameter1 takes Y, Parameter2 takes Z and Parameter3 takes
         ' X. A pick at (10, 20, 30) stores 20, 30 and 10.
         If Me.CalculationStyle = ValueCalculationStyle.GlobalYZX Then
@@ -520,7 +519,7 @@ Friend Class TechParameterXYZSelect
             If Parameter2 IsNot Nothing Then
                 If CDbl(Parameter2.Value) <> e.Z Then
                     TechHandler.BeforeUserModifyParameter(Parameter2.ClCode)
-                    Parameter1.Source = EspritConstants.espTechItemSourceType.espUserModified
+                    Parameter2.Source = EspritConstants.espTechItemSourceType.espUserModified
                     Parameter2.Value = e.Z
                     TechHandler.AfterUserModifyParameter(Parameter2.ClCode)
                 End If
@@ -529,7 +528,7 @@ Friend Class TechParameterXYZSelect
             If Parameter3 IsNot Nothing Then
                 If CDbl(Parameter3.Value) <> e.X Then
                     TechHandler.BeforeUserModifyParameter(Parameter3.ClCode)
-                    Parameter1.Source = EspritConstants.espTechItemSourceType.espUserModified
+                    Parameter3.Source = EspritConstants.espTechItemSourceType.espUserModified
                     Parameter3.Value = e.X
                     TechHandler.AfterUserModifyParameter(Parameter3.ClCode)
                 End If
