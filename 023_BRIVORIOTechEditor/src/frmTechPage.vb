@@ -159,7 +159,7 @@ Friend Class frmTechPage
     ''' Escape before child controls do.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-        Dim e As New System.Windows.Forms.KeyEventArgs(CType(msg.WParam.ToInt32(), Keys))
+        Dim e As New System.Windows.Forms.KeyEventArgs(keyData)
 
         If msg.Msg = 256 Then
 

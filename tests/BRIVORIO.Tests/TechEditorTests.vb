@@ -127,6 +127,12 @@ Public Class TechEditorTests
             Assert.False(tech("225").Hidden)
             Assert.Equal(5.0, tech("225").Value)
             Assert.Equal("5.000000", CType(H.Item(225), TechParameterText).CustomTextBox1.Text)
+            ' Ctrl+Tab in a field brings up the next tab of the page.
+            Dim f = H.Tab("Contour 1")
+            CType(H.Item(613), TechParameterText).CustomTextBox1.Focus()
+            GetType(frmTechPage).GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(f, {Message.Create(f.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero), Keys.Control Or Keys.Tab})
+            Assert.Equal("General", H.Cmds.TechHandler.TechPage.TabControl.SelectedTab.Key)
             H.Cmds.TechHandler.TechPage.OK()
             Dim e = H.Exits.Single()
             Assert.Equal(TechPageExitEventArgs.DlgExitCode.OK, e.ExitCode)
