@@ -150,6 +150,8 @@ Partial Class TechGraphicObjectSingleSelect : Inherits BaseTechParameterControl
         If ev IsNot Nothing Then
             TechHandler.espDocument.VisualAttributes.Remove(ev)
             TechHandler.espDocument.InvalidateWindows()
+        Else
+            ev = New Esprit.VisualAttribute
         End If
         ev.Object = m_VAObj
         ev.U.Enabled = Me.ShowU
