@@ -92,6 +92,18 @@ Public Class LorvalorOrangePagesTests
     End Sub
 
     <Fact>
+    Public Sub SequenceListAskedAgainListsEachSequenceOnce()
+        Dim ops As New Operations
+        ops.GetSequenceList()
+        Assert.True(ops.GetSequenceList())
+
+        Assert.Equal({"[ -- Undefined -- ]", "A25 Ra1.6 3 cuts", "A25 Ra3.2 1 cut", "C20 Ra0.8 4 cuts"}, ops.seqList.Select(Function(s) s.Label))
+        Assert.Equal({"[ -- Undefined -- ]", "AC Cut 0.25", "AC Brass 0.20"}, ops.wireList.Select(Function(w) w.Name))
+        Assert.Equal({"A", "C"}, ops.MaterialNameList)
+        Assert.Equal(2, CType(ops.workpieceHashTable("A"), IList).Count)
+    End Sub
+
+    <Fact>
     Public Sub SequenceCutsAreReadForTheHeightOnly()
         Dim ops As New Operations
         ops.GetSequence("A25 Ra1.6 3 cuts", 0.02)

@@ -89,7 +89,17 @@ Namespace Methods
 
             Try
                 ' Placeholder entry with zero Ra and accuracy and material "None", added ahead of
-                ' the library sequences on every call.
+                ' the library sequences on every call. The lists start again from what New put in
+                ' them, so a second call lists each name and sequence once.
+                seqList.Clear()
+                wireNameList.Clear()
+                MaterialNameList.Clear()
+                Do While wireList.Count > 1
+                    wireList.RemoveAt(1)
+                Loop
+                Do While materialList.Count > 1
+                    materialList.RemoveAt(1)
+                Loop
                 seqList.Add(New Data.SequenceData("[ -- Undefined -- ]", 0, 0, 0, New Data.WorkpieceMaterial("None")))
                 Dim sqzXmlDataIntPtr As IntPtr = IntPtr.Zero
                 ' The pointer is passed by reference and the native call writes the address of its
@@ -97,8 +107,7 @@ Namespace Methods
                 sqzXmlDataIntPtr = Runtime.InteropServices.Marshal.StringToHGlobalAuto(sqzXmlData)
                 Dim res As X050TechnoAccessRet_e = X050TA_GetSequencesList(sqzXmlDataIntPtr, datalength)
                 If (res = X050TechnoAccessRet_e.X050TA_RET_NO_ERROR) Then
-                    ' The lookup tables are rebuilt only on a successful call. The name lists and
-                    ' seqList are not cleared here, so they keep growing across calls.
+                    ' The lookup tables are rebuilt only on a successful call.
                     workpieceHashTable = New Hashtable
                     wireHashTable = New Hashtable
                     ' Reads up to the first null byte as ANSI. datalength is not used to bound the
@@ -187,9 +196,8 @@ Namespace Methods
                         ' can have an empty list.
                         If Not node.Label.StartsWith("*") Then
                             seqList.Add(node)
-                            ' The key exists only if the name was first added to MaterialNameList
-                            ' during this call. The name lists and hash tables must start out in
-                            ' step, or this lookup yields Nothing and the Add throws.
+                            ' Both keys exist: the call empties the name lists at its start, so
+                            ' each name was added to its list, and its key made, during this call.
                             CType(workpieceHashTable(node.WorkpieceMaterial.Name), Global.System.ComponentModel.BindingList(Of Data.SequenceData)).Add(node)
                             CType(wireHashTable(node.WireName), Global.System.ComponentModel.BindingList(Of Data.SequenceData)).Add(node)
                         End If
