@@ -64,6 +64,18 @@ Public Class RenneNexTests
     End Sub
 
     <Fact>
+    Public Sub FileReadTwiceGivesEqualSettingsAndAnotherPowerDoesNot()
+        Dim name As String = Path.Combine(Folder, "A.INI")
+        File.WriteAllText(name, Cut1)
+        Dim first As FileData = New FileProcessor().LoadDataFromFile(name)
+        Dim second As FileData = New FileProcessor().LoadDataFromFile(name)
+
+        Assert.True(first.Equals(second))
+        second.power = New Double() {12, 9}
+        Assert.False(first.Equals(second))
+    End Sub
+
+    <Fact>
     Public Sub DefinitionsBeyondTheNumberedCutsShowAnErrorAndKeepWhatWasRead()
         Dim name As String = Path.Combine(Folder, "B.INI")
         File.WriteAllText(name, Cut1.Replace("SequenceOperation2=E8" & vbLf, ""))

@@ -44,9 +44,9 @@ Namespace ESPRIT.RenneNex.Data
                     fileData.TechFileName = Me.TechFileName AndAlso _
                     fileData.partHeight = Me.partHeight AndAlso _
                     fileData.numberOfCuts = Me.numberOfCuts AndAlso _
-                    fileData.power.Equals(Me.power) AndAlso _
-                    fileData.feedrate.Equals(Me.feedrate) AndAlso _
-                    fileData.offset.Equals(Me.offset) AndAlso _
+                    fileData.power.SequenceEqual(Me.power) AndAlso _
+                    fileData.feedrate.SequenceEqual(Me.feedrate) AndAlso _
+                    fileData.offset.SequenceEqual(Me.offset) AndAlso _
                     fileData.SequenceFileName = Me.SequenceFileName Then
                     Return True
                 Else
