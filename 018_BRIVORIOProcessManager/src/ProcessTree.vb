@@ -269,7 +269,7 @@ Friend Class ProcessTree
                 Dim pTemp As ProcessStepItem
                 pTemp = cNode.Tag
                 If pTemp.Id.Equals(PSI.Id) Then
-                    rnode = node
+                    rnode = cNode
                     Return rnode
                 End If
             Next
@@ -1278,7 +1278,7 @@ Friend Class ProcessTree
     ''' </summary>
     Private Sub DeleteProceesStepItem(ByRef PSI As ProcessStepItem, ByVal SaveChangestoCYBERIO As Boolean)
         If PSI Is Nothing Then Exit Sub
-        Dim node As TreeNode = Me.GetSelectedProcessStepNode
+        Dim node As TreeNode = Me.NodeExists(PSI)
         PSI.Parent.ProcessStepItems.Remove(PSI)
         node.Remove()
         If SaveChangestoCYBERIO AndAlso PSI.FromCYBERIO Then
@@ -1305,7 +1305,7 @@ Friend Class ProcessTree
     ''' </summary>
     Private Sub DeleteProcess(ByRef PI As ProcessItem, ByVal SaveChangestoCYBERIO As Boolean)
         If PI Is Nothing Then Exit Sub
-        Dim node As TreeNode = Me.GetSelectedProcessItemNode
+        Dim node As TreeNode = Me.NodeExists(PI)
         Dim fItems As FeaturesItems = m_ProcessItems.Parent.Parent
         For Each fItem As FeatureItem In fItems
             For i As Integer = fItem.ProcessItems.Count - 1 To 0 Step -1
