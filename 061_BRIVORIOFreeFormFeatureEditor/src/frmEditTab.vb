@@ -85,8 +85,8 @@ Friend Class frmEditTab
             'rolling the setup seems to be a way to eleviate the issue.
             m_espProjectManager.PMTabs.ActivateTab(m_espProjectManagerTab.Index)
         Catch ex As Exception
+            ' The tab is in place, only not active: the editor is still put on it below.
             localex = ex
-            Exit Sub
         End Try
 
         'we can call this any time we want and it will show the project manager

@@ -105,6 +105,17 @@ Public Class FreeFormFeatureEditorTests
     End Sub
 
     <Fact>
+    Public Sub TabTheHostDoesNotActivateStillHoldsTheEditor()
+        ' The host fails to activate the new tab (as while browsing setups).
+        AddHandler Host.App.HostProjectManager.HostPMTabs.TabAdded, Sub(t) t.Index = 0
+        Cmds.CreateFeature(Host.App)
+        Assert.NotNull(Editor)
+        Press("ToolStripButtonCancel")
+        Assert.False(Cmds.InAddEdit(Host.App))
+        Assert.Equal(PageExitEventArgs.DlgExitCode.Cancel, Exits.Single().ExitCode)
+    End Sub
+
+    <Fact>
     Public Sub EditReplacesTheElementsOfTheGroupedFeature()
         Dim top = Host.Surface("Top")
         Dim floor = Host.Surface("Floor")
