@@ -191,15 +191,16 @@ NextFile:
         Dim useBak As Long
 
         useBak = 0
-        ' Finds the highest backup number already present for this file. With a limit of 3, if
-        ' .esp_bak1 and .esp_bak2 exist, .esp_bak3 is written next; once .esp_bak3 exists,
-        ' numbering wraps to .esp_bak1 and overwrites it. A limit of 0 or less always gives
-        ' .esp_bak1.
+        ' Finds the backup number last written for this file (the newest file; of equal times the
+        ' highest number). With a limit of 3, if .esp_bak1 and .esp_bak2 exist, .esp_bak3 is
+        ' written next; after .esp_bak3, numbering wraps to .esp_bak1, then .esp_bak2 follows the
+        ' rewritten .esp_bak1, and so on. A limit of 0 or less always gives .esp_bak1.
+        Dim newest As Date = Date.MinValue
         For i = Commands.AddInApp.Settings.NumberOfBackUpFiles To 1 Step -1
             sf = System.IO.Path.GetFileNameWithoutExtension(FileName) & ".esp_bak" & i.ToString
-            If System.IO.File.Exists(m_SaveFolder & "\" & sf) Then
+            If System.IO.File.Exists(m_SaveFolder & "\" & sf) AndAlso System.IO.File.GetLastWriteTime(m_SaveFolder & "\" & sf) > newest Then
                 useBak = i
-                Exit For
+                newest = System.IO.File.GetLastWriteTime(m_SaveFolder & "\" & sf)
             End If
         Next
         If useBak = Commands.AddInApp.Settings.NumberOfBackUpFiles Then useBak = 0

@@ -74,6 +74,9 @@ Public Class AutoSaveTests
         Assert.Equal(Path.Combine(Folder, "part.esp_bak3"), Saver.GetSaveFilename().Replace("\", "/"))
         File.WriteAllText(Path.Combine(Folder, "part.esp_bak3"), "")
         Assert.Equal(Path.Combine(Folder, "part.esp_bak1"), Saver.GetSaveFilename().Replace("\", "/"))
+        ' Once .esp_bak1 is written again, the rotation goes on with the oldest, .esp_bak2.
+        File.SetLastWriteTime(Path.Combine(Folder, "part.esp_bak1"), Now.AddMinutes(1))
+        Assert.Equal(Path.Combine(Folder, "part.esp_bak2"), Saver.GetSaveFilename().Replace("\", "/"))
     End Sub
 
     <Fact>
