@@ -81,7 +81,7 @@ Friend Class frmEditTab
         Try
             m_espProjectManager.PMTabs.ActivateTab(m_espProjectManagerTab.Index)
         Catch ex As Exception
-            Return
+            ' The tab is in place, only not active: the editor is still put on it below.
         End Try
 
         m_espProjectManager.Visible = True

@@ -64,6 +64,16 @@ Public Class KnittedSurfaceEditorTests
     End Sub
 
     <Fact>
+    Public Sub TabTheHostDoesNotActivateStillHoldsTheEditor()
+        ' The host fails to activate the new tab (as while browsing setups).
+        AddHandler Host.App.HostProjectManager.HostPMTabs.TabAdded, Sub(t) t.Index = 0
+        Cmds.CreateKnittedSurface3Borders(Host.App)
+        Assert.NotNull(Editor)
+        Press("ToolStripButtonExit")
+        Assert.False(Cmds.InAddEdit(Host.App))
+    End Sub
+
+    <Fact>
     Public Sub VertexCountsAreCheckedByTheEditorAndByTheHost()
         Cmds.CreateKnittedSurface3Borders(Host.App)
         Host.Pick(Patch.Entities(0))
