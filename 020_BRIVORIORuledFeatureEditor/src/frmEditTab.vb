@@ -19,8 +19,8 @@ Friend Class frmEditTab
   ' Remember the tab that was active before ours, so KillTab can hand focus back to it.
   m_ActiveTab = m_espProjectManager.PMTabs.ActiveTab
   Try
-   ' If adding or activating the tab throws, the constructor returns early and the editor control
-   ' is never created.
+   ' If adding the tab throws, the constructor returns early and the editor control is never
+   ' created.
    m_espProjectManagerTab = m_espProjectManager.PMTabs.Add(Me.Handle.ToInt32, My.Resources.Tab_Caption, m_TabIcon.Handle.ToInt32, "300*Krunchy")
    ' Reparent this borderless form into the host's tab strip window so it draws inside the project
    ' manager.
@@ -35,7 +35,7 @@ Friend Class frmEditTab
   Try
    m_espProjectManager.PMTabs.ActivateTab(m_espProjectManagerTab.Index)
   Catch ex As Exception
-   Exit Sub
+   ' The tab is in place, only not active: the editor is still put on it below.
   End Try
   m_espProjectManager.Visible = True
   ' Painting stays off while the editor is built and docked, so it never shows half laid out.

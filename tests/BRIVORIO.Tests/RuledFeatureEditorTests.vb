@@ -118,6 +118,16 @@ Public Class RuledFeatureEditorTests
     End Sub
 
     <Fact>
+    Public Sub TabTheHostDoesNotActivateStillHoldsTheEditor()
+        ' The host fails to activate the new tab (as while browsing setups).
+        AddHandler Host.App.HostProjectManager.HostPMTabs.TabAdded, Sub(t) t.Index = 0
+        Cmds.CreateFeature(Host.App)
+        Assert.NotNull(Editor)
+        Press("ToolStripButtonCancel")
+        Assert.False(Cmds.InAddEdit(Host.App))
+    End Sub
+
+    <Fact>
     Public Sub CancelOrAnotherCommandClosesTheEditorWithoutAFeature()
         Cmds.CreateFeature(Host.App)
         ' Drawing a polyline may run beside the editor; selecting objects ends it.
