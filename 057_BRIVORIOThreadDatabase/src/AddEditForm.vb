@@ -387,11 +387,11 @@ Public Class AddEditForm
             'unit = inch
             Case ThreadEnums.Unit.Inch
                 ' Inch values sit at even column ordinals, each with its metric twin at the next
-                ' odd ordinal; ordinal 10 is never converted. A value of 0.5 in ordinal 2 writes
-                ' 12.7 (0.5 × 25.4 mm) into ordinal 3. In inch mode only even ordinals are
-                ' handled, so the write to the odd twin raises ColumnChanged again without
-                ' converting back.
-                If e.Column.Ordinal <> 10 AndAlso IsInteger(e.Column.Ordinal / 2) Then
+                ' odd ordinal; an allowance's ordinal 10 (TypeOfWork) is never converted. A value
+                ' of 0.5 in ordinal 2 writes 12.7 (0.5 × 25.4 mm) into ordinal 3. In inch mode only
+                ' even ordinals are handled, so the write to the odd twin raises ColumnChanged
+                ' again without converting back.
+                If (e.Column.Ordinal <> 10 OrElse mdType = ThreadEnums.Entity.THR_DB) AndAlso IsInteger(e.Column.Ordinal / 2) Then
                     If e.Row(e.Column) Is DBNull.Value Then
                         ' Writing 0 here raises ColumnChanged again for the same column, now
                         ' non-null, so the twin ends at 0 either way.

@@ -278,7 +278,9 @@ Public Class ThreadDatabaseTests
                     a.ComboBoxUnit.SelectedIndex = 0
                     Assert.True(a.DataGridViewEntities.Columns("LeadInch").Visible)
                     Assert.False(a.DataGridViewEntities.Columns("LeadMetric").Visible)
-                    a.DataGridViewEntities.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Designation").Value) = "M6 x 1").Cells("LeadInch").Value = 0.05
+                    Dim m6 As DataGridViewRow = a.DataGridViewEntities.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Designation").Value) = "M6 x 1")
+                    m6.Cells("LeadInch").Value = 0.05
+                    m6.Cells("ITMajorDiameterInch").Value = 0.25
                     a.ButtonUpdate.PerformClick()
                     a.ButtonOK.PerformClick()
                 End Sub)))
@@ -288,6 +290,9 @@ Public Class ThreadDatabaseTests
             Assert.Equal(1.27, CDbl(manager.GetValues(0)), 6)
         End Using
         EdmFixture.Check()
+        Dim saved As New DataSet
+        saved.ReadXml(Path.Combine(UserData, "UThreadTables.xml"), XmlReadMode.ReadSchema)
+        Assert.Equal(6.35, CDbl(saved.Tables("ISO Metric Coarse").Select("Designation = 'M6 x 1'")(0)("ITMajorDiameterMetric")), 6)
     End Sub
 
     <Fact>
