@@ -464,6 +464,22 @@ Public Class TechEditorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EnumBoxLoadedWithAListWithoutPicturesShowsNoPicturesOfTheListBefore()
+        Dim tech = CType(New ValvaFen.TechnologyUtility().CreateTechnology(espTechnologyType.espTechnologyMillTool, espUnitType.espMetric), ValvaFen.TechnologyClass)
+        Using f As New Form(), combo As New ParameterEnumComboBox With {.ShowIcons = True}
+            f.Controls.Add(combo)
+            f.Show()
+            ' The orientation's values have pictures, the unit's loaded next have none: a press
+            ' opens no picture popup of the orientations.
+            combo.InitializeControl(Nothing, tech(402), tech, Nothing, 3)
+            combo.InitializeControl(Nothing, tech(813), tech, Nothing, 3)
+            GetType(ParameterEnumComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {Message.Create(combo.Handle, &H201, IntPtr.Zero, IntPtr.Zero)})
+            Dim popup = EditorHost.Member(Of ToolStripDropDown)(combo, "m_DropDown")
+            Assert.True(popup Is Nothing OrElse Not popup.Visible)
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Edit parameter expressions"

@@ -134,8 +134,8 @@ Namespace TechControls
                 Next
             End If
 
-            ' The popup exists only when some option has a picture. WndProc checks for Nothing
-            ' before using it.
+            ' The popup exists only when some option has a picture; one made for an earlier list
+            ' goes. WndProc checks for Nothing before using it.
             If showImages Then
                 m_DropDown = New ToolStripDropDown
                 m_PopupControlHost = New ParameterEnumToolStripHost(m_TechParameterEnumItems, Imagecolumns)
@@ -143,6 +143,8 @@ Namespace TechControls
                 AddHandler m_PopupControlHost.ParameterEnumitemClick, AddressOf OnParameterEnumItemClick
                 AddHandler m_PopupControlHost.CancelViewing, AddressOf CancelViewing
                 m_DropDown.Items.Add(m_PopupControlHost)
+            Else
+                m_DropDown = Nothing
             End If
             ' The event is raised with Nothing as its EventArgs.
             RaiseEvent AfterInitialize(Me, Nothing)
