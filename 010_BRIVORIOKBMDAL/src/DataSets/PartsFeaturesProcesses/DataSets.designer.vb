@@ -397,7 +397,7 @@ Namespace DataSets.PartsFeaturesProcesses
                 .Parameters.AddWithValue("@ValueId", ValueId)
                 .Connection = Database.DataConnection.SQLConnection
                 .CommandType = System.Data.CommandType.Text
-                .CommandText = SQLProcedures.ValueVariable.GetByKeyValueId
+                .CommandText = SQLProcedures.ValueVariable.GetByValueId
             End With
             If Me.ClearBeforeFill Then
                 dataTable.Clear
