@@ -61,11 +61,11 @@ Module StartUp
         Dim m_Import As Boolean = False
         Dim m_Export As Boolean = False
 
-        Dim m_ProcessCuttingToolData As Boolean = True
-        Dim m_ProcessDefaultProcessesData As Boolean = True
-        Dim m_ProcessPartsFeaturesProcessesData As Boolean = True
-        Dim m_ProcessSecurityData As Boolean = True
-        Dim m_ProcessSpeedFeedData As Boolean = True
+        Dim m_ProcessCuttingToolData As Boolean = False
+        Dim m_ProcessDefaultProcessesData As Boolean = False
+        Dim m_ProcessPartsFeaturesProcessesData As Boolean = False
+        Dim m_ProcessSecurityData As Boolean = False
+        Dim m_ProcessSpeedFeedData As Boolean = False
         Dim m_ImportFileName As String = String.Empty
 
         Dim m_PreserveProcessCuttingToolData As Boolean = True
@@ -197,6 +197,15 @@ Module StartUp
             ' the argument being read.
             m_ArgumentIndex = m_ArgumentIndex + 1
         Next
+
+        ' With no category switch named, the silent import or export takes every category.
+        If Not (m_ProcessCuttingToolData Or m_ProcessDefaultProcessesData Or m_ProcessPartsFeaturesProcessesData Or m_ProcessSecurityData Or m_ProcessSpeedFeedData) Then
+            m_ProcessCuttingToolData = True
+            m_ProcessDefaultProcessesData = True
+            m_ProcessPartsFeaturesProcessesData = True
+            m_ProcessSecurityData = True
+            m_ProcessSpeedFeedData = True
+        End If
 
         Try
             Select Case StartUpType

@@ -94,7 +94,12 @@ Public Class CYBERIOManagerCoreTests
             Dim backup As String = TempFile(".cyberio_bak")
             RunProgram("/importexportsilent", "/e", backup)
             Assert.True(File.Exists(backup))
+            Dim security As String = TempFile(".cyberio_bak")
+            RunProgram("/importexportsilent", "/e", security, "/ProcessSecurityData")
             KnowledgeBase.Query("DELETE FROM tblPartMaterialStandard WHERE fldNameIdentifierId_tblPartMaterialStandard = @id", New SqlClient.SqlParameter("@id", std.Id))
+            Assert.DoesNotContain(std.Name, StandardNames())
+            ' A category switch narrows the export to that category.
+            RunProgram("/importexportsilent", "/i", security)
             Assert.DoesNotContain(std.Name, StandardNames())
             ' The import switch wins over export; 011 preserves what the knowledge base holds.
             RunProgram("/importexportsilent", "/e", TempFile(".cyberio_bak"), "/i", backup)
