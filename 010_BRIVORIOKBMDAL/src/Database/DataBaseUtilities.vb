@@ -82,6 +82,9 @@ Namespace Database
                 End With
 
             Catch ExecException As Exception
+                ' A failed query or scalar answers Nothing, which its callers read as no row; a failed
+                ' write reaches the caller, so a save stops and keeps what it did not write.
+                If ExecutionType = SQLType.ExecuteNonQuery Then Throw
             Finally
                 'clean up
                 Try
