@@ -309,7 +309,7 @@ Namespace DataSets.PartsFeaturesProcesses
                 .CommandText = SQLProcedures.ValueVariable.Delete
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@KeyId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "KeyID", System.Data.DataRowVersion.Original, Nothing))
                 .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ValueId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, 0, 0, "ValueID", System.Data.DataRowVersion.Original, Nothing))
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@VariableName", System.Data.SqlDbType.NVarChar, 50, System.Data.ParameterDirection.Input, False, 0, 0, "VariableName", System.Data.DataRowVersion.Current, Nothing))
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@ValueVariableName", System.Data.SqlDbType.NVarChar, 50, System.Data.ParameterDirection.Input, False, 0, 0, "VariableName", System.Data.DataRowVersion.Current, Nothing))
                 .UpdatedRowSource = System.Data.UpdateRowSource.None
             End With
             
