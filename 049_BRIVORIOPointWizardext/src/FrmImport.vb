@@ -6,7 +6,8 @@ Partial Friend Class FrmImport
 
     ''' <summary>
     ''' This is shared across instances. Each constructor replaces it, and FormClosing disposes it
-    ''' and sets it to Nothing, so it is only valid while a form is open.
+    ''' and sets it to Nothing unless the close was cancelled, so it is only valid while a form is
+    ''' open.
     ''' </summary>
     Friend Shared AddInApp As AddInApplication
 
@@ -22,7 +23,7 @@ Partial Friend Class FrmImport
 
     End Sub
     Private Sub FrmImport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        If AddInApp IsNot Nothing Then
+        If AddInApp IsNot Nothing AndAlso Not e.Cancel Then
             AddInApp.Dispose()
             AddInApp = Nothing
 

@@ -25,10 +25,13 @@ Public Class PointWizardTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each w As Form In Application.OpenForms.OfType(Of FrmImport)().ToList()
-            w.Close()
-            w.Dispose()
-        Next
+        ' A window still busy answers its close with a message.
+        Using New Dialogs(DialogResult.OK)
+            For Each w As Form In Application.OpenForms.OfType(Of FrmImport)().ToList()
+                w.Close()
+                w.Dispose()
+            Next
+        End Using
         Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
         Directory.Delete(Folder, True)
     End Sub
@@ -94,6 +97,21 @@ Public Class PointWizardTests
         Assert.False(w.RadioButtonComma.Checked)
         Assert.Equal("2.5000", w.TextBoxDefaultZ.Text)
         Assert.Equal(0, Preview(w).Length)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingWhileAFileLoadsIsRefusedAndTheWindowStillWorks()
+        Dim w As FrmImport = Open()
+        ' The user closes the window while the file chosen loads (the wait cursor shows).
+        Dim closeOnce As EventHandler = Nothing
+        closeOnce = Sub()
+                        RemoveHandler w.CursorChanged, closeOnce
+                        w.BeginInvoke(New MethodInvoker(AddressOf w.Close))
+                    End Sub
+        AddHandler w.CursorChanged, closeOnce
+        Choose(w, Sample("points.csv"))
+        Assert.False(w.IsDisposed)
+        Assert.Equal("1 10.5 20 -1", Preview(w)(0))
     End Sub
 
     <Fact>
