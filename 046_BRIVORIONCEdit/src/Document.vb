@@ -543,10 +543,9 @@ Public Class Document
                 ' An unmodified file is not rewritten, so its timestamp and bytes on disk stay the
                 ' same.
                 If Modified Then
-                    ' GetEncoding(0) gives the system default ANSI code page. The file is always
-                    ' written in that code page with CR LF line ends, whatever encoding it was
-                    ' loaded with.
-                    Dim mEncoding As System.Text.Encoding = System.Text.Encoding.GetEncoding(0)
+                    ' The file is written in the encoding its byte order mark names, as it was
+                    ' loaded, else in the system default ANSI code page, with CR LF line ends.
+                    Dim mEncoding As System.Text.Encoding = Documents.GetEncoding(Filename)
                     Dim enc2 As System.Text.Encoding = System.Text.Encoding.GetEncoding(mEncoding.CodePage)
                     ' If this write throws, the catch below shows a message and Modified stays
                     ' True. FormClosing relies on this to keep the window open.

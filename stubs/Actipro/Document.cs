@@ -147,11 +147,21 @@ namespace ActiproSoftware.SyntaxEditor
             Modified = false;
         }
 
-        /// <summary>Writes the text with the given line terminator, without a byte order mark.</summary>
+        /// <summary>
+        /// Writes the text with the given line terminator, after the encoding's byte order mark as a
+        /// StreamWriter writes it; the system's default code page gets none, as an ANSI code page has none.
+        /// </summary>
         public void SaveFile(string path, Encoding encoding, LineTerminator terminator)
         {
             string text = terminator == LineTerminator.CarriageReturnNewline ? m_Text.Replace("\n", "\r\n") : m_Text;
-            File.WriteAllBytes(path, (encoding ?? Encoding.Default).GetBytes(text));
+            encoding = encoding ?? Encoding.Default;
+            byte[] mark = encoding.CodePage == Encoding.Default.CodePage ? new byte[0] : encoding.GetPreamble();
+            byte[] body = encoding.GetBytes(text);
+            using (FileStream file = File.Create(path))
+            {
+                file.Write(mark, 0, mark.Length);
+                file.Write(body, 0, body.Length);
+            }
         }
 
         internal static string NormalizeLineEnds(string text)

@@ -122,6 +122,15 @@ Public Class NCEditTests
         NCEditApp.Ui(Sub() docA.Text = "N1" & vbLf & "N2")
         NCEditApp.Click("SaveAll")
         Assert.Equal("N1" & vbCrLf & "N2", File.ReadAllText(a))
+
+        ' A file loaded as Unicode is saved as Unicode, its characters kept.
+        Dim u As String = Path.Combine(Folder, "u.nc")
+        File.WriteAllText(u, "(" & ChrW(&H3042) & ")", System.Text.Encoding.Unicode)
+        Dim docU As Document = Open(u)
+        NCEditApp.Ui(Sub() docU.Text = "(" & ChrW(&H3042) & ChrW(216) & ")")
+        NCEditApp.Ui(Sub() docU.Save())
+        Assert.Equal(New Byte() {&HFF, &HFE, &H28, 0}, File.ReadAllBytes(u).Take(4).ToArray())
+        Assert.Equal("(" & ChrW(&H3042) & ChrW(216) & ")", File.ReadAllText(u))
     End Sub
 
     <Fact>
