@@ -704,9 +704,9 @@ Public Class Document
         End If
         fi = Nothing
         Try
-            ' The file is written in the system default ANSI code page with CR LF line ends, the
-            ' same as Save.
-            Dim mEncoding As System.Text.Encoding = System.Text.Encoding.GetEncoding(0)
+            ' The file is written in the encoding of the file loaded, as Save writes it; a document
+            ' with no file on disk is written in the system default ANSI code page.
+            Dim mEncoding As System.Text.Encoding = If(File.Exists(Filename), Documents.GetEncoding(Filename), System.Text.Encoding.GetEncoding(0))
             Dim enc2 As System.Text.Encoding = System.Text.Encoding.GetEncoding(mEncoding.CodePage)
             DocumentForm.Editor.Document.SaveFile(mFileName, enc2, LineTerminator.CarriageReturnNewline)
             ' The editor file name must be set before the caption, tree key and title are updated.

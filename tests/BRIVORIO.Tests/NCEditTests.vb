@@ -141,6 +141,13 @@ Public Class NCEditTests
         Assert.Equal(Program, File.ReadAllText(target))
         Assert.Equal(target, doc.Filename)
         Assert.Equal(target, NCEditApp.Main.RecentFiles(0))
+
+        ' A file loaded as Unicode is written as Unicode.
+        Dim u As String = Path.Combine(Folder, "u.nc")
+        File.WriteAllText(u, "(" & ChrW(&H3042) & ")", System.Text.Encoding.Unicode)
+        Open(u)
+        NCEditApp.Ui(Sub() NCEditApp.Click("SaveAs"), DialogResult.OK, Sub(f) NCEditApp.AnswerFileDialog(f, target))
+        Assert.Equal(File.ReadAllBytes(u), File.ReadAllBytes(target))
     End Sub
 
     <Fact>
