@@ -196,11 +196,15 @@ NextFile:
         ' written next; after .esp_bak3, numbering wraps to .esp_bak1, then .esp_bak2 follows the
         ' rewritten .esp_bak1, and so on. A limit of 0 or less always gives .esp_bak1.
         Dim newest As Date = Date.MinValue
+        Dim written As Date
         For i = Commands.AddInApp.Settings.NumberOfBackUpFiles To 1 Step -1
             sf = System.IO.Path.GetFileNameWithoutExtension(FileName) & ".esp_bak" & i.ToString
-            If System.IO.File.Exists(m_SaveFolder & "\" & sf) AndAlso System.IO.File.GetLastWriteTime(m_SaveFolder & "\" & sf) > newest Then
-                useBak = i
-                newest = System.IO.File.GetLastWriteTime(m_SaveFolder & "\" & sf)
+            If System.IO.File.Exists(m_SaveFolder & "\" & sf) Then
+                written = System.IO.File.GetLastWriteTime(m_SaveFolder & "\" & sf)
+                If written > newest Then
+                    useBak = i
+                    newest = written
+                End If
             End If
         Next
         If useBak = Commands.AddInApp.Settings.NumberOfBackUpFiles Then useBak = 0
