@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Typed DataSet of an exported settings file: one table, tblRegEntries, with one row per
-''' registry value (Key, ValueName, Value as text, Type REG_SZ/REG_DWORD/REG_BINARY) and one
-''' BINARY_FILE row for the toolbar file. eRegistry.Save writes it with its schema, Open reads it.
+''' registry value (Key, ValueName, Value as text, Type REG_SZ/REG_DWORD/REG_QWORD/REG_MULTI_SZ/
+''' REG_BINARY) and one BINARY_FILE row for the toolbar file. eRegistry.Save writes it with its
+''' schema, Open reads it.
 ''' </summary>
 Public Class dsRegEntries
     Inherits DataSet

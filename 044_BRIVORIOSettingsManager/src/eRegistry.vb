@@ -58,13 +58,23 @@ Public Class eRegistry
                             dr.Value = CType(sValue, String)
                             dr.Type = "REG_DWORD"
 
+                        Case TypeCode.Int64
+
+                            dr.Value = CType(sValue, String)
+                            dr.Type = "REG_QWORD"
+
                         Case Else
 
                             Dim sb As New StringBuilder
 
-                            ' Array elements are joined as decimal text with commas, e.g.
-                            ' bytes {1, 255, 0} give "1,255,0".
-                            If sValue.GetType.BaseType.ToString = "System.Array" Then
+                            ' A multi-string's strings are joined with line feeds, which Open
+                            ' splits on. Other array elements are joined as decimal text with
+                            ' commas, e.g. bytes {1, 255, 0} give "1,255,0".
+                            If TypeOf sValue Is String() Then
+
+                                dr.Type = "REG_MULTI_SZ"
+                                dr.Value = Join(CType(sValue, String()), vbLf)
+                            ElseIf sValue.GetType.BaseType.ToString = "System.Array" Then
 
                                 dr.Type = "REG_BINARY"
                                 Dim value As Array = sValue
@@ -251,6 +261,14 @@ Public Class eRegistry
                 Case "REG_DWORD"
 
                     key.SetValue(sName, CInt(sValue))
+
+                Case "REG_QWORD"
+
+                    key.SetValue(sName, CLng(sValue), RegistryValueKind.QWord)
+
+                Case "REG_MULTI_SZ"
+
+                    key.SetValue(sName, Split(sValue, vbLf))
 
                 Case "REG_BINARY"
 
