@@ -125,7 +125,7 @@ namespace BRIVORIO.LocalizationHelper
         /// </summary>
         internal static List<string> GetRegKeys(RootNode Root, string KeyName)
         {
-            FixKey(KeyName);
+            KeyName = FixKey(KeyName);
 
             // A root outside the four cases leaves regKey null, which yields an empty list.
             RegistryKey regKey = null;
