@@ -411,6 +411,7 @@ Partial Public Class frmMain
         Dim z As Integer
         Dim s As String
         d = Documents.ActiveDocument
+        If d Is Nothing Then Exit Sub
         Steps = d.UndoSteps
         SC = Steps.Length()
         p = UltraToolbarsManager1.Tools.Item("UndoPopUp")

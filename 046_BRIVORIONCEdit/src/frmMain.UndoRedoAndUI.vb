@@ -19,6 +19,7 @@ Partial Public Class frmMain
     Private Sub SetRedoPopUp()
 
         Dim currentdoc As Document = Documents.ActiveDocument
+        If currentdoc Is Nothing Then Exit Sub
         Dim undoSteps() As String = currentdoc.RedoSteps
 
         Dim count As Integer = undoSteps.Length

@@ -245,6 +245,13 @@ Public Class NCEditTests
         NCEditApp.OpenMenu("RedoPopUp")
         NCEditApp.Click("Redo-0")
         Assert.Equal("B A N10", Text(doc))
+        ' The lists opened at once after the last document closed, before the menus caught up.
+        NCEditApp.Ui(Sub()
+                         NCEditApp.Click("Close")
+                         NCEditApp.OpenMenu("UndoPopUp")
+                         NCEditApp.OpenMenu("RedoPopUp")
+                     End Sub, DialogResult.No)
+        Assert.Equal(0, NCEditApp.Main.Documents.Count)
     End Sub
 
     <Fact>
