@@ -163,7 +163,6 @@ Partial Public Class frmMain
                 If d Is Nothing = False Then d.TrimAllSpaces()
             Case "TrimLeadingSpaces"
                 If d Is Nothing = False Then d.TrimLeadingSpaces()
-                If d Is Nothing = False Then d.Indent()
             Case "TrimTrailingSpaces"
                 If d Is Nothing = False Then d.TrimTrailingSpaces()
             Case "Font"

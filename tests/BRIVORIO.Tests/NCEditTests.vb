@@ -340,6 +340,10 @@ Public Class NCEditTests
         SelectText(lines, 0, 6)
         NCEditApp.Click("TrimTrailingSpaces")
         Assert.Equal("X10" & vbLf & "Y5", Text(lines))
+        Dim lead As Document = Open(NcFile("c.nc", "  X10" & vbCrLf & "Y5"))
+        NCEditApp.Click("SelectAll")
+        NCEditApp.Click("TrimLeadingSpaces")
+        Assert.Equal("X10" & vbLf & "Y5", Text(lead))
     End Sub
 
     <Fact>
