@@ -46,8 +46,9 @@ Public Class AutoSave
         If Commands.AddInApp.Settings.BackUpOnFileLoad = True Then
             Save()
         End If
-        ' The Try covers the first call, when there is no timer yet. A repeated call unhooks and
-        ' disposes the old timer, so two timers never save at once.
+        ' The Try covers a call when there is no timer (the first, or one after backups by
+        ' commands). A repeated call unhooks and disposes the old timer, so two timers never save
+        ' at once.
         If Commands.AddInApp.Settings.BackUpByCommands = False Then
             Try
                 RemoveHandler m_Timer.Tick, AddressOf Timer_Tick
@@ -60,6 +61,11 @@ Public Class AutoSave
             m_Timer.Interval = 1000 * 60 * Commands.AddInApp.Settings.TimeInterval
             m_Timer.Enabled = True
             m_Timer.Start()
+        ElseIf m_Timer IsNot Nothing Then
+            ' Backups by commands replace the timed ones; choosing time again starts a new timer.
+            RemoveHandler m_Timer.Tick, AddressOf Timer_Tick
+            m_Timer.Dispose()
+            m_Timer = Nothing
         End If
     End Sub
     ''' <summary>

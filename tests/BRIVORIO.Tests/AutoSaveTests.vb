@@ -146,6 +146,7 @@ Public Class AutoSaveTests
     <Fact>
     Public Sub OptionsAreSavedOnOKWithTheSkippedCommands()
         Cmds.StartAutoSave(App)
+        Dim timer = CType(GetType(BRIVORIO.AutoSave.AutoSave).GetField("m_Timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Saver), System.Windows.Forms.Timer)
         Using New Dialogs(DialogResult.OK, Sub(w)
                                                 Dim f = CType(w, frmOptions)
                                                 f.RadioButtonBackupByCommands.Checked = True
@@ -157,6 +158,9 @@ Public Class AutoSaveTests
             Cmds.ShowOptions()
         End Using
         Assert.True(Commands.AddInApp.Settings.BackUpByCommands)
+        ' Backups by commands replace the timed ones, also after a save of the document.
+        App.HostDocument.Save()
+        Assert.False(timer.Enabled)
         ' The options are kept when the host shuts the add-in down.
         Cmds.Dispose()
         Using key = Registry.CurrentUser.OpenSubKey(SettingsKey)
