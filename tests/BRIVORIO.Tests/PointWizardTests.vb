@@ -100,6 +100,16 @@ Public Class PointWizardTests
     End Sub
 
     <Fact>
+    Public Sub ExitButtonKeepsTheOptionsAndReleasesTheWindow()
+        Dim w As FrmImport = Open()
+        w.RadioButtonSemicolon.Checked = True
+        w.ButtonExit.PerformClick()
+        Assert.True(w.IsDisposed)
+        Assert.Null(FrmImport.AddInApp)
+        Assert.True(Open().RadioButtonSemicolon.Checked)
+    End Sub
+
+    <Fact>
     Public Sub ClosingWhileAFileLoadsIsRefusedAndTheWindowStillWorks()
         Dim w As FrmImport = Open()
         ' The user closes the window while the file chosen loads (the wait cursor shows).
