@@ -21,10 +21,9 @@ Public Class AddEditForm
 
         ' Add any initialization after the InitializeComponent() call.
         mdType = dtype
-        ' InitPage runs while mIndex still holds its default of 0, so the list is first positioned
-        ' there; mPos is stored only afterwards.
-        InitPage(dtype)
+        ' mPos is stored before InitPage, which positions the list there.
         Me.mIndex = mPos
+        InitPage(dtype)
     End Sub
 
     Private Sub InitPage(ByVal dtype As ThreadEnums.Entity)

@@ -175,6 +175,7 @@ Public Class ThreadDatabaseTests
                 Sub(m)
                     Assert.False(m.ButtonAddEditThreads.Enabled)
                     m.ComboBoxDatabases.SelectedIndex = 1
+                    m.ComboBoxThreads.SelectedIndex = 2
                     m.ButtonAddEditThreads.PerformClick()
                     seen.Add(String.Join(",", m.ComboBoxThreads.Items.Cast(Of DataTable)().Select(Function(t) t.TableName)))
                     m.ButtonCancel.PerformClick()
@@ -182,6 +183,7 @@ Public Class ThreadDatabaseTests
             ThreadDatabaseFixture.[On](Of AddEditForm)(
                 Sub(a)
                     Dim list As ListBox = a.mThreadTask.ListBoxThreads
+                    seen.Add(CType(a.DataGridViewEntities.DataSource, DataTable).TableName)
                     a.mThreadTask.ButtonNewThreadForm.PerformClick()
                     seen.Add(list.Text & "|" & a.DataGridViewEntities.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow) & "|" & a.ButtonOK.Enabled)
                     ThreadDatabaseFixture.ClickItem(list, "UNC")
@@ -209,8 +211,8 @@ Public Class ThreadDatabaseTests
                           "Thread Database Message|Save the changed tables?" & Environment.NewLine & "Yes saves them, No discards the changes, Cancel goes back to editing."}, d.Shown)
         End Using
         EdmFixture.Check()
-        ' The new table is empty and has to be saved before OK; the main window lists the saved tables.
-        Assert.Equal({"Shop threads|0|False", "ISO Metric Coarse,Shop threads,Unified coarse"}, seen)
+        ' The editor opens on the table chosen; the new table is empty and has to be saved before OK; the main window lists the saved tables.
+        Assert.Equal({"UNC", "Shop threads|0|False", "ISO Metric Coarse,Shop threads,Unified coarse"}, seen)
         Dim saved As New DataSet
         saved.ReadXml(Path.Combine(UserData, "UThreadTables.xml"), XmlReadMode.ReadSchema)
         Assert.Equal({"ISO Metric Coarse", "Shop threads", "Unified coarse"}, saved.Tables.Cast(Of DataTable)().Select(Function(t) t.TableName).OrderBy(Function(n) n))
