@@ -1530,8 +1530,8 @@ Friend Class ProcessTree
 
     End Function
     ''' <summary>
-    ''' A drop is refused on a selected node, on the dragged steps' own process, or on a step whose
-    ''' drop position can't be determined. A process node with no position appends.
+    ''' A drop is refused over no node, on a selected node, on the dragged steps' own process, or on
+    ''' a step whose drop position can't be determined. A process node with no position appends.
     ''' </summary>
     Private Sub ProcessTargetDragOver(ByVal e As System.Windows.Forms.DragEventArgs)
         Dim bAllow As Boolean = False
@@ -1544,8 +1544,8 @@ Friend Class ProcessTree
             e.Effect = DragDropEffects.None
             Exit Sub
         End Try
-        'Stop no action if we are over a selected item
-        If targetNode.Selected Then
+        'Stop no action if we are over a selected item or over no node
+        If targetNode Is Nothing OrElse targetNode.Selected Then
             e.Effect = DragDropEffects.None
             Exit Sub
         End If

@@ -328,6 +328,14 @@ Public Class ProcessManagerTests
         SelectNodes(rough.Nodes(1))
         Window.ProcessTree1.MoveUp()
         Assert.Equal({"Finish contour", "Rough contour"}, CType(rough.Tag, ProcessItem).ProcessStepItems.Select(Function(i) i.Name).ToArray())
+        ' Dragged over the empty space below the last node, the step has nowhere to go.
+        Dim tree As ProcessTree = Window.ProcessTree1
+        Dim below As Point = New Point(5, tree.ClientSize.Height - 5)
+        Assert.Null(tree.GetNodeAt(below))
+        Dim onScreen As Point = tree.PointToScreen(below)
+        Dim drag As New DragEventArgs(New DataObject(tree.SelectedNodes), 0, onScreen.X, onScreen.Y, DragDropEffects.All, DragDropEffects.Move)
+        GetType(Control).GetMethod("OnDragOver", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {drag})
+        Assert.Equal(DragDropEffects.None, drag.Effect)
         SelectNodes(ProcessNode("Rough and finish contour").Nodes(0))
         ' No: nothing goes. Yes, then No for the knowledge base: only from the tree.
         Using answers As New Dialogs(DialogResult.No)
