@@ -148,6 +148,17 @@ Friend Class CuttingToolGeometry
     End Function
 
     ''' <summary>
+    ''' Removes the one geometry row whose key is @Id; the geometry adapter deletes row by row.
+    ''' </summary>
+    Friend Shared Function DeleteById() As String
+        Dim sSQL As New Text.StringBuilder
+        sSQL.AppendLine("Delete from tblCuttingToolGeometry")
+        sSQL.AppendLine("Where fldPKId_tblCuttingToolGeometry = @Id")
+
+        Return sSQL.ToString
+    End Function
+
+    ''' <summary>
     ''' Returns rows for every tool in key order, with aliases matching those of GetById and
     ''' GetByIdAllGeoTypes.
     ''' </summary>

@@ -99,8 +99,8 @@ Namespace DataSets.CuttingTools
             With Me.Adapter.DeleteCommand
                 .Connection = Me.m_Connection
                 .CommandType = System.Data.CommandType.Text
-                .CommandText = SQLProcedures.CuttingToolGeometry.Delete
-                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@CuttingToolId", System.Data.SqlDbType.UniqueIdentifier, 16, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "CuttingToolId", System.Data.DataRowVersion.Original, Nothing))
+                .CommandText = SQLProcedures.CuttingToolGeometry.DeleteById
+                .Parameters.Add(New System.Data.SqlClient.SqlParameter("@Id", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Id", System.Data.DataRowVersion.Original, Nothing))
                 .UpdatedRowSource = System.Data.UpdateRowSource.None
             End With
 
