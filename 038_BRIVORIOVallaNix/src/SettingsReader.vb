@@ -274,13 +274,17 @@ Partial Public Class SettingsReader
         If edit Then form = New CutsItems(Op.CutsKey.Copy().DefaultView, toleranceId) Else form = New CutsItems(toleranceId)
         If form.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         If MessageBox.Show(mGlobalRes.SeylSpecRes("SettingsReaderDatabaseMess"), mGlobalRes.SeylSpecRes("SelvotroDatabaseWarning"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
-        If edit Then
-            Dim allCuts As DataTable = Operations.LoadTableByName("Standard Cuts", "CutNumber").Table
-            allCuts.Merge(form.CurrentDt)
-            Operations.UpdateDatabase(allCuts)
-        Else
-            Operations.UpdateDatabase(form.CurrentDt)
-        End If
+        Try
+            If edit Then
+                Dim allCuts As DataTable = Operations.LoadTableByName("Standard Cuts", "CutNumber").Table
+                allCuts.Merge(form.CurrentDt)
+                Operations.UpdateDatabase(allCuts)
+            Else
+                Operations.UpdateDatabase(form.CurrentDt)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("SelvotroDatabaseWarning"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         LoadLevel(Levels.Length)
     End Sub
 

@@ -210,6 +210,10 @@ Public Class VallaNixTests
         EdmFixture.Query(Path.Combine(UserData, "USelvotro-Metric.mdb"), "UPDATE [Machines] SET DataSourceID = 9 WHERE MachineID = 'M3'")
         other.Select("MachineID = 'M3'")(0)("MachineDescription") = "Changed"
         Operations.UpdateDatabase(other)
+        ' A row that the database refuses (its id is stored already) stops the save, and the caller is told.
+        Dim twice As DataTable = op.LoadAllByNameEdit("Machines").Table
+        twice.Rows.Add("M1", "Selvotro S-900", 2)
+        Assert.Contains("UNIQUE", Assert.ThrowsAny(Of Exception)(Function() Operations.UpdateDatabase(twice)).Message)
         Operations.conn.Close()
 
         Dim db As String = Path.Combine(UserData, "USelvotro-Metric.mdb")

@@ -796,7 +796,6 @@ Namespace VallaNix.Methods
             Dim rowState As DataViewRowState
             Dim changeCount, rowsAffected As Integer
             Dim row As DataRow
-            Dim err As Exception
 
             Try
                 da = New OleDbDataAdapter()
@@ -843,8 +842,8 @@ Namespace VallaNix.Methods
                 Next
             Catch ex As Exception
                 ' An exception stops the loop. Rows already handled stay accepted, and the rest
-                ' keep their pending changes.
-                err = ex
+                ' keep their pending changes. The caller gets the exception.
+                Throw
             End Try
 
             Return htResult
