@@ -243,12 +243,12 @@ Partial Public Class DataManager
             ' at key 3 and two tables in the dataset, the tables under keys 3 and 4 are saved.
             For i = 0 To tnum - 1 Step 1
                 ' A missing key yields Nothing, and ToString then throws. Any exception here ends
-                ' the loop and is discarded, so later tables are not saved and the caller's Catch
-                ' never runs.
+                ' the loop and goes on to the caller, so later tables are not saved.
                 Dim table As String = aei.htCr(i + index).ToString
                 Operations.UpdateDatabase(aei.Globaldv.DataViewManager.DataSet.Tables(table))
             Next
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -260,15 +260,16 @@ Partial Public Class DataManager
             mUpdateType = UpdateActionType.AddItem
             UpdateDatabaseAddMethod()
             mUpdateType = UpdateActionType.none
-            ' The controls are re-enabled on both success and failure, undoing the lock made in
+            ' The controls are re-enabled once the save succeeds, undoing the lock made in
             ' ModifiedNotification.
             Me.buttonOk.Enabled = True
             Me.buttonCancel.Enabled = True
             Me.treeView1.Enabled = True
         Catch ex As Exception
-            Me.buttonOk.Enabled = True
-            Me.buttonCancel.Enabled = True
-            Me.treeView1.Enabled = True
+            ' A failed save keeps the lock, as the add panel still holds its changes, and the
+            ' add panel shows the error.
+            mUpdateType = UpdateActionType.none
+            Throw
         End Try
     End Sub
     Sub CancelAddExistingOk() Handles aei.ValueCanceled

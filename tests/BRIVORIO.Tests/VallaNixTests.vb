@@ -92,15 +92,46 @@ Public Class VallaNixTests
             CType(f, SettingsReader).btnAddMaterial.PerformClick()
             CType(f, SettingsReader).buttonCancel.PerformClick()
         ElseIf TypeOf f Is DataManager Then
-            Dim page As AddItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of AddItem)().Single()
-            page.RadioButtonNew.Checked = True
-            page.TextBoxNewItemName.Text = "Copper"
-            page.ButtonAdd.PerformClick()
-            page.listBoxAvailableItems.SelectedItem = "Copper"
-            page.UltraButtonAdd.PerformClick()
-            page.ButtonUpdate.PerformClick()
+            CopperEntered(f).ButtonUpdate.PerformClick()
             f.DialogResult = DialogResult.OK
         End If
+    End Sub
+
+    Private Function CopperEntered(ByVal f As Form) As AddItem
+        Dim page As AddItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of AddItem)().Single()
+        page.RadioButtonNew.Checked = True
+        page.TextBoxNewItemName.Text = "Copper"
+        page.ButtonAdd.PerformClick()
+        page.listBoxAvailableItems.SelectedItem = "Copper"
+        page.UltraButtonAdd.PerformClick()
+        Return page
+    End Function
+
+    <Fact>
+    Public Sub AddThatTheLockedDatabaseRefusesIsShownAndTheDialogStaysLocked()
+        Dim db As String = Path.Combine(UserData, "USelvotro-Metric.mdb")
+        Dim okAfterFailure As Boolean = True
+        Using d As New Dialogs(DialogResult.Yes, Steps(Sub(f)
+                                                     If TypeOf f Is SettingsReader Then
+                                                         CType(f, SettingsReader).btnAddMaterial.PerformClick()
+                                                         CType(f, SettingsReader).buttonCancel.PerformClick()
+                                                     ElseIf TypeOf f Is DataManager Then
+                                                         Dim page As AddItem = CopperEntered(f)
+                                                         Using EdmFixture.Lock(db)
+                                                             page.ButtonUpdate.PerformClick()
+                                                         End Using
+                                                         okAfterFailure = f.Controls.Find("buttonOk", True)(0).Enabled
+                                                         page.ButtonCancel.PerformClick()
+                                                         f.Close()
+                                                     End If
+                                                 End Sub))
+            Using reader As New SettingsReader(SelvotroEnums.Unit.Metric, Nothing, SelvotroEnums.DatabaseType.UserDefinedDatabase)
+                reader.ShowDialog()
+            End Using
+            Assert.Contains(d.Shown, Function(m) m.Contains("database is locked"))
+        End Using
+        Assert.False(okAfterFailure)
+        Assert.Equal("", EdmFixture.Query(db, "SELECT WireID FROM [Material Type] WHERE MaterialDescription = 'Copper'"))
     End Sub
 
     <Fact>
@@ -315,6 +346,16 @@ Friend Module EdmFixture
         Next
         Throw New ArgumentException(text & " is not in the list")
     End Sub
+
+    ''' <summary>Another program writing to a database file: it holds the file locked until disposed.</summary>
+    Function Lock(ByVal file As String) As IDisposable
+        Dim c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
+        c.Open()
+        Using cmd As New Mono.Data.Sqlite.SqliteCommand("BEGIN IMMEDIATE", c)
+            cmd.ExecuteNonQuery()
+        End Using
+        Return c
+    End Function
 
     Function Query(ByVal file As String, ByVal sql As String) As String
         Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
