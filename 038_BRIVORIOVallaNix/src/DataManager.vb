@@ -292,7 +292,7 @@ Partial Public Class DataManager
     Private Sub UpdateDatabaseEditMethod()
 
         ' This has no Try, so a save error propagates to UpdateEdit, which re-enables the
-        ' controls.
+        ' controls and passes it on to the edit panel.
         Operations.UpdateDatabase(Me.ei.CurrentGlobalDv.DataViewManager.DataSet.Tables(Me.ei.CurrentGlobalDv.Table.TableName))
 
     End Sub
@@ -306,9 +306,13 @@ Partial Public Class DataManager
             Me.buttonCancel.Enabled = True
             Me.treeView1.Enabled = True
         Catch ex As Exception
+            ' The edit panel shows the error and drops its pending change, so the dialog is
+            ' unlocked as on Cancel.
+            mUpdateType = UpdateActionType.none
             Me.buttonOk.Enabled = True
             Me.buttonCancel.Enabled = True
             Me.treeView1.Enabled = True
+            Throw
         End Try
     End Sub
 

@@ -165,6 +165,34 @@ Public Class VallaNixTests
     End Sub
 
     <Fact>
+    Public Sub RenameThatTheLockedDatabaseRefusesIsShown()
+        Dim op As New Operations(SelvotroEnums.Unit.Metric, SelvotroEnums.DatabaseType.UserDefinedDatabase)
+        Operations.conn.Open()
+        SettingsReader.Op = op
+        Dim data As New BRIVORIO.VallaNix.VallaNix.Data.WorkPieceMaterialData
+        data.GlobalDv = op.LoadByName(data.TableName, data.ColumnDescription)
+        data.LocalDv = data.GlobalDv
+        Dim db As String = Path.Combine(UserData, "USelvotro-Metric.mdb")
+        Using d As New Dialogs(DialogResult.Yes, Steps(Sub(f)
+                                                     Dim tree As TreeView = CType(f.Controls.Find("treeView1", True)(0), TreeView)
+                                                     tree.SelectedNode = tree.Nodes(0).Nodes(1)
+                                                     Dim page As EditItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of EditItem)().Single()
+                                                     EdmFixture.Pick(page.ListBox1, "Steel")
+                                                     page.Controls.Find("textBoxNewName", True)(0).Text = "Tool steel"
+                                                     page.ButtonApply.PerformClick()
+                                                     Using EdmFixture.Lock(db)
+                                                         page.ButtonUpdate.PerformClick()
+                                                     End Using
+                                                     f.Close()
+                                                 End Sub))
+            Call New DataManager(data).ShowDialog()
+            Assert.Contains(d.Shown, Function(m) m.StartsWith("Selvotro Database Warning|") AndAlso m.Contains("database is locked"))
+        End Using
+        Operations.conn.Close()
+        Assert.Equal("2", EdmFixture.Query(db, "SELECT COUNT(*) FROM [Material Type] WHERE MaterialDescription = 'Steel'"))
+    End Sub
+
+    <Fact>
     Public Sub CutsItemsBuildsNumberedCutsOfTheTolerance()
         Dim form As New CutsItems("TL9")
         Using d As New Dialogs(DialogResult.OK, Steps(Sub(f)
