@@ -122,6 +122,12 @@ Public Class FanucPagesTests
         stored.Select("CutID = 'C9'")(0)("EPAC") = 206
         stored.Select("CutID = 'C1'")(0).Delete()
         Operations.UpdateDatabase(stored)
+        ' A cut whose id is taken already is refused, and the user is told.
+        stored.Rows.Add("C9", "CC2", "4", 210, 0, 2)
+        Using d As New Dialogs(DialogResult.OK)
+            Operations.UpdateDatabase(stored)
+            Assert.StartsWith("Fanuc EDM Database|", Assert.Single(d.Shown))
+        End Using
         Operations.conn.Close()
         Assert.Equal("206", EdmFixture.Query(UserDb, "SELECT EPAC FROM [Standard Cuts] WHERE CutID = 'C9'"))
         Assert.Equal("0", EdmFixture.Query(UserDb, "SELECT COUNT(*) FROM [Standard Cuts] WHERE CutID = 'C1'"))

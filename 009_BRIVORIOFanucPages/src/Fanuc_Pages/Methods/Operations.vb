@@ -681,7 +681,8 @@ Public Class Operations
 
         Dim myAdapter As OleDbDataAdapter
 
-        ' Any exception ends the loop silently. Rows not yet reached keep their pending state.
+        ' Any exception ends the loop and is shown to the user. Rows not yet reached keep their
+        ' pending state.
         Try
 
 
@@ -732,6 +733,7 @@ Public Class Operations
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("FanucDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return NewKeyHash
     End Function
