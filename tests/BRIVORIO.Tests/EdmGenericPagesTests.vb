@@ -144,6 +144,12 @@ Public Class EdmGenericPagesTests
         machines.Rows.Add("[----- blank -----]", "[----- blank -----]", 0)
         Dim noId As DataRow = machines.Rows.Add(Nothing, "No id", 2)
         Operations.UpdateDatabase(machines)
+        ' A machine whose id is taken already is refused, and the user is told.
+        machines.Rows.Add("M1", "Taken id", 2)
+        Using d As New Dialogs(DialogResult.OK)
+            Operations.UpdateDatabase(machines)
+            Assert.StartsWith("Generic EDM Database|", Assert.Single(d.Shown))
+        End Using
         Operations.conn.Close()
         Assert.Equal(DataRowState.Unchanged, added.RowState)
         Assert.Equal("Update attempt failed", noId.RowError)

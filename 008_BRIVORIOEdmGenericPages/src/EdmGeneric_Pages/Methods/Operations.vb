@@ -773,8 +773,8 @@ Namespace EdmGeneric_Pages.Methods
             'Declare the hashtable returned to the caller
             Dim ht As New Hashtable
 
-            ' An exception stops the loop. Rows handled before it are already written and
-            ' accepted, and the rest keep their pending changes.
+            ' An exception stops the loop and is shown to the user. Rows handled before it are
+            ' already written and accepted, and the rest keep their pending changes.
             Try
 
                 Dim da As New OleDb.OleDbDataAdapter
@@ -833,6 +833,7 @@ Namespace EdmGeneric_Pages.Methods
                 Next
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("EdmGenericDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Return ht     'return hashtable
