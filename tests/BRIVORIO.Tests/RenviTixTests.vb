@@ -225,6 +225,13 @@ Public Class RenviTixTests
         Dim machines As DataTable = Operations.LoadAllByNameEdit("Machine Type").Table
         machines.Rows.Add("M4", "Arion 600", "C1", 2)
         DBOperations.UpdateDatabase(machines)
+        ' A machine whose id is taken already is refused, and the user is told.
+        machines.Rows.Add("M1", "Taken id", "C1", 2)
+        Using d As New Dialogs(DialogResult.OK)
+            DBOperations.UpdateDatabase(machines)
+            Operations.UpdateDatabase(machines)
+            Assert.Equal(2, d.Shown.FindAll(Function(s) s.StartsWith("Norrato Database|")).Count)
+        End Using
         Operations.conn.Close()
         Assert.Equal(4, New DBOperations(SelnoLia.DatabaseType.UserDefinedDatabase).LoadRefreshById("Machine Type", "ControlID", "").Count)
         Assert.Equal("Arion 600", EdmFixture.Query(UserDb, "SELECT MachineDescription FROM [Machine Type] WHERE MachineID = 'M4'"))

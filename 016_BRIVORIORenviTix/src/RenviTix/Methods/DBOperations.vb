@@ -405,9 +405,9 @@ Public Class DBOperations
     End Function
 
     ''' <summary>
-    ''' Each pending row is written with its own command. Its outcome shows only through
-    ''' AcceptChanges or RowError, and the returned Hashtable is never filled here. Exceptions end
-    ''' the loop silently.
+    ''' Each pending row is written with its own command. Its outcome shows through
+    ''' AcceptChanges or RowError, and the returned Hashtable is never filled here. An exception
+    ''' ends the loop and is shown to the user.
     ''' </summary>
     Public Shared Function UpdateDatabase(ByVal dtSource As DataTable) As Hashtable
         Dim mColCount As Integer = dtSource.Columns.Count
@@ -461,6 +461,7 @@ Public Class DBOperations
             Next
 
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return htResults
     End Function

@@ -542,8 +542,8 @@ Namespace RenviTix.Methods
             ' and at least one other column. 'Adjust accordingly
             Dim Updateddatarowkeys As New Hashtable
             Dim intColCount As Integer = dtSource.Columns.Count
-            ' An exception ends the loop. Rows handled before it are written and accepted, and the
-            ' rest stay pending without a RowError.
+            ' An exception ends the loop and is shown to the user. Rows handled before it are
+            ' written and accepted, and the rest stay pending without a RowError.
             Try
                 'Create a new dataadapter
                 Dim da As New OleDbDataAdapter
@@ -606,6 +606,7 @@ Namespace RenviTix.Methods
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message, mGlobalRes.SeylSpecRes("NorratoDatabaseMessage"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Return Updateddatarowkeys
