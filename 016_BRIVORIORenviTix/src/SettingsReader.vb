@@ -268,7 +268,10 @@ Partial Public Class SettingsReader
         If IsBlank(6) Then
             form = New TechnologyType(SelectedId(4))
         Else
-            form = New TechnologyType(SelectedId(4), SelectedName(6), Op.TechnologyKey.Select("TechnologyID = '" & SelectedId(6).Replace("'", "''") & "'").CopyToDataTable())
+            ' The chosen row as stored, in a table of the stored table's name, so the save updates it.
+            Dim chosen As DataTable = Op.TechnologyKey.Clone()
+            chosen.ImportRow(Op.TechnologyKey.Select("TechnologyID = '" & SelectedId(6).Replace("'", "''") & "'")(0))
+            form = New TechnologyType(SelectedId(4), SelectedName(6), chosen)
         End If
         If form.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         Dim table As DataTable = form.CurrentDt

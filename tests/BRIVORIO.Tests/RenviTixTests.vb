@@ -194,6 +194,23 @@ Public Class RenviTixTests
         End Using
         Assert.Equal(DataRowState.Modified, edited.CurrentDt.Rows(0).RowState)
         Assert.Equal("Extra fine", edited.CurrentDt.Rows(0)("TechnologyDescription"))
+
+        ' Technology... in the main dialog saves the chosen technology's new text.
+        Using d As New Dialogs(DialogResult.OK, Steps(Sub(f)
+                                                           If TypeOf f Is SettingsReader Then
+                                                               CType(f, SettingsReader).ButtonTechnology.PerformClick()
+                                                               CType(f, SettingsReader).buttonCancel.PerformClick()
+                                                           Else
+                                                               CType(f, TechnologyType).TextBoxTechValue.Text = "Fine wire"
+                                                               CType(f, TechnologyType).ButtonOk.PerformClick()
+                                                           End If
+                                                       End Sub))
+            Using reader As New SettingsReader(SelnoLia.Unit.Metric, Nothing, SelnoLia.DatabaseType.UserDefinedDatabase)
+                reader.ShowDialog()
+            End Using
+            Assert.Empty(d.Shown)
+        End Using
+        Assert.Equal("1", EdmFixture.Query(UserDb, "SELECT COUNT(*) FROM [Technology Type] WHERE TechnologyDescription = 'Fine wire'"))
     End Sub
 
     <Fact>
