@@ -144,12 +144,7 @@ Public Class VallaNixTests
         data.LocalDv = data.GlobalDv
         data.ItemName = "Brass 0.20"
         Using d As New Dialogs(DialogResult.Yes, Steps(Sub(f)
-                                                     Dim tree As TreeView = CType(f.Controls.Find("treeView1", True)(0), TreeView)
-                                                     tree.SelectedNode = tree.Nodes(0).Nodes(1)
-                                                     Dim page As EditItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of EditItem)().Single()
-                                                     EdmFixture.Pick(page.ListBox1, "Steel")
-                                                     page.Controls.Find("textBoxNewName", True)(0).Text = "Tool steel"
-                                                     page.ButtonApply.PerformClick()
+                                                     Dim page As EditItem = SteelRenamed(f)
                                                      ' A pending rename locks the dialog until it is saved or dropped.
                                                      Assert.False(f.Controls.Find("buttonOk", True)(0).Enabled)
                                                      page.ButtonUpdate.PerformClick()
@@ -164,6 +159,16 @@ Public Class VallaNixTests
         Assert.Equal("0", EdmFixture.Query(db, "SELECT COUNT(*) FROM [Material Type] WHERE MaterialDescription = 'Steel'"))
     End Sub
 
+    Private Function SteelRenamed(ByVal f As Form) As EditItem
+        Dim tree As TreeView = CType(f.Controls.Find("treeView1", True)(0), TreeView)
+        tree.SelectedNode = tree.Nodes(0).Nodes(1)
+        Dim page As EditItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of EditItem)().Single()
+        EdmFixture.Pick(page.ListBox1, "Steel")
+        page.Controls.Find("textBoxNewName", True)(0).Text = "Tool steel"
+        page.ButtonApply.PerformClick()
+        Return page
+    End Function
+
     <Fact>
     Public Sub RenameThatTheLockedDatabaseRefusesIsShown()
         Dim op As New Operations(SelvotroEnums.Unit.Metric, SelvotroEnums.DatabaseType.UserDefinedDatabase)
@@ -174,12 +179,7 @@ Public Class VallaNixTests
         data.LocalDv = data.GlobalDv
         Dim db As String = Path.Combine(UserData, "USelvotro-Metric.mdb")
         Using d As New Dialogs(DialogResult.Yes, Steps(Sub(f)
-                                                     Dim tree As TreeView = CType(f.Controls.Find("treeView1", True)(0), TreeView)
-                                                     tree.SelectedNode = tree.Nodes(0).Nodes(1)
-                                                     Dim page As EditItem = f.Controls.Find("panelSelection", True)(0).Controls.OfType(Of EditItem)().Single()
-                                                     EdmFixture.Pick(page.ListBox1, "Steel")
-                                                     page.Controls.Find("textBoxNewName", True)(0).Text = "Tool steel"
-                                                     page.ButtonApply.PerformClick()
+                                                     Dim page As EditItem = SteelRenamed(f)
                                                      Using EdmFixture.Lock(db)
                                                          page.ButtonUpdate.PerformClick()
                                                      End Using
