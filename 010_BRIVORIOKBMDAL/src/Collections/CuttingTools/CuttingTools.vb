@@ -870,7 +870,7 @@ Namespace Collections.CuttingTools
             If iToolDiameterIndex = -1 Then iToolDiameterIndex = deftab.Columns.IndexOf("CL103")
             If iInsertDiameterIndex = -1 Then iInsertDiameterIndex = deftab.Columns.IndexOf("CL413")
             If iHolderBoringBarTypeIdIndex = -1 Then iHolderBoringBarTypeIdIndex = deftab.Columns.IndexOf("CL835")
-            If iHolderClearanceAngleIndex = -1 Then iHolderClearanceAngleIndex = deftab.Columns.IndexOf("CL826")
+            If iHolderClearanceAngleIndex = -1 Then iHolderClearanceAngleIndex = deftab.Columns.IndexOf("CL825")
             If iHolderDiameterIndex = -1 Then iHolderDiameterIndex = deftab.Columns.IndexOf("CL850")
             If iHolderHandIndex = -1 Then iHolderHandIndex = deftab.Columns.IndexOf("CL826")
             If iHolderLeadAngleIndex = -1 Then iHolderLeadAngleIndex = deftab.Columns.IndexOf("CL819")
