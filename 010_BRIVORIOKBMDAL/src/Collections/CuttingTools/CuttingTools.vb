@@ -900,7 +900,7 @@ Namespace Collections.CuttingTools
             If iToolNoseCompIndex = -1 Then iToolNoseCompIndex = deftab.Columns.IndexOf("CL412")
             If iToolNoseRadiusIndex = -1 Then iToolNoseRadiusIndex = deftab.Columns.IndexOf("CL437")
             If iToolNoseWidthIndex = -1 Then iToolNoseWidthIndex = deftab.Columns.IndexOf("CL861")
-            If iToolTipIndex = -1 Then iToolTipIndex = deftab.Columns.IndexOf("CL861")
+            If iToolTipIndex = -1 Then iToolTipIndex = deftab.Columns.IndexOf("CL113")
             If iCommentIndex = -1 Then iCommentIndex = deftab.Columns.IndexOf("CL7")
 
             technologyUtility = New ValvaFen.TechnologyUtility
