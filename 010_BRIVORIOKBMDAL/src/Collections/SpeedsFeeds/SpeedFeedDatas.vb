@@ -189,7 +189,7 @@ Namespace Collections.SpeedsFeeds
 
             Me.m_MaterialClassId = New Guid()
             Me.m_MaterialConditionId = New Guid()
-            Me.m_MaterialGroupId = New Guid()
+            Me.m_MaterialGroupId = MaterialGroupId
 
             Me.WaitForFill()
             Me.Clear()
