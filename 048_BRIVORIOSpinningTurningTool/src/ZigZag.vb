@@ -128,9 +128,8 @@ Module ZigZag
 
             If Modulo = 0 Then   ' these seg have to be connected
                 ' The connector runs from the end of the previous forward pass to the end of
-                ' this pass, which is where the reversed pass starts. No connector is added
-                ' when this pass is the last one.
-                If i + 1 <= CountOfFeedSeg Then
+                ' this pass, which is where the reversed pass starts.
+                If i > 1 Then
 
 
                     ' Connect the end points of the two Feed-Segments 
