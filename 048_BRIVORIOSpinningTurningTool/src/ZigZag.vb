@@ -244,8 +244,8 @@ Module ZigZag
     End Sub
     Sub ReversePass(ByVal Toolpath As Esprit.ToolPath, ByVal StartIndex As Integer, ByVal EndIndex As Integer, ByVal ToolpathItemElements() As Esprit.ToolPathItem, ByRef CountOfToolPathItems As Integer)
 
-        ' A pass with a single item is not written by this routine at all.
-        If StartIndex = EndIndex Then
+        ' A pass with no items is not written by this routine at all.
+        If StartIndex > EndIndex Then
             Exit Sub
         End If
         Dim TPIRef As Esprit.ToolPathItem

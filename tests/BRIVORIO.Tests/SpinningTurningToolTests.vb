@@ -222,13 +222,15 @@ Public Class SpinningTurningToolTests
         Assert.Equal({10.0, 5.0, 0.0, 5.0}, Ends(path(5)))
         Assert.Equal({0.0, 10.0, 10.0, 10.0}, Ends(path(6)))
         Assert.Equal(espToolPathItemType.espToolpathSubProgCall, path(8).Type)
-        ' Two passes of one segment: the last, the second, is joined to the first at its end too.
+        ' Two passes of one segment: the last, the second, runs back too, joined to the first at
+        ' its end.
         Dim two As Esprit.Operation = App.HostDocument.Operations.Add(pocket, Nothing, Type.Missing)
         For Each i In {Item(rapid, 0, 0, 0, 0), Item(feed, 0, 0, 20, 0), Item(rapid, 20, 0, 0, 5), Item(feed, 0, 5, 20, 5), Item(rapid, 20, 5, 20, 20)}
             two.ToolPath.Add(i)
         Next
         ZigZag.ModifyOperation(two)
         Assert.Equal({20.0, 0.0, 20.0, 5.0}, Ends(two.ToolPath.ItemCopy(3)))
+        Assert.Equal({20.0, 5.0, 0.0, 5.0}, Ends(two.ToolPath.ItemCopy(4)))
         ' Another pocket strategy keeps its path.
         pocket(270).Value = 1
         Dim before As Double() = Ends(pass.ToolPath.ItemCopy(5))
