@@ -150,7 +150,7 @@ Module ZigZag
                 ReversePass(Toolpath, FeedSegments(i).StartIndex, FeedSegments(i).EndIndex, ToolpathItemElements, CountOfToolPathItems)
 
                 ' --------------------------------------------------------------------------------
-                If i + 1 < CountOfFeedSeg Then
+                If i + 1 <= CountOfFeedSeg Then
 
                     Dim ComTPI, ComTPI1 As Esprit.ToolPathItem
                     Dim Seg, Seg1 As EspritGeometry.ComSegment

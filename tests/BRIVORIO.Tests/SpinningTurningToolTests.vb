@@ -214,14 +214,15 @@ Public Class SpinningTurningToolTests
         Next
         ZigZag.ModifyOperation(pass)
         Dim path = Enumerable.Range(1, pass.ToolPath.Count).Select(Function(i) pass.ToolPath.ItemCopy(i)).ToList()
-        ' The second pass runs back from x 20 to 0, joined to the first at its end; the last pass
-        ' ends with its end point.
+        ' The second pass runs back from x 20 to 0, joined to the first at its end and to the third
+        ' at its start; the last pass ends with its end point.
         Assert.Equal({0.0, 0.0, 10.0, 0.0}, Ends(path(1)))
         Assert.Equal({20.0, 0.0, 20.0, 5.0}, Ends(path(3)))
         Assert.Equal({20.0, 5.0, 10.0, 5.0}, Ends(path(4)))
         Assert.Equal({10.0, 5.0, 0.0, 5.0}, Ends(path(5)))
-        Assert.Equal({0.0, 10.0, 10.0, 10.0}, Ends(path(6)))
-        Assert.Equal(espToolPathItemType.espToolpathSubProgCall, path(8).Type)
+        Assert.Equal({0.0, 5.0, 0.0, 10.0}, Ends(path(6)))
+        Assert.Equal({0.0, 10.0, 10.0, 10.0}, Ends(path(7)))
+        Assert.Equal(espToolPathItemType.espToolpathSubProgCall, path(9).Type)
         ' Two passes of one segment: the last, the second, runs back too, joined to the first at
         ' its end.
         Dim two As Esprit.Operation = App.HostDocument.Operations.Add(pocket, Nothing, Type.Missing)
