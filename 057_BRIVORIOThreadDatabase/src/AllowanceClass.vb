@@ -9,8 +9,8 @@ Public Class AllowanceClass
 
     Dim mPs As ThreadEnums.PageStyle
     ''' <summary>
-    ''' Set only when a table is selected; changing the combo rewrites the rows but leaves this
-    ''' field as it was.
+    ''' Set when a table is selected and whenever the combo changes, so a row added to the table
+    ''' gets the type of work shown.
     ''' </summary>
     Public TableTOW As ThreadEnums.TypeOfWork
 
@@ -173,6 +173,7 @@ Public Class AllowanceClass
     End Sub
 
     Private Sub ComboBoxTypeOfWork_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxTypeOfWork.SelectedIndexChanged
+        TableTOW = If(ComboBoxTypeOfWork.SelectedIndex = 0, ThreadEnums.TypeOfWork.ByDiameter, ThreadEnums.TypeOfWork.ByOuterDiameter)
         If ListBoxAllowances.SelectedItem Is Nothing Then Exit Sub
         Dim td As DataTable = ListBoxAllowances.SelectedItem
         If td.Rows.Count = 0 Then Exit Sub

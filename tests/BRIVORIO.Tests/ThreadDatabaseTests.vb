@@ -233,6 +233,7 @@ Public Class ThreadDatabaseTests
                 Sub(a)
                     Dim list As ListBox = a.mAllowanceTask.ListBoxAllowances
                     ThreadDatabaseFixture.ClickItem(list, "6G")
+                    a.mAllowanceTask.ComboBoxTypeOfWork.SelectedIndex = 1
                     Dim grid As DataGridView = a.DataGridViewEntities
                     Dim rows = grid.Rows.Cast(Of DataGridViewRow)()
                     rows.Single(Function(r) CStr(r.Cells("Designation").Value) = "M10 x 1.5 6G").Cells("MajorDiameterMetric").Value = 0.0508
@@ -255,11 +256,11 @@ Public Class ThreadDatabaseTests
         saved.ReadXml(Path.Combine(UserData, "UAllowanceTables.xml"), XmlReadMode.ReadSchema)
         Dim table As DataTable = saved.Tables("6G")
         Dim row = Function(designation As String) table.Select("Designation = '" & designation & "'")
-        ' An edited metric value brings its inch twin along; a new row gets an ID, the table's type of work and zeros.
+        ' An edited metric value brings its inch twin along; a new row gets an ID, the table's type of work (switched to outside) and zeros.
         Assert.Equal(0.002, CDbl(row("M10 x 1.5 6G")(0)("MajorDiameterInch")), 6)
         Assert.Empty(row("M20 x 1.5 6G"))
         Dim n As DataRow = row("M14 x 1.5 6G").Single()
-        Assert.Equal("ID", n("TypeOfWork"))
+        Assert.Equal({"OD"}, table.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("TypeOfWork"))).Distinct())
         Assert.True(Guid.TryParse(CStr(n("ID")), Nothing))
         Assert.Equal({14 / 25.4, 1.5 / 25.4, 0, 0}, {"NominalDiameterInch", "LeadInch", "MajorDiameterMetric", "MinorDiameterInch"}.Select(Function(c) CDbl(n(c))))
         Assert.Equal(11, table.Rows.Count)
