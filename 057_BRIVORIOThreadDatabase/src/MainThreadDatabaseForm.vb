@@ -116,12 +116,14 @@ Public Class MainThreadDatabaseForm
     End Sub
 
     ''' <summary>
-    ''' Here InitParams runs before Launcher.mOp is built. The new operations object then takes its
-    ''' unit, database type and type of work from sParams, which means from dbp.
+    ''' InitParams' default branch reads the operations object built first with the defaults of
+    ''' ThreadDBManager.LoadExpertTracking (metric, thread cutting, turning). The one built after it
+    ''' takes its unit, database type and type of work from sParams, which means from dbp.
     ''' </summary>
     Public Sub New(ByVal dbp As ThreadDBParams)
         InitializeComponent()
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        Launcher.mOp = New ThreadOperations(ThreadEnums.DatabaseType.ThreadCutting, ThreadEnums.Unit.metric, ThreadEnums.TypeOfWork.TURNING)
         InputParams = dbp
         InitParams()
         Dim uType As ThreadEnums.DatabaseType

@@ -135,18 +135,23 @@ Public Class ThreadDatabaseTests
 
     <Fact>
     Public Sub FormOpenedForMillingOffersOnlyTheInsideAllowances()
-        Dim seen As String = Nothing
+        Dim seen As New List(Of String)
         Using d As New Dialogs(DialogResult.OK, ThreadDatabaseFixture.Guard(ThreadDatabaseFixture.[On](Of MainThreadDatabaseForm)(
             Sub(m)
-                seen = String.Join(",", m.ComboBoxAllowances.Items.Cast(Of DataTable)().Select(Function(t) t.TableName))
+                seen.Add(String.Join(",", m.ComboBoxAllowances.Items.Cast(Of DataTable)().Select(Function(t) t.TableName)))
                 m.ButtonCancel.PerformClick()
             End Sub)))
             Using f As New MainThreadDatabaseForm(ThreadEnums.Unit.Metric, ThreadEnums.DatabaseType.ThreadCutting, ThreadEnums.TypeOfWork.MILLING)
                 f.ShowDialog()
             End Using
+            ' Params with no earlier choices open the dialog for turning, after a milling one as in a new process.
+            Dim host As Object = ThreadDatabaseFixture.Host()
+            host.LoadExpertTracking(New ThreadDBParams)
+            Launcher.mOp = Nothing
+            host.LoadExpertTracking(New ThreadDBParams)
         End Using
         EdmFixture.Check()
-        Assert.Equal("6G", seen)
+        Assert.Equal({"6G", "2A,6g", "2A,6g"}, seen)
     End Sub
 
     <Fact>
