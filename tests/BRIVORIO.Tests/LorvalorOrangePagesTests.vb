@@ -148,6 +148,14 @@ Public Class LorvalorOrangePagesTests
                 Assert.Empty(ops.LoadCutsFromFile(file, read))
                 Assert.Equal({"LorvalorOrange database|The cut list file could not be read."}, d.Shown)
             End Using
+
+            ' A file of another kind is not overwritten, and the user is told the cuts were not saved.
+            IO.File.WriteAllText(file, "<Other/>")
+            Using d As New Dialogs(DialogResult.OK)
+                ops.SaveCutsToFile(file, params, cuts)
+                Assert.StartsWith("LorvalorOrange database|", Assert.Single(d.Shown))
+            End Using
+            Assert.Equal("<Other/>", IO.File.ReadAllText(file))
         Finally
             IO.File.Delete(file)
         End Try

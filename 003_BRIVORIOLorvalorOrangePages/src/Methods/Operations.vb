@@ -462,7 +462,7 @@ Namespace Methods
                 xmlDoc.PreserveWhitespace = True
 
                 ' Overwrites the file with the updated document. Any exception in this method is
-                ' swallowed, so the caller gets no signal that saving failed.
+                ' shown to the user, as the cuts were not saved.
                 Dim xmlWriter As XmlTextWriter = New XmlTextWriter(fName, System.Text.Encoding.UTF8)
                 xmlWriter.Formatting = Formatting.Indented
                 xmlWriter.Indentation = 4
@@ -470,6 +470,7 @@ Namespace Methods
                 xmlWriter.Close()
 
             Catch e As Exception
+                MessageBox.Show(e.Message, mGlobalRes.SeylSpecRes("LorvalorOrangeDatabase"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End Sub
 
