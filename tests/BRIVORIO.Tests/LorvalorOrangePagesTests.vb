@@ -106,7 +106,7 @@ Public Class LorvalorOrangePagesTests
     <Fact>
     Public Sub SequenceCutsAreReadForTheHeightOnly()
         Dim ops As New Operations
-        ops.GetSequence("A25 Ra1.6 3 cuts", 0.02)
+        Assert.True(ops.GetSequence("A25 Ra1.6 3 cuts", 0.02))
         Assert.Equal(20.0, ops.cuts.Height, 6)
         Assert.Equal({101, 102, 103}, ops.cuts.CutList.Select(Function(c) c.Number))
         Dim rough As Data.CutSetting = ops.cuts.CutList(0)
@@ -115,8 +115,8 @@ Public Class LorvalorOrangePagesTests
         Assert.Equal(3.0, rough.Speed, 6)
         Assert.Equal("25", rough.Wire.Code)
 
-        ' No setting of the sequence holds 0.5 m: the call leaves the cuts as they were.
-        ops.GetSequence("A25 Ra1.6 3 cuts", 0.5)
+        ' No setting of the sequence holds 0.5 m: the call fails and leaves the cuts as they were.
+        Assert.False(ops.GetSequence("A25 Ra1.6 3 cuts", 0.5))
         Assert.Equal(20.0, ops.cuts.Height, 6)
     End Sub
 

@@ -268,16 +268,17 @@ Namespace Methods
 
                         nNode.CutList.Add(cutSetting)
                     Loop While (xmlDoc.ReadToFollowing("SETTING"))
-                    ' cuts is replaced only when the whole parse succeeds. The function returns
-                    ' True on every path, so a failed call shows only as cuts left unchanged.
+                    ' cuts is replaced only when the whole parse succeeds. A failed call leaves
+                    ' cuts unchanged and returns False.
                     cuts = nNode
+                    Return True
                 End If
             Catch ex As Exception
 
             Finally
             End Try
 
-            Return True
+            Return False
 
         End Function
 
