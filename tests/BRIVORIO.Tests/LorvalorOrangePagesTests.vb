@@ -118,6 +118,19 @@ Public Class LorvalorOrangePagesTests
         ' No setting of the sequence holds 0.5 m: the call fails and leaves the cuts as they were.
         Assert.False(ops.GetSequence("A25 Ra1.6 3 cuts", 0.5))
         Assert.Equal(20.0, ops.cuts.Height, 6)
+
+        ' Where the user's culture writes a decimal comma, the library's numbers read the same.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using New SettingsReader(Unit.Metric)
+        End Using
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.True(ops.GetSequence("A25 Ra1.6 3 cuts", 0.03))
+            Assert.Equal(30.0, ops.cuts.Height, 6)
+            Assert.Equal(0.182, ops.cuts.CutList(0).OffsetO, 6)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>

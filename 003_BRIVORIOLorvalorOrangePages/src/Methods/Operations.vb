@@ -234,9 +234,7 @@ Namespace Methods
                     xmlDoc.ReadToDescendant("LABEL")
                     nNode.Label = xmlDoc.ReadString()
                     xmlDoc.ReadToFollowing("HEIGHT")
-                    ' CDbl parses with the current thread culture, while the other fields use
-                    ' AppCulture.
-                    nNode.Height = CDbl(xmlDoc.ReadString()) * 1000
+                    nNode.Height = Double.Parse(xmlDoc.ReadString(), mGlobalRes.AppCulture) * 1000
                     xmlDoc.ReadToFollowing("SETTING")
                     Do
                         Dim cutSetting As New Data.CutSetting
