@@ -35,10 +35,11 @@ Public Class NorratoDBManager
 
 
     ''' <summary>
-    ''' When OutR is Nothing this returns 0, the default of Double.
+    ''' When no values have been provided (no dialog yet, or its dialog gave none) this returns 0,
+    ''' the default of Double.
     ''' </summary>
     Public Function [GetValues](<MarshalAs(UnmanagedType.U4)> ByVal i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements INorratoDB.GetValues
-        If OutR IsNot Nothing Then
+        If OutR IsNot Nothing AndAlso OutR.OutputItem IsNot Nothing Then
             Return OutR.OutputItem(i)
         End If
     End Function

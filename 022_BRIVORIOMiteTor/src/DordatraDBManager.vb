@@ -43,10 +43,10 @@ Public Class DordatraDBManager
     End Function
 
     Public Function GetValues(<MarshalAs(UnmanagedType.U4)> i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements IDordatraDB.GetValues
-        If OutR IsNot Nothing Then
+        If OutR IsNot Nothing AndAlso OutR.OutputItem IsNot Nothing Then
             Return OutR.OutputItem(i)
         End If
-        ' Nothing in a Double function becomes 0.0, so callers get zero when no dialog was loaded.
+        ' Nothing in a Double function becomes 0.0, so callers get zero when no dialog gave values.
         Return Nothing
     End Function
 

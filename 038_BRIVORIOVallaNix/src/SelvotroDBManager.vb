@@ -103,11 +103,11 @@ Public Class SelvotroDBManager
         Return i
     End Function
     Public Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Integer) As <MarshalAs(UnmanagedType.R8)> Double Implements BRIVORIO.VallaNix.ISelvotroDB.GetValues
-        If OutR IsNot Nothing Then
+        If OutR IsNot Nothing AndAlso OutR.OutputItem IsNot Nothing Then
             Return OutR.OutputItem(i)
         Else
-            ' Nothing converts to 0.0 for a Double, so without a loaded dialog every value reads
-            ' as zero.
+            ' Nothing converts to 0.0 for a Double, so without values from a dialog every value
+            ' reads as zero.
             Return Nothing
         End If
     End Function

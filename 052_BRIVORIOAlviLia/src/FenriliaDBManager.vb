@@ -49,9 +49,9 @@ Imports System.Runtime.InteropServices
     ''' <param name="i">The index.</param>
     ''' <returns>Double.</returns>
     Public Function GetValues(<MarshalAs(UnmanagedType.U4)> ByVal i As Int32) As <MarshalAs(UnmanagedType.R8)> Double Implements IFenriliaDB.GetValues
-        ' Index i runs over the flattened OutputItem array. Before any Load call this returns
-        ' Nothing, which a Double function returns as 0.
-        If Not OutR Is Nothing Then
+        ' Index i runs over the flattened OutputItem array. Until a dialog has given values this
+        ' returns Nothing, which a Double function returns as 0.
+        If Not OutR Is Nothing AndAlso Not OutR.OutputItem Is Nothing Then
             Return OutR.OutputItem(i)
         End If
         Return Nothing

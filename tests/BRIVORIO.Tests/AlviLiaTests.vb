@@ -65,6 +65,7 @@ Public Class AlviLiaTests
             Assert.False(manager.LoadExpertSystem(FenriliaEnums.Unit.Metric))
             Assert.Equal({"Fenrilia Database|There are no cuts for this selection."}, d.Shown)
         End Using
+        Assert.Equal(0.0, manager.GetValues(0))
     End Sub
 
     <Fact>

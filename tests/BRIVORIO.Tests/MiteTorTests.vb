@@ -92,6 +92,7 @@ Public Class MiteTorTests
         Assert.Same(dbp, manager.GetParams())
         Assert.Null(dbp.ItemsName(Table.ImputData))
         Assert.Null(manager.GetCuts())
+        Assert.Equal(0.0, manager.GetValues(0))
     End Sub
 
     ''' <summary>FW-1, Water, 0.25, BS, Steel (then 20, Die, Close): surface finishes 1.2 and 2.0.</summary>

@@ -74,6 +74,7 @@ Public Class RenviTixTests
             Assert.False(manager.LoadExpertSystem())
             Assert.Equal({"Norrato Database|There are no cuts for this selection."}, d.Shown)
         End Using
+        Assert.Equal(0.0, manager.GetValues(0))
     End Sub
 
     <Fact>

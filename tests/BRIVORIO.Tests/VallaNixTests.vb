@@ -74,6 +74,7 @@ Public Class VallaNixTests
         End Using
         Assert.False(ok)
         Assert.Equal(0, manager.GetValueLength())
+        Assert.Equal(0.0, manager.GetValues(0))
     End Sub
 
     <Fact>
