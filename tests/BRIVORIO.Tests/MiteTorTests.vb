@@ -314,6 +314,16 @@ Public Class MiteTorTests
         Assert.Equal("0", q("SELECT a.Param3 FROM Aic a JOIN CutSettings s ON a.CutSettingsId = s.Id WHERE s.Ry = 1.2 AND s.Resistance = 1 AND s.Precision = 0"))
         ' Compacted: the file was written anew, without free pages.
         Assert.Equal("0", q("PRAGMA freelist_count"))
+        ' A machine whose id is stored already is refused, and the user is told.
+        Dim machines As DataTable = ImportExportEntities.MainDataset.Tables("Machine").Copy()
+        machines.Rows.Add(machines.Rows(0).ItemArray)
+        Dim tools As New DatabaseTools(DordatraEnums.Unit.Metric)
+        DatabaseTools.Conn.Open()
+        Using d As New Dialogs(DialogResult.OK)
+            DatabaseTools.UpdateDatabase(machines)
+            Assert.Contains(d.Shown, Function(m) m.StartsWith("Dordatra Database Message|") AndAlso m.Contains("UNIQUE"))
+        End Using
+        DatabaseTools.Conn.Close()
     End Sub
 
     <Fact>

@@ -335,7 +335,7 @@ Public Class DatabaseTools
     End Function
     ''' <summary>
     ''' Submits each added, deleted or modified row with its own command. Any exception ends the
-    ''' loop without a message, and the returned Hashtable is always empty.
+    ''' loop and is shown to the user, and the returned Hashtable is always empty.
     ''' </summary>
     Public Shared Function UpdateDatabase(ByVal dtSource As DataTable) As Hashtable
 
@@ -387,7 +387,7 @@ Public Class DatabaseTools
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Dordatra Database Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
