@@ -64,6 +64,7 @@ Partial Public Class DataManager
                 If tables.Contains(CStr(aei.htCr(i))) Then Operations.UpdateDatabase(tables(CStr(aei.htCr(i))))
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.DordatraDatabaseMessage, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         EnableClosing(True)
     End Sub

@@ -350,12 +350,20 @@ Public Class MiteTorTests
             End Sub,
             Sub(f)
                 Dim page As AddItem = CType(f, DataManager).aei
+                ' A database that another program is writing refuses the first save: Steel stays, and the user is told.
+                Using EdmFixture.Lock(Path.Combine(UserData, "UDordatra-EDM_Metric.mdb"))
+                    page.listBoxCurrentEntry.SelectedIndex = 0
+                    page.UltraButtonRemove.PerformClick()
+                    page.ButtonUpdate.PerformClick()
+                End Using
+                Assert.Equal("1", MiteTorFixture.Query(UserData, "SELECT COUNT(*) FROM Workpiece WHERE WireId = 'w-fw1-oil-bs'"))
                 page.listBoxCurrentEntry.SelectedIndex = 0
                 page.UltraButtonRemove.PerformClick()
                 page.ButtonUpdate.PerformClick()
                 CType(f, DataManager).buttonOk.PerformClick()
             End Sub))
             MiteTorFixture.Host().LoadExpertSystem(DordatraEnums.Unit.Metric)
+            Assert.Single(d.Shown, Function(m) m.StartsWith("Dordatra Database Message|") AndAlso m.Contains("locked"))
         End Using
         MiteTorFixture.Rethrow()
 

@@ -688,8 +688,7 @@ Public Class Operations
         Dim idx As Integer = dtSource.Columns.Count
         Dim rescode As New Hashtable
         ' An exception ends the loop. Rows already processed keep their accepted state and the
-        ' rest stay pending. The exception is swallowed, so the returned Hashtable does not show
-        ' it.
+        ' rest stay pending. The caller gets the exception.
         Try
             Dim dopAdapter As New OleDbDataAdapter
             dopAdapter.SelectCommand = CreateDataAdapterSelectCommand(dtSource, Operations.conn)
@@ -733,7 +732,7 @@ Public Class Operations
                 If retCode = 1 Then dr.AcceptChanges() Else dr.RowError = "Update attempt failed"
             Next
         Catch ex As Exception
-
+            Throw
         Finally
         End Try
         Return rescode
@@ -796,7 +795,7 @@ Public Class Operations
                 If retCode = 1 Then dr.AcceptChanges() Else dr.RowError = "Update attempt failed"
             Next
         Catch ex As Exception
-
+            Throw
         Finally
         End Try
         Return rescode
