@@ -232,12 +232,12 @@ Public Class Documents
             Dim FileEncoding As System.Text.Encoding
             ' The first line of the list file is skipped. Entries are read only up to the
             ' first one that does not name an existing file, and the rest are ignored;
-            ' relative entries are checked against the process's current directory.
+            ' relative entries are checked against the list file's folder.
             NCListRead.RemoveAt(0)
             i = NCListRead.GetEnumerator
             While i.MoveNext = True
                 ListFileName = CStr(i.Current)
-                If IO.File.Exists(ListFileName) = True Then
+                If IO.File.Exists(IO.Path.Combine(fNclFile.DirectoryName, ListFileName)) = True Then
                     FileNames.Add(ListFileName)
                 Else
                     Exit While
@@ -250,9 +250,9 @@ Public Class Documents
                     ' The encoding is detected from the list file and applied to every listed
                     ' file.
                     FileEncoding = GetEncoding(Filename)
-                    ' Entries are resolved against the list file's folder here, while the
-                    ' existence check above resolved them against the current directory.
-                    fncfileinfo = New IO.FileInfo(fNclFile.DirectoryName + "\" + ListFileName)
+                    ' Relative entries are resolved against the list file's folder, as in the
+                    ' existence check above; full paths stand as they are.
+                    fncfileinfo = New IO.FileInfo(IO.Path.Combine(fNclFile.DirectoryName, ListFileName))
                     If fncfileinfo.Exists = True Then
                         With Add()
                             .Name = fncfileinfo.Name

@@ -98,6 +98,21 @@ Public Class NCEditTests
                      End Sub)
         Assert.Equal(1, NCEditApp.Main.Documents.Count)
         Assert.Equal("N10 M30", Text(NCEditApp.Main.Documents(0)))
+        ' Entries named beside the list are found there, whatever the current folder; without the
+        ' dialog, every file of a list of names or of full paths opens.
+        Dim names As String = NcFile("names.ncl", "NC list" & vbCrLf & "a.nc" & vbCrLf & "b.nc" & vbCrLf)
+        Dim listed As Integer = -1
+        NCEditApp.Ui(Sub() NCEditApp.Main.Documents.Open(names), DialogResult.OK,
+                     Sub(f)
+                         If TypeOf f IsNot frmNCLoadNCList Then Return
+                         listed = CType(f, frmNCLoadNCList).ListBoxFiles.Items.Count
+                         f.DialogResult = DialogResult.Cancel
+                     End Sub)
+        Assert.Equal(2, listed)
+        NCEditApp.Ui(Sub() Globals.Settings.ShowNCLDialog = False)
+        Open(names)
+        Open(list)
+        Assert.Equal({"a.nc", "b.nc", "a.nc", "b.nc"}, NCEditApp.Main.Documents.Cast(Of Document)().Skip(1).Select(Function(d) Path.GetFileName(d.Filename)).ToArray())
     End Sub
 
     <Fact>
