@@ -32,7 +32,7 @@ Public Class ESPRITParameterText
             SetParams()
         End Set
     End Property
-    <System.ComponentModel.Category("CustomProperties")> Public ReadOnly Property Caption() As Integer
+    <System.ComponentModel.Category("CustomProperties")> Public ReadOnly Property Caption() As String
         Get
             Return LabelCaption.Text
         End Get

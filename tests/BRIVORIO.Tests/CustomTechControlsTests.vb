@@ -38,6 +38,7 @@ Public Class CustomTechControlsTests
         Dim diameter As ESPRITParameterText = Place(New ESPRITParameterText With {.CLCode = 4100, .TrailingDigits = 4})
         diameter.InitializeControl(Tech)
         Assert.Equal("Tool Diameter (D)", diameter.LabelCaption.Text)
+        Assert.Equal("Tool Diameter (D)", diameter.Caption)
         Assert.Equal("12.5000", diameter.CustomTextBox1.Text)
         diameter.CustomTextBox1.Text = "14,5"
         Assert.Equal("14.5000", diameter.CustomTextBox1.Text)
