@@ -445,7 +445,12 @@ Public Class TechEditorTests
 
     <Fact>
     Public Sub PointPickedIntoAnXYZFieldSetsTheCodesTheTechnologyHolds()
-        Using H As New TechEditorHost()
+        Dim opened As Integer = 0
+        Using H As New TechEditorHost(Sub(f)
+                                          If TypeOf f IsNot ParameterProperties Then Return
+                                          opened += 1
+                                          f.DialogResult = DialogResult.Cancel
+                                      End Sub)
             Dim tech = H.Op("20")
             H.Cmds.EditTech(H.App, Nothing, tech, espTechEditType.espTechEdit, True, 2)
             ' An X, Y, Z field whose X code the drilling lacks: Y goes to the start depth, Z to the
@@ -461,6 +466,15 @@ Public Class TechEditorTests
             Assert.Equal(25.0, CDbl(tech("174").Value))
             Assert.Equal(-15.0, CDbl(tech("176").Value))
             Assert.Equal(-1, H.Cmds.TechHandler.CurrentUserModifyClCode)
+            ' In expression mode a double-click on a box opens its parameter's properties once.
+            H.Cmds.TechHandler.TechEditType = espTechEditType.espTechEditExpression
+            gui.Parameters(0).CLCode = 174
+            xyz = New TechParameterXYZSelect()
+            xyz.InitializeControl(H.Cmds.TechHandler, gui)
+            For Each msg In {&H201, &H202, &H203, &H202}
+                GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(xyz.XyzDigitizeControl1.ValidatedTextBoxX, {Message.Create(xyz.XyzDigitizeControl1.ValidatedTextBoxX.Handle, msg, New IntPtr(1), New IntPtr(&H50005))})
+            Next
+            Assert.Equal(1, opened)
         End Using
     End Sub
 

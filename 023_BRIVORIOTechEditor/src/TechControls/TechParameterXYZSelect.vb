@@ -248,7 +248,7 @@ Friend Class TechParameterXYZSelect
 
     End Sub
 
-    Private Sub m_xBox_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles m_xBox.MouseDoubleClick
+    Private Sub m_xBox_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If TechHandler.TechEditType = EspritConstants.espTechEditType.espTechEditExpression Then
             Me.MenuEditProperties()
         End If
