@@ -1655,7 +1655,7 @@ Friend Class ProcessTree
                     End If
                 Next
                 'set nodes orders and save
-                Me.SetNodePriorities(targetNode.Parent)
+                Me.SetNodePriorities(If(targetNode.Parent, targetNode))
                 ' Steps are renumbered 1, 2, 3… in their new tree order and marked dirty. Every
                 ' process's step list is then rebuilt from the tree, and the dirty icons are
                 ' refreshed.
