@@ -1663,7 +1663,7 @@ Friend Class ProcessTree
                 Me.SetNodeImages()
             Case System.Windows.Forms.DragDropEffects.Copy
                 Dim PGuid As Guid = Guid.Empty
-                PGuid = DirectCast(targetNode.Parent.Tag, ProcessItem).Id
+                PGuid = DirectCast(If(targetNode.Parent, targetNode).Tag, ProcessItem).Id
                 For x = 0 To tNodeCol.Count - 1
                     ' A copy passes the target process Id, so CloneNode gives the dragged step a
                     ' new step Id and moves it to that process before it is inserted.
@@ -1675,7 +1675,7 @@ Friend Class ProcessTree
                         targetNode.Nodes.Add(tNode)
                     End If
                 Next
-                Me.SetNodePriorities(targetNode.Parent)
+                Me.SetNodePriorities(If(targetNode.Parent, targetNode))
                 Me.UpdateDatabaseFromNodes()
                 Me.SetNodeImages()
         End Select

@@ -347,21 +347,21 @@ Public Class ProcessManagerTests
             Window.Proc_ToolStrip_Delete.PerformClick()
         End Using
         Assert.Equal({"Rough contour"}, CType(ProcessNode("Rough and finish contour").Tag, ProcessItem).ProcessStepItems.Select(Function(i) i.Name).ToArray())
-        ' Dropped on another process's node, the step goes at its end.
+        ' Dropped on another process's node, the step goes at its end: with Ctrl a copy, then moved.
         Dim target As TreeNode = ProcessNode("Contour in one pass")
         Dim row As Windows.Forms.TreeNode = CType(tree, Windows.Forms.TreeView).Nodes.Cast(Of Windows.Forms.TreeNode)().First(Function(r) r.Tag Is target)
         onScreen = tree.PointToScreen(New Point(row.Bounds.X + 5, row.Bounds.Y + row.Bounds.Height \ 2))
         Dim roughStep As ProcessStepItem = CType(ProcessNode("Rough and finish contour").Nodes(0).Tag, ProcessStepItem)
-        For Each keys As Integer In {0}
+        For Each keys As Integer In {8, 0}
             SelectNodes(ProcessNode("Rough and finish contour").Nodes(0))
             drag = New DragEventArgs(New DataObject(tree.SelectedNodes), keys, onScreen.X, onScreen.Y, DragDropEffects.All, DragDropEffects.None)
             GetType(Control).GetMethod("OnDragOver", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {drag})
             GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {drag})
         Next
         Dim one As ProcessItem = CType(target.Tag, ProcessItem)
-        Assert.Equal({"Contour", "Rough contour"}, one.ProcessStepItems.Select(Function(i) i.Name).ToArray())
+        Assert.Equal({"Contour", "Rough contour", "Rough contour"}, one.ProcessStepItems.Select(Function(i) i.Name).ToArray())
         Assert.Empty(CType(ProcessNode("Rough and finish contour").Tag, ProcessItem).ProcessStepItems)
-        Assert.Same(roughStep, one.ProcessStepItems(1))
+        Assert.Same(roughStep, one.ProcessStepItems(2))
     End Sub
 
     <Fact>
