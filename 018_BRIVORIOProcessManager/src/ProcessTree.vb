@@ -1665,10 +1665,11 @@ Friend Class ProcessTree
                 Dim PGuid As Guid = Guid.Empty
                 PGuid = DirectCast(If(targetNode.Parent, targetNode).Tag, ProcessItem).Id
                 For x = 0 To tNodeCol.Count - 1
-                    ' A copy passes the target process Id, so CloneNode gives the dragged step a
-                    ' new step Id and moves it to that process before it is inserted.
+                    ' A copy passes the target process Id, so CloneNode gives the node a new step
+                    ' of that process, with a new Id and the dragged step's technology; the new
+                    ' step knows its process before it is inserted.
                     Dim tNode As TreeNode = Me.CloneNode(tNodeCol.Item(x), PGuid)
-                    tNode.Tag = tNodeCol.Item(x).Tag
+                    DirectCast(tNode.Tag, ProcessStepItem).Parent = DirectCast(If(targetNode.Parent, targetNode).Tag, ProcessItem)
                     If Not targetNode.Parent Is Nothing Then
                         targetNode.Parent.Nodes.Insert(Pos, tNode)
                     Else
@@ -1725,11 +1726,11 @@ Friend Class ProcessTree
             .SelectedImage = xnode.SelectedImage
             .SelectedImageIndex = xnode.SelectedImageIndex
             .Tag = xnode.Tag
-            'if the ProcessId has a Guid value then need to reset the Id
+            'if the ProcessId has a Guid value then the node gets a new step with a new Id in that process
             If Not ProcessId.Equals(Guid.Empty) Then
-                DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep.Id = Guid.NewGuid
-                DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep.ProcessId = ProcessId
-                DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep.SetTechnology(DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep.GetTechnology())
+                Dim PSK As Collections.PartsFeaturesProcesses.ProcessStep = DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep
+                .Tag = New ProcessStepItem(New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, PSK.Name, ProcessId, PSK.Priority, PSK.espCuttingCycle))
+                DirectCast(.Tag, ProcessStepItem).CYBERIOProcessStep.SetTechnology(PSK.GetTechnology())
             End If
             .TagString = xnode.TagString
             .Checked = xnode.Checked

@@ -362,6 +362,12 @@ Public Class ProcessManagerTests
         Assert.Equal({"Contour", "Rough contour", "Rough contour"}, one.ProcessStepItems.Select(Function(i) i.Name).ToArray())
         Assert.Empty(CType(ProcessNode("Rough and finish contour").Tag, ProcessItem).ProcessStepItems)
         Assert.Same(roughStep, one.ProcessStepItems(2))
+        Assert.Equal(New Guid("5a1c0d3e-0000-4000-8000-000000000041"), roughStep.Id)
+        Dim copied As ProcessStepItem = one.ProcessStepItems(1)
+        Assert.NotEqual(roughStep.Id, copied.Id)
+        Assert.Equal(one.Id, copied.CYBERIOProcessStep.ProcessId)
+        Assert.Same(one, copied.Parent)
+        Assert.Equal("4", CStr(copied.Technology.Item("600").Value))
     End Sub
 
     <Fact>
