@@ -957,8 +957,8 @@ Friend Class ProcessTree
 
     ''' <summary>
     ''' A Nothing template asks for the details in a dialog and stops on anything but OK. Every
-    ''' selected feature gets its own process with a new Id, an exact feature-case match and the
-    ''' template's steps.
+    ''' selected feature gets its own process with a new Id, an exact feature-case match and its
+    ''' own copies of the template's steps.
     ''' </summary>
     Friend Sub NewProcess(ByVal TemplateProcess As ProcessItem)
         Dim ShowDialog As Boolean = False
@@ -980,9 +980,9 @@ Friend Class ProcessTree
             Dim PI As New ProcessItem(New Collections.PartsFeaturesProcesses.Process(PG, TemplateProcess.Name, "", Commands.AddInApp.espApplication.Document.SystemUnit, "", _
                                                                                      fi.CYBERIOFeatureType.Id, New List(Of Guid)))
             PI.CYBERIOProcess.FeatureCaseExactMatch = True
-            For Each psi As ProcessStepItem In TemplateProcess.ProcessStepItems
-                psi.CYBERIOProcessStep.ProcessId = PG
-                psi.CYBERIOProcessStep.SetTechnology(psi.CYBERIOProcessStep.GetTechnology())
+            For Each tpsi As ProcessStepItem In TemplateProcess.ProcessStepItems
+                Dim psi As New ProcessStepItem(New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, tpsi.Name, PG, tpsi.CYBERIOProcessStep.Priority, tpsi.CYBERIOProcessStep.espCuttingCycle))
+                psi.CYBERIOProcessStep.SetTechnology(tpsi.CYBERIOProcessStep.GetTechnology())
                 psi.Parent = PI
                 PI.ProcessStepItems.Add(psi)
             Next

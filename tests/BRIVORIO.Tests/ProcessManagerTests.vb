@@ -449,8 +449,14 @@ Public Class ProcessManagerTests
         ActivateFeature("Outside contour")
         SelectNodes(ProcessNode("Rough and finish contour"))
         Window.ToolStripMenuItemCopy.PerformClick()
+        ' Pasted with the holes selected too: each feature's process gets steps of its own.
+        Window.CustomGridFeatures.Selected.Rows.Add(Window.CustomGridFeatures.Rows(1))
         Window.ToolStripMenuItemPaste.PerformClick()
         Assert.Equal({"Rough and finish contour(1)", "  espTechMillContour1", "  espTechMillContour1"}, TreeLines().SkipWhile(Function(l) l <> "Rough and finish contour(1)").Take(3).ToArray())
+        Dim pasted As ProcessItem() = Window.Features.Cast(Of FeatureItem)().Take(2).Select(Function(f) f.ProcessItems.Cast(Of ProcessItem)().Last()).ToArray()
+        Assert.Equal({"Rough and finish contour(1)", "Rough and finish contour(1)"}, pasted.Select(Function(p) p.Name).ToArray())
+        Assert.All(pasted, Sub(p) Assert.All(p.ProcessStepItems, Sub(s) Assert.Equal({p.Id, p.Id}, {s.CYBERIOProcessStep.ProcessId, s.Parent.Id})))
+        Assert.NotSame(pasted(0).ProcessStepItems(0), pasted(1).ProcessStepItems(0))
     End Sub
 
     <Fact>
