@@ -699,6 +699,7 @@ Friend Class ProcessTree
                         For Each T As Technology In TA
                             Dim PSK As New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, _
                                 T.Caption, TempGuid, i, T.TechnologyType)
+                            PSK.SetTechnology(T)
                             Dim PSI As New ProcessStepItem(PSK)
                             i += 1
                             PI.ProcessStepItems.Add(PSI)

@@ -457,6 +457,8 @@ Public Class ProcessManagerTests
         Assert.Equal({"Rough and finish contour(1)", "Rough and finish contour(1)"}, pasted.Select(Function(p) p.Name).ToArray())
         Assert.All(pasted, Sub(p) Assert.All(p.ProcessStepItems, Sub(s) Assert.Equal({p.Id, p.Id}, {s.CYBERIOProcessStep.ProcessId, s.Parent.Id})))
         Assert.NotSame(pasted(0).ProcessStepItems(0), pasted(1).ProcessStepItems(0))
+        ' The steps keep the copied steps' technologies.
+        Assert.Equal({"EM10 4", "EM10 5"}, pasted(1).ProcessStepItems.Select(Function(s) s.ToolId & " " & CStr(s.Technology.Item("600").Value)).ToArray())
     End Sub
 
     <Fact>
