@@ -1658,8 +1658,8 @@ Friend Class ProcessTree
                 'set nodes orders and save
                 Me.SetNodePriorities(If(targetNode.Parent, targetNode))
                 ' Steps are renumbered 1, 2, 3… in their new tree order and marked dirty. Every
-                ' process's step list is then rebuilt from the tree, and the dirty icons are
-                ' refreshed.
+                ' process's step list (and each step's process) is then rebuilt from the tree, and
+                ' the dirty icons are refreshed.
                 Me.UpdateDatabaseFromNodes()
                 Me.SetNodeImages()
             Case System.Windows.Forms.DragDropEffects.Copy
@@ -1667,10 +1667,8 @@ Friend Class ProcessTree
                 PGuid = DirectCast(If(targetNode.Parent, targetNode).Tag, ProcessItem).Id
                 For x = 0 To tNodeCol.Count - 1
                     ' A copy passes the target process Id, so CloneNode gives the node a new step
-                    ' of that process, with a new Id and the dragged step's technology; the new
-                    ' step knows its process before it is inserted.
+                    ' of that process, with a new Id and the dragged step's technology.
                     Dim tNode As TreeNode = Me.CloneNode(tNodeCol.Item(x), PGuid)
-                    DirectCast(tNode.Tag, ProcessStepItem).Parent = DirectCast(If(targetNode.Parent, targetNode).Tag, ProcessItem)
                     If Not targetNode.Parent Is Nothing Then
                         targetNode.Parent.Nodes.Insert(Pos, tNode)
                     Else
@@ -1683,8 +1681,8 @@ Friend Class ProcessTree
         End Select
     End Sub
     ''' <summary>
-    ''' Only the in-memory step lists of every process are rebuilt from tree order; nothing is
-    ''' written to the knowledge base here.
+    ''' Only the in-memory step lists of every process are rebuilt from tree order, each step with
+    ''' the process it now sits under; nothing is written to the knowledge base here.
     ''' </summary>
     Private Sub UpdateDatabaseFromNodes()
         'Update the items from the treenodes
@@ -1696,6 +1694,7 @@ Friend Class ProcessTree
             PI.ProcessStepItems.Clear()
             For Each vNode In pNode.Nodes
                 Dim PSI As ProcessStepItem = DirectCast(vNode.Tag, ProcessStepItem)
+                PSI.Parent = PI
                 PI.ProcessStepItems.Add(PSI)
             Next
         Next

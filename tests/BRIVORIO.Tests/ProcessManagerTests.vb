@@ -368,6 +368,12 @@ Public Class ProcessManagerTests
         Assert.Equal(one.Id, copied.CYBERIOProcessStep.ProcessId)
         Assert.Same(one, copied.Parent)
         Assert.Equal("4", CStr(copied.Technology.Item("600").Value))
+        ' The moved step, deleted, leaves the process it went to.
+        SelectNodes(target.Nodes(2))
+        Using answers As New Dialogs(DialogResult.Yes)
+            Window.Proc_ToolStrip_Delete.PerformClick()
+        End Using
+        Assert.Equal({"Contour", "Rough contour"}, one.ProcessStepItems.Select(Function(i) i.Name).ToArray())
     End Sub
 
     <Fact>
