@@ -982,8 +982,7 @@ Friend Class ProcessTree
                                                                                      fi.CYBERIOFeatureType.Id, New List(Of Guid)))
             PI.CYBERIOProcess.FeatureCaseExactMatch = True
             For Each tpsi As ProcessStepItem In TemplateProcess.ProcessStepItems
-                Dim psi As New ProcessStepItem(New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, tpsi.Name, PG, tpsi.CYBERIOProcessStep.Priority, tpsi.CYBERIOProcessStep.espCuttingCycle))
-                psi.CYBERIOProcessStep.SetTechnology(tpsi.CYBERIOProcessStep.GetTechnology())
+                Dim psi As ProcessStepItem = CopyStep(tpsi.CYBERIOProcessStep, PG)
                 psi.Parent = PI
                 PI.ProcessStepItems.Add(psi)
             Next
@@ -1728,9 +1727,7 @@ Friend Class ProcessTree
             .Tag = xnode.Tag
             'if the ProcessId has a Guid value then the node gets a new step with a new Id in that process
             If Not ProcessId.Equals(Guid.Empty) Then
-                Dim PSK As Collections.PartsFeaturesProcesses.ProcessStep = DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep
-                .Tag = New ProcessStepItem(New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, PSK.Name, ProcessId, PSK.Priority, PSK.espCuttingCycle))
-                DirectCast(.Tag, ProcessStepItem).CYBERIOProcessStep.SetTechnology(PSK.GetTechnology())
+                .Tag = CopyStep(DirectCast(xnode.Tag, ProcessStepItem).CYBERIOProcessStep, ProcessId)
             End If
             .TagString = xnode.TagString
             .Checked = xnode.Checked
@@ -1740,6 +1737,15 @@ Friend Class ProcessTree
         End With
 
         Return vnode
+    End Function
+    ''' <summary>
+    ''' A new step of the process ProcessId, with a new Id, the step's name, priority and cycle and a
+    ''' copy of its technology.
+    ''' </summary>
+    Private Shared Function CopyStep(ByVal PSK As Collections.PartsFeaturesProcesses.ProcessStep, ByVal ProcessId As Guid) As ProcessStepItem
+        Dim PSI As New ProcessStepItem(New Collections.PartsFeaturesProcesses.ProcessStep(Guid.NewGuid, PSK.Name, ProcessId, PSK.Priority, PSK.espCuttingCycle))
+        PSI.CYBERIOProcessStep.SetTechnology(PSK.GetTechnology())
+        Return PSI
     End Function
     Private Sub TreeView1_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
         ProcessTargetDragOver(e)
